@@ -1,0 +1,52 @@
+Imports ValraVo.WSwolkPV
+
+
+Public Class FentabexToolsServiceClientInstance
+    Private Shared _instancia As FentabexToolsServiceClient = Nothing
+
+    Public Shared ReadOnly Property Instancia() As FentabexToolsServiceClient
+        Get
+            If _instancia Is Nothing Then
+                AttemptToConnect()
+
+            ElseIf _instancia.State = ServiceModel.CommunicationState.Faulted Or
+                _instancia.State = ServiceModel.CommunicationState.Closed Or
+                _instancia.State = ServiceModel.CommunicationState.Closing Then
+                AttemptToConnect()
+            End If
+            Return _instancia
+        End Get
+    End Property
+
+    Private Shared Sub ProxyChannelFaulted(ByVal sender As Object, ByVal e As EventArgs)
+        Dim connected = False
+        ' Blocks the thread raising Faulted until a client is built. It returns only after
+        ' AttemptToConnect reports True.
+        While (connected = False)
+            connected = AttemptToConnect()
+        End While
+    End Sub
+
+    Public Shared Function AttemptToConnect() As Boolean
+        Dim connected As Boolean
+        Try
+            If (_instancia IsNot Nothing) Then
+                ' Unhooks the old channel so a later fault on it cannot start another
+                ' reconnect loop.
+                RemoveHandler _instancia.InnerChannel.Faulted, AddressOf ProxyChannelFaulted
+            End If
+            _instancia = New FentabexToolsServiceClient
+            _instancia.ClientCredentials.UserName.UserName = "YOUR_SERVICE_USERNAME"
+            _instancia.ClientCredentials.UserName.Password = "YOUR_SERVICE_PASSWORD"
+            AddHandler _instancia.InnerChannel.Faulted, AddressOf ProxyChannelFaulted
+            connected = True
+        Catch ex As TimeoutException
+            connected = False
+        Catch ex As ServiceModel.FaultException
+            connected = False
+        Catch ex As ServiceModel.CommunicationException
+            connected = False
+        End Try
+        Return connected
+    End Function
+End Class

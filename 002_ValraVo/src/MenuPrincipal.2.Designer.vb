@@ -1,0 +1,50 @@
+Partial Class MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents FACTURARToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CrearFacturaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ConsultaDocHaciendaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MenuFactura As MenuStrip
+    Friend WithEvents INVENTARIOSToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CategoriasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UnidadMedidaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LocalizacionesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents InventarioPrincipalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PrincipalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReportesInventarioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExistenciasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ActualToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ProntoAcabarToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FaltantesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PreciosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CambioPreciosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NuevoPrecioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NuevoPrecioToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents CambioPreciosHistoricoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents EntradasSalidasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents ReporteMovimientosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents UbicacionesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents InventarioBodegasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MenuInventarios As MenuStrip
+    Friend WithEvents PROVEDDORESToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExpedienteProveedorToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PagosVencidosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents AbonosFacturasCreditoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents NCNotasCreditoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PagarFacturaPendienteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents AñadirFacturaCompraToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents HistorialDeComprasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MenuProveedores As MenuStrip
+    Friend WithEvents CLIENTESToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExpedienteClienteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CobrosVencidosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents AbonosFacturasCreditoToolStripMenuItem1 As ToolStripMenuItem
+End Class

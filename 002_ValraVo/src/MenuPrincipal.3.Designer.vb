@@ -1,0 +1,50 @@
+Partial Class MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents NCNotasCreditoToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents PagarFacturaPendienteToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents HistorialDeVentasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MenuClientes As MenuStrip
+    Friend WithEvents UtilidadesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CajaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CajaDiariaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents HistorialDeCajasToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents GastosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReportarGastoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ConfiguracionesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UsuariosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ExpedienteUsuariosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CambioClaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ParametrosSistemaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ParametrosEmpresaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ConfCuentasFormaPagoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BitacoraEventosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SolicitarAyudaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents CerrarSesiónToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MenuUtilidades As MenuStrip
+    Friend WithEvents CajaToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ABRIRToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReportarGastoOSalidaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents VerEstatusHaciendaToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents RecepciónXMLToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EnviarConfirmaciónDGTToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ClientesToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents PagoFacturasPendientesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents CerrarCajaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents PersonalToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CambioClaveUsuarioToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MantenimientosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AfiliadosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ReportesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AfiliadosToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents FacturasPorAfiliadoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CrearNotaCreditoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents VerNotasCreditoToolStripMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,6 @@
+Imports System.ServiceModel
+Imports ValraVo.WSwolkPV
+
+Public Class frmDetalleLogRecepcionAutomatica
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmDividirCuentaFactura
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents btnQuitarUnidad As Button
+    Friend WithEvents btnQuitarTotal As Button
+    Friend WithEvents btnDevolverUnidad As Button
+    Friend WithEvents btnDevolverTotal As Button
+    Friend WithEvents lblNombreProductoSeleccionado As Label
+    Friend WithEvents btn_punto As Button
+    Friend WithEvents btn_fc As Button
+    Friend WithEvents btn_0 As Button
+    Friend WithEvents btn_9 As Button
+    Friend WithEvents btn_8 As Button
+    Friend WithEvents btn_7 As Button
+    Friend WithEvents btn_6 As Button
+    Friend WithEvents btn_5 As Button
+    Friend WithEvents btn_4 As Button
+    Friend WithEvents btn_3 As Button
+    Friend WithEvents btn_2 As Button
+    Friend WithEvents btn_1 As Button
+    Friend WithEvents lblFacturaPadre As Label
+    Friend WithEvents lblFacturaNueva As Label
+    Friend WithEvents tbxCantidadManual As TextBox
+    Friend WithEvents btnCancelarDividirCuenta As Button
+    Friend WithEvents btnGuardarEmitir As Button
+    Friend WithEvents btn_quitarPro As Button
+    Friend WithEvents btn_agregarPro As Button
+    Friend WithEvents DGVFacturaPadre As DataGridView
+    Friend WithEvents DGVFacturaNueva As DataGridView
+    Friend WithEvents btnDevolverManual As Button
+    Friend WithEvents btnQuitarManual As Button
+    Friend WithEvents tbxObservaciones As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txtnombreCliente As TextBox
+    Friend WithEvents btn_newcliente As Button
+    Friend WithEvents btnBuscarClientes As Button
+    Friend WithEvents btnDetallesFacturaNueva As Button
+    Friend WithEvents Totales As GroupBox
+    Friend WithEvents Label38 As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents Label36 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents Label15 As Label
+    Friend WithEvents gbtotalesmonedext As GroupBox
+    Friend WithEvents lblmonedaExtrangera5 As Label
+    Friend WithEvents lbltotaltotalOM As Label
+    Friend WithEvents lblmonedaExtrangera4 As Label
+    Friend WithEvents Label25 As Label
+    Friend WithEvents lblmonedaExtrangera3 As Label
+    Friend WithEvents lblmonedaExtrangera1 As Label
+End Class

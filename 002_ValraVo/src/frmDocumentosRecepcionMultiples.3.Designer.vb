@@ -1,0 +1,51 @@
+Partial Class frmDocumentosRecepcionMultiples
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtArchivo13 As System.Windows.Forms.TextBox
+    Friend WithEvents checkEsGasto As System.Windows.Forms.CheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmbCondicionImpuesto As System.Windows.Forms.ComboBox
+    Friend WithEvents cbmPorcentaje As System.Windows.Forms.ComboBox
+    Friend WithEvents cbmPorcentaje2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto2 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto2 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto3 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto3 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje4 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto4 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto4 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje5 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto5 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto5 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje6 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto6 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto6 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje7 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto7 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto7 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje8 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto8 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto8 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje9 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto9 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto9 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje10 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto10 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto10 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje11 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto11 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto11 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje12 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto12 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto12 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje13 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto13 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto13 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje14 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbCondicionImpuesto14 As System.Windows.Forms.ComboBox
+    Friend WithEvents checkEsGasto14 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbmPorcentaje15 As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmFacturaRomanaLocal
+    Inherits System.Windows.Forms.Form
+
+End Class

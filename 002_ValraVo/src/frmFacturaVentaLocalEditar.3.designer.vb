@@ -1,0 +1,4 @@
+Partial Class frmFacturaVentaLocalEditar
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmFacturaVentaVer
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,378 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPagosVenClientes
+    Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
+    'Se puede modificar usando el Diseñador de Windows Forms.  
+    'No lo modifique con el editor de código.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPagosVenClientes))
+        Me.MenuCategorias = New System.Windows.Forms.MenuStrip()
+        Me.AñadirAbonoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExportarToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SalirToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.txtCodProd = New System.Windows.Forms.TextBox()
+        Me.DTPFechaFin = New System.Windows.Forms.DateTimePicker()
+        Me.DTPFechaIni = New System.Windows.Forms.DateTimePicker()
+        Me.btn_mirar = New System.Windows.Forms.Button()
+        Me.DGVEntradaSalida = New System.Windows.Forms.DataGridView()
+        Me.CbMoneda = New System.Windows.Forms.ComboBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.lblVVTotalVentaNeta = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.lblcantArticulos = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.lblVVTotaldesc = New System.Windows.Forms.Label()
+        Me.lblVVTotalventa = New System.Windows.Forms.Label()
+        Me.MenuCategorias.SuspendLayout()
+        CType(Me.DGVEntradaSalida, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MenuCategorias
+        '
+        Me.MenuCategorias.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.MenuCategorias.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AñadirAbonoToolStripMenuItem, Me.ExportarToolStripMenuItem, Me.SalirToolStripMenuItem})
+        Me.MenuCategorias.Location = New System.Drawing.Point(0, 0)
+        Me.MenuCategorias.Name = "MenuCategorias"
+        Me.MenuCategorias.Size = New System.Drawing.Size(1220, 24)
+        Me.MenuCategorias.TabIndex = 0
+        Me.MenuCategorias.Text = "MenuStrip1"
+        '
+        'AñadirAbonoToolStripMenuItem
+        '
+        Me.AñadirAbonoToolStripMenuItem.Image = CType(resources.GetObject("AñadirAbonoToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.AñadirAbonoToolStripMenuItem.Name = "AñadirAbonoToolStripMenuItem"
+        Me.AñadirAbonoToolStripMenuItem.Size = New System.Drawing.Size(109, 20)
+        Me.AñadirAbonoToolStripMenuItem.Text = "Añadir Abono"
+        '
+        'ExportarToolStripMenuItem
+        '
+        Me.ExportarToolStripMenuItem.Image = CType(resources.GetObject("ExportarToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.ExportarToolStripMenuItem.Name = "ExportarToolStripMenuItem"
+        Me.ExportarToolStripMenuItem.Size = New System.Drawing.Size(81, 20)
+        Me.ExportarToolStripMenuItem.Text = "Exportar "
+        '
+        'SalirToolStripMenuItem
+        '
+        Me.SalirToolStripMenuItem.Image = CType(resources.GetObject("SalirToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.SalirToolStripMenuItem.Name = "SalirToolStripMenuItem"
+        Me.SalirToolStripMenuItem.Size = New System.Drawing.Size(57, 20)
+        Me.SalirToolStripMenuItem.Text = "Salir"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(11, 40)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(72, 13)
+        Me.Label1.TabIndex = 2
+        Me.Label1.Text = "Fecha Incio : "
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(270, 40)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(60, 13)
+        Me.Label2.TabIndex = 4
+        Me.Label2.Text = "Fecha Fin :"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(34, 64)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(43, 13)
+        Me.Label4.TabIndex = 9
+        Me.Label4.Text = "Buscar:"
+        '
+        'txtCodProd
+        '
+        Me.txtCodProd.Location = New System.Drawing.Point(83, 61)
+        Me.txtCodProd.Name = "txtCodProd"
+        Me.txtCodProd.Size = New System.Drawing.Size(434, 20)
+        Me.txtCodProd.TabIndex = 12
+        '
+        'DTPFechaFin
+        '
+        Me.DTPFechaFin.CustomFormat = "dd/MM/yyyy"
+        Me.DTPFechaFin.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.DTPFechaFin.Location = New System.Drawing.Point(336, 35)
+        Me.DTPFechaFin.Name = "DTPFechaFin"
+        Me.DTPFechaFin.Size = New System.Drawing.Size(181, 20)
+        Me.DTPFechaFin.TabIndex = 28
+        '
+        'DTPFechaIni
+        '
+        Me.DTPFechaIni.CustomFormat = "dd/MM/yyyy"
+        Me.DTPFechaIni.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        Me.DTPFechaIni.Location = New System.Drawing.Point(83, 35)
+        Me.DTPFechaIni.Name = "DTPFechaIni"
+        Me.DTPFechaIni.Size = New System.Drawing.Size(181, 20)
+        Me.DTPFechaIni.TabIndex = 27
+        '
+        'btn_mirar
+        '
+        Me.btn_mirar.Location = New System.Drawing.Point(806, 32)
+        Me.btn_mirar.Name = "btn_mirar"
+        Me.btn_mirar.Size = New System.Drawing.Size(75, 23)
+        Me.btn_mirar.TabIndex = 29
+        Me.btn_mirar.Text = "Consultar"
+        Me.btn_mirar.UseVisualStyleBackColor = True
+        '
+        'DGVEntradaSalida
+        '
+        Me.DGVEntradaSalida.AllowUserToAddRows = False
+        Me.DGVEntradaSalida.AllowUserToDeleteRows = False
+        Me.DGVEntradaSalida.AllowUserToOrderColumns = True
+        Me.DGVEntradaSalida.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
+        Me.DGVEntradaSalida.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.AllCells
+        Me.DGVEntradaSalida.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.None
+        Me.DGVEntradaSalida.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DGVEntradaSalida.Location = New System.Drawing.Point(16, 96)
+        Me.DGVEntradaSalida.Name = "DGVEntradaSalida"
+        Me.DGVEntradaSalida.ReadOnly = True
+        Me.DGVEntradaSalida.Size = New System.Drawing.Size(1196, 362)
+        Me.DGVEntradaSalida.TabIndex = 30
+        '
+        'CbMoneda
+        '
+        Me.CbMoneda.FormattingEnabled = True
+        Me.CbMoneda.Location = New System.Drawing.Point(636, 33)
+        Me.CbMoneda.Name = "CbMoneda"
+        Me.CbMoneda.Size = New System.Drawing.Size(121, 21)
+        Me.CbMoneda.TabIndex = 32
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(579, 37)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(49, 13)
+        Me.Label5.TabIndex = 31
+        Me.Label5.Text = "Moneda:"
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.Label7)
+        Me.GroupBox1.Controls.Add(Me.Label12)
+        Me.GroupBox1.Controls.Add(Me.lblVVTotalVentaNeta)
+        Me.GroupBox1.Controls.Add(Me.Label6)
+        Me.GroupBox1.Controls.Add(Me.lblcantArticulos)
+        Me.GroupBox1.Controls.Add(Me.Label8)
+        Me.GroupBox1.Controls.Add(Me.Label9)
+        Me.GroupBox1.Controls.Add(Me.Label10)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.lblVVTotaldesc)
+        Me.GroupBox1.Controls.Add(Me.lblVVTotalventa)
+        Me.GroupBox1.Location = New System.Drawing.Point(16, 464)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(491, 101)
+        Me.GroupBox1.TabIndex = 38
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Resumen Informativo"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(390, 72)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(39, 16)
+        Me.Label7.TabIndex = 61
+        Me.Label7.Text = "CRC"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.ForeColor = System.Drawing.Color.Black
+        Me.Label12.Location = New System.Drawing.Point(33, 72)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(122, 16)
+        Me.Label12.TabIndex = 60
+        Me.Label12.Text = "Total Pendiente:"
+        '
+        'lblVVTotalVentaNeta
+        '
+        Me.lblVVTotalVentaNeta.AutoSize = True
+        Me.lblVVTotalVentaNeta.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblVVTotalVentaNeta.ForeColor = System.Drawing.Color.Red
+        Me.lblVVTotalVentaNeta.Location = New System.Drawing.Point(224, 72)
+        Me.lblVVTotalVentaNeta.Name = "lblVVTotalVentaNeta"
+        Me.lblVVTotalVentaNeta.Size = New System.Drawing.Size(16, 16)
+        Me.lblVVTotalVentaNeta.TabIndex = 59
+        Me.lblVVTotalVentaNeta.Text = "0"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.ForeColor = System.Drawing.Color.Black
+        Me.Label6.Location = New System.Drawing.Point(62, 21)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(95, 16)
+        Me.Label6.TabIndex = 58
+        Me.Label6.Text = "Cant Ventas:"
+        '
+        'lblcantArticulos
+        '
+        Me.lblcantArticulos.AutoSize = True
+        Me.lblcantArticulos.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblcantArticulos.ForeColor = System.Drawing.Color.Black
+        Me.lblcantArticulos.Location = New System.Drawing.Point(224, 21)
+        Me.lblcantArticulos.Name = "lblcantArticulos"
+        Me.lblcantArticulos.Size = New System.Drawing.Size(16, 16)
+        Me.lblcantArticulos.TabIndex = 53
+        Me.lblcantArticulos.Text = "0"
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label8.Location = New System.Drawing.Point(390, 38)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(39, 16)
+        Me.Label8.TabIndex = 51
+        Me.Label8.Text = "CRC"
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(390, 54)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(39, 16)
+        Me.Label9.TabIndex = 50
+        Me.Label9.Text = "CRC"
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.Color.Black
+        Me.Label10.Location = New System.Drawing.Point(41, 54)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(115, 16)
+        Me.Label10.TabIndex = 34
+        Me.Label10.Text = "Total Abonado:"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.ForeColor = System.Drawing.Color.Black
+        Me.Label11.Location = New System.Drawing.Point(64, 38)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(92, 16)
+        Me.Label11.TabIndex = 33
+        Me.Label11.Text = "Total Venta:"
+        '
+        'lblVVTotaldesc
+        '
+        Me.lblVVTotaldesc.AutoSize = True
+        Me.lblVVTotaldesc.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblVVTotaldesc.ForeColor = System.Drawing.Color.Green
+        Me.lblVVTotaldesc.Location = New System.Drawing.Point(224, 54)
+        Me.lblVVTotaldesc.Name = "lblVVTotaldesc"
+        Me.lblVVTotaldesc.Size = New System.Drawing.Size(16, 16)
+        Me.lblVVTotaldesc.TabIndex = 32
+        Me.lblVVTotaldesc.Text = "0"
+        '
+        'lblVVTotalventa
+        '
+        Me.lblVVTotalventa.AutoSize = True
+        Me.lblVVTotalventa.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblVVTotalventa.ForeColor = System.Drawing.Color.Red
+        Me.lblVVTotalventa.Location = New System.Drawing.Point(224, 38)
+        Me.lblVVTotalventa.Name = "lblVVTotalventa"
+        Me.lblVVTotalventa.Size = New System.Drawing.Size(16, 16)
+        Me.lblVVTotalventa.TabIndex = 31
+        Me.lblVVTotalventa.Text = "0"
+        '
+        'frmPagosVenClientes
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.ClientSize = New System.Drawing.Size(1220, 568)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.CbMoneda)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.DGVEntradaSalida)
+        Me.Controls.Add(Me.btn_mirar)
+        Me.Controls.Add(Me.DTPFechaFin)
+        Me.Controls.Add(Me.DTPFechaIni)
+        Me.Controls.Add(Me.txtCodProd)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.MenuCategorias)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MainMenuStrip = Me.MenuCategorias
+        Me.Name = "frmPagosVenClientes"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Facturas a Crédito Vencidas"
+        Me.MenuCategorias.ResumeLayout(False)
+        Me.MenuCategorias.PerformLayout()
+        CType(Me.DGVEntradaSalida, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents MenuCategorias As MenuStrip
+    Friend WithEvents ExportarToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SalirToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents txtCodProd As TextBox
+    Friend WithEvents DTPFechaFin As DateTimePicker
+    Friend WithEvents DTPFechaIni As DateTimePicker
+    Friend WithEvents btn_mirar As Button
+    Friend WithEvents DGVEntradaSalida As DataGridView
+    Friend WithEvents CbMoneda As ComboBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents AñadirAbonoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents lblVVTotalVentaNeta As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents lblcantArticulos As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents lblVVTotaldesc As Label
+    Friend WithEvents lblVVTotalventa As Label
+End Class
