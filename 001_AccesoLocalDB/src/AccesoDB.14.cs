@@ -15,7 +15,7 @@ namespace AccesoLocalDB
     /// again. Methods that return a string report errors as text. Methods that return a DataSet let
     /// exceptions reach the caller.
     /// </summary>
-    public class AccesoDB
+    public partial class AccesoDB
     {
         private int totalNumberOfTimesToTry = 4;
         private int retryIntervalSeconds = 5;

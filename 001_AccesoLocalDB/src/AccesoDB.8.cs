@@ -323,14 +323,10 @@ namespace AccesoLocalDB
                 con.Parameters.Add("@isguardado", SqlDbType.NVarChar);
                 con.Parameters["@isguardado"].Value = isguardado;
 
-                // When pCodigoAfiliado is null the parameter is left out entirely, so the
-                // procedure must declare a default for @codigo_afiliado. An empty string is still
-                // sent as a value.
-                if (pCodigoAfiliado != null)
-                {
-                    con.Parameters.Add("@codigo_afiliado", SqlDbType.NVarChar);
-                    con.Parameters["@codigo_afiliado"].Value = pCodigoAfiliado;
-                }
+                // A null pCodigoAfiliado (no affiliate) goes out as NULL: the local procedure
+                // cannot give @codigo_afiliado a default. An empty string is still sent as a value.
+                con.Parameters.Add("@codigo_afiliado", SqlDbType.NVarChar);
+                con.Parameters["@codigo_afiliado"].Value = (object)pCodigoAfiliado ?? DBNull.Value;
 
                 con.Parameters.Add("@codigo_actividad", SqlDbType.NVarChar);
                 con.Parameters["@codigo_actividad"].Value = pCodigoActividad;

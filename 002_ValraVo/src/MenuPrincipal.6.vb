@@ -13,7 +13,7 @@ Partial Public Class MenuPrincipal
             Try
                 ' Task.Run keeps the download off the UI thread so the form stays responsive;
                 ' Await resumes on the UI thread and rethrows any failure into the Catch.
-                Await Task.Run(Function() helper.ObtenerYSincronizarProductosDesdeServidor(VariablesLocales.id_cliente_ws))
+                Await Task.Run(Function() helper.ObtenerYSincronizarProductosDesdeServidorRemoto(VariablesLocales.id_cliente_ws))
             Catch ex As Exception
                 ' This runs back on the UI thread, so the message box belongs to the form.
                 MsgBox(ex.Message)

@@ -31,15 +31,15 @@ Public Class PrintResumenCaja
         ' An empty table prints nothing, not zero totals.
         If movimientosCuentas.Rows.Count <> 0 Then
             For Each fila As DataRow In movimientosCuentas.Rows
-                entradasTotales += CDec(fila.ItemArray(1).Value)
-                salidasTotales += CDec(fila.ItemArray(2).Value)
+                entradasTotales += CDec(fila.ItemArray(1))
+                salidasTotales += CDec(fila.ItemArray(2))
                 ' Exact string match: any difference in spacing or case keeps the row in the
                 ' balance.
                 If fila.ItemArray(0).ToString() <> "Ventas | CXC" Then
-                    entradasBalance += CDec(fila.ItemArray(1).Value)
+                    entradasBalance += CDec(fila.ItemArray(1))
                 End If
-                If fila.ItemArray(0).Value <> "Proveedor | CXP" Then
-                    salidasBalance += CDec(fila.ItemArray(2).Value)
+                If fila.ItemArray(0) <> "Proveedor | CXP" Then
+                    salidasBalance += CDec(fila.ItemArray(2))
                 End If
             Next
 

@@ -126,7 +126,7 @@ Public Class SincronizacionLocalHelper
     Sub CargarTarifasTipoCambio()
         Dim client As ValraVo.WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            VariablesLocales.TarifasTipoCambioClienteAux = FentabexToolsServiceClientInstance.Instancia.SelecttarifasTipoCambio(id_cliente_ws:=VariablesLocales.id_cliente_ws, codigos:="").Tables(0)
+            VariablesLocales.TarifasTipoCambioClienteAux = FentabexToolsServiceClientInstance.Instancia.SelecttarifasTipoCambio(id_cliente_ws:=VariablesLocales.id_cliente_ws, codigo:="").Tables(0)
 
         Catch ex As Exception
 
@@ -140,7 +140,7 @@ Public Class SincronizacionLocalHelper
     Sub CargarConfiguracionesClienteWs()
         Dim client As ValraVo.WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            VariablesLocales.ConfiguracionesClienteWS = FentabexToolsServiceClientInstance.Instancia.ObtenerDatosEmpresa(id_empresa:=VariablesLocales.id_cliente_ws).Tables(0)
+            VariablesLocales.ConfiguracionesClienteWS = FentabexToolsServiceClientInstance.Instancia.ObtenerDatosEmpresa(pUserId:=VariablesLocales.id_cliente_ws).Tables(0)
 
         Catch ex As Exception
 
@@ -314,15 +314,14 @@ Public Class SincronizacionLocalHelper
     End Sub
 
     ''' <summary>
-    ''' Any failure, including DNS, timeout or an HTTP error status, yields False. Opening the
-    ''' stream is enough, and the response body is never read.
+    ''' True when the server of the service answers on its endpoint's host and port within three
+    ''' seconds: that is the connection the synchronisation needs. Any failure yields False.
     ''' </summary>
     Function CheckForInternetConnection() As Boolean
         Try
-            Using client = New WebClient()
-                Using stream = client.OpenRead("http://www.google.com")
-                    Return True
-                End Using
+            Dim servidor As Uri = FentabexToolsServiceClientInstance.Instancia.Endpoint.Address.Uri
+            Using client As New Sockets.TcpClient()
+                Return client.ConnectAsync(servidor.Host, servidor.Port).Wait(3000) AndAlso client.Connected
             End Using
         Catch
             Return False
@@ -338,16 +337,16 @@ Public Class SincronizacionLocalHelper
             Dim Web_items_impuestos_para_sincronizar_Listado As New DataSet
             Dim Web_items_descuentos_para_sincronizar_Listado As New DataSet
 
+            ' Pending local products are pushed first and the accepted ones marked, so the lists
+            ' downloaded next already hold them. Exceptions from it surface at this Await, and only
+            ' the three service exception types below are caught.
+            Await SincronizarProductos(True)
+
             ' All three remote lists are downloaded before anything local is deleted, so a failed
-            ' download leaves local product data untouched. The snapshot is taken before the push
-            ' below, so products uploaded in this run are not in it.
+            ' download leaves local product data untouched.
             Web_items_para_sincronizar_Listado = client_producion.SelectProductosParaSincronizarLocalmente(id_cliente_ws)
             Web_items_impuestos_para_sincronizar_Listado = client_producion.SelectImpuestosProductosParaSincronizarLocalmente(id_cliente_ws)
             Web_items_descuentos_para_sincronizar_Listado = client_producion.SelectDescuentosProductosParaSincronizarLocalmente(id_cliente_ws)
-
-            ' Pushes pending local products and marks the accepted ones. Exceptions from it
-            ' surface at this Await, and only the three service exception types below are caught.
-            Await SincronizarProductos(True)
 
             ' The local delete and rewrite run only after the download and the push have both
             ' succeeded.
@@ -398,13 +397,14 @@ Public Class SincronizacionLocalHelper
             Dim Web_items_para_sincronizar_Listado As New DataSet
 
 
+            ' Pending local customers are pushed first, so the list downloaded next already holds
+            ' them. Exceptions from this call other than the three caught types propagate to the
+            ' caller.
+            Await SincronizarClientes(True)
+
             ' The download runs before the local delete, so a failed download keeps the current
             ' local customers.
             Web_items_para_sincronizar_Listado = client_producion.SelectClientesFacturacionParaSincronizarLocalmente(id_cliente_ws)
-
-            ' Pending local customers are pushed before the local table is wiped. Exceptions from
-            ' this call other than the three caught types propagate to the caller.
-            Await SincronizarClientes(True)
 
             Localservice.EliminarDatosClientesFacturacionSincronizados(id_cliente_ws)
             Me.SincronizarClientesFacturacionLocalmente(Web_items_para_sincronizar_Listado)
@@ -514,6 +514,13 @@ Public Class SincronizacionLocalHelper
         ' One remote call is made per local customer, and only the first row of each result is
         ' kept.
         For Each onerow As DataRow In SetClientes.Rows
+            ' Each call carries only this customer with its own address, phone and e-mail, so the
+            ' first row of its result is this customer's.
+            Dim ClienteActual As DataTable = SetClientes.Clone()
+            ClienteActual.ImportRow(onerow)
+            TableUbicaciones.Rows.Clear()
+            TableTelefonos.Rows.Clear()
+            TableCorreos.Rows.Clear()
 
             ' Address, phone and e-mail rows are added only when present, since DBNull and empty
             ' text both skip. Each added row is flagged as the primary entry with "1" and gets "N"
@@ -565,7 +572,7 @@ Public Class SincronizacionLocalHelper
             End If
 
             Dim TableResultado = client.SincronizarClientesRemoto(
-                VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria, SetClientes, TableUbicaciones, TableTelefonos, TableCorreos)
+                VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria, ClienteActual, TableUbicaciones, TableTelefonos, TableCorreos)
 
             SalidaResultados.ImportRow(TableResultado.Rows.Item(0))
         Next

@@ -186,7 +186,7 @@ Partial Public Class Utils
                     If sennas.Length > 40 Then
                         Dim rows = _ticketQR.TrimText(sennas, 40)
                         For i As Integer = 0 To rows.Count - 1
-                            _ticketQR.TextoIzquierda58(UTIL.LimpiarAcentosTexto(rows(i)))
+                            _ticketQR.TextoIzquierda58(Utils.LimpiarAcentosTexto(rows(i)))
                         Next
                     Else
                         _ticketQR.TextoIzquierda58(sennas)
@@ -349,7 +349,7 @@ Partial Public Class Utils
                     If sennas.Length > 40 Then
                         Dim rows = _ticketQR.TrimText(sennas, 40)
                         For i As Integer = 0 To rows.Count - 1
-                            _ticketQR.TextoIzquierda(UTIL.LimpiarAcentosTexto(rows(i)))
+                            _ticketQR.TextoIzquierda(Utils.LimpiarAcentosTexto(rows(i)))
                         Next
                     Else
                         _ticketQR.TextoIzquierda(sennas)

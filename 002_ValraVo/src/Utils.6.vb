@@ -241,7 +241,17 @@ Partial Public Class Utils
     Public Shared Function getMacAddress() As String
         Dim mac As String = String.Empty
         Dim mc As ManagementClass
-        mc = New ManagementClass("Win32_NetworkAdapterConfiguration")
+        Try
+            mc = New ManagementClass("Win32_NetworkAdapterConfiguration")
+        Catch ex As NotImplementedException
+            ' No WMI on this system (Mono): the first adapter that is up, from the network stack.
+            For Each adaptador In Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+                If mac = String.Empty And adaptador.OperationalStatus = Net.NetworkInformation.OperationalStatus.Up And adaptador.NetworkInterfaceType <> Net.NetworkInformation.NetworkInterfaceType.Loopback Then
+                    mac = String.Join(":", adaptador.GetPhysicalAddress().GetAddressBytes().Select(Function(b) b.ToString("X2")))
+                End If
+            Next
+            Return mac
+        End Try
         Dim moc As ManagementObjectCollection = mc.GetInstances()
         For Each mo As ManagementObject In moc
             If mac = String.Empty And CBool(mo.Properties("IPEnabled").Value) Then
@@ -260,7 +270,12 @@ Partial Public Class Utils
 
         Dim cpu_ID As String = String.Empty
         Dim mc As ManagementClass
-        mc = New ManagementClass("Win32_Processor")
+        Try
+            mc = New ManagementClass("Win32_Processor")
+        Catch ex As NotImplementedException
+            ' No WMI on this system (Mono): the processor's name as the system reports it.
+            Return IO.File.ReadAllLines("/proc/cpuinfo").First(Function(l) l.StartsWith("model name")).Split(":"c)(1).Trim()
+        End Try
         Dim moc_cpu As ManagementObjectCollection = mc.GetInstances()
         For Each mo_cpu As ManagementObject In moc_cpu
             If cpu_ID = String.Empty Then

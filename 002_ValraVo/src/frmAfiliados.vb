@@ -98,7 +98,7 @@ Public Class frmAfiliados
             Dim dst As DataSet = New DataSet
             ' Runs on every keystroke, so each character typed makes its own service call and
             ' rebinds the grid.
-            dst = FentabexToolsServiceClientInstance.Instancia.SelectLocalizacionPVFiltro(VariablesLocales.id_cliente_ws, txtFiltroAfiliados.Text)
+            dst = FentabexToolsServiceClientInstance.Instancia.SelectAfiliadosWSFiltro(VariablesLocales.id_cliente_ws, txtFiltroAfiliados.Text)
             DGVCate.DataSource = dst.Tables(0)
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter

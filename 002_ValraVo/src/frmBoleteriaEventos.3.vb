@@ -342,8 +342,11 @@ Partial Public Class frmBoleteriaEventos
         cbk_asientos_impares.Checked = False
     End Sub
 
-    Private Sub DGV_Config_lugares_CellClick_1(sender As Object, e As DataGridViewCellEventArgs)
-
+    Private Sub DGV_Config_lugares_CellClick_1(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Config_lugares.CellClick
+        ' The header row (-1) picks nothing. The chosen venue fills the venue fields and its tickets.
+        If e.RowIndex < 0 Then Exit Sub
+        txt_cod_localiza_evento_afuera.Text = DGV_Config_lugares.Rows(e.RowIndex).Cells("cod_localiza_evento").Value.ToString
+        CargardatosLugarEvento()
     End Sub
 
     ''' <summary>

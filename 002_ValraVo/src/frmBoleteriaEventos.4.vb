@@ -140,9 +140,9 @@ Partial Public Class frmBoleteriaEventos
 
         ' The grid text must match "dd/MM/yyyy hh:mm tt" exactly, or ParseExact throws. The hours
         ' are in 12-hour form, so 20:30 has to appear as "08:30 PM".
-        DTPFechaIni.[Text] = Date.ParseExact(selectedRow.Cells("fecha_inicio").Value.ToString, "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
-        DTPFechaFin.[Text] = Date.ParseExact(selectedRow.Cells("fecha_fin").Value.ToString, "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
-        DTPfecha_publicacion.[Text] = Date.ParseExact(selectedRow.Cells("fecha_publicacion").Value.ToString, "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+        DTPFechaIni.Value = Date.ParseExact(selectedRow.Cells("fecha_inicio").Value.ToString, "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+        DTPFechaFin.Value = Date.ParseExact(selectedRow.Cells("fecha_fin").Value.ToString, "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+        DTPfecha_publicacion.Value = Date.ParseExact(selectedRow.Cells("fecha_publicacion").Value.ToString, "dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
 
 
         ' The AM/PM part goes into its own combo because the save handler rebuilds each date as

@@ -19,9 +19,9 @@ Public Class frmCategorias
     End Sub
 
     Public Sub CargarCategorias(ByVal id_cliente_ws As Integer)
-        Dim client As WSwolkPV.FentabexToolsServiceClient = Instancia
+        Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim wsolk As WSwolkPV.FentabexToolsServiceClient = Instancia
+            Dim wsolk As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
             Dim resultado As DataSet = New DataSet()
             resultado = wsolk.SelectCategorias(id_cliente_ws)
@@ -77,12 +77,12 @@ Public Class frmCategorias
     End Sub
 
     Public Sub txtCategorias_TextChanged(sender As Object, e As EventArgs) Handles txtCategorias.TextChanged
-        Dim client As WSwolkPV.FentabexToolsServiceClient = Instancia
+        Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
 
             Dim resultado As DataSet = New DataSet()
             ' Every keystroke makes a service call with the current text.
-            resultado = Instancia.SelectCategoriasFiltro(id_cliente_ws, txtCategorias.Text)
+            resultado = FentabexToolsServiceClientInstance.Instancia.SelectCategoriasFiltro(id_cliente_ws, txtCategorias.Text)
 
             DGVCate.DataSource = resultado.Tables(0)
 

@@ -56,6 +56,7 @@ Public Class frmConfiguracionRomanas
         Dim logService = FentabexToolsServiceClientInstance.Instancia
 
         CargarComboUbicaciones()
+        CargarConfiguracionRomana()
 
 
     End Sub

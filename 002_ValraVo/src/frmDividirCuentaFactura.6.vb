@@ -77,10 +77,10 @@ Partial Public Class frmDividirCuentaFactura
                 identificacion_cliente_nueva = ""
 
             Else
-                id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula()
-                identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente()
+                id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula
+                identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente
                 'verificamos el disponible del credito del cliente.
-                creditoClienteDisponible = IIf(frmBusquedaSolonombreCliente.valueMontoDisponibleCredito() >= 0, True, False)
+                creditoClienteDisponible = IIf(frmBusquedaSolonombreCliente.valueMontoDisponibleCredito >= 0, True, False)
 
                 If creditoClienteDisponible = False Then
 
@@ -135,8 +135,8 @@ Partial Public Class frmDividirCuentaFactura
                         identificacion_cliente_nueva = ""
 
                     Else
-                        id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula()
-                        identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente()
+                        id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula
+                        identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente
                     End If
 
                     '################################################################################
@@ -145,7 +145,7 @@ Partial Public Class frmDividirCuentaFactura
                     vCorreoCliente = frmBusquedaSolonombreCliente.valueCorreoCliente
 
                     'verificamos el disponible del credito del cliente.
-                    creditoClienteDisponible = IIf(frmBusquedaSolonombreCliente.valueMontoDisponibleCredito() >= 0, True, False)
+                    creditoClienteDisponible = IIf(frmBusquedaSolonombreCliente.valueMontoDisponibleCredito >= 0, True, False)
 
                     If creditoClienteDisponible = False Then
 
@@ -200,8 +200,8 @@ Partial Public Class frmDividirCuentaFactura
                     identificacion_cliente_nueva = ""
 
                 Else
-                    id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula()
-                    identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente()
+                    id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula
+                    identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente
 
                     ' creditoClienteDisponible is not recomputed on this path. It holds the result
                     ' of the last search that set it.

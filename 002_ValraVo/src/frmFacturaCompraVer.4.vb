@@ -108,7 +108,7 @@ Partial Public Class frmFacturaCompraVer
         ' SelectedValue, and that has no effect on a combo with no items.
         CargarComboCondicionVenta(txtCondicionVenta)
         CargarComboMediosPagos(txtmedioPago)
-        CargarMonedas(txtmondeda)
+        CargarMonedas()
         CargarComboPlazoCredito(txtplazocredito)
         CargarComboTiposMensaje()
         CargarComboCondicionesImpuesto()

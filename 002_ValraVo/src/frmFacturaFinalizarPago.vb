@@ -1489,7 +1489,7 @@ Public Class frmFacturaFinalizarPago
             Dim parametrosAdicionales As String = $"nombre_comercial={dtAtributosCliente.Rows(0)("nombre_comercial_cliente").ToString}&logo={dtAtributosCliente.Rows(0)("image_logo_cliente").ToString}"
             ' When there is no client identification, 0 is sent. The amount comes from
             ' VerificarMontoAbonar, in the invoice currency.
-            Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", "", parametrosAdicionales)
+            Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", parametrosAdicionales)
             ' Process.Start with a URL opens it in the default browser. The payment is confirmed
             ' afterwards in the dialog, not here.
             Process.Start(linkPago)
@@ -1533,7 +1533,7 @@ Public Class frmFacturaFinalizarPago
 
                 Dim correoUsuario As String = myproxy.SelectUsuario(id_cliente_ws, "").Tables(1).Rows(0).Item(0).ToString
 
-                Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", "", parametrosAdicionales)
+                Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", parametrosAdicionales)
 
                 ' The mail quotes the pending label, while the link charges montoAbonar. They
                 ' differ when a partial amount was typed.
@@ -1584,7 +1584,7 @@ Public Class frmFacturaFinalizarPago
             Dim dtAtributosCliente As DataTable = myproxy.ObtenerDatosEmpresa(id_cliente_ws).Tables(0)
             Dim parametrosAdicionales As String = $"nombre_comercial={dtAtributosCliente.Rows(0)("nombre_comercial_cliente").ToString}&logo={dtAtributosCliente.Rows(0)("image_logo_cliente").ToString}"
 
-            Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", "", parametrosAdicionales)
+            Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", parametrosAdicionales)
 
             Dim msjLinkPago = "Estimado Cliente, a continuación enviamos el link de pago correspondiente a la factura" & vid_facturaPV.ToString & ", para abonar: "
             ' The message and the payment link go into the text parameter as plain text.

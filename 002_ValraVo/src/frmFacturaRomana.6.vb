@@ -102,7 +102,7 @@ Partial Public Class frmFacturaRomana
         Dim isPoint As Boolean = False
         Dim decimalAmount As Integer = 0
         For x As Integer = 0 To txtdesccompra.Text.Length - 1
-            If (txtdesccompra.Text.Item(x) = ".") Then
+            If (txtdesccompra.Text.Chars(x) = ".") Then
                 isPoint = True
             End If
             ' Only the characters from the point onward are counted. Min(Increment(n), n - 1)

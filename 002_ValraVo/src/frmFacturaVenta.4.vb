@@ -177,7 +177,7 @@ Partial Public Class frmFacturaVenta
                 CargarComboCondicionVenta(txtCondicionVenta)
 
                 CargarComboMediosPagos(txtmedioPago)
-                CargarMonedas(txtmondeda)
+                Utils.CargarMonedas(txtmondeda)
                 CargarComboTiposActividadesEconomicasClienteWs(CBActividadEconomica)
                 CargarComboPlazoCredito(txtplazocredito)
 

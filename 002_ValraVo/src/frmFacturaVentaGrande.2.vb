@@ -11,7 +11,6 @@ Imports Newtonsoft.Json
 Partial Public Class frmFacturaVentaGrande
     Inherits System.Windows.Forms.Form
 
-    Dim vSaldoAfiliado As Decimal
 
     ''' <summary>
     ''' Returns Nothing when a timeout, fault or communication error is caught. Any other exception

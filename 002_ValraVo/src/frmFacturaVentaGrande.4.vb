@@ -168,7 +168,7 @@ Partial Public Class frmFacturaVentaGrande
 
                 CargarComboCondicionVenta(txtCondicionVenta)
                 CargarComboMediosPagos(txtmedioPago)
-                CargarMonedas(txtmondeda)
+                Utils.CargarMonedas(txtmondeda)
                 CargarComboTiposActividadesEconomicasClienteWs(CBActividadEconomica)
                 ' Role "03" cannot change the economic activity.
                 If UsuarioRol = "03" Then

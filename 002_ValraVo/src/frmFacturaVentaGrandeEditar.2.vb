@@ -69,7 +69,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
         ' through SelectedValue; on an empty combo that selection does not take.
         CargarComboCondicionVenta(Me.txtCondicionVenta)
         CargarComboMediosPagos(Me.txtmedioPago)
-        CargarMonedas(Me.txtmondeda)
+        Utils.CargarMonedas(Me.txtmondeda)
         CargarComboTiposActividadesEconomicasClienteWs(CBActividadEconomica)
         'llenando de forma condicional, si rol es CAJERO solo puede usar su propia actividad, si es administrador nueva factura o editar puede usar todas
         If VariablesLocales.UsuarioRol = "03" Then

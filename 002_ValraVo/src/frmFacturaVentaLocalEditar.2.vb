@@ -88,7 +88,7 @@ Partial Public Class frmFacturaVentaLocalEditar
     Private Sub traerDatosVerFactura()
         Dim WSwolk As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            With FentabexToolsServiceClientInstance.Instancia
+            With New AccesoLocalDB.FentabexToolsServiceLocal()
                 Dim tblinfoFactura As Data.DataSet
                 Dim vmonedaG As String
                 tblinfoFactura = New Data.DataSet
@@ -171,7 +171,7 @@ Partial Public Class frmFacturaVentaLocalEditar
         GuardarFacturaCompleta(CInt(txtDocu.Text), vverClaveHacienda, vcedulaTipo, vcedulaCliente, txtsucursal.Text, txtterminal.Text, UsuarioUbicacion.ToString, txtnombreCliente.Text, CType(txtCondicionVenta.SelectedValue, String), CInt(txtplazocredito.SelectedValue), CType(txtmedioPago.SelectedValue, String), CType(txtmondeda.SelectedValue, String), CDec(txttipocambio.Text), txtobservaciones.Text, vindFactNueva, CStr(CBActividadEconomica.SelectedValue))
         ' The saved invoice is read back with the logged-in user's branch, terminal and location,
         ' not the values loaded into the form.
-        Dim tblinfoFactura As Data.DataSet = FentabexToolsServiceClientInstance.Instancia.SelecttraerDatosVerFactura(id_cliente_ws, CInt(txtDocu.Text), UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString)
+        Dim tblinfoFactura As Data.DataSet = New AccesoLocalDB.FentabexToolsServiceLocal().SelecttraerDatosVerFactura(id_cliente_ws, CInt(txtDocu.Text), UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString)
         ' An empty result leaves the payment method as it was.
         If tblinfoFactura.Tables.Count > 0 AndAlso tblinfoFactura.Tables(0).Rows.Count > 0 Then
             txtmedioPago.SelectedValue = tblinfoFactura.Tables(0).Rows(0).Item("id_medio_pago").ToString()

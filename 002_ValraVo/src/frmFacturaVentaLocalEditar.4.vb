@@ -437,7 +437,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                 If validacionPro = False Then
                     MsgBox(RspuestaValidacionPro)
                 Else
-                    resp_ProcesoPVFactura = servicioFentabexCentral.EliminarLineaFacturaPV(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion,
+                    resp_ProcesoPVFactura = acceso.EliminarLineaFacturaPV(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion,
                                         CDec(txtCantidad.Text), Usuario, ZonaHoraria)
 
                     If resp_ProcesoPVFactura.ToString = "EXITO" Then

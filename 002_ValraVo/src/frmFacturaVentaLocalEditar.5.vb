@@ -298,7 +298,7 @@ ByVal e As EventArgs) Handles txtmondeda.SelectionChangeCommitted
         ' an empty result table, are not caught here.
         Try
             Dim dt As New DataSet
-            dt = FentabexToolsServiceClientInstance.Instancia.SelectClientesdeClientesActivosFiltro(VariablesLocales.id_cliente_ws, identificacioncliente)
+            dt = New AccesoLocalDB.FentabexToolsServiceLocal().SelecttraerDatosVerFactura(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), txtsucursal.Text, txtterminal.Text, txtubicacion.Text)
 
             If VariablesLocales.CondicionVentas.Tables.Count <> 0 Then
                 Dim descuentoFijo As Decimal = 0.0

@@ -12,7 +12,7 @@ Partial Public Class frmFacturaVentaLocalEditar
             Exit Sub
         End If
 
-        Dim resultadoImprimir = ClienteWSC.ObtenerInformacionFactura(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text))
+        Dim resultadoImprimir = New AccesoLocalDB.FentabexToolsServiceLocal().ObtenerInformacionFactura(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text))
 
         ' Table6 is taken out of the set before printing, so both ticket printers receive the
         ' invoice tables without it.

@@ -153,7 +153,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                 txtcodpro.Text = row.Cells(1).Value
                 txtCantidad.Text = row.Cells(3).Value
 
-                respuesta = FentabexToolsClientInstance.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, txtDocu.Text, txtcodpro.Text, VariablesLocales.UsuarioUbicacion, txtCantidad.Text, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                respuesta = New AccesoLocalDB.FentabexToolsServiceLocal().EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, txtDocu.Text, txtcodpro.Text, VariablesLocales.UsuarioUbicacion, txtCantidad.Text, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
                 ' Only the exact text "EXITO" counts as success. Any other reply is shown to the
                 ' user as the server's message.

@@ -125,7 +125,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
 
                     CargarComboCondicionVenta(txtCondicionVenta)
                     CargarComboMediosPagos(txtmedioPago)
-                    CargarMonedas(txtmondeda)
+                    Utils.CargarMonedas(txtmondeda)
                     CargarComboTiposActividadesEconomicasClienteWs(CBActividadEconomica)
                     CargarComboPlazoCredito(txtplazocredito)
 

@@ -217,8 +217,8 @@ Partial Public Class frmFacturaVentaRestau
 
         ' These handlers keep the window title in step when the selling user or their name
         ' changes.
-        AddHandler VariablesLocales.UsuarioVentaChanged, AddressOf OnVariableChange_UsuarioVenta
-        AddHandler VariablesLocales.UsuarioVentaNombreChanged, AddressOf OnVariableNombreChange_UsuarioVentaNombre
+        AddHandler VariablesLocales.UsuarioVentaChanged, AddressOf ActualizarTituloFormulario
+        AddHandler VariablesLocales.UsuarioVentaNombreChanged, AddressOf ActualizarTituloFormulario
 
         ActualizarTituloFormulario()
 
@@ -273,7 +273,7 @@ Partial Public Class frmFacturaVentaRestau
 
                 CargarComboCondicionVenta(txtCondicionVenta)
                 CargarComboMediosPagos(txtmedioPago)
-                CargarMonedas(txtmondeda)
+                Utils.CargarMonedas(txtmondeda)
                 CargarComboTiposActividadesEconomicasClienteWs(CBActividadEconomica)
                 ' Role "03" cannot change the economic activity.
                 If VariablesLocales.UsuarioRol = "03" Then

@@ -54,8 +54,7 @@ Partial Public Class frmFacturaVentaRestau
                 ' up, so calling this method twice on the same form makes one click add the
                 ' product twice.
                 AddHandler btn_pro1.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(0).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(0).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(0).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -64,8 +63,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro2.Visible = True
                 btn_pro2.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(1).Rows(0).Item("color").ToString)
                 AddHandler btn_pro2.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(1).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(1).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(1).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -74,8 +72,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro3.Visible = True
                 btn_pro3.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(2).Rows(0).Item("color").ToString)
                 AddHandler btn_pro3.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(2).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(2).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(2).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -84,8 +81,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro4.Visible = True
                 btn_pro4.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(3).Rows(0).Item("color").ToString)
                 AddHandler btn_pro4.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(3).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(3).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(3).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -95,8 +91,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro5.Visible = True
                 btn_pro5.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(4).Rows(0).Item("color").ToString)
                 AddHandler btn_pro5.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(4).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(4).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(4).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -105,8 +100,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro6.Visible = True
                 btn_pro6.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(5).Rows(0).Item("color").ToString)
                 AddHandler btn_pro6.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(5).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(5).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(5).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -115,8 +109,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro7.Visible = True
                 btn_pro7.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(6).Rows(0).Item("color").ToString)
                 AddHandler btn_pro7.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(6).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(6).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(6).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -125,8 +118,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro8.Visible = True
                 btn_pro8.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(7).Rows(0).Item("color").ToString)
                 AddHandler btn_pro8.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(7).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(7).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(7).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -135,8 +127,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro9.Visible = True
                 btn_pro9.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(8).Rows(0).Item("color").ToString)
                 AddHandler btn_pro9.Click, Sub(s, ev)
-                                               txtcodpro.Text = dsProductoConfig.Tables(8).Rows(0).Item("codigo_producto").ToString
-                                               btn_agregarPro_Click(s, ev)
+                                               btnTactilClick(dsProductoConfig.Tables(8).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(8).Rows(0).Item("Valor").ToString)
                                                txtcodpro.Focus()
                                            End Sub
             End If
@@ -145,8 +136,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro10.Visible = True
                 btn_pro10.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(9).Rows(0).Item("color").ToString)
                 AddHandler btn_pro10.Click, Sub(s, ev)
-                                                txtcodpro.Text = dsProductoConfig.Tables(9).Rows(0).Item("codigo_producto").ToString
-                                                btn_agregarPro_Click(s, ev)
+                                                btnTactilClick(dsProductoConfig.Tables(9).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(9).Rows(0).Item("Valor").ToString)
                                                 txtcodpro.Focus()
                                             End Sub
             End If
@@ -155,8 +145,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro11.Visible = True
                 btn_pro11.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(10).Rows(0).Item("color").ToString)
                 AddHandler btn_pro11.Click, Sub(s, ev)
-                                                txtcodpro.Text = dsProductoConfig.Tables(10).Rows(0).Item("codigo_producto").ToString
-                                                btn_agregarPro_Click(s, ev)
+                                                btnTactilClick(dsProductoConfig.Tables(10).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(10).Rows(0).Item("Valor").ToString)
                                                 txtcodpro.Focus()
                                             End Sub
             End If
@@ -165,8 +154,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro12.Visible = True
                 btn_pro12.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(11).Rows(0).Item("color").ToString)
                 AddHandler btn_pro12.Click, Sub(s, ev)
-                                                txtcodpro.Text = dsProductoConfig.Tables(11).Rows(0).Item("codigo_producto").ToString
-                                                btn_agregarPro_Click(s, ev)
+                                                btnTactilClick(dsProductoConfig.Tables(11).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(11).Rows(0).Item("Valor").ToString)
                                                 txtcodpro.Focus()
                                             End Sub
             End If
@@ -175,8 +163,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro13.Visible = True
                 btn_pro13.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(12).Rows(0).Item("color").ToString)
                 AddHandler btn_pro13.Click, Sub(s, ev)
-                                                txtcodpro.Text = dsProductoConfig.Tables(12).Rows(0).Item("codigo_producto").ToString
-                                                btn_agregarPro_Click(s, ev)
+                                                btnTactilClick(dsProductoConfig.Tables(12).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(12).Rows(0).Item("Valor").ToString)
                                                 txtcodpro.Focus()
                                             End Sub
             End If
@@ -185,8 +172,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro14.Visible = True
                 btn_pro14.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(13).Rows(0).Item("color").ToString)
                 AddHandler btn_pro14.Click, Sub(s, ev)
-                                                txtcodpro.Text = dsProductoConfig.Tables(13).Rows(0).Item("codigo_producto").ToString
-                                                btn_agregarPro_Click(s, ev)
+                                                btnTactilClick(dsProductoConfig.Tables(13).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(13).Rows(0).Item("Valor").ToString)
                                                 txtcodpro.Focus()
                                             End Sub
             End If
@@ -195,8 +181,7 @@ Partial Public Class frmFacturaVentaRestau
                 btn_pro15.Visible = True
                 btn_pro15.BackColor = System.Drawing.ColorTranslator.FromHtml(dsProductoConfig.Tables(14).Rows(0).Item("color").ToString)
                 AddHandler btn_pro15.Click, Sub(s, ev)
-                                                txtcodpro.Text = dsProductoConfig.Tables(14).Rows(0).Item("codigo_producto").ToString
-                                                btn_agregarPro_Click(s, ev)
+                                                btnTactilClick(dsProductoConfig.Tables(14).Rows(0).Item("codigo_producto").ToString, dsProductoConfig.Tables(14).Rows(0).Item("Valor").ToString)
                                                 txtcodpro.Focus()
                                             End Sub
             End If

@@ -348,11 +348,10 @@ Public Class frmFacturaVentaVerLocal
             Dim Codigomoneda As String
             Codigomoneda = txtmondeda.SelectedValue
             ' FirstOrDefault returns Nothing when the cached rate table has no row for this
-            ' currency code. The .Item call on the next line then throws NullReferenceException,
-            ' which these Catch blocks do not handle.
+            ' currency code; the rate is then "1", as the other local screens take it.
             datarowPV = VariablesLocales.TarifasTipoCambioClienteAux.AsEnumerable().Where(Function(c) c.Field(Of String)("codigo") = Codigomoneda).FirstOrDefault
             ' The rate text is converted implicitly to Decimal.
-            TipoCambioActual = datarowPV.Item("tarifa").ToString
+            TipoCambioActual = If(datarowPV Is Nothing, "1", datarowPV.Item("tarifa").ToString)
 
             lblnewTC.Text = TipoCambioActual
             ' Pending amount in the invoice currency, from the stored pending balance divided by

@@ -383,9 +383,10 @@ Partial Public Class frmFacturaVentalLocal
                 ' in that case, so the lookup runs again on the next call.
                 Dim TipoCambio As String = "1"
                 If txtmondeda.Items.Count <> 0 Then
-                    ' The rate comes from the preloaded table filtered by location and currency,
-                    ' with no service call. If rows are duplicated, the first one wins.
-                    Dim selectedTarifaTipoCambioCliente As DataRow = VariablesLocales.TarifasTipoCambioClienteAux.AsEnumerable().Where(Function(x) x.Item("ubicacion") = VariablesLocales.UsuarioUbicacion And x.Item("moneda") = moneda).FirstOrDefault()
+                    ' The rate comes from the preloaded table filtered by currency code, as the other
+                    ' local screens read it, with no service call. If rows are duplicated, the first
+                    ' one wins.
+                    Dim selectedTarifaTipoCambioCliente As DataRow = VariablesLocales.TarifasTipoCambioClienteAux.AsEnumerable().Where(Function(x) x.Item("codigo").ToString() = moneda).FirstOrDefault()
                     If IsNothing(selectedTarifaTipoCambioCliente) Then
                         Return TipoCambio
                     End If

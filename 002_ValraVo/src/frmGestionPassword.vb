@@ -21,6 +21,10 @@ Public Class frmGestionPassword
         If Trim(txtviejopas.Text) = "" Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar la Contraseña Anterior"
+        ElseIf txtviejopas.Text <> VariablesLocales.Password Then
+            ' The current password is the one this session signed in with.
+            validacionPro = False
+            RspuestaValidacionPro = "La Contraseña Anterior no es correcta"
         End If
 
     End Sub
@@ -47,6 +51,7 @@ Public Class frmGestionPassword
                 Exit Sub
             End If
 
+            VariablesLocales.Password = txtpass.Text
             Dim resp As String = "MENSAJE: Usuario Procesado Exitosamente"
             MsgBox(resp)
 

@@ -25,6 +25,7 @@ Partial Class frmHistVentasLocal
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmHistVentasLocal))
         Me.MenuCategorias = New System.Windows.Forms.MenuStrip()
         Me.VerFacturaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EditarFacturaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExportarToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalirToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -65,7 +66,7 @@ Partial Class frmHistVentasLocal
         'MenuCategorias
         '
         Me.MenuCategorias.BackColor = System.Drawing.SystemColors.ButtonFace
-        Me.MenuCategorias.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VerFacturaToolStripMenuItem, Me.ExportarToolStripMenuItem, Me.SalirToolStripMenuItem})
+        Me.MenuCategorias.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VerFacturaToolStripMenuItem, Me.EditarFacturaToolStripMenuItem, Me.ExportarToolStripMenuItem, Me.SalirToolStripMenuItem})
         Me.MenuCategorias.Location = New System.Drawing.Point(0, 0)
         Me.MenuCategorias.Name = "MenuCategorias"
         Me.MenuCategorias.Size = New System.Drawing.Size(1220, 24)
@@ -78,6 +79,12 @@ Partial Class frmHistVentasLocal
         Me.VerFacturaToolStripMenuItem.Name = "VerFacturaToolStripMenuItem"
         Me.VerFacturaToolStripMenuItem.Size = New System.Drawing.Size(93, 20)
         Me.VerFacturaToolStripMenuItem.Text = "Ver Factura"
+        '
+        'EditarFacturaToolStripMenuItem
+        '
+        Me.EditarFacturaToolStripMenuItem.Name = "EditarFacturaToolStripMenuItem"
+        Me.EditarFacturaToolStripMenuItem.Size = New System.Drawing.Size(93, 20)
+        Me.EditarFacturaToolStripMenuItem.Text = "Editar Factura"
         '
         'ExportarToolStripMenuItem
         '
@@ -464,6 +471,7 @@ Partial Class frmHistVentasLocal
     Friend WithEvents CbMoneda As ComboBox
     Friend WithEvents Label5 As Label
     Friend WithEvents VerFacturaToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EditarFacturaToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents GBOX_INFO As GroupBox
     Friend WithEvents Label6 As Label
     Friend WithEvents lblcantArticulos As Label

@@ -167,6 +167,24 @@ Public Class frmHistVentasLocal
         End If
     End Sub
 
+    ''' <summary>
+    ''' Opens a local sale that still has a balance in the local invoice editor; a paid one can only
+    ''' be viewed.
+    ''' </summary>
+    Private Sub EditarFacturaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditarFacturaToolStripMenuItem.Click
+        If Not DGVEntradaSalida.RowCount = 0 Then
+            Dim row As DataGridViewRow = DGVEntradaSalida.Rows(DGVEntradaSalida.CurrentCell.RowIndex)
+            If CDec(row.Cells("Pendiente").Value) <= 0 Then
+                MsgBox("La factura ya está pagada, solo puede verse.")
+                Exit Sub
+            End If
+            Dim frmEditar As New frmFacturaVentaLocalEditar
+            frmEditar.CargarEditar(CInt(row.Cells(0).Value), CStr(row.Cells(2).Value), CStr(row.Cells(3).Value), CStr(row.Cells(4).Value), CDec(row.Cells("Pendiente").Value), "0")
+            frmEditar.ShowDialog()
+            CargarGrid(VariablesLocales.id_cliente_ws)
+        End If
+    End Sub
+
     Private Sub txtCodProd_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCodProd.KeyPress
 
         ' Enter runs the same filter as Consultar.

@@ -137,7 +137,7 @@ Partial Public Class frmParametrosBoleterias
         End Try
     End Sub
 
-    Private Sub frmParametrosBoleterias_Load(sender As Object, e As EventArgs)
+    Private Sub frmParametrosBoleterias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarTabConficontratoBolete()
         CargarGridConfiLocalizaciones()
     End Sub

@@ -23,7 +23,7 @@ Partial Public Class frmTiendaVirtualProductos
             End If
         Next
 
-        CargarUbicaciones()
+        CargarLocalizacionesActivas(cbxLocalizacion, True)
         CargarTiendasVirtuales()
 
         ' The unit move buttons start disabled for both products and customers. Only searching is
@@ -317,7 +317,7 @@ Partial Public Class frmTiendaVirtualProductos
         IsHeaderCheckBoxClickedCategoriasPadre = True
 
         For Each Row As DataGridViewRow In DGVCategoriasPadre.Rows
-            DirectCast(Row.Cells("checkProductoPadre"), DataGridViewCheckBoxCell).Value = HCheckBox.Checked
+            DirectCast(Row.Cells("checkCategoriaPadre"), DataGridViewCheckBoxCell).Value = HCheckBox.Checked
         Next
 
         DGVCategoriasPadre.RefreshEdit()

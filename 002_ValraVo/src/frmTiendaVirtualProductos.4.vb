@@ -17,6 +17,7 @@ Partial Public Class frmTiendaVirtualProductos
         ' off while store data is shown.
         btnEditarParametrosClientes.Enabled = False
         btnDevolverUnidadCliente.Enabled = False
+        btnGuardarClientesPV.Enabled = True
         Try
             Dim ClientServicePro = ValraVo.FentabexToolsServiceClientInstance.Instancia
             Dim ClientesTiendaDataSet As New DataSet
@@ -372,7 +373,7 @@ Partial Public Class frmTiendaVirtualProductos
     ''' Selecting a PV product clears the store selection and any pending row edit, so only one side
     ''' is active at a time.
     ''' </summary>
-    Private Sub DGVProductosPadre_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub DGVProductosPadre_SelectionChanged(sender As Object, e As EventArgs) Handles DGVProductosPadre.SelectionChanged
         DGVProductosTienda.ClearSelection()
         btnDevolverUnidad.Enabled = False
         EditoDatosDeFila = False

@@ -165,6 +165,7 @@ Partial Public Class frmTiendaVirtualProductos
                         ' single edit.
                         MsgBox(MensajeError)
                         Me.RecargarGrillaPVoTienda(sender, e)
+                        Exit For
 
                     End If
                 Next
@@ -193,7 +194,7 @@ Partial Public Class frmTiendaVirtualProductos
                         ' throws and ends the loop: earlier rows are already sent and the grid is
                         ' not reloaded.
                         If Not WSW.TiendaVirtualAgregarEditarProducto(row.Cells("id").Value, id_cliente_ws, cbxTiendaDestino.Text, row.Cells("nombre").Value, row.Cells("codigo_producto_origen").Value, Convert.ToInt32(row.Cells("id_producto_virtual").Value), row.Cells("descripcion").Value, row.Cells("descripcion_corta").Value, Convert.ToDecimal(row.Cells("precio_tienda_virtual").Value), Convert.ToDecimal(row.Cells("precio_tienda_rebajado").Value), Convert.ToDecimal(row.Cells("precio_origen").Value), Convert.ToDecimal(row.Cells("precio_origen_rebajado").Value), Convert.ToDecimal(row.Cells("tipo_cambio_aplicado").Value), row.Cells("imagen_url").Value, row.Cells("id_imagen_virtual").Value, Convert.ToInt32(row.Cells("visibilidad").Value),
-                       Convert.ToInt32(row.Cells("gestionarstock").Value), row.Cells("cantidad").Value, Convert.ToInt32(row.Cells("enstock").Value), row.Cells("codigo_categoria_origen").Value, row.Cells("tipo_producto").Value, Convert.ToString(row.Cells("nom_localizacion_origen").Value), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria) Then
+                       Convert.ToInt32(row.Cells("gestionarstock").Value), Convert.ToInt32(row.Cells("cantidad").Value), Convert.ToInt32(row.Cells("enstock").Value), row.Cells("codigo_categoria_origen").Value, row.Cells("tipo_producto").Value, Convert.ToString(row.Cells("nom_localizacion_origen").Value), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria) Then
                             MensajeError = MensajeError & String.Format("El producto {0} no se pudo sincronizar con la tienda. ", row.Cells("nombre").Value)
                         End If
                         Utils.DeleteImageFromBlob(UrlImagenAnterior, id_cliente_ws.ToString)

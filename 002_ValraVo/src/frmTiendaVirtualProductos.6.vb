@@ -262,7 +262,7 @@ Partial Public Class frmTiendaVirtualProductos
 
     End Function
 
-    Private Sub btnRecargarTodo_Click(sender As Object, e As EventArgs) Handles btnRecargarTodo.Click
+    Private Sub btnRecargarTodo_Click(sender As Object, e As EventArgs) Handles btnRecargarTodo.Click, btnRecargarCategorias.Click, btnRecargarClientes.Click
 
         ' The PV and store data are loaded before the product search runs.
         btnCargarDatosPVTienda_Click(sender, e)

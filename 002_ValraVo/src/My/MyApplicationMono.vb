@@ -1,0 +1,32 @@
+Namespace My
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' Two behaviours of Mono's Windows Forms that Windows does not have. A dialog that ends
+        ''' with Hide() instead of Close() leaves every other open form disabled: when the
+        ''' application is idle, the forms that no visible modal form stands over are enabled again,
+        ''' as Windows leaves them. And a service call made on the screens' thread while the Windows
+        ''' Forms synchronization context is installed can wait for ever (its reply is posted to the
+        ''' thread that waits for it), so that context is not installed.
+        ''' </summary>
+        Private Sub MyApplication_StartupMono(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
+            AddHandler System.Windows.Forms.Application.Idle, AddressOf ReactivarFormularios
+            System.Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = False
+        End Sub
+
+        Private Sub ReactivarFormularios(sender As Object, e As EventArgs)
+            Dim formas As New List(Of System.Windows.Forms.Form)
+            For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+                formas.Add(f)
+            Next
+            Dim desde As Integer = 0
+            For i = 0 To formas.Count - 1
+                If formas(i).Modal AndAlso formas(i).Visible Then desde = i
+            Next
+            For i = desde To formas.Count - 1
+                If Not formas(i).Enabled Then formas(i).Enabled = True
+            Next
+        End Sub
+
+    End Class
+End Namespace
