@@ -22,6 +22,7 @@ Partial Class MenuPrincipal
     Friend WithEvents ParametrosEmpresaToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ConfCuentasFormaPagoToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents BitacoraEventosToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TestRomanasToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents SolicitarAyudaToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
     Friend WithEvents CerrarSesiónToolStripMenuItem As ToolStripMenuItem

@@ -680,7 +680,7 @@ Partial Class MenuPrincipal
         frm.Show()
     End Sub
 
-    Private Sub TestRomanasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub TestRomanasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TestRomanasToolStripMenuItem.Click
         Dim frm As New frmConfiguracionRomanas()
         frm.Show()
     End Sub

@@ -174,6 +174,7 @@ Partial Class MenuPrincipal
         Me.ParametrosEmpresaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConfCuentasFormaPagoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BitacoraEventosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TestRomanasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TiendaVirtualToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GestionarStockToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SolicitarAyudaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1301,7 +1302,7 @@ Partial Class MenuPrincipal
         '
         'ParametrosSistemaToolStripMenuItem
         '
-        Me.ParametrosSistemaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ParametrosEmpresaToolStripMenuItem, Me.ConfCuentasFormaPagoToolStripMenuItem, Me.BitacoraEventosToolStripMenuItem})
+        Me.ParametrosSistemaToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ParametrosEmpresaToolStripMenuItem, Me.ConfCuentasFormaPagoToolStripMenuItem, Me.BitacoraEventosToolStripMenuItem, Me.TestRomanasToolStripMenuItem})
         Me.ParametrosSistemaToolStripMenuItem.Name = "ParametrosSistemaToolStripMenuItem"
         Me.ParametrosSistemaToolStripMenuItem.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.ParametrosSistemaToolStripMenuItem.Size = New System.Drawing.Size(178, 22)
@@ -1324,6 +1325,12 @@ Partial Class MenuPrincipal
         Me.BitacoraEventosToolStripMenuItem.Name = "BitacoraEventosToolStripMenuItem"
         Me.BitacoraEventosToolStripMenuItem.Size = New System.Drawing.Size(213, 22)
         Me.BitacoraEventosToolStripMenuItem.Text = "Bitacora Eventos"
+        '
+        'TestRomanasToolStripMenuItem
+        '
+        Me.TestRomanasToolStripMenuItem.Name = "TestRomanasToolStripMenuItem"
+        Me.TestRomanasToolStripMenuItem.Size = New System.Drawing.Size(213, 22)
+        Me.TestRomanasToolStripMenuItem.Text = "Configuración Romanas"
         '
         'TiendaVirtualToolStripMenuItem
         '

@@ -367,9 +367,9 @@ Partial Public Class frmVerClientesES
 #End Region
 
     ''' <summary>
-    ''' For a new customer: with the type chosen the number is checked against it; an unknown type,
-    ''' or a valid number with no name typed yet, is looked up in the registry (which fills the type
-    ''' and the names).
+    ''' For a new customer: with the type chosen the number is checked against it; with no type
+    ''' chosen yet it is looked up in the registry (which fills the type and the names), as Enter
+    ''' does.
     ''' </summary>
     Private Sub txtNumIdentificacion_Leave(sender As Object, e As EventArgs) Handles txtNumIdentificacion.Leave
         If Not txtNumIdentificacion.Enabled OrElse frmEditar OrElse desdeTiendaVirtual OrElse txtNumIdentificacion.Text.Trim() = "" Then Exit Sub
@@ -382,8 +382,6 @@ Partial Public Class frmVerClientesES
         Dim errorIdentificacion As String = ValidarIdentificacionCliente()
         If errorIdentificacion <> String.Empty Then
             MsgBox(errorIdentificacion, , "Valide la cédula del cliente")
-        ElseIf txtNomCliente.Text.Trim() = "" Then
-            traerClientesPadron()
         End If
     End Sub
 
@@ -450,5 +448,99 @@ Partial Public Class frmVerClientesES
             servicio.Abort()
         End Try
     End Sub
+
+#Region "Tienda virtual"
+
+    ''' <summary>
+    ''' Brings the customer's billing and shipping data as the virtual store has them now.
+    ''' </summary>
+    Private Sub btnActualizarDatosTiendaVirtual_Click(sender As Object, e As EventArgs) Handles btnActualizarDatosTiendaVirtual.Click
+        Dim servicio As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        Try
+            Dim cliente = servicio.TiendaVirtualGetCliente(VariablesLocales.id_cliente_ws, lblNombreLocVirtual.Text, CInt(lblIdTiendaVirtual.Text))
+            If cliente Is Nothing OrElse cliente.billing Is Nothing Then
+                MsgBox("El cliente no se encontró en la tienda virtual " + lblNombreLocVirtual.Text + ".")
+                Exit Sub
+            End If
+            With cliente.billing
+                tbxBillingNombre.Text = .first_name
+                tbxBillingApellido.Text = .last_name
+                tbxBillingDir1.Text = .address_1
+                tbxBillingDir2.Text = .address_2
+                tbxBillingCiudad.Text = .city
+                tbxBillingEstado.Text = .state
+                tbxBillingCodigoPostal.Text = .postcode
+                tbxBillingPais.Text = .country
+                tbxBillingEmail.Text = .email
+                tbxBillingTelefono.Text = .phone
+            End With
+            If cliente.shipping IsNot Nothing Then
+                With cliente.shipping
+                    tbxShippingNombre.Text = .first_name
+                    tbxShippingApellido.Text = .last_name
+                    tbxShippingDir1.Text = .address_1
+                    tbxShippingDir2.Text = .address_2
+                    tbxShippingCiudad.Text = .city
+                    tbxShippingEstado.Text = .state
+                    tbxShippingCodPostal.Text = .postcode
+                    tbxShippingPais.Text = .country
+                End With
+            End If
+        Catch ex As TimeoutException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem", vbOKOnly)
+            Me.Hide()
+            servicio.Abort()
+        Catch ex As FaultException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace", vbOKOnly)
+            Me.Hide()
+            servicio.Abort()
+        Catch ex As CommunicationException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem", vbOKOnly)
+            Me.Hide()
+            servicio.Abort()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the tab's billing and shipping data in PV and then sends the customer to its virtual
+    ''' store.
+    ''' </summary>
+    Private Sub btnProcesarInfoTiendaVirtual_Click(sender As Object, e As EventArgs) Handles btnProcesarInfoTiendaVirtual.Click
+        Dim servicio As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        Try
+            If tbxBillingEmail.Text.Trim() <> "" AndAlso Not EmailAddressCheck(tbxBillingEmail.Text.Trim()) Then
+                MsgBox("El correo de facturación no tiene un formato válido.")
+                tbxBillingEmail.Focus()
+                Exit Sub
+            End If
+
+            Dim resultado As String = servicio.ProcesoTiendaVirtualClientesDatosEnvio(VariablesLocales.id_cliente_ws, CInt(lblIdTiendaVirtual.Text), lblNombreLocVirtual.Text, txtNumIdentificacion.Text, drpTipoIdentifica.SelectedValue.ToString(),
+                tbxBillingNombre.Text, tbxBillingApellido.Text, txtnombreComercial.Text, tbxBillingDir1.Text, tbxBillingDir2.Text, tbxBillingCiudad.Text, tbxBillingEstado.Text, tbxBillingCodigoPostal.Text, tbxBillingPais.Text, tbxBillingEmail.Text.Trim(), tbxBillingTelefono.Text,
+                tbxShippingNombre.Text, tbxShippingApellido.Text, txtnombreComercial.Text, tbxShippingDir1.Text, tbxShippingDir2.Text, tbxShippingCiudad.Text, tbxShippingEstado.Text, tbxShippingCodPostal.Text, tbxShippingPais.Text, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+            If resultado <> "Transacción Exitosa DB" Then
+                MsgBox("ERROR: " + resultado)
+                Exit Sub
+            End If
+
+            Dim ds As DataSet = servicio.TiendaVirtualAgregarEditarClientes(VariablesLocales.id_cliente_ws, lblNombreLocVirtual.Text, VariablesLocales.UsuarioUbicacion, txtNumIdentificacion.Text, CInt(lblIdTiendaVirtual.Text),
+                txtNomCliente.Text, txtapellido.Text, txtnombreComercial.Text, tbxBillingEmail.Text.Trim(), "", tbxBillingTelefono.Text, tbxBillingPais.Text, tbxBillingCodigoPostal.Text, tbxBillingDir1.Text, tbxBillingCiudad.Text, tbxBillingEstado.Text,
+                VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+            MsgBox(If(ds.Tables.Count > 0 AndAlso ds.Tables(0).Rows.Count > 0, "MENSAJE: Procesado Exitosamente", "Los datos se guardaron en PV pero el cliente no se pudo sincronizar con la tienda virtual."))
+        Catch ex As TimeoutException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem", vbOKOnly)
+            Me.Hide()
+            servicio.Abort()
+        Catch ex As FaultException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace", vbOKOnly)
+            Me.Hide()
+            servicio.Abort()
+        Catch ex As CommunicationException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem", vbOKOnly)
+            Me.Hide()
+            servicio.Abort()
+        End Try
+    End Sub
+
+#End Region
 
 End Class

@@ -27,6 +27,9 @@ Public Class CajaTests
                          ({"UsuarioUbicacion", "PRINCIPAL"}), ({"NombreImpresora", "TICKETS"}), ({"TamanoPapel", "80"}), ({"MonedaGlobal", "CRC"})}
             modulo.GetField(CStr(par(0))).SetValue(Nothing, par(1))
         Next
+        ' The expense and income screens take the company's first payment account (index 1 after
+        ' "Seleccione"): cash, created as the payment accounts screen does.
+        FentabexToolsServiceClientInstance.Instancia.ProcesoCuentasFormasdePago(1, "Efectivo", "Pagos en efectivo", "1", "01", UsuarioPrueba, "Central America Standard Time")
         Directory.CreateDirectory(Impresiones)
         Dim lp = Path.Combine(Impresiones, "lp")
         File.WriteAllText(lp, "#!/bin/sh" & vbLf & "cat >> """ & Path.Combine(Impresiones, "impreso.txt") & """" & vbLf)

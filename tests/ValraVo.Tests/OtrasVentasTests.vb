@@ -13,6 +13,9 @@ Public Class OtrasVentasTests
     Private ReadOnly variables As Type = GetType(Login).Assembly.GetType("ValraVo.VariablesLocales")
 
     Public Sub New()
+        ' Mono's WCF client can wait forever for a reply under the WinForms synchronization context.
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
         variables.GetField("id_cliente_ws").SetValue(Nothing, Empresa)
         variables.GetField("Usuario").SetValue(Nothing, "admin")
         variables.GetField("UsuarioUbicacion").SetValue(Nothing, "PRINCIPAL")

@@ -13,8 +13,10 @@ Imports ValraVo
 ''' whose settings each test clears first.
 ''' </summary>
 Public Class ParametrosTests
+    Implements IDisposable
 
     Private Const Empresa As Integer = 5
+    Private Shared ReadOnly vistos As New List(Of Form)
     Private ReadOnly variables As Type = GetType(Login).Assembly.GetType("ValraVo.VariablesLocales")
 
     Public Sub New()
@@ -28,7 +30,7 @@ Public Class ParametrosTests
                   "VALUES (5, 'Parámetros Prueba S.A.', '3101000005', 'parametros@example.test', 5, DATE_ADD(CURDATE(), INTERVAL 365 DAY))")
         Consultar("UPDATE clientes_ws SET nombre = 'Parámetros Prueba S.A.', identificacion = '3101000005', id_tipo_identificacion = '', nombre_comercial = '', " &
                   "id_tipo_cliente = '0', id_tipo_contribuyente = '0', logo = '', conf_tributaria = NULL, certificado_url = '', certificado_estado = '', " &
-                  "moneda_global = '-', cambio_precio_sin_impuesto = 'N', isw = 'N', modo_listar_conexiones = 'POREMPRESA' WHERE id_cliente_ws = 5")
+                  "moneda_global = '-', cambio_precio_sin_impuesto = 'N', isw = 'N', modo_listar_conexiones = 'POREMPRESA', regimen = 'Tradicional' WHERE id_cliente_ws = 5")
         Consultar("INSERT IGNORE INTO localizaciones (id_cliente_ws, nom_localizacion, sucursal, nro_terminal, nombre_impresora) VALUES (5, 'PRINCIPAL', '001', '00001', 'TICKETS')")
         Consultar("INSERT IGNORE INTO usuarios (id_cliente_ws, usuario, password, nombre, rol, nom_localizacion) VALUES (5, 'admin', 'admin123', 'Ana Parámetros', '01', 'PRINCIPAL')")
         For Each tabla In {"configuracion_cliente_ws", "consecutivos_hacienda", "tipos_cambio", "correos_copia_cierre_caja", "correos_enviados",
@@ -54,7 +56,11 @@ Public Class ParametrosTests
     End Function
 
     Private Shared Function Clic(frm As Form, manejador As String, Optional respuesta As DialogResult = DialogResult.OK, Optional alAbrir As Action(Of Form) = Nothing) As List(Of String)
-        Return Mensajes(Sub() Invocar(frm, manejador, frm, EventArgs.Empty), respuesta, alAbrir)
+        Return Mensajes(Sub() Invocar(frm, manejador, frm, EventArgs.Empty), respuesta,
+                        Sub(f)
+                            vistos.Add(f)
+                            If alAbrir IsNot Nothing Then alAbrir(f)
+                        End Sub)
     End Function
 
     ''' <summary>Picks a file in the open-file dialog (Mono's) the screen shows.</summary>
@@ -109,25 +115,61 @@ Public Class ParametrosTests
     End Function
 
     <Fact>
+    Public Sub AlIniciarSesionElMenuAbreLosParametrosDeLaEmpresaYLasRomanas()
+        Consultar("UPDATE accesos SET activo = 0 WHERE id_cliente_ws = 5 AND activo = 1")
+        Dim login As New Login()
+        Elemento(Of TextBox)(login, "txtclienteWS").Text = "5"
+        Elemento(Of TextBox)(login, "txtuser").Text = "admin"
+        Elemento(Of TextBox)(login, "txtpass").Text = "admin123"
+        Dim identificacion As String = Nothing, romanaAbierta As Boolean
+        Dim textos = Mensajes(Sub() Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty), DialogResult.Yes,
+                              Sub(f)
+                                  vistos.Add(f)
+                                  If TypeOf f Is MenuPrincipal Then
+                                      f.BeginInvoke(New Action(Sub()
+                                                                   Elemento(Of ToolStripMenuItem)(f, "ParametrosEmpresaToolStripMenuItem").PerformClick()
+                                                                   Dim parametros = Application.OpenForms.OfType(Of frmParametrosEmpresa).Last()
+                                                                   identificacion = Elemento(Of TextBox)(parametros, "txtNumIdentificacion").Text
+                                                                   parametros.Dispose()
+                                                                   Elemento(Of ToolStripMenuItem)(f, "TestRomanasToolStripMenuItem").PerformClick()
+                                                                   Dim romanas = Application.OpenForms.OfType(Of frmConfiguracionRomanas).Last()
+                                                                   romanaAbierta = romanas.Visible
+                                                                   romanas.Dispose()
+                                                                   f.Close()
+                                                               End Sub))
+                                  End If
+                              End Sub)
+        Assert.Equal("3101000005", identificacion)
+        Assert.True(romanaAbierta)
+        Assert.Contains("MENSAJE: Gracias por Utilizar sistema de Lantadex , Bendiciones", textos)
+        login.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub DatosDeLaEmpresaSeGuardanYSeLeenAlReabrirYSinNombreSeRechazan()
         Dim frm = Abrir(Of frmParametrosEmpresa)()
         Assert.Equal("3101000005", Elemento(Of TextBox)(frm, "txtNumIdentificacion").Text)
         Assert.False(Elemento(Of TextBox)(frm, "txtNumIdentificacion").Enabled)
         Assert.Equal("02", Elemento(Of ComboBox)(frm, "drpTipoIdentifica").SelectedValue)
 
-        Elegir(Elemento(Of ComboBox)(frm, "drpTipoContribuyente"), "2")
+        ' No name and no taxpayer type chosen yet: both are asked for, nothing is saved.
+        Assert.Equal("0", Elemento(Of ComboBox)(frm, "drpTipoContribuyente").SelectedValue)
         Elemento(Of TextBox)(frm, "txtNomCliente").Text = ""
         Dim rechazo = Clic(frm, "btnprocesarGeneral_Click")
         Assert.Single(rechazo)
         Assert.Contains("Debe indicar el nombre del cliente", rechazo(0))
+        Assert.Contains("Debe seleccionar el tipo de contribuyente", rechazo(0))
         Assert.Equal("Parámetros Prueba S.A.", Consultar("SELECT nombre FROM clientes_ws WHERE id_cliente_ws = 5"))
 
+        Elegir(Elemento(Of ComboBox)(frm, "drpTipoContribuyente"), "2")
         Elemento(Of TextBox)(frm, "txtNomCliente").Text = "Distribuidora Parámetros S.A."
         Elemento(Of TextBox)(frm, "txtnombreComercial").Text = "Súper Parámetros"
         Elemento(Of ComboBox)(frm, "drpTipoCliente").SelectedValue = "2"
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Clic(frm, "btnprocesarGeneral_Click"))
         frm.Dispose()
         Assert.Equal("Distribuidora Parámetros S.A.", Consultar("SELECT nombre FROM clientes_ws WHERE id_cliente_ws = 5"))
+        ' The regime the next sign-in answers follows the taxpayer type.
+        Assert.Equal("SimplificadoConHacienda", Consultar("SELECT regimen FROM clientes_ws WHERE id_cliente_ws = 5"))
 
         Dim otra = Abrir(Of frmParametrosEmpresa)()
         Assert.Equal("Distribuidora Parámetros S.A.", Elemento(Of TextBox)(otra, "txtNomCliente").Text)
@@ -468,6 +510,17 @@ Public Class ParametrosTests
         Assert.Equal(puerto.ToString, Elemento(Of TextBox)(otra, "txtPuerto").Text)
         Assert.True(Elemento(Of CheckBox)(otra, "CBIndActivo").Checked)
         otra.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Disposes the screens and dialogs the test left open or hidden (a dialog ended with Hide() or
+    ''' Close() is not disposed), so none is left for the finalizer.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Concat(vistos).Where(Function(x) x.Name <> "MenuPrincipal").Distinct().ToList()
+            If Not f.IsDisposed Then f.Dispose()
+        Next
+        vistos.Clear()
     End Sub
 
 End Class

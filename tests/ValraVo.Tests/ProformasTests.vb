@@ -10,6 +10,7 @@ Imports ValraVo
 ''' that appends every raw document to a file, read back as the printed text.
 ''' </summary>
 Public Class ProformasTests
+    Implements IDisposable
 
     Private Const Empresa As Integer = 510
     Private Const Vendedor As String = "vendedorprof"
@@ -85,7 +86,11 @@ Public Class ProformasTests
     End Sub
 
     Private Shared Function Clic(frm As Form, manejador As String, Optional respuesta As DialogResult = DialogResult.OK, Optional alAbrir As Action(Of Form) = Nothing) As List(Of String)
-        Return Mensajes(Sub() Invocar(frm, manejador, frm, EventArgs.Empty), respuesta, alAbrir)
+        Return Mensajes(Sub() Invocar(frm, manejador, frm, EventArgs.Empty), respuesta,
+                        Sub(f)
+                            vistos.Add(f)
+                            If alAbrir IsNot Nothing Then alAbrir(f)
+                        End Sub)
     End Function
 
     ''' <summary>Opens the proforma screen (it opens a new proforma) and answers nothing.</summary>
@@ -149,6 +154,37 @@ Public Class ProformasTests
         historial.Dispose()
         Return vista
     End Function
+
+    <Fact>
+    Public Sub AlIniciarSesionElMenuAbreLaProformaNuevaYElHistorial()
+        Consultar("UPDATE accesos SET activo = 0 WHERE id_cliente_ws = 510 AND activo = 1")
+        Dim login As New Login()
+        Elemento(Of TextBox)(login, "txtclienteWS").Text = "510"
+        Elemento(Of TextBox)(login, "txtuser").Text = Vendedor
+        Elemento(Of TextBox)(login, "txtpass").Text = "x"
+        Dim numero As String = Nothing, historialAbierto As Boolean
+        Dim textos = Mensajes(Sub() Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty), DialogResult.Yes,
+                              Sub(f)
+                                  vistos.Add(f)
+                                  If TypeOf f Is MenuPrincipal Then
+                                      f.BeginInvoke(New Action(Sub()
+                                                                   Elemento(Of ToolStripMenuItem)(f, "CrearNuevaProformaToolStripMenuItem").PerformClick()
+                                                                   Dim proforma = Application.OpenForms.OfType(Of frmProforma).Last()
+                                                                   numero = Elemento(Of TextBox)(proforma, "txtDocu").Text
+                                                                   proforma.Dispose()
+                                                                   Elemento(Of ToolStripMenuItem)(f, "VerProformaToolStripMenuItem").PerformClick()
+                                                                   Dim historial = Application.OpenForms.OfType(Of frmHistProformas).Last()
+                                                                   historialAbierto = historial.Visible
+                                                                   historial.Dispose()
+                                                                   f.Close()
+                                                               End Sub))
+                                  End If
+                              End Sub)
+        Assert.Equal("TEMPORAL", Consultar("SELECT estado FROM proformas_pv WHERE id_cliente_ws = 510 AND id_proformaPV = @p0", numero))
+        Assert.True(historialAbierto)
+        Assert.Contains("MENSAJE: Gracias por Utilizar sistema de Lantadex , Bendiciones", textos)
+        login.Dispose()
+    End Sub
 
     <Fact>
     Public Sub ProformaConDosProductosParaUnClienteSeEmiteSeQuitaUnaLineaYSeImprime()
@@ -286,6 +322,17 @@ Public Class ProformasTests
         Assert.Equal("GUARDADA", Consultar("SELECT estado FROM proformas_pv WHERE id_cliente_ws = 510 AND id_proformaPV = @p0", numero))
         If Not vista.IsDisposed Then vista.Dispose()
         Cerrar()
+    End Sub
+
+    ''' <summary>
+    ''' Disposes the screens and dialogs the test left open or hidden (a dialog ended with Hide() or
+    ''' Close() is not disposed), so none is left for the finalizer.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).Concat(vistos).Where(Function(x) x.Name <> "MenuPrincipal").Distinct().ToList()
+            If Not f.IsDisposed Then f.Dispose()
+        Next
+        vistos.Clear()
     End Sub
 
 End Class

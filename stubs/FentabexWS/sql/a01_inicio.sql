@@ -125,7 +125,7 @@ END $$
 DROP PROCEDURE IF EXISTS SelectTipoContribuyente $$
 CREATE PROCEDURE SelectTipoContribuyente()
 BEGIN
-    SELECT id_tipo_contribuyente, descripcion_contribuyente FROM tipos_contribuyente ORDER BY id_tipo_contribuyente;
+    SELECT '0' AS id_tipo_contribuyente, 'Seleccione' AS descripcion_contribuyente UNION ALL SELECT CAST(id_tipo_contribuyente AS CHAR), descripcion_contribuyente FROM tipos_contribuyente ORDER BY id_tipo_contribuyente;
 END $$
 
 -- The tax authority's economic activities, the '0' "Seleccione" row first.

@@ -24,7 +24,9 @@ ALTER TABLE clientes_ws
     ADD COLUMN IF NOT EXISTS syncpoint_gs VARCHAR(300) NOT NULL DEFAULT '',
     ADD COLUMN IF NOT EXISTS password_gs VARCHAR(300) NOT NULL DEFAULT '',
     ADD COLUMN IF NOT EXISTS usuario_modifica VARCHAR(50) NOT NULL DEFAULT '',
-    ADD COLUMN IF NOT EXISTS fecha_modifica DATETIME NULL;
+    ADD COLUMN IF NOT EXISTS fecha_modifica DATETIME NULL,
+    -- Wide enough for the regimes the program compares (SimplificadoConHacienda...).
+    MODIFY COLUMN regimen VARCHAR(30) NOT NULL DEFAULT 'TRADICIONAL';
 
 ALTER TABLE configuracion_cliente_ws
     ADD COLUMN IF NOT EXISTS usuario VARCHAR(50) NOT NULL DEFAULT '',
@@ -211,8 +213,9 @@ BEGIN
      ORDER BY cf.atributo;
 END $$
 
--- Saves the company's identification, names, type of customer and taxpayer and logo. TRUE when
--- saved; FALSE for an unknown company or a missing identification or name.
+-- Saves the company's identification, names, type of customer and taxpayer (and with it its
+-- regime) and logo. TRUE when saved; FALSE for an unknown company, a missing identification, type
+-- of identification or name, or no taxpayer type.
 DROP PROCEDURE IF EXISTS ProcesoClientesWS $$
 CREATE PROCEDURE ProcesoClientesWS(IN p_id_cliente_ws INT, IN p_id_tipo_identificacion VARCHAR(5),
     IN p_identificacion_cliente VARCHAR(30), IN p_nombre_cliente VARCHAR(300), IN p_nombre_comercial VARCHAR(300),
@@ -221,7 +224,7 @@ CREATE PROCEDURE ProcesoClientesWS(IN p_id_cliente_ws INT, IN p_id_tipo_identifi
 BEGIN
     IF NOT EXISTS (SELECT 1 FROM clientes_ws WHERE id_cliente_ws = p_id_cliente_ws)
        OR TRIM(IFNULL(p_identificacion_cliente, '')) = '' OR TRIM(IFNULL(p_nombre_cliente, '')) = ''
-       OR IFNULL(p_id_tipo_identificacion, '') IN ('', '0') THEN
+       OR IFNULL(p_id_tipo_identificacion, '') IN ('', '0') OR IFNULL(p_id_tipo_contribuyente, 0) = 0 THEN
         SELECT FALSE AS resultado;
     ELSE
         UPDATE clientes_ws
@@ -231,6 +234,9 @@ BEGIN
                nombre_comercial = TRIM(IFNULL(NULLIF(TRIM(p_nombre_comercial), ''), p_nombre_cliente)),
                id_tipo_cliente = CAST(IFNULL(p_id_tipo_cliente, 0) AS CHAR),
                id_tipo_contribuyente = CAST(IFNULL(p_id_tipo_contribuyente, 0) AS CHAR),
+               -- The regime the session takes at sign-in (UsuarioRegimen) follows the taxpayer type.
+               regimen = CASE p_id_tipo_contribuyente WHEN 1 THEN 'Tradicional' WHEN 2 THEN 'SimplificadoConHacienda'
+                                                      WHEN 3 THEN 'SimplificadoSinHacienda' ELSE regimen END,
                logo = IFNULL(p_ruta_logo, ''),
                usuario_modifica = IFNULL(p_usuario, ''), fecha_modifica = NOW()
          WHERE id_cliente_ws = p_id_cliente_ws;

@@ -281,7 +281,8 @@ DELIMITER $$
 -- Helpers (not operations).
 -- ---------------------------------------------------------------------------------------------
 
--- What is still to pay on an invoice: its total less every payment (reversals are negative rows).
+-- What is still to pay on an invoice: its total less every payment (reversals are negative rows),
+-- less its credit notes and plus its debit notes.
 DROP FUNCTION IF EXISTS a07_total_factura $$
 CREATE FUNCTION a07_total_factura(p_id_cliente_ws INT, p_id_facturaPV INT) RETURNS DECIMAL(18,5)
     READS SQL DATA
@@ -298,11 +299,29 @@ BEGIN
                     WHERE p.id_cliente_ws = p_id_cliente_ws AND p.id_facturaPV = p_id_facturaPV), 0);
 END $$
 
+-- The customer's saved credit notes (NC) on the invoice lower what is owed, its debit notes (ND)
+-- raise it (a13_nc_nd_clientes.sql; until those tables exist there are none): their total, or
+-- how many there are.
+DROP FUNCTION IF EXISTS a07_notas_factura $$
+CREATE FUNCTION a07_notas_factura(p_id_cliente_ws INT, p_id_facturaPV INT, p_tipo VARCHAR(2), p_contar TINYINT) RETURNS DECIMAL(18,5)
+    READS SQL DATA
+BEGIN
+    DECLARE v_total DECIMAL(18,5) DEFAULT 0;
+    DECLARE CONTINUE HANDLER FOR SQLSTATE '42S02' SET v_total = 0;
+    SELECT IF(p_contar = 1, COUNT(DISTINCT n.id_nota), IFNULL(SUM(d.monto_total_linea), 0)) INTO v_total
+      FROM notas_clientes n
+      LEFT JOIN detalle_notas_clientes d ON d.id_cliente_ws = n.id_cliente_ws AND d.tipo_nota = n.tipo_nota AND d.id_nota = n.id_nota
+     WHERE n.id_cliente_ws = p_id_cliente_ws AND n.id_facturaPV = p_id_facturaPV AND n.tipo_nota = p_tipo AND n.estado = 'GUARDADA';
+    RETURN v_total;
+END $$
+
 DROP FUNCTION IF EXISTS a07_pendiente_factura $$
 CREATE FUNCTION a07_pendiente_factura(p_id_cliente_ws INT, p_id_facturaPV INT) RETURNS DECIMAL(18,2)
     READS SQL DATA
 BEGIN
     RETURN GREATEST(ROUND(a07_total_factura(p_id_cliente_ws, p_id_facturaPV), 2)
+                    + ROUND(a07_notas_factura(p_id_cliente_ws, p_id_facturaPV, 'ND', 0), 2)
+                    - ROUND(a07_notas_factura(p_id_cliente_ws, p_id_facturaPV, 'NC', 0), 2)
                     - ROUND(a07_pagado_factura(p_id_cliente_ws, p_id_facturaPV), 2), 0);
 END $$
 
@@ -435,8 +454,7 @@ proc: BEGIN
 
     SELECT estado, consecutivoMH INTO v_estado, v_clave FROM facturas_pv
      WHERE id_cliente_ws = p_id_cliente_ws AND id_facturaPV = p_id_facturaPV;
-    IF v_estado IS NULL OR NOT EXISTS (SELECT 1 FROM detalle_facturas_pv WHERE id_cliente_ws = p_id_cliente_ws
-                                                                           AND id_facturaPV = p_id_facturaPV) THEN
+    IF v_estado IS NULL THEN
         SELECT -1 AS resultado;
         LEAVE proc;
     END IF;
@@ -458,7 +476,9 @@ proc: BEGIN
          WHERE id_cliente_ws = p_id_cliente_ws AND id_facturaPV = p_id_facturaPV;
     END IF;
 
-    IF p_isguardado = 'S' AND v_estado = 'TEMPORAL' THEN
+    -- An invoice without lines keeps its header (a split fills it after) but is not saved.
+    IF p_isguardado = 'S' AND v_estado = 'TEMPORAL'
+       AND EXISTS (SELECT 1 FROM detalle_facturas_pv WHERE id_cliente_ws = p_id_cliente_ws AND id_facturaPV = p_id_facturaPV) THEN
         SET v_linea = 0;
         WHILE v_linea IS NOT NULL DO
             SET v_codigo = NULL;
@@ -866,7 +886,8 @@ proc: BEGIN
         SELECT 'Solo se pueden reversar pagos con monto.' AS ErrorMessage; LEAVE proc;
     END IF;
     IF EXISTS (SELECT 1 FROM facturas_pv WHERE id_cliente_ws = p_id_cliente_ws AND id_facturaPV = p_id_facturaPV AND consecutivoMH <> '0')
-       AND a07_pendiente_factura(p_id_cliente_ws, p_id_facturaPV) + v_monto > a07_total_factura(p_id_cliente_ws, p_id_facturaPV) + 0.005 THEN
+       AND a07_pendiente_factura(p_id_cliente_ws, p_id_facturaPV) + v_monto > a07_total_factura(p_id_cliente_ws, p_id_facturaPV)
+                                                                          + a07_notas_factura(p_id_cliente_ws, p_id_facturaPV, 'ND', 0) + 0.005 THEN
         SELECT 'El reverso deja la factura con un pendiente mayor a su total.' AS ErrorMessage; LEAVE proc;
     END IF;
 
@@ -981,7 +1002,7 @@ CREATE PROCEDURE SelecttraerDatosVerFactura(IN p_id_cliente_ws INT, IN p_id_fact
 BEGIN
     DECLARE v_ident VARCHAR(20);
     DECLARE v_ultimo DECIMAL(18,5);
-    DECLARE v_total DECIMAL(18,5);
+    DECLARE v_total DECIMAL(18,2);
     SELECT identificacion_cliente INTO v_ident FROM facturas_pv WHERE id_cliente_ws = p_id_cliente_ws AND id_facturaPV = p_id_facturaPV;
     SET v_total = ROUND(a07_total_factura(p_id_cliente_ws, p_id_facturaPV), 2);
 
@@ -1014,7 +1035,9 @@ BEGIN
            v_total - a07_pendiente_factura(p_id_cliente_ws, p_id_facturaPV) AS balancePagado,
            ROUND(IFNULL(v_ultimo, 0), 2) AS ultimoabono,
            a07_pendiente_factura(p_id_cliente_ws, p_id_facturaPV) AS totalpendiente,
-           0 AS conNC, 0 AS cantNCs, 0 AS cantNDs;
+           ROUND(a07_notas_factura(p_id_cliente_ws, p_id_facturaPV, 'NC', 0), 2) AS conNC,
+           a07_notas_factura(p_id_cliente_ws, p_id_facturaPV, 'NC', 1) AS cantNCs,
+           a07_notas_factura(p_id_cliente_ws, p_id_facturaPV, 'ND', 1) AS cantNDs;
 END $$
 
 -- ---------------------------------------------------------------------------------------------

@@ -5,8 +5,8 @@
 -- pagos_facturas_pv, a07_* amounts) and the purchases of a11_compras.sql (facturas_compra,
 -- pagos_facturas_compra, a11_* amounts); the payments themselves are taken by the invoice's and the
 -- purchase's view screens (ProcesoPagoFacturaCliente / ProcesoPagoFacturaProveedores), which refuse
--- more than what is pending. A sale is due plazo_credito months after it was emitted (as a07 shows
--- it), a purchase plazo_credito days after (as a11 shows it). Dates come as dd/MM/yyyy, both days
+-- more than what is pending. A sale or a purchase is due plazo_credito months after it was emitted
+-- (the terms SelectPlazoCredito offers, as a07 and a11 show them). Dates come as dd/MM/yyyy, both days
 -- included; a currency or payment form '-' (or empty) means any. Idempotent.
 USE fentabexws;
 
@@ -32,12 +32,12 @@ BEGIN
     RETURN DATE_ADD(DATE(p_fecha), INTERVAL IFNULL(p_plazo, 0) MONTH);
 END $$
 
--- The day a purchase on credit is due (its term in days).
+-- The day a purchase on credit is due (its term in months too).
 DROP FUNCTION IF EXISTS a12_vence_compra $$
 CREATE FUNCTION a12_vence_compra(p_fecha DATETIME, p_plazo INT) RETURNS DATE
     DETERMINISTIC
 BEGIN
-    RETURN DATE_ADD(DATE(p_fecha), INTERVAL IFNULL(p_plazo, 0) DAY);
+    RETURN DATE_ADD(DATE(p_fecha), INTERVAL IFNULL(p_plazo, 0) MONTH);
 END $$
 
 -- ---------------------------------------------------------------------------------------------
@@ -154,7 +154,7 @@ BEGIN
     SELECT f.id_facturaPV AS `N° Factura`, f.clave_factura_proveedor AS `Clave Factura Proveedor`, f.sucursal AS `Sucursal`,
            f.nro_terminal AS `Terminal`, f.nom_localizacion AS `Localización`, f.fecha_emision AS `Fecha`,
            f.cliente AS `Proveedor`, f.identificacion_cliente AS `Identificación`,
-           IF(f.id_condicion_venta = '02', 'Crédito', 'Contado') AS `Condición`, f.plazo_credito AS `Plazo (días)`,
+           IF(f.id_condicion_venta = '02', 'Crédito', 'Contado') AS `Condición`, f.plazo_credito AS `Plazo`,
            a12_vence_compra(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`,
            ROUND(a11_total_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Comprobante`,
            ROUND(a11_pagado_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Abonado`,
@@ -195,7 +195,7 @@ BEGIN
            f.id_facturaPV AS `N° Factura`, f.clave_factura_proveedor AS `Clave Factura Proveedor`, f.sucursal AS `Sucursal`,
            f.nro_terminal AS `Terminal`, f.nom_localizacion AS `Localización`, f.fecha_emision AS `Fecha`,
            f.cliente AS `Proveedor`, f.identificacion_cliente AS `Identificación`,
-           IF(f.id_condicion_venta = '02', 'Crédito', 'Contado') AS `Condición`, f.plazo_credito AS `Plazo (días)`,
+           IF(f.id_condicion_venta = '02', 'Crédito', 'Contado') AS `Condición`, f.plazo_credito AS `Plazo`,
            a12_vence_compra(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`, f.tipo_cambio AS `Tipo Cambio`,
            ROUND(a11_total_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Comprobante`,
            ROUND(a11_pagado_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Abonado`,

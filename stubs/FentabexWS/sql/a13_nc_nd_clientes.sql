@@ -9,7 +9,7 @@
 -- them out; removing the line or dropping the unsaved note undoes it. An NC line takes the
 -- invoice's own price, discount and tax unless a price is typed, and a note may not credit more of
 -- a product than the invoice sold. A saved NC lowers what is pending on the invoice and a saved ND
--- raises it (a07_pendiente_factura reads a13_notas_factura). Idempotent.
+-- raises it (a07_pendiente_factura adds them up, a07_notas_factura). Idempotent.
 USE fentabexws;
 
 -- One table for both kinds (tipo_nota 'NC' / 'ND'), each numbered on its own per company.
@@ -107,16 +107,6 @@ CREATE FUNCTION a13_total_nota(p_id_cliente_ws INT, p_tipo VARCHAR(2), p_id_nota
 BEGIN
     RETURN IFNULL((SELECT SUM(d.monto_total_linea) FROM detalle_notas_clientes d
                     WHERE d.id_cliente_ws = p_id_cliente_ws AND d.tipo_nota = p_tipo AND d.id_nota = p_id_nota), 0);
-END $$
-
--- What the saved notes of a kind add up to on an invoice (NC lower it, ND raise it).
-DROP FUNCTION IF EXISTS a13_notas_factura $$
-CREATE FUNCTION a13_notas_factura(p_id_cliente_ws INT, p_id_facturaPV INT, p_tipo VARCHAR(2)) RETURNS DECIMAL(18,5)
-    READS SQL DATA
-BEGIN
-    RETURN IFNULL((SELECT SUM(a13_total_nota(n.id_cliente_ws, n.tipo_nota, n.id_nota)) FROM notas_clientes n
-                    WHERE n.id_cliente_ws = p_id_cliente_ws AND n.id_facturaPV = p_id_facturaPV AND n.tipo_nota = p_tipo
-                      AND n.estado = 'GUARDADA'), 0);
 END $$
 
 -- How many saved notes of a kind an invoice has.

@@ -284,8 +284,9 @@ END $$
 -- Preliminary prorrata
 -- ---------------------------------------------------------------------------------------------
 
--- The period's sales net of discount (local currency): the saved invoices' lines, less the lines
--- of the saved credit notes, plus those of the saved debit notes. Taxed = not exempt (any VAT rate,
+-- The period's sales net of discount (local currency): the saved invoices' lines (not the
+-- restaurant's service charge, ISW), less the lines of the saved credit notes, plus those of the
+-- saved debit notes. Taxed = not exempt (any VAT rate,
 -- 0% included). Table 0: taxed, total, general prorrata % (taxed / total x 100). Table 1, one row
 -- per VAT rate: taxed sales, the rate as text ('13.00'), its VAT, its share of the taxed sales %,
 -- its proportional rate % (rate x share). Table 2: taxed sales, reduced prorrata % (sum of the
@@ -304,7 +305,8 @@ BEGIN
     SELECT d.exento <> '1', d.tarifa_impuesto, fn_monto_local(d.subtotal, f.id_moneda, f.tipo_cambio)
       FROM detalle_facturas_pv d
       JOIN facturas_pv f ON f.id_cliente_ws = d.id_cliente_ws AND f.id_facturaPV = d.id_facturaPV
-     WHERE f.id_cliente_ws = p_id_cliente_ws AND f.estado = 'GUARDADA' AND f.fecha_emision >= v_desde AND f.fecha_emision < v_hasta;
+     WHERE f.id_cliente_ws = p_id_cliente_ws AND f.estado = 'GUARDADA' AND f.fecha_emision >= v_desde AND f.fecha_emision < v_hasta
+       AND d.codigo_producto <> 'ISW';
     INSERT INTO a17_ventas_iva
     SELECT d.exento <> '1', d.tarifa_impuesto, IF(n.tipo_nota = 'NC', -1, 1) * fn_monto_local(d.subtotal, n.id_moneda, n.tipo_cambio)
       FROM detalle_notas_clientes d
