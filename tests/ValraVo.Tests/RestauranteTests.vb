@@ -25,6 +25,8 @@ Public Class RestauranteTests
         variables.GetField("UsuarioSucursal").SetValue(Nothing, "001")
         variables.GetField("UsuarioTerminal").SetValue(Nothing, "00001")
         variables.GetField("ProductosConfigFacturaTactil").SetValue(Nothing, New DataSet())
+        ' No waiter chosen yet (a sign-in elsewhere leaves its own user as the seller).
+        variables.GetProperty("UsuarioVenta").SetValue(Nothing, "")
         Consultar("INSERT IGNORE INTO clientes_ws (id_cliente_ws, nombre, identificacion, correo, conexiones_permitidas, fecha_vencimiento) VALUES (9, 'Restaurante Prueba', '3101000009', 'resto@example.test', 5, DATE_ADD(CURDATE(), INTERVAL 365 DAY))")
         Consultar("INSERT IGNORE INTO localizaciones (id_cliente_ws, nom_localizacion) VALUES (9, 'PRINCIPAL')")
         Consultar("INSERT IGNORE INTO usuarios (id_cliente_ws, usuario, password, nombre, rol, nom_localizacion) VALUES (9, 'admin', 'admin123', 'Ana Administradora', '01', 'PRINCIPAL'), (9, 'mesero', 'mesero123', 'Mario Mesero', '03', 'PRINCIPAL')")
