@@ -12,6 +12,7 @@ Public Class IncompletosTests
     Private ReadOnly e12 As New EmpresaH12()
 
     Public Sub New()
+        WindowsFormsSynchronizationContext.AutoInstall = False
         e12.Preparar()
     End Sub
 

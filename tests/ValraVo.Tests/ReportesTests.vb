@@ -18,6 +18,7 @@ Public Class ReportesTests
     Private ReadOnly vendedor As String
 
     Public Sub New()
+        WindowsFormsSynchronizationContext.AutoInstall = False
         e12.Preparar()
         cajero = "rep" & e12.Sufijo
         vendedor = "ven" & e12.Sufijo
