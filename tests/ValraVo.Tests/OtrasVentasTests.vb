@@ -2,13 +2,16 @@ Imports System.IO
 Imports ValraVo
 
 ''' <summary>
-''' Area A08, other sales screens: the price look-up, the product search across locations and the
-''' weight read from the scale (stubs/Romana, a pseudo-terminal answering as the scale does; the
-''' test process must run with LD_PRELOAD of its liblineasmodem.so, as tests/run sets it).
+''' Area A08, other sales screens: the invoice in dollars at the stored exchange rate, the sale on
+''' the scale screen priced from the weight the scale answers (stubs/Romana, a pseudo-terminal
+''' answering as the scale does; the test process must run with LD_PRELOAD of its
+''' liblineasmodem.so, as tests/run sets it), the price look-up and the product search across
+''' locations.
 ''' </summary>
 Public Class OtrasVentasTests
 
     Private Const Empresa As Integer = 9
+    Private Const Cajero As String = "cajeromonedas"
     Private ReadOnly sufijo As String = DateTime.Now.ToString("HHmmssfff")
     Private ReadOnly variables As Type = GetType(Login).Assembly.GetType("ValraVo.VariablesLocales")
 
@@ -25,6 +28,87 @@ Public Class OtrasVentasTests
                   "QUE" & sufijo, "Queso tierno " & sufijo)
         Consultar("INSERT INTO productos_pv_impuestos (id_cliente_ws, codigo_producto, id_impuesto, codigo_tarifa_iva, activo) VALUES (9, @p0, '01', '08', 'S')", "QUE" & sufijo)
         Consultar("INSERT INTO productos_pv_descuentos (id_cliente_ws, codigo_producto, id_descuento, tarifa_descuento, activo) VALUES (9, @p0, 'D1', 10, 'S')", "QUE" & sufijo)
+    End Sub
+
+    ''' <summary>
+    ''' Signs in through Login as a cashier of company 9 (register of today open, the scale on port 3,
+    ''' today's dollar rate 512.35), clicks the menu entry and runs usar on the screen it opens; the
+    ''' payment screen is paid in cash with what it asks. Then signs out. Returns the messages shown.
+    ''' </summary>
+    Private Function DesdeElMenu(opcion As String, usar As Action(Of Form)) As List(Of String)
+        Consultar("INSERT IGNORE INTO localizaciones (id_cliente_ws, nom_localizacion, sucursal, nro_terminal, nombre_impresora) VALUES (9, 'PRINCIPAL', '001', '00001', 'TICKETS')")
+        Consultar("INSERT INTO usuarios (id_cliente_ws, usuario, password, nombre, rol, nom_localizacion, protocolo, portname, baudrate, parity, stopbits) " &
+                  "VALUES (9, @p0, 'monedas123', 'Carlos Cajero', '03', 'PRINCIPAL', '1', '3', '9600', 'None', '1') ON DUPLICATE KEY UPDATE password = 'monedas123'", Cajero)
+        Consultar("INSERT IGNORE INTO cuentas_formas_pago (id_cliente_ws, nom_formaPago, medio_pago) VALUES (9, 'Efectivo', '01')")
+        Consultar("DELETE FROM cajas_diarias WHERE id_cliente_ws = 9 AND usuario = @p0", Cajero)
+        Consultar("CALL ProcesoAperturaCaja(9, '001', '00001', 'PRINCIPAL', 0, @p0, '')", Cajero)
+        Consultar("INSERT INTO tipos_cambio (id_cliente_ws, codigo, fecha, compra, venta) VALUES (9, 'USD', CURDATE(), 500, 512.35) ON DUPLICATE KEY UPDATE compra = 500, venta = 512.35")
+        ' A program just started has no scale settings yet (they are read from the user's).
+        For Each campo In {"VG_protocolo", "VG_portname", "VG_baudrate", "VG_parity", "VG_stopbits"}
+            variables.GetField(campo).SetValue(Nothing, "")
+        Next
+        variables.GetField("ActividadesEconomicasClienteWs").SetValue(Nothing, New DataTable("table"))
+
+        Dim login As New Login()
+        Elemento(Of TextBox)(login, "txtclienteWS").Text = "9"
+        Elemento(Of TextBox)(login, "txtuser").Text = Cajero
+        Elemento(Of TextBox)(login, "txtpass").Text = "monedas123"
+        Dim fallo As Exception = Nothing
+        Dim textos = Mensajes(Sub() Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty), DialogResult.Yes,
+                              Sub(f)
+                                  If TypeOf f Is frmFacturaFinalizarPago Then
+                                      f.BeginInvoke(New Action(Sub()
+                                                                   Dim pago = DirectCast(f, frmFacturaFinalizarPago)
+                                                                   VentasTests.PagarEfectivo(pago, Elemento(Of Label)(pago, "lblpendite").Text.Replace(",", ""))
+                                                                   Invocar(pago, "btn_volver_Click", pago, EventArgs.Empty)
+                                                               End Sub))
+                                  ElseIf TypeOf f Is MenuPrincipal Then
+                                      f.BeginInvoke(New Action(Sub()
+                                                                   Try
+                                                                       Dim antes = Application.OpenForms.Cast(Of Form).ToList()
+                                                                       Elemento(Of ToolStripMenuItem)(f, opcion).PerformClick()
+                                                                       Dim pantalla = Application.OpenForms.Cast(Of Form).Except(antes).Single()
+                                                                       usar(pantalla)
+                                                                       pantalla.Dispose()
+                                                                   Catch ex As Exception
+                                                                       fallo = ex
+                                                                   End Try
+                                                                   ' The payment screen ends with Hide(), which under Mono leaves the menu
+                                                                   ' disabled; the program's start enables it again when idle.
+                                                                   f.Enabled = True
+                                                                   f.Close()
+                                                               End Sub))
+                                  End If
+                              End Sub)
+        login.Dispose()
+        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
+        Return textos
+    End Function
+
+    <Fact>
+    Public Sub FacturaEnDolaresAlTipoDeCambioGuardado()
+        Dim documento As String = Nothing
+        Dim textos = DesdeElMenu("PantallaOtrasMonedasToolStripMenuItem",
+            Sub(frm)
+                documento = Elemento(Of TextBox)(frm, "txtDocu").Text
+                Elemento(Of ComboBox)(frm, "txtmondeda").SelectedValue = "USD"
+                Invocar(frm, "txtmondeda_SelectionChangeCommitted", frm, EventArgs.Empty)
+                Assert.Equal("512.35", Elemento(Of TextBox)(frm, "txttipocambio").Text)
+
+                ' Two cheeses at 10,000 with their 10% discount and VAT 13%: 20,340 colones, 39.70 dollars.
+                Elemento(Of TextBox)(frm, "txtcodpro").Text = "QUE" & sufijo
+                Elemento(Of TextBox)(frm, "txtCantidad").Text = "2"
+                Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)
+                Assert.Equal("20,340.00", Elemento(Of Label)(frm, "lbltotaltotal").Text)
+                Assert.Equal("USD", Elemento(Of Label)(frm, "lblmonedaExtrangera").Text)
+                Assert.Equal("39.70", Elemento(Of Label)(frm, "lbltotaltotalOM").Text)
+                Invocar(frm, "btnEmitir_Click", frm, EventArgs.Empty)
+            End Sub)
+        Assert.Equal({"Desea Cerrar la Sesión?", "MENSAJE: Gracias por Utilizar sistema de Lantadex , Bendiciones"}, textos)
+        Assert.Equal("GUARDADA", Consultar("SELECT estado FROM facturas_pv WHERE id_facturaPV = @p0", documento))
+        Assert.Equal("USD", Consultar("SELECT id_moneda FROM facturas_pv WHERE id_facturaPV = @p0", documento))
+        Assert.Equal(512.35D, CDec(Consultar("SELECT tipo_cambio FROM facturas_pv WHERE id_facturaPV = @p0", documento)))
+        Assert.Equal(20340D, CDec(Consultar("SELECT SUM(monto) FROM pagos_facturas_pv WHERE id_facturaPV = @p0", documento)))
     End Sub
 
     <Fact>
@@ -64,18 +148,18 @@ Public Class OtrasVentasTests
     End Sub
 
     <Fact>
-    Public Sub PesoDeLaRomanaParaUnProductoDeCodigoVariable()
-        variables.GetField("VG_protocolo").SetValue(Nothing, "1")
-        variables.GetField("VG_portname").SetValue(Nothing, "3")
-        variables.GetField("VG_baudrate").SetValue(Nothing, "9600")
-        variables.GetField("VG_parity").SetValue(Nothing, "None")
-        variables.GetField("VG_stopbits").SetValue(Nothing, "1")
+    Public Sub VentaEnLaRomanaConElPesoDeLaBalanzaYConCodigoVariable()
+        ' A product sold by weight whose code fits a variable barcode (6 digits, no leading zero).
+        Dim variable = "9" & sufijo.Substring(4)
+        Consultar("INSERT INTO productos_pv (id_cliente_ws, codigo_producto, nom_localizacion, nom_producto, existencia_actual, precio_venta, activo) VALUES (9, @p0, 'PRINCIPAL', 'Jamón por kilo', 20, 8000, 'S') " &
+                  "ON DUPLICATE KEY UPDATE precio_venta = 8000, activo = 'S'", variable)
         Dim carpeta = Path.Combine(Path.GetTempPath(), "romana" & sufijo)
         Directory.CreateDirectory(carpeta)
         File.WriteAllText(Path.Combine(carpeta, "peso.txt"), "1.525")
         Dim guion = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "Romana", "romana.sh"))
         Dim romana = Process.Start(New ProcessStartInfo("bash", """" & guion & """ """ & carpeta & """ 3") With {.UseShellExecute = False})
         Dim anterior = Directory.GetCurrentDirectory()
+        Dim documento As String = Nothing
         Try
             For i = 1 To 50
                 If File.Exists(Path.Combine(carpeta, "COM3")) Then Exit For
@@ -83,17 +167,42 @@ Public Class OtrasVentasTests
             Next
             ' The program opens port "COM3", which Mono takes as the path ./COM3.
             Directory.SetCurrentDirectory(carpeta)
-            Dim peso As String = Nothing
-            Assert.Empty(Mensajes(Sub() peso = Utils.TraerPesoRomana("COM3")))
-            Assert.Equal("1.525", peso)
-            File.WriteAllText(Path.Combine(carpeta, "peso.txt"), "INESTABLE")
-            Assert.Empty(Mensajes(Sub() peso = Utils.TraerPesoRomana("COM3")))
-            Assert.Equal("ERROR", peso)
+            Dim textos = DesdeElMenu("PantallaCodigoVariablesToolStripMenuItem",
+                Sub(frm)
+                    documento = Elemento(Of TextBox)(frm, "txtDocu").Text
+                    ' A typed code (SCV) weighed on the scale: 1.525 kg of cheese at 10,000 less 10%, VAT 13%.
+                    Elemento(Of CheckBox)(frm, "ck_sinCovar").Checked = True
+                    Elemento(Of TextBox)(frm, "txtcodpro").Text = "QUE" & sufijo
+                    Invocar(frm, "btn_traerpeso_Click", frm, EventArgs.Empty)
+                    Assert.Equal("1.525", Elemento(Of TextBox)(frm, "txtCantidad").Text)
+                    Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)
+                    Assert.Equal("15,509.25", Elemento(Of Label)(frm, "lbltotaltotal").Text)
+
+                    ' An unstable reading leaves the quantity alone.
+                    File.WriteAllText(Path.Combine(carpeta, "peso.txt"), "INESTABLE")
+                    Invocar(frm, "btn_traerpeso_Click", frm, EventArgs.Empty)
+                    Assert.Equal("", Elemento(Of TextBox)(frm, "txtCantidad").Text)
+
+                    ' A scanned variable barcode carries code and weight (0.750 kg of ham at 8,000,
+                    ' VAT 13%); the bare product code is refused while SCV is off.
+                    Elemento(Of TextBox)(frm, "txtcodpro").Text = variable
+                    Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)
+                    Elemento(Of TextBox)(frm, "txtcodpro").Text = variable & "007500"
+                    Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)
+                    Assert.Equal("22,289.25", Elemento(Of Label)(frm, "lbltotaltotal").Text)
+                    Invocar(frm, "btnEmitir_Click", frm, EventArgs.Empty)
+                End Sub)
+            Assert.Equal({"ERROR: Peso insteable, vuelva a intentarlo.",
+                          "EL CODIGO DEL PRODUCTO NO CUMPLE CON EL ESTANDAR DE CODIGO VARIABLE , SI DESEA INCLUIR UN CODIGO NO VARIABLE POR FAVOR MARQUE LA CASILLA 'SCV'"},
+                         textos.Take(2))
         Finally
             Directory.SetCurrentDirectory(anterior)
             romana.Kill()
             romana.WaitForExit()
         End Try
+        Assert.Equal(0.75D, CDec(Consultar("SELECT cantidad FROM detalle_facturas_pv WHERE id_facturaPV = @p0 AND codigo_producto = @p1", documento, variable)))
+        Assert.Equal("GUARDADA", Consultar("SELECT estado FROM facturas_pv WHERE id_facturaPV = @p0", documento))
+        Assert.Equal(22289.25D, CDec(Consultar("SELECT SUM(monto) FROM pagos_facturas_pv WHERE id_facturaPV = @p0", documento)))
     End Sub
 
 End Class

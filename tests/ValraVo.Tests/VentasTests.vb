@@ -124,7 +124,7 @@ Public Class VentasTests
     ''' <summary>
     ''' Emits the invoice (F3) and does pagar in the payment screen it opens, then goes back.
     ''' </summary>
-    Private Shared Function Emitir(frm As Form, pagar As Action(Of frmFacturaFinalizarPago)) As List(Of String)
+    Friend Shared Function Emitir(frm As Form, pagar As Action(Of frmFacturaFinalizarPago)) As List(Of String)
         Return Mensajes(Sub() Invocar(frm, "btnEmitir_Click", frm, EventArgs.Empty),
                         alAbrir:=Sub(dialogo)
                                      vistos.Add(dialogo)
@@ -138,7 +138,7 @@ Public Class VentasTests
     End Function
 
     ''' <summary>Types what the customer hands over (Enter works out the change) and pays; returns the change.</summary>
-    Private Shared Function PagarEfectivo(pago As frmFacturaFinalizarPago, monto As String) As String
+    Friend Shared Function PagarEfectivo(pago As frmFacturaFinalizarPago, monto As String) As String
         Elemento(Of ComboBox)(pago, "txtFormaPago").SelectedValue = "Efectivo"
         Dim montoCliente = Elemento(Of TextBox)(pago, "txtmontocliente")
         montoCliente.Text = monto
