@@ -112,20 +112,26 @@ Public Class OtrasVentasTests
     End Sub
 
     <Fact>
-    Public Sub ConsultaDePreciosMuestraPrecioDescuentoEImpuesto()
-        Dim frm As New frmConsultaPrecios()
-        Elemento(Of TextBox)(frm, "txttipocambio").Text = "1.00"
-        Elemento(Of TextBox)(frm, "txtcodpro").Text = "QUE" & sufijo
-        Assert.Empty(Mensajes(Sub() Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)))
-        Assert.Equal("QUE" & sufijo, Elemento(Of Label)(frm, "lblcodpro").Text)
-        Assert.Equal("10,000.00", Elemento(Of Label)(frm, "lblsubtotal1").Text)
-        Assert.Equal("1,000.00", Elemento(Of Label)(frm, "lbldescuentos").Text)
-        Assert.Equal("1,170.00", Elemento(Of Label)(frm, "lblimpuestos").Text)
-        Assert.Equal("10,170.00", Elemento(Of Label)(frm, "lbltotaltotal").Text)
+    Public Sub ConsultaDePreciosMuestraPrecioDescuentoImpuestoYLogo()
+        ' The company's logo is an image the stand-in serves.
+        Consultar("UPDATE clientes_ws SET logo = 'http://127.0.0.1:8734/imagenes/cuentas_fentabex.png' WHERE id_cliente_ws = 9")
+        Dim textos = DesdeElMenu("ConsultaPreciosToolStripMenuItem",
+            Sub(frm)
+                Assert.NotNull(Elemento(Of PictureBox)(frm, "logoempresaclientes").Image)
+                Assert.Equal("512.35", Elemento(Of TextBox)(frm, "txttipocambio").Text)
+                Elemento(Of TextBox)(frm, "txtcodpro").Text = "QUE" & sufijo
+                Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)
+                Assert.Equal("QUE" & sufijo, Elemento(Of Label)(frm, "lblcodpro").Text)
+                Assert.Equal("10,000.00", Elemento(Of Label)(frm, "lblsubtotal1").Text)
+                Assert.Equal("1,000.00", Elemento(Of Label)(frm, "lbldescuentos").Text)
+                Assert.Equal("1,170.00", Elemento(Of Label)(frm, "lblimpuestos").Text)
+                Assert.Equal("10,170.00", Elemento(Of Label)(frm, "lbltotaltotal").Text)
+                Assert.Equal("19.85", Elemento(Of Label)(frm, "lbltotaltotalOM").Text)
 
-        Elemento(Of TextBox)(frm, "txtcodpro").Text = "NOEXISTE" & sufijo
-        Assert.Equal({"El Producto No Existe"}, Mensajes(Sub() Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)))
-        frm.Dispose()
+                Elemento(Of TextBox)(frm, "txtcodpro").Text = "NOEXISTE" & sufijo
+                Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)
+            End Sub)
+        Assert.Equal("El Producto No Existe", textos(0))
     End Sub
 
     <Fact>
