@@ -13,6 +13,7 @@ Public Class RestauranteTests
     Private ReadOnly mesaLibre As Integer
     Private ReadOnly mesaOcupada As Integer
     Private ReadOnly factura As Integer
+    Private falloDialogo As Exception
 
     Public Sub New()
         ' Mono's WCF client can wait forever for a reply under the WinForms synchronization context.
@@ -167,6 +168,243 @@ Public Class RestauranteTests
         Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND codigo_producto = @p1", factura, "OLL" & sufijo)))
         Assert.Equal(2L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM mesas_facturas WHERE id_cliente_ws = 9 AND id_mesa = @p0", mesaOcupada)))
         frm.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Signs in through the login screen and runs escenario on the main menu once it is open (the
+    ''' menu is modal, so the whole scenario runs inside it); answers Yes to what the sign-in asks and
+    ''' closes what is left open. Returns what escenario threw.
+    ''' </summary>
+    Private Shared Function ConElMenu(empresa As String, usuario As String, clave As String, escenario As Action(Of MenuPrincipal)) As Exception
+        Dim login As New Login()
+        Elemento(Of TextBox)(login, "txtclienteWS").Text = empresa
+        Elemento(Of TextBox)(login, "txtuser").Text = usuario
+        Elemento(Of TextBox)(login, "txtpass").Text = clave
+        Dim fallo As Exception = Nothing
+        Dim reloj As New Timer() With {.Interval = 100}
+        Dim correr = Sub(menu As Form)
+                         Try
+                             escenario(DirectCast(menu, MenuPrincipal))
+                         Catch ex As Exception
+                             fallo = ex
+                         End Try
+                         Try
+                             For Each abierta In Application.OpenForms.Cast(Of Form).Where(Function(a) a IsNot menu AndAlso a IsNot login AndAlso a.Visible).Reverse().ToList()
+                                 Mensajes(Sub() abierta.Close(), DialogResult.Yes)
+                             Next
+                             Mensajes(Sub() menu.Close(), DialogResult.Yes)
+                         Catch ex As Exception
+                             If fallo Is Nothing Then fallo = ex
+                         End Try
+                         If Not menu.IsDisposed Then menu.Dispose()
+                     End Sub
+        AddHandler reloj.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           f.DialogResult = DialogResult.Yes
+                                       ElseIf TypeOf f Is MenuPrincipal AndAlso f.Visible Then
+                                           reloj.Stop()
+                                           f.BeginInvoke(New Action(Sub() correr(f)))
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+        Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty)
+        reloj.Dispose()
+        login.Dispose()
+        Return fallo
+    End Function
+
+    ''' <summary>
+    ''' Runs accion on a dialog once it is shown (its ShowDialog waits meanwhile); what it throws is kept
+    ''' for the test and the dialog is dropped.
+    ''' </summary>
+    Private Sub EnDialogo(dialogo As Form, accion As Action)
+        dialogo.BeginInvoke(New Action(Sub()
+                                           Try
+                                               accion()
+                                           Catch ex As Exception
+                                               If falloDialogo Is Nothing Then falloDialogo = ex
+                                               dialogo.Dispose()
+                                           End Try
+                                       End Sub))
+    End Sub
+
+    ''' <summary>Taps the button cell of a touch grid whose text starts with texto.</summary>
+    Private Shared Sub Tocar(pantalla As Form, grilla As String, texto As String, manejador As String)
+        Dim gv = Elemento(Of DataGridView)(pantalla, grilla)
+        Dim celda = CeldasConValor(gv).First(Function(c) c.Value.ToString().StartsWith(texto))
+        gv.CurrentCell = celda
+        Invocar(pantalla, manejador, gv, New DataGridViewCellEventArgs(celda.ColumnIndex, celda.RowIndex))
+    End Sub
+
+    Private Shared Function Celda(panel As Form, mesa As String) As DataGridViewCell
+        Return CeldasConValor(Elemento(Of DataGridView)(panel, "GVMesas")).Single(Function(c) c.Value.ToString().StartsWith(mesa & " "))
+    End Function
+
+    Private Shared Function Pagina(url As String) As String
+        Using web As New Net.WebClient() With {.Encoding = Text.Encoding.UTF8}
+            Return web.DownloadString(url)
+        End Using
+    End Function
+
+    ''' <summary>Pays in cash on the payment screen (Enter works out the change) and goes back.</summary>
+    Private Shared Sub PagarEfectivo(pago As Form, monto As String)
+        Elemento(Of ComboBox)(pago, "txtFormaPago").SelectedValue = "Efectivo"
+        Dim montoCliente = Elemento(Of TextBox)(pago, "txtmontocliente")
+        montoCliente.Text = monto
+        Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(13)))
+        Invocar(pago, "btn_pago_ClickAsync", pago, EventArgs.Empty)
+        Invocar(pago, "btn_volver_Click", pago, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub MesaCompletaDesdeElPanelConPedidoALaCocinaCuentaDivididaYMesaLibre()
+        ' The restaurant as the scenario needs it: the touch panel service, its kitchen and bar
+        ' printers, an open register, and only this run's touch buttons (a category of dishes and the
+        ' drink).
+        Consultar("INSERT IGNORE INTO configuracion_cliente_ws (id_cliente_ws, atributo, valor) VALUES (9, 'ISW', '10')")
+        Consultar("INSERT INTO impresoras_cliente (id_cliente_ws, nom_localizacion, nombre, tamano_papel, cortar_papel, tipo) VALUES (9, 'PRINCIPAL', @p0, '80mm', 1, 'IMPRESORA1'), (9, 'PRINCIPAL', @p1, '80mm', 1, 'IMPRESORA2')",
+                  "COCINA" & sufijo, "BAR" & sufijo)
+        Consultar("DELETE FROM productos_config_tactil WHERE id_cliente_ws = 9 AND RIGHT(codigo_producto, 9) <> @p0", sufijo)
+        Consultar("INSERT INTO productos_config_tactil (id_cliente_ws, codigo_producto, nom_localizacion, descripcion_producto, color, valor, nombre_tipo) VALUES (9, @p0, 'PRINCIPAL', 'Platos', '#FF0000', '0', 'IMPRESORA1')", "PLA" & sufijo)
+        ' (A register left open on an earlier day would ask for the daily closing: today's is opened.)
+        Consultar("UPDATE cajas_diarias SET fecha_cierre = NOW() WHERE id_cliente_ws = 9 AND usuario = 'admin' AND fecha_cierre IS NULL AND DATE(fecha_apertura) < CURDATE()")
+        Consultar("CALL ProcesoAperturaCaja(9, '001', '00001', 'PRINCIPAL', 0, 'admin', '')")
+        ' Printing goes to a stand-in "lp" first on the PATH that keeps each printer's jobs in a file.
+        Dim impresiones = IO.Path.Combine(IO.Path.GetTempPath(), "valravo-restaurante-lp")
+        IO.Directory.CreateDirectory(impresiones)
+        IO.File.WriteAllText(IO.Path.Combine(impresiones, "lp"), "#!/bin/sh" & vbLf & "while [ $# -gt 0 ]; do [ ""$1"" = -d ] && d=""$2""; shift; done" & vbLf & "cat >> """ & impresiones & "/$d.txt""" & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(impresiones, "lp")).WaitForExit()
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(impresiones) Then
+            Environment.SetEnvironmentVariable("PATH", impresiones & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+        Dim mesa = mesaLibre.ToString()
+        Dim documento As String = Nothing, nueva As Integer, cocina As String = Nothing, bar As String = Nothing
+        Dim avisos As New List(Of String)
+
+        Dim fallo = ConElMenu("9", "admin", "admin123", Sub(menu)
+            ' The tables panel from its menu entry; the waiter is chosen on the active users' screen.
+            Dim opcion = Elemento(Of ToolStripMenuItem)(menu, "PANELTACTILToolStripMenuItem")
+            Assert.True(opcion.Available)
+            avisos.AddRange(Mensajes(Sub() opcion.PerformClick()))
+            Dim panel = Application.OpenForms.OfType(Of frmMesasTactil)().Single()
+            avisos.AddRange(Mensajes(Sub() Invocar(panel, "btnSeleccionarUsuario_Click", panel, EventArgs.Empty),
+                                       alAbrir:=Sub(f) If TypeOf f Is frmUsuariosActivosTactil Then EnDialogo(f, Sub() Tocar(f, "GVUsuarios", "mesero", "GVUsuarios_CellContentClick"))))
+            Assert.Equal("mesero Mario Mesero", Elemento(Of Label)(panel, "lblUsuarioVenta").Text)
+
+            ' The free table is green; a tap opens a touch-screen sale for it.
+            Dim buscar = Elemento(Of TextBox)(panel, "tbxBusquedaMesas")
+            buscar.Text = sufijo
+            Invocar(panel, "tbxBusquedaMesas_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+            Assert.EndsWith("FACTURAS: 0", Celda(panel, mesa).Value.ToString())
+            Assert.Equal(Drawing.Color.ForestGreen, Celda(panel, mesa).Style.BackColor)
+            avisos.AddRange(Mensajes(Sub() Tocar(panel, "GVMesas", mesa & " ", "GVMesas_CellContentClick")))
+            Dim venta = Application.OpenForms.OfType(Of frmFacturaVentaRestau)().Single()
+            documento = Elemento(Of TextBox)(venta, "txtDocu").Text
+            Assert.Equal(mesa, venta.id_mesa)
+            Assert.Contains("mesero Mario Mesero", venta.Text)
+
+            ' Two dishes from the category of dishes (the first with a note) and the drink's button.
+            Dim boton = Function(texto As String) Enumerable.Range(1, 15).Select(Function(i) Elemento(Of Button)(venta, "btn_pro" & i)).Single(Function(b) b.Visible AndAlso b.Text = texto)
+            Elemento(Of TextBox)(venta, "tbxObservacionesPedido").Text = "sin cebolla"
+            For Each plato In {"CAS", "OLL"}
+                avisos.AddRange(Mensajes(Sub() boton("Platos").PerformClick(),
+                                           alAbrir:=Sub(f) If TypeOf f Is frmProductosPorCategoriaTactil Then EnDialogo(f, Sub() Tocar(f, "GVProductos", plato & sufijo, "GVProductos_CellContentClick"))))
+            Next
+            avisos.AddRange(Mensajes(Sub() boton("Refresco").PerformClick()))
+            Assert.Equal(3, Elemento(Of DataGridView)(venta, "DGVFACTURA").Rows.Count)
+            Assert.Equal("11,865.00", Elemento(Of Label)(venta, "lbltotaltotal").Text)
+
+            ' Emitted and left unpaid, the invoice sits at the table; the order goes to the kitchen.
+            avisos.AddRange(Mensajes(Sub() Invocar(venta, "btnEmitir_Click", venta, EventArgs.Empty),
+                                       alAbrir:=Sub(f) If TypeOf f Is frmFacturaFinalizarPago Then EnDialogo(f, Sub() Invocar(f, "btn_volver_Click", f, EventArgs.Empty))))
+            ' The payment screen ended with Hide(), which under Mono leaves the sale disabled; the
+            ' program's start enables it again when idle.
+            venta.Enabled = True
+            Assert.Equal(mesaLibre, CInt(Consultar("SELECT id_mesa FROM mesas_facturas WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", documento)))
+            avisos.AddRange(Mensajes(Sub() Invocar(venta, "BTN_Print_Pedido_Click", venta, EventArgs.Empty)))
+            cocina = IO.File.ReadAllText(IO.Path.Combine(impresiones, "COCINA" & sufijo & ".txt"), Text.Encoding.GetEncoding(1252))
+            bar = IO.File.ReadAllText(IO.Path.Combine(impresiones, "BAR" & sufijo & ".txt"), Text.Encoding.GetEncoding(1252))
+
+            ' While it is open the table is red and its pending invoices list it with its waiter.
+            Invocar(panel, "btnRefrescarMesas_Click", panel, EventArgs.Empty)
+            Assert.EndsWith("FACTURAS: 1", Celda(panel, mesa).Value.ToString())
+            Assert.Equal(Drawing.Color.Firebrick, Celda(panel, mesa).Style.BackColor)
+            avisos.AddRange(Mensajes(Sub() Tocar(panel, "GVMesas", mesa & " ", "GVMesas_CellContentClick")))
+            Dim pendientes = Application.OpenForms.OfType(Of frmFacturaPendientesMesaRestau)().Single()
+            Dim fila = Elemento(Of DataGridView)(pendientes, "DGVEntradaSalida").Rows.Cast(Of DataGridViewRow).Single()
+            Assert.Equal(documento, fila.Cells("N° Factura").Value.ToString())
+            Assert.Equal(11865D, CDec(fila.Cells("Total Pendiente de Pago").Value))
+            Assert.Equal("Mario Mesero", fila.Cells("Nombre Usuario Venta").Value.ToString())
+            pendientes.Close()
+
+            ' The orders screens show the kitchen's pages (blank under Mono): they are driven by HTTP
+            ' at the address the screens open, and the two dishes and the drink are marked served.
+            Dim web = FentabexToolsServiceClientInstance.Instancia.SelectUsuario(9, "admin").Tables(1).Rows(0)("url_web").ToString()
+            Dim consulta = "?id_cliente_ws=9&usuario=admin&nom_localizacion=PRINCIPAL&zonaHoraria=" & Net.WebUtility.UrlEncode(GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetProperty("ZonaHoraria").GetValue(Nothing).ToString())
+            avisos.AddRange(Mensajes(Sub() Invocar(panel, "Button1_Click", panel, EventArgs.Empty)))
+            Application.OpenForms.OfType(Of frmPedidosRestaurante)().Single().Close()
+            Dim enlaces = Text.RegularExpressions.Regex.Matches(Pagina(web & "/Restaurante/Pedidos/ConsultaPendientesDesdePV" & consulta), "href=""([^""]*id_facturaPV=" & documento & "&amp;[^""]*estado=A&amp;[^""]*)""").
+                Cast(Of Text.RegularExpressions.Match).Select(Function(m) Net.WebUtility.HtmlDecode(m.Groups(1).Value)).ToList()
+            Assert.Equal(3, enlaces.Count)
+            For Each enlace In enlaces
+                Pagina(web & enlace)
+            Next
+            Assert.Equal(3L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND estadoPedido = 'A'", documento)))
+            avisos.AddRange(Mensajes(Sub() Invocar(panel, "Button2_Click", panel, EventArgs.Empty)))
+            Application.OpenForms.OfType(Of frmPedidosAtendidosRestaurante)().Single().Close()
+            Assert.Contains("Olla de carne", Pagina(web & "/Restaurante/Pedidos/ConsultaAtendidosDesdePV" & consulta))
+
+            ' Split in two: the stew goes to a new invoice, paid at once in cash.
+            avisos.AddRange(Mensajes(Sub() Invocar(venta, "btnDividirCuenta_Click", venta, EventArgs.Empty), DialogResult.No,
+                Sub(f)
+                    If TypeOf f IsNot frmDividirCuentaFactura Then Return
+                    EnDialogo(f, Sub()
+                                     Dim division = DirectCast(f, frmDividirCuentaFactura)
+                                     Dim padre = Elemento(Of DataGridView)(division, "DGVFacturaPadre")
+                                     padre.ClearSelection()
+                                     padre.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Código Producto").Value.ToString() = "OLL" & sufijo).Selected = True
+                                     Invocar(division, "btnQuitarTotal_Click", division, EventArgs.Empty)
+                                     avisos.AddRange(Mensajes(Sub() Invocar(division, "btnGuardarEmitir_Click", division, EventArgs.Empty), DialogResult.No,
+                                                              Sub(p) If TypeOf p Is frmFacturaFinalizarPago Then EnDialogo(p, Sub() PagarEfectivo(p, "6000"))))
+                                     division.Enabled = True ' (Mono, as above)
+                                     nueva = division.id_facturaPVNueva
+                                     Invocar(division, "btnCancelarDividirCuenta_Click", division, EventArgs.Empty)
+                                 End Sub)
+                End Sub))
+            Assert.Equal(2, Elemento(Of DataGridView)(venta, "DGVFACTURA").Rows.Count)
+            Assert.Equal("6,215.00", Elemento(Of Label)(venta, "lbltotaltotal").Text)
+
+            ' The rest is paid on the touch screen; once it is closed the table is free again.
+            avisos.AddRange(Mensajes(Sub() Invocar(venta, "btnEmitir_Click", venta, EventArgs.Empty),
+                                       alAbrir:=Sub(f) If TypeOf f Is frmFacturaFinalizarPago Then EnDialogo(f, Sub() PagarEfectivo(f, "6215"))))
+            venta.Enabled = True ' (Mono, as above)
+            Assert.Equal({"Desea Cerrar la Factura?"}, Mensajes(Sub() venta.Close(), DialogResult.Yes))
+            Assert.EndsWith("FACTURAS: 0", Celda(panel, mesa).Value.ToString())
+            Assert.Equal(Drawing.Color.ForestGreen, Celda(panel, mesa).Style.BackColor)
+            panel.Close()
+        End Sub)
+        For Each error_ In {fallo, falloDialogo}.Where(Function(x) x IsNot Nothing)
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(error_).Throw()
+        Next
+
+        Assert.Equal({"Factura Dividida correctamente. ¿Desea realizar una nueva división?"}, avisos)
+        ' The kitchen printer got the two dishes (with the note) for the table, the bar the drink.
+        Assert.Contains("Libre" & sufijo, cocina)
+        Assert.Contains("Casado de pollo", cocina)
+        Assert.Contains("Olla de carne", cocina)
+        Assert.Contains("Obs: sin cebolla", cocina)
+        Assert.DoesNotContain("Refresco", cocina)
+        Assert.Contains("Refresco natural", bar)
+        ' Printed once, and what the kitchen served stays served when the bill is paid.
+        Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND impreso = '0'", documento)))
+        Assert.Equal(3L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND estadoPedido = 'A'", documento)))
+        ' Both parts are paid in full and carry the waiter.
+        Assert.Equal(6215D, CDec(Consultar("SELECT SUM(monto) FROM pagos_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", documento)))
+        Assert.Equal(5650D, CDec(Consultar("SELECT SUM(monto) FROM pagos_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", nueva)))
+        Assert.Equal("OLL" & sufijo, Consultar("SELECT GROUP_CONCAT(codigo_producto) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", nueva))
+        Assert.Equal(2L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM ventas_vendedor WHERE id_cliente_ws = 9 AND id_facturaPV IN (@p0, @p1) AND usuario_venta = 'mesero'", documento, nueva)))
     End Sub
 
 End Class

@@ -208,7 +208,9 @@ END $$
 -- ---------------------------------------------------------------------------------------------
 
 -- Saves the order of one product of an invoice as the screen worked it out (insert or replace).
--- An empty table id means none (0). 'EXITO'.
+-- An empty table id means none (0). The screens send every order again each time the invoice is
+-- saved, with the state they work out (NP or T, keeping only E and P): an order the kitchen
+-- already served (A) stays served unless more of it is to be printed. 'EXITO'.
 DROP PROCEDURE IF EXISTS ProcesoPedidoFactura $$
 CREATE PROCEDURE ProcesoPedidoFactura(IN p_id_cliente_ws INT, IN p_id_facturaPV INT, IN p_codigo_producto VARCHAR(50),
     IN p_nom_localizacion VARCHAR(100), IN p_descripcion VARCHAR(300), IN p_mesa_id VARCHAR(20),
@@ -235,7 +237,8 @@ BEGIN
         id_mesa = VALUES(id_mesa), cantidad = VALUES(cantidad), cantidad_no_impresa = VALUES(cantidad_no_impresa),
         cantidad_preparada = VALUES(cantidad_preparada), cantidad_no_preparada = VALUES(cantidad_no_preparada),
         cantidad_para_llevar = VALUES(cantidad_para_llevar), cantidad_para_no_llevar = VALUES(cantidad_para_no_llevar),
-        observaciones = VALUES(observaciones), estadoPedido = VALUES(estadoPedido), impreso = VALUES(impreso),
+        observaciones = VALUES(observaciones),
+        estadoPedido = IF(estadoPedido = 'A' AND VALUES(cantidad_no_impresa) = 0, 'A', VALUES(estadoPedido)), impreso = VALUES(impreso),
         para_llevar = VALUES(para_llevar), monto_total_linea = VALUES(monto_total_linea),
         monto_total_linea_no_impreso = VALUES(monto_total_linea_no_impreso), nombre_cliente = VALUES(nombre_cliente),
         usuario = VALUES(usuario), fecha_modificacion = NOW();
