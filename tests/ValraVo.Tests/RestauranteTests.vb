@@ -250,11 +250,7 @@ Public Class RestauranteTests
 
     ''' <summary>Pays in cash on the payment screen (Enter works out the change) and goes back.</summary>
     Private Shared Sub PagarEfectivo(pago As Form, monto As String)
-        Elemento(Of ComboBox)(pago, "txtFormaPago").SelectedValue = "Efectivo"
-        Dim montoCliente = Elemento(Of TextBox)(pago, "txtmontocliente")
-        montoCliente.Text = monto
-        Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(13)))
-        Invocar(pago, "btn_pago_ClickAsync", pago, EventArgs.Empty)
+        VentasTests.PagarEfectivo(DirectCast(pago, frmFacturaFinalizarPago), monto)
         Invocar(pago, "btn_volver_Click", pago, EventArgs.Empty)
     End Sub
 
