@@ -226,25 +226,15 @@ Public Class BoleteriaTests
     <Fact>
     Public Sub ConUnContratoActivoElMenuProgramacionEventosAbreLaPantalla()
         Consultar("CALL ProcesoEventosContratoFentabex(1, @p0, 'PRINCIPAL', 'Contrato', 0, 0, 0, 'CRC', 'avisos@example.test', '', '', '', '', '', '', '', '', '', '', '1', '0', '0', 24, '1', 'admin', '')", "Menu " & sufijo)
-        Dim login As New Login()
-        Elemento(Of TextBox)(login, "txtclienteWS").Text = "1"
-        Elemento(Of TextBox)(login, "txtuser").Text = "admin"
-        Elemento(Of TextBox)(login, "txtpass").Text = "admin123"
         Dim visible As Boolean = False
         Dim abierta As Form = Nothing
-        Mensajes(Sub() Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty), DialogResult.Yes,
-                 Sub(f)
-                     If TypeOf f Is MenuPrincipal Then
-                         f.BeginInvoke(New Action(Sub()
-                                                      Dim opcion = Elemento(Of ToolStripMenuItem)(f, "ProgramaciónEventosToolStripMenuItem")
-                                                      visible = opcion.Available
-                                                      opcion.PerformClick()
-                                                      abierta = Application.OpenForms.OfType(Of frmBoleteriaEventos)().FirstOrDefault()
-                                                      If abierta IsNot Nothing Then abierta.Close()
-                                                      f.Close()
-                                                  End Sub))
-                     End If
-                 End Sub)
+        Assert.Null(ConElMenu("1", "admin", "admin123",
+                              Sub(menu)
+                                  Dim opcion = Elemento(Of ToolStripMenuItem)(menu, "ProgramaciónEventosToolStripMenuItem")
+                                  visible = opcion.Available
+                                  opcion.PerformClick()
+                                  abierta = Application.OpenForms.OfType(Of frmBoleteriaEventos)().FirstOrDefault()
+                              End Sub))
         Assert.True(visible)
         Assert.NotNull(abierta)
     End Sub

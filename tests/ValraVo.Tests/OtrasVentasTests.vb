@@ -49,39 +49,34 @@ Public Class OtrasVentasTests
         Next
         variables.GetField("ActividadesEconomicasClienteWs").SetValue(Nothing, New DataTable("table"))
 
-        Dim login As New Login()
-        Elemento(Of TextBox)(login, "txtclienteWS").Text = "9"
-        Elemento(Of TextBox)(login, "txtuser").Text = Cajero
-        Elemento(Of TextBox)(login, "txtpass").Text = "monedas123"
-        Dim fallo As Exception = Nothing
-        Dim textos = Mensajes(Sub() Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty), DialogResult.Yes,
-                              Sub(f)
-                                  If TypeOf f Is frmFacturaFinalizarPago Then
-                                      f.BeginInvoke(New Action(Sub()
-                                                                   Dim pago = DirectCast(f, frmFacturaFinalizarPago)
-                                                                   VentasTests.PagarEfectivo(pago, Elemento(Of Label)(pago, "lblpendite").Text.Replace(",", ""))
-                                                                   Invocar(pago, "btn_volver_Click", pago, EventArgs.Empty)
-                                                               End Sub))
-                                  ElseIf TypeOf f Is MenuPrincipal Then
-                                      f.BeginInvoke(New Action(Sub()
-                                                                   Try
-                                                                       Dim antes = Application.OpenForms.Cast(Of Form).ToList()
-                                                                       Elemento(Of ToolStripMenuItem)(f, opcion).PerformClick()
-                                                                       Dim pantalla = Application.OpenForms.Cast(Of Form).Except(antes).Single()
-                                                                       usar(pantalla)
-                                                                       pantalla.Dispose()
-                                                                   Catch ex As Exception
-                                                                       fallo = ex
-                                                                   End Try
-                                                                   ' The payment screen ends with Hide(), which under Mono leaves the menu
-                                                                   ' disabled; the program's start enables it again when idle.
-                                                                   f.Enabled = True
-                                                                   f.Close()
-                                                               End Sub))
-                                  End If
-                              End Sub)
-        login.Dispose()
-        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
+        Dim textos As New List(Of String)
+        Dim fallo = ConElMenu("9", Cajero, "monedas123",
+            Sub(menu)
+                Try
+                    textos.AddRange(Mensajes(Sub()
+                                                 Dim antes = Application.OpenForms.Cast(Of Form).ToList()
+                                                 Elemento(Of ToolStripMenuItem)(menu, opcion).PerformClick()
+                                                 Dim pantalla = Application.OpenForms.Cast(Of Form).Except(antes).Single()
+                                                 usar(pantalla)
+                                                 pantalla.Dispose()
+                                             End Sub, DialogResult.Yes,
+                                             Sub(f)
+                                                 If TypeOf f Is frmFacturaFinalizarPago Then
+                                                     f.BeginInvoke(New Action(Sub()
+                                                                                  Dim pago = DirectCast(f, frmFacturaFinalizarPago)
+                                                                                  VentasTests.PagarEfectivo(pago, Elemento(Of Label)(pago, "lblpendite").Text.Replace(",", ""))
+                                                                                  Invocar(pago, "btn_volver_Click", pago, EventArgs.Empty)
+                                                                              End Sub))
+                                                 End If
+                                             End Sub))
+                Finally
+                    ' The payment screen ends with Hide(), which under Mono leaves the menu disabled; the
+                    ' program's start enables it again when idle.
+                    menu.Enabled = True
+                End Try
+                textos.AddRange(Mensajes(Sub() menu.Close(), DialogResult.Yes))
+            End Sub)
+        If fallo IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(fallo).Throw()
         Return textos
     End Function
 

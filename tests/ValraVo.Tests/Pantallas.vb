@@ -76,4 +76,49 @@ Public Module Pantallas
         End Using
     End Function
 
+    ''' <summary>
+    ''' Signs in through the login screen and runs escenario on the main menu once it is open (the
+    ''' menu is modal, so the whole scenario runs inside it); answers Yes to what the sign-in asks and
+    ''' closes what is left open. Returns what escenario threw.
+    ''' </summary>
+    Public Function ConElMenu(empresa As String, usuario As String, clave As String, escenario As Action(Of ValraVo.MenuPrincipal)) As Exception
+        Dim login As New ValraVo.Login()
+        Elemento(Of TextBox)(login, "txtclienteWS").Text = empresa
+        Elemento(Of TextBox)(login, "txtuser").Text = usuario
+        Elemento(Of TextBox)(login, "txtpass").Text = clave
+        Dim fallo As Exception = Nothing
+        Dim reloj As New Timer() With {.Interval = 100}
+        Dim correr = Sub(menu As Form)
+                         Try
+                             escenario(DirectCast(menu, ValraVo.MenuPrincipal))
+                         Catch ex As Exception
+                             fallo = ex
+                         End Try
+                         Try
+                             For Each abierta In Application.OpenForms.Cast(Of Form).Where(Function(a) a IsNot menu AndAlso a IsNot login AndAlso a.Visible).Reverse().ToList()
+                                 Mensajes(Sub() abierta.Close(), DialogResult.Yes)
+                             Next
+                             Mensajes(Sub() menu.Close(), DialogResult.Yes)
+                         Catch ex As Exception
+                             If fallo Is Nothing Then fallo = ex
+                         End Try
+                         If Not menu.IsDisposed Then menu.Dispose()
+                     End Sub
+        AddHandler reloj.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           f.DialogResult = DialogResult.Yes
+                                       ElseIf TypeOf f Is ValraVo.MenuPrincipal AndAlso f.Visible Then
+                                           reloj.Stop()
+                                           f.BeginInvoke(New Action(Sub() correr(f)))
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+        Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty)
+        reloj.Dispose()
+        login.Dispose()
+        Return fallo
+    End Function
+
 End Module

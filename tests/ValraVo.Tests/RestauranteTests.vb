@@ -171,51 +171,6 @@ Public Class RestauranteTests
     End Sub
 
     ''' <summary>
-    ''' Signs in through the login screen and runs escenario on the main menu once it is open (the
-    ''' menu is modal, so the whole scenario runs inside it); answers Yes to what the sign-in asks and
-    ''' closes what is left open. Returns what escenario threw.
-    ''' </summary>
-    Private Shared Function ConElMenu(empresa As String, usuario As String, clave As String, escenario As Action(Of MenuPrincipal)) As Exception
-        Dim login As New Login()
-        Elemento(Of TextBox)(login, "txtclienteWS").Text = empresa
-        Elemento(Of TextBox)(login, "txtuser").Text = usuario
-        Elemento(Of TextBox)(login, "txtpass").Text = clave
-        Dim fallo As Exception = Nothing
-        Dim reloj As New Timer() With {.Interval = 100}
-        Dim correr = Sub(menu As Form)
-                         Try
-                             escenario(DirectCast(menu, MenuPrincipal))
-                         Catch ex As Exception
-                             fallo = ex
-                         End Try
-                         Try
-                             For Each abierta In Application.OpenForms.Cast(Of Form).Where(Function(a) a IsNot menu AndAlso a IsNot login AndAlso a.Visible).Reverse().ToList()
-                                 Mensajes(Sub() abierta.Close(), DialogResult.Yes)
-                             Next
-                             Mensajes(Sub() menu.Close(), DialogResult.Yes)
-                         Catch ex As Exception
-                             If fallo Is Nothing Then fallo = ex
-                         End Try
-                         If Not menu.IsDisposed Then menu.Dispose()
-                     End Sub
-        AddHandler reloj.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.GetType().Name = "MessageBoxForm" Then
-                                           f.DialogResult = DialogResult.Yes
-                                       ElseIf TypeOf f Is MenuPrincipal AndAlso f.Visible Then
-                                           reloj.Stop()
-                                           f.BeginInvoke(New Action(Sub() correr(f)))
-                                       End If
-                                   Next
-                               End Sub
-        reloj.Start()
-        Invocar(login, "BTNIncioSesion_Click", login, EventArgs.Empty)
-        reloj.Dispose()
-        login.Dispose()
-        Return fallo
-    End Function
-
-    ''' <summary>
     ''' Runs accion on a dialog once it is shown (its ShowDialog waits meanwhile); what it throws is kept
     ''' for the test and the dialog is dropped.
     ''' </summary>
