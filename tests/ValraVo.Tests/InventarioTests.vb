@@ -175,13 +175,17 @@ Public Class InventarioTests
     <Fact>
     Public Sub MovimientosDeUnProductoYDeUnProductoCompuesto()
         Dim parte = "Q" & sufijo, kit = "KQ" & sufijo
-        CrearProducto(parte, "0", "0")
-        Orden("E", "9", "Ingreso", {parte, "10"}).Dispose()
+        ' Its ten units typed on the product screen, which enters them with an opening order.
+        CrearProducto(parte, "10", "0")
         Orden("S", "4", "Consumo", {parte, "3"}).Dispose()
 
         Dim movimientos As New frmMoviProducto()
-        movimientos.CargarGridFiltro(Empresa, hoy, hoy, "", "", parte)
-        Assert.Equal(2, Filas(Elemento(Of DataGridView)(movimientos, "DGVEntradaSalida")).Count)
+        Assert.Empty(Mensajes(Sub() movimientos.CargarGridFiltro(Empresa, hoy, hoy, "", "", parte)))
+        Dim lineas = Filas(Elemento(Of DataGridView)(movimientos, "DGVEntradaSalida"))
+        Assert.Equal(2, lineas.Count)
+        Dim apertura = lineas.Single(Function(r) CStr(r.Cells("Movimiento").Value) = "Entrada")
+        Assert.Equal("Orden de entrada: Carga o ajuste manual de existencia (entrada)", apertura.Cells("Documento").Value)
+        Assert.Equal(10D, CDec(apertura.Cells("Cantidad").Value))
         Assert.Equal("Existencia Actual: 7.00", Elemento(Of Label)(movimientos, "lblcantactual").Text)
         Assert.Equal("Cantidad Entradas: 10.00", Elemento(Of Label)(movimientos, "LBLCANTENTRA").Text)
         Assert.Equal("Cantidad Salidas: 3.00", Elemento(Of Label)(movimientos, "LBLCANTSALIENTE").Text)

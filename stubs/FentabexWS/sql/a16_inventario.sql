@@ -464,9 +464,10 @@ BEGIN
                                                      AND cedula = TRIM(p_Proveedor)))
        AND (p_compuestos = 0 OR p.compuesto IN ('1', 'S'));
 
+    -- documento: 'Orden de entrada: ' (18) and a nombre_ajuste of tipos_movimientos_pv (150).
     DROP TEMPORARY TABLE IF EXISTS a16_mov;
     CREATE TEMPORARY TABLE a16_mov (
-        fecha DATETIME, documento VARCHAR(60), numero VARCHAR(60), movimiento VARCHAR(10), codigo_producto VARCHAR(50),
+        fecha DATETIME, documento VARCHAR(168), numero VARCHAR(60), movimiento VARCHAR(10), codigo_producto VARCHAR(50),
         nom_producto VARCHAR(300), nom_localizacion VARCHAR(100), cantidad DECIMAL(18,3), precio DECIMAL(18,5), moneda VARCHAR(5),
         condicion VARCHAR(5), tercero VARCHAR(300), usuario VARCHAR(50));
 
