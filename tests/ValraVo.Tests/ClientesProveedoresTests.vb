@@ -205,6 +205,17 @@ Public Class ClientesProveedoresTests
         ficha.Dispose()
         lista.Dispose()
         Assert.Equal("Marta Ruiz", Consultar("SELECT contacto FROM proveedores WHERE id_cliente_ws = @p0 AND cod_proveedor = @p1", Empresa, "B" & sufijo))
+
+        ' The list as the menu opens it: nothing raised or asked, and it holds the code saved last.
+        Consultar("INSERT IGNORE INTO usuarios (id_cliente_ws, usuario, password, nombre, rol, nom_localizacion) VALUES (@p0, 'admin', 'admin123', 'Ana Administradora', '01', 'PRINCIPAL')", Empresa)
+        Dim avisos As List(Of String) = Nothing, ultimo As String = Nothing
+        Assert.Null(ConElMenu(Empresa.ToString(), "admin", "admin123",
+                              Sub(menu)
+                                  avisos = Mensajes(Sub() Elemento(Of ToolStripMenuItem)(menu, "ExpedienteProveedorToolStripMenuItem").PerformClick())
+                                  ultimo = Application.OpenForms.OfType(Of frmVerProveedores)().Single().UltimoCodProveedorGuardado
+                              End Sub))
+        Assert.Empty(avisos)
+        Assert.Equal("B" & sufijo, ultimo)
     End Sub
 
     <Fact>

@@ -666,10 +666,13 @@ BEGIN
      ORDER BY pv.proveedor;
 END $$
 
+-- Table 1: the code of the supplier saved last (frmVerProveedores reads UltimoCodigoGuardado).
 DROP PROCEDURE IF EXISTS SelectProveedores $$
 CREATE PROCEDURE SelectProveedores(IN p_id_cliente_ws INT)
 BEGIN
     CALL ListarProveedores(p_id_cliente_ws, '');
+    SELECT IFNULL((SELECT pv.cod_proveedor FROM proveedores pv WHERE pv.id_cliente_ws = p_id_cliente_ws
+                    ORDER BY pv.fecha_registro DESC, pv.id_proveedor DESC LIMIT 1), '') AS UltimoCodigoGuardado;
 END $$
 
 -- Suppliers whose identification, code, name or contact contains the text (the supplier form also
