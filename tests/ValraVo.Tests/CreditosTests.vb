@@ -92,6 +92,7 @@ Public Class CreditosTests
     Public Sub LasFacturasVencidasSeListanYLasAlDiaNo()
         Dim vencida = e12.Venta(e12.Martillo, 1, "02", 1, diasAtras:=45)   ' one month of term, 45 days ago
         Dim alDia = e12.Venta(e12.Martillo, 1, "02", 1)
+        Dim ochoDias = e12.Venta(e12.Martillo, 1, "02", 100, diasAtras:=10)  ' "8 Dias", 10 days ago
 
         Dim vencidas As New frmPagosVenClientes()
         Assert.Empty(Mensajes(Sub() vencidas.Show()))
@@ -101,6 +102,7 @@ Public Class CreditosTests
         Assert.True(CInt(f.Cells(0).Value) >= 14)                          ' days overdue
         Assert.Equal(1130D, CDec(f.Cells(16).Value))
         Assert.Null(Fila(grilla, 1, alDia))
+        Assert.Equal(2, CInt(Fila(grilla, 1, ochoDias).Cells(0).Value))
 
         ' Filtered by dates that include it and by the customer's identification.
         Elemento(Of DateTimePicker)(vencidas, "DTPFechaIni").Value = Date.Today.AddDays(-60)
@@ -108,14 +110,15 @@ Public Class CreditosTests
         Elemento(Of ComboBox)(vencidas, "CbMoneda").SelectedValue = "CRC"
         Elemento(Of TextBox)(vencidas, "txtCodProd").Text = e12.ClienteCredito
         grilla = Elemento(Of DataGridView)(vencidas, "DGVEntradaSalida")
-        Assert.Equal(1, grilla.Rows.Count)
-        Assert.Equal("1,130.00", Elemento(Of Label)(vencidas, "lblVVTotalVentaNeta").Text)
+        Assert.Equal(2, grilla.Rows.Count)
+        Assert.Equal("2,260.00", Elemento(Of Label)(vencidas, "lblVVTotalVentaNeta").Text)
         vencidas.Dispose()
     End Sub
 
     <Fact>
     Public Sub CompraACreditoSeListaSeAbonaYVencidaSeLista()
         Dim compra = e12.Compra(e12.Martillo, 2, 500, 1, diasAtras:=45)    ' 2 x 500 + 13% = 1130, one month, 45 days ago
+        Dim ochoDias = e12.Compra(e12.Martillo, 1, 500, 100, diasAtras:=30) ' "8 Dias", 30 days ago: 22 days late
 
         Dim lista As New frmFacturaCreditoProveedores()
         Assert.Empty(Mensajes(Sub() lista.Show()))
@@ -145,6 +148,17 @@ Public Class CreditosTests
         f = Fila(Elemento(Of DataGridView)(vencidas, "DGVEntradaSalida"), 1, compra)
         Assert.Equal(DateDiff(DateInterval.Day, Date.Today.AddDays(-45).AddMonths(1), Date.Today), CLng(f.Cells(0).Value))
         Assert.Equal(830D, CDec(f.Cells(16).Value))
+        ' Añadir abono opens its view, with the day it fell due.
+        f = Fila(Elemento(Of DataGridView)(vencidas, "DGVEntradaSalida"), 1, ochoDias)
+        Assert.Equal(22, CInt(f.Cells(0).Value))
+        f.DataGridView.CurrentCell = f.Cells(1)
+        Dim vence = ""
+        Mensajes(Sub() Invocar(vencidas, "AñadirAbonoToolStripMenuItem_Click", vencidas, EventArgs.Empty),
+                 alAbrir:=Sub(vista)
+                              vence = Elemento(Of Label)(vista, "lblfechaPago").Text & " " & Elemento(Of Label)(vista, "lbldias").Text
+                              vista.BeginInvoke(New Action(AddressOf vista.Close))
+                          End Sub)
+        Assert.Equal(Date.Today.AddDays(-22).ToString("dd/MM/yyyy") & " 22", vence)
         vencidas.Dispose()
     End Sub
 
@@ -155,6 +169,7 @@ Public Class CreditosTests
     <Fact>
     Public Sub DesdeElMenuPrincipalSeAbrenLasPantallasDeCreditosNotasIncompletosYReportes()
         Dim factura = e12.Venta(e12.Martillo, 1, "02", 1)
+        Dim compra = e12.Compra(e12.Martillo, 1, 500, 100, diasAtras:=30)  ' "8 Dias", 30 days ago
         Consultar("UPDATE accesos SET activo = 0 WHERE activo = 1 AND id_cliente_ws = 12")
         Consultar("UPDATE usuarios SET password = 'clave12' WHERE id_cliente_ws = 12 AND usuario = @p0", EmpresaH12.Usuario)
         Dim entradas As New Dictionary(Of String, Type) From {
@@ -175,6 +190,7 @@ Public Class CreditosTests
             {"BitacoraEventosToolStripMenuItem", GetType(frmBitacoraEventos)}}
         Dim abiertas As New List(Of String)
         Dim creditoListaLaFactura = False
+        Dim vencidaLaCompra = False
         Dim login As New Login()
         Elemento(Of TextBox)(login, "txtclienteWS").Text = CStr(EmpresaH12.Empresa)
         Elemento(Of TextBox)(login, "txtuser").Text = EmpresaH12.Usuario
@@ -195,6 +211,9 @@ Public Class CreditosTests
                                                                        If TypeOf nueva Is frmFacturaCreditoClientes Then
                                                                            creditoListaLaFactura = Elemento(Of DataGridView)(nueva, "DGVEntradaSalida").Rows.Cast(Of DataGridViewRow)().Any(Function(r) CInt(r.Cells(0).Value) = factura)
                                                                        End If
+                                                                       If TypeOf nueva Is frmPagosVenProvee Then
+                                                                           vencidaLaCompra = Elemento(Of DataGridView)(nueva, "DGVEntradaSalida").Rows.Cast(Of DataGridViewRow)().Any(Function(r) CInt(r.Cells(1).Value) = compra AndAlso CInt(r.Cells(0).Value) = 22)
+                                                                       End If
                                                                        If nueva IsNot Nothing Then nueva.Dispose()
                                                                    Next
                                                                    f.Close()
@@ -204,6 +223,7 @@ Public Class CreditosTests
         login.Dispose()
         Assert.Equal(entradas.Keys.ToList(), abiertas)
         Assert.True(creditoListaLaFactura)
+        Assert.True(vencidaLaCompra)
         Assert.Contains("MENSAJE: Gracias por Utilizar sistema de Lantadex , Bendiciones", textos)
     End Sub
 

@@ -122,6 +122,17 @@ BEGIN
     SELECT Codigo, Descripcion FROM plazos_credito ORDER BY orden;
 END $$
 
+-- The day a sale or purchase on credit is due: a day term of plazos_credito ('8 Dias') adds its
+-- days, any other code its months.
+DROP FUNCTION IF EXISTS a01_vence_plazo $$
+CREATE FUNCTION a01_vence_plazo(p_fecha DATETIME, p_plazo INT) RETURNS DATE
+    READS SQL DATA
+BEGIN
+    RETURN IFNULL((SELECT DATE_ADD(DATE(p_fecha), INTERVAL SUBSTRING_INDEX(Descripcion, ' ', 1) DAY) FROM plazos_credito
+                    WHERE Codigo = CAST(p_plazo AS CHAR) AND Descripcion LIKE '% Dias'),
+                  DATE_ADD(DATE(p_fecha), INTERVAL IFNULL(p_plazo, 0) MONTH));
+END $$
+
 DROP PROCEDURE IF EXISTS SelectTipoContribuyente $$
 CREATE PROCEDURE SelectTipoContribuyente()
 BEGIN

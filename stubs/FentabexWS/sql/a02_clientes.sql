@@ -827,7 +827,7 @@ BEGIN
                         WHERE p.id_cliente_ws = f.id_cliente_ws AND p.id_facturaPV = f.id_facturaPV AND p.monto > 0
                         ORDER BY p.fecha DESC, p.id_pago DESC LIMIT 1), 0) AS ultimo_abono,
                DATE_FORMAT(IFNULL(f.fecha_emision, f.fecha_creacion), '%d/%m/%Y') AS fecha_emision,
-               GREATEST(DATEDIFF(CURDATE(), DATE_ADD(DATE(IFNULL(f.fecha_emision, f.fecha_creacion)), INTERVAL f.plazo_credito MONTH)), 0) AS dias_vencidos,
+               GREATEST(DATEDIFF(CURDATE(), a01_vence_plazo(IFNULL(f.fecha_emision, f.fecha_creacion), f.plazo_credito)), 0) AS dias_vencidos,
                f.cliente, f.identificacion_cliente,
                a07_pagado_factura(f.id_cliente_ws, f.id_facturaPV) AS monto_abonado,
                f.id_cliente_ws, f.id_condicion_venta, f.plazo_credito, f.tipo_cambio,

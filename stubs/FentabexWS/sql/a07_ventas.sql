@@ -1016,8 +1016,8 @@ BEGIN
            a07_pendiente_factura(p_id_cliente_ws, p_id_facturaPV) AS `Total Pendiente de Pago`,
            ROUND(a07_pagado_factura(p_id_cliente_ws, p_id_facturaPV), 2) AS `Total abonado`,
            IFNULL(f.fecha_emision, f.fecha_creacion) AS `Fechas Creación`,
-           DATE_ADD(IFNULL(f.fecha_emision, f.fecha_creacion), INTERVAL f.plazo_credito MONTH) AS `Fecha Pago`,
-           DATEDIFF(CURDATE(), DATE_ADD(DATE(IFNULL(f.fecha_emision, f.fecha_creacion)), INTERVAL f.plazo_credito MONTH)) AS `Dias de Atraso.`,
+           a01_vence_plazo(IFNULL(f.fecha_emision, f.fecha_creacion), f.plazo_credito) AS `Fecha Pago`,
+           DATEDIFF(CURDATE(), a01_vence_plazo(IFNULL(f.fecha_emision, f.fecha_creacion), f.plazo_credito)) AS `Dias de Atraso.`,
            f.estado AS `Estado`, f.usuario AS `Usuario`
       FROM facturas_pv f
       LEFT JOIN clientes c ON c.id_cliente_ws = f.id_cliente_ws AND c.identificacion_cliente = f.identificacion_cliente
@@ -1119,7 +1119,7 @@ BEGIN
            f.nro_terminal AS `Terminal`, f.nom_localizacion AS `Localización`, f.fecha_emision AS `Fecha`,
            f.cliente AS `Cliente`, f.identificacion_cliente AS `Identificación`,
            IFNULL(cv.condicion_venta, f.id_condicion_venta) AS `Condición Venta`, f.plazo_credito AS `Plazo`,
-           DATE_ADD(DATE(f.fecha_emision), INTERVAL f.plazo_credito MONTH) AS `Vence`,
+           a01_vence_plazo(f.fecha_emision, f.plazo_credito) AS `Vence`,
            f.id_moneda AS `Moneda`, f.tipo_cambio AS `Tipo Cambio`,
            ROUND(a07_total_factura(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Comprobante`,
            ROUND(a07_pagado_factura(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Abonado`,

@@ -21,7 +21,7 @@ CREATE TABLE IF NOT EXISTS facturas_compra (
     identificacion_cliente VARCHAR(20) NOT NULL DEFAULT '',
     cliente VARCHAR(300) NOT NULL DEFAULT '',
     id_condicion_venta VARCHAR(2) NOT NULL DEFAULT '01',
-    plazo_credito INT NOT NULL DEFAULT 0,  -- months (SelectPlazoCredito: 0 no aplica, 1, 2, 3)
+    plazo_credito INT NOT NULL DEFAULT 0,  -- SelectPlazoCredito's code (0 no aplica, months or 100-103 days)
     id_medio_pago VARCHAR(2) NOT NULL DEFAULT '01',
     id_moneda VARCHAR(5) NOT NULL DEFAULT 'CRC',
     tipo_cambio DECIMAL(18,5) NOT NULL DEFAULT 1,
@@ -437,9 +437,9 @@ BEGIN
            ROUND(a11_pendiente_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Pendiente de Pago`,
            ROUND(a11_pagado_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total abonado`,
            DATE_FORMAT(IFNULL(f.fecha_emision, f.fecha_creacion), '%d/%m/%Y %H:%i') AS `Fechas Creación`,
-           DATE_FORMAT(DATE_ADD(IFNULL(f.fecha_emision, f.fecha_creacion), INTERVAL f.plazo_credito MONTH), '%d/%m/%Y') AS `Fecha Pago`,
+           DATE_FORMAT(a01_vence_plazo(IFNULL(f.fecha_emision, f.fecha_creacion), f.plazo_credito), '%d/%m/%Y') AS `Fecha Pago`,
            IF(a11_pendiente_compra(f.id_cliente_ws, f.id_facturaPV) > 0,
-              DATEDIFF(CURDATE(), DATE_ADD(DATE(IFNULL(f.fecha_emision, f.fecha_creacion)), INTERVAL f.plazo_credito MONTH)), 0) AS `Dias de Atraso.`,
+              DATEDIFF(CURDATE(), a01_vence_plazo(IFNULL(f.fecha_emision, f.fecha_creacion), f.plazo_credito)), 0) AS `Dias de Atraso.`,
            f.tipo_documento_recepcion AS `Tipo Documento Recepcion`,
            f.recepcion_condicion_impuesto AS `Recepcion Gasto Condicion Impuesto`,
            f.recepcion_porcentaje_acreditacion AS `Recepcion Gasto Porcentaje Acreditacion`,
@@ -536,7 +536,7 @@ BEGIN
                         WHERE p.id_cliente_ws = f.id_cliente_ws AND p.id_facturaPV = f.id_facturaPV AND p.monto > 0
                         ORDER BY p.id_pago DESC LIMIT 1), 0) AS ultimo_abono,
                DATE_FORMAT(f.fecha_emision, '%d/%m/%Y') AS fecha_emision,
-               GREATEST(DATEDIFF(CURDATE(), DATE_ADD(DATE(f.fecha_emision), INTERVAL f.plazo_credito MONTH)), 0) AS dias_vencidos,
+               GREATEST(DATEDIFF(CURDATE(), a01_vence_plazo(f.fecha_emision, f.plazo_credito)), 0) AS dias_vencidos,
                f.cliente, f.identificacion_cliente,
                a11_pagado_compra(f.id_cliente_ws, f.id_facturaPV) AS monto_abonado,
                f.id_cliente_ws, f.id_condicion_venta, f.plazo_credito, f.tipo_cambio,

@@ -5,8 +5,8 @@
 -- pagos_facturas_pv, a07_* amounts) and the purchases of a11_compras.sql (facturas_compra,
 -- pagos_facturas_compra, a11_* amounts); the payments themselves are taken by the invoice's and the
 -- purchase's view screens (ProcesoPagoFacturaCliente / ProcesoPagoFacturaProveedores), which refuse
--- more than what is pending. A sale or a purchase is due plazo_credito months after it was emitted
--- (the terms SelectPlazoCredito offers, as a07 and a11 show them). Dates come as dd/MM/yyyy, both days
+-- more than what is pending. A sale or a purchase is due its term after it was emitted (a01_vence_plazo:
+-- the terms SelectPlazoCredito offers, in days or months). Dates come as dd/MM/yyyy, both days
 -- included; a currency or payment form '-' (or empty) means any. Idempotent.
 USE fentabexws;
 
@@ -22,22 +22,6 @@ CREATE FUNCTION a12_fecha(p_texto VARCHAR(20), p_defecto DATE) RETURNS DATE
     DETERMINISTIC
 BEGIN
     RETURN IFNULL(STR_TO_DATE(NULLIF(TRIM(p_texto), ''), '%d/%m/%Y'), p_defecto);
-END $$
-
--- The day a sale on credit is due (its term is in months, as the sale screens offer it).
-DROP FUNCTION IF EXISTS a12_vence_venta $$
-CREATE FUNCTION a12_vence_venta(p_fecha DATETIME, p_plazo INT) RETURNS DATE
-    DETERMINISTIC
-BEGIN
-    RETURN DATE_ADD(DATE(p_fecha), INTERVAL IFNULL(p_plazo, 0) MONTH);
-END $$
-
--- The day a purchase on credit is due (its term in months too).
-DROP FUNCTION IF EXISTS a12_vence_compra $$
-CREATE FUNCTION a12_vence_compra(p_fecha DATETIME, p_plazo INT) RETURNS DATE
-    DETERMINISTIC
-BEGIN
-    RETURN DATE_ADD(DATE(p_fecha), INTERVAL IFNULL(p_plazo, 0) MONTH);
 END $$
 
 -- ---------------------------------------------------------------------------------------------
@@ -64,12 +48,12 @@ DROP PROCEDURE IF EXISTS a12_vencidas_clientes $$
 CREATE PROCEDURE a12_vencidas_clientes(IN p_id_cliente_ws INT, IN p_desde DATE, IN p_hasta DATE, IN p_moneda VARCHAR(5),
     IN p_filtro VARCHAR(100))
 BEGIN
-    SELECT DATEDIFF(CURDATE(), a12_vence_venta(f.fecha_emision, f.plazo_credito)) AS `Días de Atraso`,
+    SELECT DATEDIFF(CURDATE(), a01_vence_plazo(f.fecha_emision, f.plazo_credito)) AS `Días de Atraso`,
            f.id_facturaPV AS `N° Factura`, f.consecutivoMH AS `Consecutivo Hacienda`, f.sucursal AS `Sucursal`,
            f.nro_terminal AS `Terminal`, f.nom_localizacion AS `Localización`, f.fecha_emision AS `Fecha`,
            f.cliente AS `Cliente`, f.identificacion_cliente AS `Identificación`,
            IFNULL(cv.condicion_venta, f.id_condicion_venta) AS `Condición Venta`, f.plazo_credito AS `Plazo`,
-           a12_vence_venta(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`, f.tipo_cambio AS `Tipo Cambio`,
+           a01_vence_plazo(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`, f.tipo_cambio AS `Tipo Cambio`,
            ROUND(a07_total_factura(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Comprobante`,
            ROUND(a07_pagado_factura(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Abonado`,
            a07_pendiente_factura(f.id_cliente_ws, f.id_facturaPV) AS `Total Pendiente`,
@@ -77,7 +61,7 @@ BEGIN
       FROM facturas_pv f
       LEFT JOIN condiciones_venta cv ON cv.id_condicion_venta = f.id_condicion_venta
      WHERE f.id_cliente_ws = p_id_cliente_ws AND f.estado = 'GUARDADA'
-       AND a12_vence_venta(f.fecha_emision, f.plazo_credito) < CURDATE()
+       AND a01_vence_plazo(f.fecha_emision, f.plazo_credito) < CURDATE()
        AND f.fecha_emision >= p_desde AND f.fecha_emision < DATE_ADD(p_hasta, INTERVAL 1 DAY)
        AND (IFNULL(p_moneda, '-') IN ('-', '') OR f.id_moneda = p_moneda)
        AND (IFNULL(p_filtro, '') = '' OR f.cliente LIKE CONCAT('%', p_filtro, '%')
@@ -155,7 +139,7 @@ BEGIN
            f.nro_terminal AS `Terminal`, f.nom_localizacion AS `Localización`, f.fecha_emision AS `Fecha`,
            f.cliente AS `Proveedor`, f.identificacion_cliente AS `Identificación`,
            IF(f.id_condicion_venta = '02', 'Crédito', 'Contado') AS `Condición`, f.plazo_credito AS `Plazo`,
-           a12_vence_compra(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`,
+           a01_vence_plazo(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`,
            ROUND(a11_total_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Comprobante`,
            ROUND(a11_pagado_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Abonado`,
            ROUND(a11_pendiente_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Pendiente`,
@@ -191,19 +175,19 @@ DROP PROCEDURE IF EXISTS a12_vencidas_proveedores $$
 CREATE PROCEDURE a12_vencidas_proveedores(IN p_id_cliente_ws INT, IN p_desde DATE, IN p_hasta DATE, IN p_moneda VARCHAR(5),
     IN p_filtro VARCHAR(100))
 BEGIN
-    SELECT DATEDIFF(CURDATE(), a12_vence_compra(f.fecha_emision, f.plazo_credito)) AS `Días de Atraso`,
+    SELECT DATEDIFF(CURDATE(), a01_vence_plazo(f.fecha_emision, f.plazo_credito)) AS `Días de Atraso`,
            f.id_facturaPV AS `N° Factura`, f.clave_factura_proveedor AS `Clave Factura Proveedor`, f.sucursal AS `Sucursal`,
            f.nro_terminal AS `Terminal`, f.nom_localizacion AS `Localización`, f.fecha_emision AS `Fecha`,
            f.cliente AS `Proveedor`, f.identificacion_cliente AS `Identificación`,
            IF(f.id_condicion_venta = '02', 'Crédito', 'Contado') AS `Condición`, f.plazo_credito AS `Plazo`,
-           a12_vence_compra(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`, f.tipo_cambio AS `Tipo Cambio`,
+           a01_vence_plazo(f.fecha_emision, f.plazo_credito) AS `Vence`, f.id_moneda AS `Moneda`, f.tipo_cambio AS `Tipo Cambio`,
            ROUND(a11_total_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Comprobante`,
            ROUND(a11_pagado_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Abonado`,
            ROUND(a11_pendiente_compra(f.id_cliente_ws, f.id_facturaPV), 2) AS `Total Pendiente`,
            f.usuario AS `Usuario`
       FROM facturas_compra f
      WHERE f.id_cliente_ws = p_id_cliente_ws AND f.estado = 'GUARDADA'
-       AND a12_vence_compra(f.fecha_emision, f.plazo_credito) < CURDATE()
+       AND a01_vence_plazo(f.fecha_emision, f.plazo_credito) < CURDATE()
        AND f.fecha_emision >= p_desde AND f.fecha_emision < DATE_ADD(p_hasta, INTERVAL 1 DAY)
        AND (IFNULL(p_moneda, '-') IN ('-', '') OR f.id_moneda = p_moneda)
        AND (IFNULL(p_filtro, '') = '' OR f.cliente LIKE CONCAT('%', p_filtro, '%')
