@@ -1,7 +1,7 @@
 ' Stand-in for Microsoft.Office.Interop.Excel: the members the program calls. A workbook keeps its
-' cells; Paste puts the clipboard's text at the selected cell; making the application visible writes
-' every workbook as tab-separated text to VALRAVO_EXCEL_DIR (default: the temp folder), file
-' libroN.txt, so an export can be read.
+' cells; Paste puts the clipboard's text at the selected cell; while the application is visible, every
+' workbook is written as tab-separated text to VALRAVO_EXCEL_DIR (default: the temp folder), file
+' libroN.txt, when it is shown and after each change to it, so an export can be read.
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.Runtime.InteropServices
@@ -23,16 +23,20 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Boolean)
                 _visible = value
-                If value Then
-                    Dim carpeta = If(Environment.GetEnvironmentVariable("VALRAVO_EXCEL_DIR"), Path.GetTempPath())
-                    Directory.CreateDirectory(carpeta)
-                    For Each libro In Workbooks.Lista
-                        contador += 1
-                        File.WriteAllText(Path.Combine(carpeta, "libro" & contador & ".txt"), libro.Texto())
-                    Next
-                End If
+                Escribir()
             End Set
         End Property
+
+        ''' <summary>While visible, writes each workbook to its file (its number given at its first writing).</summary>
+        Friend Sub Escribir()
+            If Not _visible Then Return
+            Dim carpeta = If(Environment.GetEnvironmentVariable("VALRAVO_EXCEL_DIR"), Path.GetTempPath())
+            Directory.CreateDirectory(carpeta)
+            For Each libro In Workbooks.Lista
+                If libro.Numero = 0 Then contador += 1 : libro.Numero = contador
+                File.WriteAllText(Path.Combine(carpeta, "libro" & libro.Numero & ".txt"), libro.Texto())
+            Next
+        End Sub
     End Class
 
     Public Class Workbooks
@@ -44,7 +48,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Public Function Add() As Workbook
-            Dim libro As New Workbook(app.SheetsInNewWorkbook)
+            Dim libro As New Workbook(app, app.SheetsInNewWorkbook)
             Lista.Add(libro)
             Return libro
         End Function
@@ -52,10 +56,11 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Workbook
         Private ReadOnly hojas As New List(Of Worksheet)
+        Friend Numero As Integer
 
-        Friend Sub New(cantidad As Integer)
+        Friend Sub New(app As Application, cantidad As Integer)
             For i = 1 To Math.Max(1, cantidad)
-                hojas.Add(New Worksheet())
+                hojas.Add(New Worksheet() With {.App = app})
             Next
         End Sub
 
@@ -77,6 +82,7 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Worksheet
         Friend ReadOnly Celdas As New Dictionary(Of Tuple(Of Integer, Integer), Object)
         Friend Seleccion As Tuple(Of Integer, Integer) = Tuple.Create(1, 1)
+        Friend App As Application
 
         Public Function Range(direccion As String) As Range
             Return New Range(Me, direccion)
@@ -92,6 +98,7 @@ Namespace Microsoft.Office.Interop.Excel
                     Celdas(Tuple.Create(Seleccion.Item1 + fila, Seleccion.Item2 + columna)) = valores(columna)
                 Next
             Next
+            App.Escribir()
         End Sub
 
         Friend Function Texto() As String
@@ -133,6 +140,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(valor As Object)
                 hoja.Celdas(inicio) = valor
+                hoja.App.Escribir()
             End Set
         End Property
 

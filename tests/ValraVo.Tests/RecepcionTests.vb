@@ -332,17 +332,30 @@ Public Class RecepcionTests
         Confirmar(Archivo(XmlProveedor("01", claveFactura, "R1", "R2")), "1", "Conforme")
         Consultar("CALL ConsultarEstadoDocumentoHaciendaRecepcion(@p0, 1, 'admin', '')", claveFactura)
 
-        Dim frm As New frmReporteRecepcion()
-        Mensajes(Sub() frm.Show())
-        Elemento(Of ComboBox)(frm, "cmbEstados").SelectedValue = "A"
-        Elemento(Of DateTimePicker)(frm, "dtpFechaIni").Value = DateTime.Today
-        Elemento(Of DateTimePicker)(frm, "dtpFechaFin").Value = DateTime.Today
-        Elemento(Of TextBox)(frm, "txtEmisor").Text = CedulaProveedor
-        Mensajes(Sub() Invocar(frm, "btn_buscar_Click", frm, EventArgs.Empty))
-        Dim grilla = Elemento(Of DataGridView)(frm, "dgvFacturas")
-        Assert.Equal("Aceptado", Convert.ToString(Fila(grilla, "Clave", claveFactura).Cells("Estado Hacienda").Value))
-        Assert.All(Columna(grilla, "Estado Hacienda"), Sub(e) Assert.Equal("Aceptado", e))
-        frm.Close()
+        ' From the menu (Recepción > Consulta XML enviados); its [F4] Exportar goes through the Excel
+        ' stand-in, whose file holds the grid's header and rows as the screen shows them.
+        Dim carpeta = Path.Combine(Path.GetTempPath(), "valravo-recepcion-excel-" & NumeroNuevo())
+        Assert.Null(ConElMenu("1", "admin", "admin123",
+                              Sub(menu)
+                                  Mensajes(Sub() Elemento(Of ToolStripMenuItem)(menu, "CToolStripMenuItem").PerformClick())
+                                  Dim frm = Application.OpenForms.OfType(Of frmReporteRecepcion)().Single()
+                                  Elemento(Of ComboBox)(frm, "cmbEstados").SelectedValue = "A"
+                                  Elemento(Of DateTimePicker)(frm, "dtpFechaIni").Value = DateTime.Today
+                                  Elemento(Of DateTimePicker)(frm, "dtpFechaFin").Value = DateTime.Today
+                                  Elemento(Of TextBox)(frm, "txtEmisor").Text = CedulaProveedor
+                                  Mensajes(Sub() Invocar(frm, "btn_buscar_Click", frm, EventArgs.Empty))
+                                  Dim grilla = Elemento(Of DataGridView)(frm, "dgvFacturas")
+                                  Assert.Equal("Aceptado", Convert.ToString(Fila(grilla, "Clave", claveFactura).Cells("Estado Hacienda").Value))
+                                  Assert.All(Columna(grilla, "Estado Hacienda"), Sub(e) Assert.Equal("Aceptado", e))
+                                  Environment.SetEnvironmentVariable("VALRAVO_EXCEL_DIR", carpeta)
+                                  Invocar(frm, "btn_export_fact_Click", frm, EventArgs.Empty)
+                                  Environment.SetEnvironmentVariable("VALRAVO_EXCEL_DIR", Nothing)
+                                  ' The first column is the grid's row headers (blank), as the copy brings it.
+                                  Dim pantalla = {vbTab & String.Join(vbTab, grilla.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText))}.Concat(
+                                      grilla.Rows.Cast(Of DataGridViewRow).Select(Function(r) vbTab & String.Join(vbTab, r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.FormattedValue))))
+                                  Assert.Equal(pantalla, File.ReadAllLines(Directory.GetFiles(carpeta, "libro*.txt").Single()))
+                              End Sub))
+        Directory.Delete(carpeta, True)
     End Sub
 
 End Class
