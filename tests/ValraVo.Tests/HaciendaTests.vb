@@ -9,6 +9,11 @@ Imports ValraVo
 ''' </summary>
 Public Class HaciendaTests
 
+    Shared Sub New()
+        ' The program's start under Mono (My/MyApplicationMono.vb).
+        Invocar(Activator.CreateInstance(GetType(Login).Assembly.GetType("ValraVo.My.MyApplication"), True), "MyApplication_StartupMono", Nothing, Nothing)
+    End Sub
+
     Public Sub New()
         SesionAdministrador()
     End Sub
@@ -52,25 +57,49 @@ Public Class HaciendaTests
     End Function
 
     ''' <summary>
-    ''' Consults, on the pending screen, the state of the invoice with this key.
+    ''' Signs in, opens Pendientes de Respuesta from the menu and, on its invoices, ticks the boxes
+    ''' of these keys with the mouse, sees the time each takes counted, and presses Actualizar.
     ''' </summary>
-    Private Shared Sub ConsultarPendiente(claveFactura As String)
-        Dim pendientes = Abrir(Of frmDGTPendientes)()
-        Dim grilla = Elemento(Of DataGridView)(pendientes, "dgvFacturas")
-        Fila(grilla, "claveFacturas", claveFactura).Cells("chkBxSelectFacturas").Value = True
-        Assert.Empty(Mensajes(Sub() Invocar(pendientes, "ActualizarToolStripMenuItem_Click", pendientes, EventArgs.Empty)))
-        Assert.DoesNotContain(claveFactura, Columna(grilla, "claveFacturas"))
-        pendientes.Close()
+    Private Shared Sub ConsultarPendiente(ParamArray claves As String())
+        Assert.Null(ConElMenu("1", "admin", "admin123",
+            Sub(menu)
+                Assert.Empty(Mensajes(Sub() Elemento(Of ToolStripMenuItem)(menu, "PendientesDeRespuestaToolStripMenuItem").PerformClick()))
+                Dim pendientes = Application.OpenForms.OfType(Of frmDGTPendientes)().Single()
+                Elemento(Of TabControl)(pendientes, "tbcPendientes").SelectedTab = Elemento(Of TabPage)(pendientes, "tbpFacturas")
+                Dim grilla = Elemento(Of DataGridView)(pendientes, "dgvFacturas")
+                For Each claveFactura In claves
+                    Clic(Fila(grilla, "claveFacturas", claveFactura).Cells("chkBxSelectFacturas"))
+                Next
+                Assert.Equal(claves.Length * 12 & " segundos", Elemento(Of Label)(pendientes, "lblDuracionEjecucion").Text)
+                Assert.Empty(Mensajes(Sub() Elemento(Of ToolStripMenuItem)(pendientes, "ActualizarToolStripMenuItem").PerformClick()))
+                Assert.Empty(claves.Intersect(Columna(grilla, "claveFacturas")))
+            End Sub))
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the middle of a cell's content as the mouse does under Mono: the grid, shown, gets its
+    ''' messages through the message loop, then the press and the release reach its window.
+    ''' </summary>
+    Private Shared Sub Clic(celda As DataGridViewCell)
+        Dim grilla = celda.DataGridView
+        grilla.FirstDisplayedScrollingRowIndex = celda.RowIndex
+        Application.DoEvents()
+        Dim caja = grilla.GetCellDisplayRectangle(celda.ColumnIndex, celda.RowIndex, False)
+        Dim punto = New IntPtr((caja.Y + celda.ContentBounds.Y + celda.ContentBounds.Height \ 2) << 16 Or (caja.X + celda.ContentBounds.X + celda.ContentBounds.Width \ 2))
+        Invocar(grilla, "WndProc", Message.Create(grilla.Handle, &H201, New IntPtr(1), punto))
+        Invocar(grilla, "WndProc", Message.Create(grilla.Handle, &H202, IntPtr.Zero, punto))
     End Sub
 
     <Fact>
-    Public Sub UnaFacturaPendienteSeConsultaYPasaAAceptadas()
-        Dim claveFactura = Enviar(DocumentoNuevo(), True)
-        ConsultarPendiente(claveFactura)
+    Public Sub DosFacturasPendientesSeConsultanYPasanAAceptadas()
+        Dim claves = {Enviar(DocumentoNuevo(), True), Enviar(DocumentoNuevo(), True)}
+        ConsultarPendiente(claves)
 
-        Assert.Equal("ACEPTADO", Consultar("SELECT estado FROM hacienda_documentos WHERE clave = @p0", claveFactura))
         Dim aceptadas = Abrir(Of frmDGTAceptados)()
-        Assert.Contains(claveFactura, Columna(Elemento(Of DataGridView)(aceptadas, "dgvFacturas"), "claveFacturas"))
+        For Each claveFactura In claves
+            Assert.Equal("ACEPTADO", Consultar("SELECT estado FROM hacienda_documentos WHERE clave = @p0", claveFactura))
+            Assert.Contains(claveFactura, Columna(Elemento(Of DataGridView)(aceptadas, "dgvFacturas"), "claveFacturas"))
+        Next
         aceptadas.Close()
     End Sub
 
