@@ -232,6 +232,9 @@ Partial Class MenuPrincipal
     End Sub
 
     Private Sub MenuPrincipal_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono raises the closing events when ShowDialog's loop ends even for a form CerrarSesion
+        ' disposed already (Windows does not): that session is closed, nothing is asked again.
+        If IsDisposed Then Return
         ' Refusing logout here cancels the close through e.Cancel. A failed or non-"EXITO" logout
         ' does not.
         CerrarSesion(e)

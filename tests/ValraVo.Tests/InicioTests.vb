@@ -122,11 +122,12 @@ Public Class InicioTests
                              Sub(f)
                                  If TypeOf f Is MenuPrincipal Then
                                      cajaHabilitada = Elemento(Of ToolStripMenuItem)(f, "CajaToolStripMenuItem").Enabled
-                                     f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                                     f.BeginInvoke(New MethodInvoker(AddressOf Elemento(Of ToolStripMenuItem)(f, "CerrarSesiónToolStripMenuItem").PerformClick))
                                  End If
                              End Sub)
         Assert.False(cajaHabilitada)
-        Assert.Contains("MENSAJE: Gracias por Utilizar sistema de Lantadex , Bendiciones", textos)
+        ' Utilidades > Cerrar Sesión asks once and closes the session once.
+        Assert.Equal({"Desea Cerrar la Sesión?", "MENSAJE: Gracias por Utilizar sistema de Lantadex , Bendiciones"}, textos)
         Assert.Equal(0L, Consultar("SELECT COUNT(*) FROM accesos WHERE id_acceso = @p0 AND activo = 1", Variable("IdAcceso")))
     End Sub
 

@@ -2,12 +2,15 @@ Namespace My
     Partial Friend Class MyApplication
 
         ''' <summary>
-        ''' Two behaviours of Mono's Windows Forms that Windows does not have. A dialog that ends
+        ''' Three behaviours of Mono's Windows Forms that Windows does not have. A dialog that ends
         ''' with Hide() instead of Close() leaves every other open form disabled: when the
         ''' application is idle, the forms that no visible modal form stands over are enabled again,
         ''' as Windows leaves them. And a service call made on the screens' thread while the Windows
         ''' Forms synchronization context is installed can wait for ever (its reply is posted to the
-        ''' thread that waits for it), so that context is not installed.
+        ''' thread that waits for it), so that context is not installed. And when a dialog's loop takes
+        ''' the quit message of Application.ExitThread (log out from the main menu), the main loop
+        ''' waits for ever with no form left, where Windows ends it: idle with no open form, the
+        ''' application ends (MainForm cleared first, so the quit message reaches a live window).
         ''' </summary>
         Private Sub MyApplication_StartupMono(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
             AddHandler System.Windows.Forms.Application.Idle, AddressOf ReactivarFormularios
@@ -19,6 +22,10 @@ Namespace My
             For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
                 formas.Add(f)
             Next
+            If formas.Count = 0 Then
+                ApplicationContext.MainForm = Nothing
+                System.Windows.Forms.Application.ExitThread()
+            End If
             Dim desde As Integer = 0
             For i = 0 To formas.Count - 1
                 If formas(i).Modal AndAlso formas(i).Visible Then desde = i
