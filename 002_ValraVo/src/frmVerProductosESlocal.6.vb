@@ -246,7 +246,8 @@ Partial Public Class frmVerProductosESlocal
         CBCategoria.SelectedValue = PCBCategoria
         ' The location is matched by its displayed text, not by SelectedValue.
         CBUbicacion.Text = PCBUbicacion.ToString
-        CBUnidadMedida.SelectedValue = PCBUnidadMedida
+        ' The unit's id goes as a number: Mono's ComboBox, unlike Windows', does not convert "9" to the list's 9.
+        CBUnidadMedida.SelectedValue = CInt(PCBUnidadMedida)
 
         'HOMOLOGACION
         tabHomologacion = Me.TabControl1.TabPages("TabHomologacionProducto")

@@ -128,6 +128,15 @@ Public Class SincronizacionTests
         Assert.Equal(12D, CDec(fila.Cells(11).Value))
         Assert.Equal("1", Elemento(Of Label)(inventario, "lblcantlineas").Text)
         Assert.Equal("8,400.00", Elemento(Of Label)(inventario, "lblinversion").Text)
+
+        ' Editar opens it with its data, and a change is saved.
+        Mensajes(Sub() Invocar(inventario, "EditarToolStripMenuItem_Click", inventario, EventArgs.Empty))
+        Dim editar = Application.OpenForms.OfType(Of frmVerProductosESlocal)().Single(Function(f) f.Visible)
+        Assert.Equal("Leche entera 1L", Elemento(Of TextBox)(editar, "txtnombreP").Text)
+        Elemento(Of TextBox)(editar, "txtprecioVenta").Text = "1100"
+        Assert.Contains("MENSAJE: Procesado Exitosamente", Mensajes(Sub() Invocar(editar, "btnprocesarProGener_Click", editar, EventArgs.Empty)))
+        Assert.Equal(1100D, CDec(EnLocal("SELECT precio_venta FROM PRODUCTOSPV WHERE id_cliente_ws = 23 AND codigo_producto = 'LECHE'")))
+        editar.Dispose()
         inventario.Dispose()
     End Sub
 

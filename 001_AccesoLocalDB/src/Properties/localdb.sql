@@ -1155,7 +1155,7 @@ CREATE TABLE IF NOT EXISTS localdb.PRODUCTOSPV (
     Observaciones               VARCHAR(1000) NULL,
     Activo                      VARCHAR(1)    NOT NULL DEFAULT '1',
     Compuesto                   VARCHAR(1)    NULL DEFAULT '0',
-    codigo_cabys                VARCHAR(20)   NULL,
+    codigo_cabys                VARCHAR(20)   NOT NULL DEFAULT '',
     Usuariocreacion             VARCHAR(100)  NULL,
     fechacreacion               DATETIME      NULL,
     Usuario                     VARCHAR(100)  NULL,
