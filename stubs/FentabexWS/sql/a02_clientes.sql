@@ -666,13 +666,21 @@ BEGIN
      ORDER BY pv.proveedor;
 END $$
 
+-- The code of the company's supplier saved last ('' when it has none).
+DROP FUNCTION IF EXISTS a02_ultimo_proveedor $$
+CREATE FUNCTION a02_ultimo_proveedor(p_id_cliente_ws INT) RETURNS VARCHAR(50)
+    READS SQL DATA
+BEGIN
+    RETURN IFNULL((SELECT pv.cod_proveedor FROM proveedores pv WHERE pv.id_cliente_ws = p_id_cliente_ws
+                    ORDER BY pv.fecha_registro DESC, pv.id_proveedor DESC LIMIT 1), '');
+END $$
+
 -- Table 1: the code of the supplier saved last (frmVerProveedores reads UltimoCodigoGuardado).
 DROP PROCEDURE IF EXISTS SelectProveedores $$
 CREATE PROCEDURE SelectProveedores(IN p_id_cliente_ws INT)
 BEGIN
     CALL ListarProveedores(p_id_cliente_ws, '');
-    SELECT IFNULL((SELECT pv.cod_proveedor FROM proveedores pv WHERE pv.id_cliente_ws = p_id_cliente_ws
-                    ORDER BY pv.fecha_registro DESC, pv.id_proveedor DESC LIMIT 1), '') AS UltimoCodigoGuardado;
+    SELECT a02_ultimo_proveedor(p_id_cliente_ws) AS UltimoCodigoGuardado;
 END $$
 
 -- Suppliers whose identification, code, name or contact contains the text (the supplier form also
@@ -804,8 +812,7 @@ BEGIN
                                           WHERE r.id_cliente_ws = l.id_cliente_ws AND r.nom_localizacion = l.nom_localizacion
                                             AND r.cod_proveedor = p_cod_proveedor AND r.activo = '1')),
               'NO', 'SI') AS todas_con_correo;
-    SELECT IFNULL((SELECT pv.cod_proveedor FROM proveedores pv WHERE pv.id_cliente_ws = p_id_cliente_ws
-                    ORDER BY pv.fecha_registro DESC, pv.id_proveedor DESC LIMIT 1), '') AS UltimoCodigoGuardado;
+    SELECT a02_ultimo_proveedor(p_id_cliente_ws) AS UltimoCodigoGuardado;
 END $$
 
 
