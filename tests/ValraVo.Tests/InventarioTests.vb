@@ -177,7 +177,9 @@ Public Class InventarioTests
         Dim parte = "Q" & sufijo, kit = "KQ" & sufijo
         ' Its ten units typed on the product screen, which enters them with an opening order.
         CrearProducto(parte, "10", "0")
-        Orden("S", "4", "Consumo", {parte, "3"}).Dispose()
+        ' A note longer than 300 characters (the screen takes up to 900).
+        Dim nota = "Consumo del taller: " & String.Join(", ", Enumerable.Repeat("tornillos, arandelas y tuercas de la bodega norte", 8))
+        Orden("S", "4", nota, {parte, "3"}).Dispose()
 
         Dim movimientos As New frmMoviProducto()
         Assert.Empty(Mensajes(Sub() movimientos.CargarGridFiltro(Empresa, hoy, hoy, "", "", parte)))
@@ -186,6 +188,7 @@ Public Class InventarioTests
         Dim apertura = lineas.Single(Function(r) CStr(r.Cells("Movimiento").Value) = "Entrada")
         Assert.Equal("Orden de entrada: Carga o ajuste manual de existencia (entrada)", apertura.Cells("Documento").Value)
         Assert.Equal(10D, CDec(apertura.Cells("Cantidad").Value))
+        Assert.Equal(nota, lineas.Single(Function(r) CStr(r.Cells("Movimiento").Value) = "Salida").Cells("Cliente / Proveedor / Detalle").Value)
         Assert.Equal("Existencia Actual: 7.00", Elemento(Of Label)(movimientos, "lblcantactual").Text)
         Assert.Equal("Cantidad Entradas: 10.00", Elemento(Of Label)(movimientos, "LBLCANTENTRA").Text)
         Assert.Equal("Cantidad Salidas: 3.00", Elemento(Of Label)(movimientos, "LBLCANTSALIENTE").Text)

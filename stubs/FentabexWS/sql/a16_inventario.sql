@@ -464,12 +464,13 @@ BEGIN
                                                      AND cedula = TRIM(p_Proveedor)))
        AND (p_compuestos = 0 OR p.compuesto IN ('1', 'S'));
 
-    -- documento: 'Orden de entrada: ' (18) and a nombre_ajuste of tipos_movimientos_pv (150).
+    -- documento: 'Orden de entrada: ' (18) and a nombre_ajuste of tipos_movimientos_pv (150);
+    -- tercero: an invoice's cliente (300) or an order's observaciones (1000).
     DROP TEMPORARY TABLE IF EXISTS a16_mov;
     CREATE TEMPORARY TABLE a16_mov (
         fecha DATETIME, documento VARCHAR(168), numero VARCHAR(60), movimiento VARCHAR(10), codigo_producto VARCHAR(50),
         nom_producto VARCHAR(300), nom_localizacion VARCHAR(100), cantidad DECIMAL(18,3), precio DECIMAL(18,5), moneda VARCHAR(5),
-        condicion VARCHAR(5), tercero VARCHAR(300), usuario VARCHAR(50));
+        condicion VARCHAR(5), tercero VARCHAR(1000), usuario VARCHAR(50));
 
     INSERT INTO a16_mov
     SELECT f.fecha_emision, 'Factura de venta', CAST(f.id_facturaPV AS CHAR), 'Salida', d.codigo_producto, x.nom_producto, d.nom_localizacion,
