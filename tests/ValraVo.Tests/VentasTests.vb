@@ -37,6 +37,8 @@ Public Class VentasTests
 
         Consultar("INSERT IGNORE INTO clientes_ws (id_cliente_ws, nombre, identificacion, correo, telefono, conexiones_permitidas, codigo_actividad, fecha_vencimiento) " &
                   "VALUES (7, 'Ferretería Ventas Prueba', '3101000007', 'ventas@example.test', '22220007', 5, '523601', DATE_ADD(CURDATE(), INTERVAL 365 DAY))")
+        Consultar("INSERT IGNORE INTO clientes_direcciones (id_cliente_ws, es_cliente_fentabex, id_tipo_identificacion, identificacion_cliente, id_provincia, id_canton, id_distrito, id_barrio, sennas, ind_principal, fecha) " &
+                  "VALUES (7, 'S', '02', '3101000007', '1', '01', '01', '01', 'Frente al parque', 1, NOW())")
         Consultar("INSERT IGNORE INTO localizaciones (id_cliente_ws, nom_localizacion, sucursal, nro_terminal, nombre_impresora) VALUES (7, 'PRINCIPAL', '001', '00001', 'TICKETS')")
         Consultar("INSERT IGNORE INTO usuarios (id_cliente_ws, usuario, password, nombre, rol, nom_localizacion) VALUES (7, @p0, 'x', 'Carla Cajera', '04', 'PRINCIPAL')", Cajero)
         Consultar("INSERT INTO configuracion_cliente_ws (id_cliente_ws, atributo, valor) VALUES (7, 'HabilitarCambioPrecioFacturaClasica', 'True') ON DUPLICATE KEY UPDATE valor = 'True'")
@@ -237,10 +239,15 @@ Public Class VentasTests
         Dim segundo = Elemento(Of TextBox)(otra, "txtDocu").Text
         ElegirCliente(otra, clienteCredito)
         Elemento(Of ComboBox)(otra, "txtCondicionVenta").SelectedValue = "02"
-        Elemento(Of ComboBox)(otra, "txtplazocredito").SelectedValue = "1"
+        Elemento(Of ComboBox)(otra, "txtplazocredito").SelectedValue = "100"
         Assert.Empty(Agregar(otra, martillo, "1"))
         Assert.Empty(Emitir(otra, Sub(pago) Invocar(pago, "Btn_pagarContado_Click", pago, EventArgs.Empty)))
         Assert.Equal("02", Consultar("SELECT id_condicion_venta FROM facturas_pv WHERE id_facturaPV = @p0", segundo))
+        ' Sent to the tax authority, its document states the "8 Dias" term in days (the payment
+        ' dialog's Hide() left the screen disabled under Mono until the program's idle handler runs).
+        otra.Enabled = True
+        Assert.Empty(Mensajes(Sub() Invocar(otra, "btEnviarHacienda_Click", otra, EventArgs.Empty)))
+        Assert.Contains("<PlazoCredito>8</PlazoCredito>", CStr(Consultar("SELECT xml_documento FROM hacienda_documentos WHERE id_cliente_ws = 7 AND id_documentoPV = @p0", segundo)))
         Assert.Equal(1130D, CDec(Consultar("SELECT a07_credito_utilizado(7, @p0)", clienteCredito)))
         frm.Dispose()
         otra.Dispose()
