@@ -79,6 +79,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                sqlConnection.Close();
                 // Callers tell failure from success only by the "Error DB:" prefix. The full
                 // exception text, stack trace included, is part of the returned string.
                 return "Error DB:" + e.ToString();
@@ -267,6 +268,7 @@ namespace AccesoLocalDB
                 return ("Transacción Exitosa DB");
             }
             catch (Exception e) {
+                sqlConnection.Close();
                 return ("Error DB:" + e.ToString());
             }
         }
@@ -329,6 +331,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                sqlConnection.Close();
                 return ("Error DB:" + e.ToString());
             }
         }
