@@ -507,9 +507,15 @@ namespace AccesoLocalDB
 
 
             SqlDataAdapter adapter = new SqlDataAdapter(command);
-            transaction.Commit();
-            adapter.Fill(_dataSet);
-            connection.Close();
+            try
+            {
+                adapter.Fill(_dataSet);
+                transaction.Commit();
+            }
+            finally
+            {
+                connection.Close();
+            }
             return _dataSet;
 
 
@@ -603,9 +609,15 @@ namespace AccesoLocalDB
 
 
             SqlDataAdapter adapter = new SqlDataAdapter(command);
-            transaction.Commit();
-            adapter.Fill(_dataSet);
-            connection.Close();
+            try
+            {
+                adapter.Fill(_dataSet);
+                transaction.Commit();
+            }
+            finally
+            {
+                connection.Close();
+            }
             return _dataSet;
 
 
@@ -696,9 +708,15 @@ namespace AccesoLocalDB
 
 
             SqlDataAdapter adapter = new SqlDataAdapter(command);
-            transaction.Commit();
-            adapter.Fill(_dataSet);
-            connection.Close();
+            try
+            {
+                adapter.Fill(_dataSet);
+                transaction.Commit();
+            }
+            finally
+            {
+                connection.Close();
+            }
             return _dataSet;
 
 
