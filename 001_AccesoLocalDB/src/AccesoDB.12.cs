@@ -125,8 +125,8 @@ namespace AccesoLocalDB
             command.Parameters["@ZonaHoraria"].Value = ZonaHoraria;
 
             SqlDataAdapter sqlDataAdapter = new SqlDataAdapter(command);
-            trn.Commit();
             sqlDataAdapter.Fill(dataSet);
+            trn.Commit();
 
             cn.Close();
 
@@ -241,6 +241,7 @@ namespace AccesoLocalDB
             {
                 // ex.ToString() includes the exception type, message and stack trace, so the
                 // returned string can be long.
+                cn.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -338,6 +339,7 @@ namespace AccesoLocalDB
                 return "Transacción Exitosa DB";
             }catch(Exception ex)
             {
+                cn.Close();
                 return "Error DB:" + ex.ToString();                
             }            
         }
