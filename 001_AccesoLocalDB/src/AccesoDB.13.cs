@@ -567,6 +567,7 @@ namespace AccesoLocalDB
             {
                 // ex.ToString() includes the exception type, message and stack trace, so the
                 // returned text can be long and multi-line.
+                conn.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
