@@ -341,10 +341,9 @@ namespace AccesoLocalDB
 
 
                 // execute the command
-                cmd.ExecuteNonQuery();
                 adapter = new SqlDataAdapter(cmd);
-                tran.Commit();
                 adapter.Fill(ds);
+                tran.Commit();
                 conn.Close();
                 return ds;
             }
