@@ -157,6 +157,7 @@ namespace AccesoLocalDB
             {
                 // The full exception text, including the stack trace, is appended after "Error
                 // DB:". Callers that parse this string should rely only on the prefix.
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
@@ -335,6 +336,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
@@ -501,6 +503,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
@@ -598,6 +601,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
@@ -686,6 +690,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
@@ -751,6 +756,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
@@ -939,6 +945,7 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
+                myConnection.Dispose();
                 return "Error DB:" + e.ToString();
             }
 
