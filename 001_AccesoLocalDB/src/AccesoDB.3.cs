@@ -114,6 +114,7 @@ namespace AccesoLocalDB
             {
                 // Errors are returned as text instead of being thrown. The full exception,
                 // including the stack trace, is appended after the "Error DB:" prefix.
+                sqlCon.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -313,6 +314,7 @@ namespace AccesoLocalDB
             {
                 // Same result contract as ProcesoClientesProductos: "Transacción Exitosa DB" on
                 // success and "Error DB:" followed by the exception text on failure.
+                sqlCon.Close();
                 return "Error DB:" + ex.ToString();
             }
 
