@@ -396,6 +396,7 @@ namespace AccesoLocalDB
             {
                 // ex.ToString() includes the exception type, message and stack trace, so the
                 // returned text can be long and multi-line.
+                con.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -447,6 +448,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                con.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -622,6 +624,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                con.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -668,6 +671,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                con.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -739,6 +743,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                con.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -785,6 +790,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                con.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
