@@ -110,6 +110,7 @@ namespace AccesoLocalDB
                 // outcome apart by the "Error DB:" prefix versus the exact text "Transacción
                 // Exitosa DB". The full exception text, stack trace included, is appended to the
                 // prefix.
+                conn.Close();
                 return "Error DB:" + exd.ToString();
             }
         }
@@ -183,6 +184,7 @@ namespace AccesoLocalDB
             }
             catch (Exception exd)
             {
+                conn.Close();
                 return "Error DB:" + exd.ToString();
             }
         }
@@ -222,6 +224,7 @@ namespace AccesoLocalDB
             }
             catch (Exception exd)
             {
+                conn.Close();
                 return "Error DB:" + exd.ToString();
             }
         }
@@ -260,6 +263,7 @@ namespace AccesoLocalDB
             }
             catch (Exception exd)
             {
+                conn.Close();
                 return "Error DB:" + exd.ToString();
             }
         }
