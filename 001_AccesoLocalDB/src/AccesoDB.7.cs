@@ -86,6 +86,7 @@ namespace AccesoLocalDB
             catch (Exception ex)
             {
 
+                conn.Close();
                 // ex.ToString() includes the exception type, message and stack trace, so this
                 // string can be long and multi-line.
                 return "Error DB:" + ex.ToString();
@@ -164,6 +165,7 @@ namespace AccesoLocalDB
             catch (Exception ex)
             {
 
+                conn.Close();
                 // Callers detect failure only through this "Error DB:" prefix.
                 return "Error DB:" + ex.ToString();
             }
@@ -248,6 +250,7 @@ namespace AccesoLocalDB
             catch (Exception ex)
             {
 
+                conn.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -319,6 +322,7 @@ namespace AccesoLocalDB
             catch (Exception ex)
             {
 
+                conn.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
