@@ -423,6 +423,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                sqlConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -517,6 +518,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                sqlConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -619,6 +621,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                sqlConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -675,6 +678,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                sqlConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
@@ -726,6 +730,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                sqlConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
         }
