@@ -74,6 +74,7 @@ namespace AccesoLocalDB
             {
                 // The returned text includes the exception type, message and stack trace from
                 // ex.ToString().
+                myConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
 
@@ -308,7 +309,7 @@ namespace AccesoLocalDB
 
         /// <summary>
         /// Removes the given quantity of a product from an invoice line and returns the procedure's
-        /// scalar text, which is "" if it returns no rows. There is no try block, so exceptions
+        /// scalar text, which is "" if it returns no rows. Exceptions are not caught, so they
         /// propagate instead of becoming an "Error DB:" string.
         /// </summary>
         public string EliminarLineaFacturaPV(Int32 id_cliente_ws, Int32 id_facturaPV, String codigo_producto, String nom_localizacion, decimal cant, String Usuario, String ZonaHoraria)
@@ -346,10 +347,16 @@ namespace AccesoLocalDB
             // This adapter is not used for execution. ExecuteScalar on the next line runs the
             // command.
             adapter = new SqlDataAdapter(myCommand);
-            String ret = Convert.ToString(myCommand.ExecuteScalar());
-            myTransaction.Commit();
-
-            myConnection.Close();
+            String ret;
+            try
+            {
+                ret = Convert.ToString(myCommand.ExecuteScalar());
+                myTransaction.Commit();
+            }
+            finally
+            {
+                myConnection.Close();
+            }
             return ret;
 
         }
@@ -391,10 +398,16 @@ namespace AccesoLocalDB
 
 
             adapter = new SqlDataAdapter(myCommand);
-            String ret = Convert.ToString(myCommand.ExecuteScalar());
-            myTransaction.Commit();
-
-            myConnection.Close();
+            String ret;
+            try
+            {
+                ret = Convert.ToString(myCommand.ExecuteScalar());
+                myTransaction.Commit();
+            }
+            finally
+            {
+                myConnection.Close();
+            }
             return ret;
 
         }
@@ -530,6 +543,7 @@ namespace AccesoLocalDB
             }
             catch (Exception ex)
             {
+                myConnection.Close();
                 return "Error DB:" + ex.ToString();
             }
 
@@ -608,6 +622,7 @@ namespace AccesoLocalDB
             }
             catch (Exception)
             {
+                myConnection.Close();
                 return -1;
             }
 
