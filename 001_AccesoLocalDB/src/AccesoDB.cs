@@ -82,6 +82,10 @@ namespace AccesoLocalDB
                 // multi-line.
                 return "Error DB:" + e.ToString();
             }
+            finally
+            {
+                myConnection.Close();
+            }
         }
         /// <summary>
         /// Saves one point-of-sale category through localdb.PROCESO_CATEGORIASPV within a single
@@ -154,6 +158,10 @@ namespace AccesoLocalDB
             catch (Exception e)
             {
                 return "Error DB:" + e.ToString();
+            }
+            finally
+            {
+                myConnection.Close();
             }
         }
         /// <summary>
@@ -840,6 +848,10 @@ namespace AccesoLocalDB
             catch (Exception e)
             {
                 return "Error DB:" + e.ToString();
+            }
+            finally
+            {
+                myConnection.Close();
             }
         }
         /// <summary>
