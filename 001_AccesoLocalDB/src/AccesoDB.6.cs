@@ -626,7 +626,7 @@ namespace AccesoLocalDB
                 objconn.Close();
                 return "Transacción Exitosa DB";
             }
-            catch (Exception e) { return "Error DB:" + e.ToString(); }
+            catch (Exception e) { objconn.Close(); return "Error DB:" + e.ToString(); }
         }
 
     }
