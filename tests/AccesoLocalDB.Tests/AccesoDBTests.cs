@@ -1,5 +1,8 @@
+using System;
+using System.Configuration;
 using System.Data;
 using System.Linq;
+using MySqlConnector;
 using AccesoLocalDB;
 using Xunit;
 
@@ -28,9 +31,26 @@ namespace AccesoLocalDB.Tests
         [Fact]
         public void UnProcedimientoQueFallaDevuelveElTextoErrorDB()
         {
-            string respuesta = new AccesoDB().ProcesoUsuariosSis(1, "04", "", "Sin", "Cedula", "", "", "x", "001", "00001", "PRINCIPAL", "", "01", "S", "", "", "", "", "", "S", "admin", "Central America Standard Time");
+            Func<string> guardarUsuarioSinCedula = () => new AccesoDB().ProcesoUsuariosSis(1, "04", "", "Sin", "Cedula", "", "", "x", "001", "00001", "PRINCIPAL", "", "01", "S", "", "", "", "", "", "S", "admin", "Central America Standard Time");
+            string respuesta = guardarUsuarioSinCedula();
             Assert.StartsWith("Error DB:", respuesta);
             Assert.Contains("SqlException", respuesta);
+
+            // The failed save gave its connection back: failing again opens no new one.
+            int conexiones = ConexionesALocalDB();
+            for (int i = 0; i < 3; i++)
+                guardarUsuarioSinCedula();
+            Assert.Equal(conexiones, ConexionesALocalDB());
+        }
+
+        private static int ConexionesALocalDB()
+        {
+            using (var conexion = new MySqlConnection(ConfigurationManager.ConnectionStrings["WSFentabexPV"].ConnectionString))
+            using (var consulta = new MySqlCommand("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE DB = 'localdb'", conexion))
+            {
+                conexion.Open();
+                return Convert.ToInt32(consulta.ExecuteScalar());
+            }
         }
     }
 }
