@@ -375,7 +375,7 @@ namespace System.Data.SqlClient
 
 namespace System.Data.Sql
 {
-    // AccesoDB.9.cs says "using System.Data.Sql;": a namespace exists only through a type in it.
+    // AccesoDB.LoginYLineasFactura.cs says "using System.Data.Sql;": a namespace exists only through a type in it.
     internal static class NamespaceMarker
     {
     }
