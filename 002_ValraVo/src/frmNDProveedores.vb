@@ -1,404 +1,229 @@
+Imports ValraVo.WSwolkPV
 Imports System.ServiceModel
-Partial Public Class frmNDProveedor
-    Inherits System.Windows.Forms.Form
 
-    'Declaración de variables para la exoneración
-#Region "Procesamiento de Facturas"
-    Sub CargarProductosND(ByVal id_cliente_ws As Integer, ByVal txtnunfac As Integer)
-        Dim rst_noti As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+Public Class frmNDProveedores
 
+    Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
+        ' The form is hidden rather than closed, so the instance and its grid are kept.
+        Me.Hide()
+    End Sub
+    Sub CargarCondicionVenta()
+
+        ' The result is cached in CondicionVentas, so the service is called only while it has no
+        ' table. A failed call leaves it empty, and the next load retries.
+        If CondicionVentas.Tables.Count = 0 Then
+            ' The client is taken before Try so the handlers can abort the same shared instance
+            ' that failed.
+            Dim wspv = FentabexToolsServiceClientInstance.Instancia
+            Try
+                Dim fentabexClient = FentabexToolsServiceClientInstance.Instancia
+                Dim dataSet As DataSet = New DataSet()
+                dataSet = fentabexClient.SelectCondicionVentas()
+                CondicionVentas = dataSet
+                CBCondicionVenta.DataSource = dataSet.Tables(0)
+                CBCondicionVenta.DisplayMember = "condicion_venta"
+                CBCondicionVenta.ValueMember = "id_condicion_venta"
+            Catch ex1 As TimeoutException
+                MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+                Me.Hide()
+                wspv.Abort()
+            Catch ex2 As System.ServiceModel.FaultException
+                MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
+                Me.Hide()
+                wspv.Abort()
+            Catch ex3 As System.ServiceModel.CommunicationException
+                MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
+                Me.Hide()
+                wspv.Abort()
+            End Try
+
+        Else
+            CBCondicionVenta.DataSource = CondicionVentas.Tables(0)
+            CBCondicionVenta.DisplayMember = "condicion_venta"
+            CBCondicionVenta.ValueMember = "id_condicion_venta"
+        End If
+
+    End Sub
+    Sub CargarMonedas()
+
+        ' Monedas is cached the same way as CondicionVentas.
+        If Monedas.Tables.Count = 0 Then
+            Dim wspv = FentabexToolsServiceClientInstance.Instancia
+            Try
+                Dim fentabexClient = FentabexToolsServiceClientInstance.Instancia
+                Dim dataSet As DataSet = New DataSet()
+                dataSet = fentabexClient.SelectMonedas()
+                Monedas = dataSet
+                CbMoneda.DataSource = dataSet.Tables(0)
+                CbMoneda.DisplayMember = "nombre_moneda"
+                CbMoneda.ValueMember = "id_moneda"
+            Catch ex1 As TimeoutException
+                MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+                Me.Hide()
+                wspv.Abort()
+            Catch ex2 As System.ServiceModel.FaultException
+                MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
+                Me.Hide()
+                wspv.Abort()
+            Catch ex3 As System.ServiceModel.CommunicationException
+                MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
+                Me.Hide()
+                wspv.Abort()
+            End Try
+
+        Else
+            CbMoneda.DataSource = Monedas.Tables(0)
+            CbMoneda.DisplayMember = "nombre_moneda"
+            CbMoneda.ValueMember = "id_moneda"
+        End If
+
+    End Sub
+
+    Private Sub ExportarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportarToolStripMenuItem.Click
+        DATAGRIDVIEW_TO_EXCEL(DGVEntradaSalida)
+    End Sub
+    Sub CargarGrid(id_cliente_ws As Integer)
+
+        Dim wspv = FentabexToolsServiceClientInstance.Instancia
         Try
+            Dim fentabexClient = FentabexToolsServiceClientInstance.Instancia
+            Dim dataTalbe As DataTable = New DataTable()
 
-            Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim ds As New DataSet
-            ds = client.SelectProductosNDProveedoresUbicaGrid(id_cliente_ws, VariablesLocales.UsuarioUbicacion, txtnunfac)
+            dataTalbe = fentabexClient.SelectDocumentosSinNotaCreditoAnulacionProveedores(id_cliente_ws)
+            DGVEntradaSalida.DataSource = dataTalbe
 
-            DGVFACTURA.DataSource = ds.Tables(0)
-            DGVFACTURA.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            DGVFACTURA.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            DGVFACTURA.RowsDefaultCellStyle.BackColor = Color.Lavender
-            DGVFACTURA.AlternatingRowsDefaultCellStyle.BackColor = VariablesLocales.colorDGSEG
-        Catch ex As TimeoutException
+        Catch ex1 As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            rst_noti.Abort()
-        Catch fault As FaultException
+            wspv.Abort()
+        Catch ex2 As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            rst_noti.Abort()
-        Catch ex1 As CommunicationException
+            wspv.Abort()
+        Catch ex3 As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            rst_noti.Abort()
+            wspv.Abort()
         End Try
     End Sub
-    Private Sub DGVFACTURA_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVFACTURA.CellContentClick
-        ' Lines can only be picked while a note is being edited. Picking one switches the form
-        ' from adding to removing.
-        If vISNCNueva = True Then
-            txtcodpro.Enabled = False
-            txtCantidad.Enabled = False
-            btn_quitarPro.Enabled = True
-            btn_agregarPro.Enabled = False
+    Sub CargarGridFiltro(id_cliente_ws As Integer, Fecha_ini As String, Fecha_fin As String, CondicionVenta As String, Moneda As String, FiltroCodiPro As String)
 
-            Dim RowD As Integer
-            RowD = Me.DGVFACTURA.CurrentCell.RowIndex
-            Dim ssd = Me.DGVFACTURA.Rows.Item(RowD)
-            ' Columns 1, 3 and 4 are the code, quantity and price in the order the service returns
-            ' them. Changing that query's columns shifts these reads.
-            txtcodpro.Text = ssd.Cells(1).Value
-            txtCantidad.Text = ssd.Cells(3).Value
-            txtprecio.Text = ssd.Cells(4).Value
-        End If
-    End Sub
-
-
-    Private Sub btn_quitarPro_Click(sender As Object, e As EventArgs) Handles btn_quitarPro.Click
-        Dim lstn_emitir As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        Dim wspv = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+            Dim fentabexClient = FentabexToolsServiceClientInstance.Instancia
+            Dim dataSet As DataSet = New DataSet()
 
-            ValidarCamposProducto()
-            If validacionPro = False Then
-                MsgBox(RspuestaValidacionPro)
-            Else
-                Dim hecho As String
+            dataSet = fentabexClient.SelectDocumentosSinNotaCreditoAnulFiltronProve(id_cliente_ws, Fecha_ini, Fecha_fin, CondicionVenta, Moneda, FiltroCodiPro)
+            DGVEntradaSalida.DataSource = dataSet.Tables(0)
 
-                ' Document and note numbers are parsed with CInt, so they must hold whole numbers.
-                ' The quantity sent is the one read from the grid, which fixes how much of the
-                ' line is removed.
-                hecho = client.EliminarLineaNDProveedor(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), CInt(txt_n_nc.Text), txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
-
-                ' Only the exact reply "EXITO" counts as success. Any other text is the service's
-                ' reason and is shown unchanged.
-                If hecho.ToString = "EXITO" Then
-                    txtCantidad.Text = ""
-                    txtcodpro.Text = ""
-                    txtdesccompra.Text = ""
-                    txtprecio.Text = ""
-                    cbk_exonerarimp.Checked = False
-                    ' Totals are recalculated before the grid reloads, and the form then returns
-                    ' to add mode with the exemption box cleared.
-                    traertarifastotalesND()
-                    ' The grid is rebound and restyled on every reload, so row colours stay
-                    ' consistent after a removal.
-                    CargarProductosND(VariablesLocales.id_cliente_ws, CInt(txt_n_nc.Text))
-                    btn_quitarPro.Enabled = False
-                    btn_agregarPro.Enabled = True
-                    txtcodpro.Enabled = True
-                    txtCantidad.Enabled = True
-                    MsgBox("MENSAJE: Procesado Exitosamente")
-                Else
-                    MsgBox("MENSAJE:" & hecho.ToString)
-                End If
-            End If
-        Catch ex As TimeoutException
+        Catch ex1 As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            ' A faulted WCF channel cannot be closed normally, so it is aborted. The form is
-            ' hidden rather than left open on a broken connection.
-            lstn_emitir.Abort()
-        Catch fault As FaultException
+            wspv.Abort()
+        Catch ex2 As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            lstn_emitir.Abort()
-        Catch ex1 As CommunicationException
+            wspv.Abort()
+        Catch ex3 As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            lstn_emitir.Abort()
+            wspv.Abort()
         End Try
     End Sub
+    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-    Private Sub HistoricoPagosFactura()
-        Dim ws_histt As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        ' Each loader hides the form on a service error but returns normally, so the remaining
+        ' loaders still run.
+        CargarGrid(id_cliente_ws)
+        CargarCondicionVenta()
+        CargarMonedas()
+
+    End Sub
+
+    Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
+        ' Dates go to the service as "dd/MM/yyyy" text, not as DateTime values.
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
+    End Sub
+
+    Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
+        ' Every keystroke calls the service again with all current filters.
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
+    End Sub
+    Private Function validarCajaUsuario() As String
+
+        Dim respuestaCierreCaja As String
+
+        Dim wspv = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim ws_hist As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim ds As New DataSet
+            Dim fentabexClient = FentabexToolsServiceClientInstance.Instancia
+            Dim dataTalbe As DataSet = New DataSet()
+            dataTalbe = fentabexClient.ValidarCajaUsuario(id_cliente_ws, Usuario, ZonaHoraria)
+            ' Reads only the first row's "respuestacaja" value. Only timeout, fault and
+            ' communication errors are caught here, so any other exception reaches the caller.
+            respuestaCierreCaja = dataTalbe.Tables(0).Rows(0).Item("respuestacaja").ToString()
 
-            Dim tarifaPago As String
-            tarifaPago = txtmondeda.SelectedValue
-
-            ' The invoice is found by the number, branch, terminal and location kept in the
-            ' vConsulta fields. Table 0 is the invoice header, table 1 the contact and table 2 the
-            ' payment totals. Tables 0 and 2 must have at least one row.
-            ds = ws_hist.SelecttraerDatosVerFacturacompra(VariablesLocales.id_cliente_ws, vConsultaFacturaPV, vConsultaSucursal, vConsultaTerminal, vConsultaLocalizacion)
-
-            lblmontoFac.Text = CDec(ds.Tables(0).Rows(0).Item("Total de Comprobante")).ToString("N2")
-            lblmontoPE.Text = CDec(ds.Tables(2).Rows(0).Item("totalpendiente")).ToString("N2")
-            lblmontoPa.Text = CDec(ds.Tables(2).Rows(0).Item("totalabono")).ToString("N2")
-            lblbalance.Text = CDec(ds.Tables(2).Rows(0).Item("balancePagado")).ToString("N2")
-            lblultimomoviento.Text = CDec(ds.Tables(2).Rows(0).Item("ultimoabono")).ToString("N2")
-            lbltotaldeNC.Text = CDec(ds.Tables(2).Rows(0).Item("conNC")).ToString("N2")
-            lblcantNC.Text = CDec(ds.Tables(2).Rows(0).Item("cantNCs")).ToString("N2")
-            lblcantND.Text = CDec(ds.Tables(2).Rows(0).Item("cantNDs")).ToString("N2")
-
-            ' The contact row is optional. Without it the stored email keeps its previous value.
-            If ds.Tables(1).Rows.Count > 0 Then
-                vCorreoCliente = ds.Tables(1).Rows(0).Item("correo").ToString()
-            End If
-
-            ' A negative day count means the invoice is not yet due, so it is shown as no delay.
-            If CInt(ds.Tables(0).Rows(0).Item("Dias de Atraso.").ToString()) >= 0 Then
-                lbldias.Text = ds.Tables(0).Rows(0).Item("Dias de Atraso.").ToString()
-            Else
-                lbldias.Text = "Sin Atraso"
-            End If
-
-            ' A fully paid invoice cannot take a debit note. This also overrides the delay label
-            ' set just above.
-            If CDec(ds.Tables(0).Rows(0).Item("Total Pendiente de Pago")).ToString("N2") = 0 Then
-                btnEmitir.Enabled = False
-                lbldias.Text = "Sin Atraso"
-            Else
-                btnEmitir.Enabled = True
-            End If
-
-            traertarifastotalesND()
-
-
-            CargarHistoricoPagos()
-
-            'Carga informacion para el tipo de cambio
-            traertarifasTipoCambioActual()
-            If ds.Tables(0).Rows(0).Item("Monedas").ToString() <> "CRC" Then
-                GBTipoCambio.Visible = True
-                lblnewmone.Text = ds.Tables(0).Rows(0).Item("Monedas").ToString()
-            Else
-                GBTipoCambio.Visible = False
-            End If
-
-        Catch ex As TimeoutException
+        Catch ex1 As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            ws_histt.Abort()
-        Catch fault As FaultException
+            wspv.Abort()
+        Catch ex2 As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            ws_histt.Abort()
-        Catch ex1 As CommunicationException
+            wspv.Abort()
+        Catch ex3 As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            ws_histt.Abort()
+            wspv.Abort()
         End Try
 
-    End Sub
+        ' If one of the handlers above ran, respuestaCierreCaja was never assigned and Nothing is
+        ' returned.
+        Return respuestaCierreCaja
 
-#End Region
-#Region "KeyDown para teclas de flecha Down"
-    Private Sub txtcodpro_KeyDown(sender As Object, e As KeyEventArgs) Handles txtcodpro.KeyDown
-        If e.KeyCode = Keys.Up Then
-            btn_buscar.Focus()
-        End If
-        If e.KeyCode = Keys.Down Then
-            txtCantidad.Focus()
-        End If
-    End Sub
-    Private Sub txtcodpro_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtcodpro.KeyPress
-        If Asc(e.KeyChar) = 13 Then '13=enter
-            btn_agregarPro_Click(sender, e)
-            txtcodpro.Focus()
-        End If
-    End Sub
-    Private Sub txtCantidad_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCantidad.KeyPress
-        ' Enter adds the line and returns focus to the product code, so lines can be keyed in
-        ' without the mouse.
-        If Asc(e.KeyChar) = 13 Then '13=enter
-            btn_agregarPro_Click(sender, e)
-            txtcodpro.Focus()
-        End If
+    End Function
+    Private Sub VerFacturaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerFacturaToolStripMenuItem.Click
+        If DGVEntradaSalida.RowCount <> 0 Then
+            Dim seleccion As Integer = DGVEntradaSalida.CurrentCell.RowIndex()
+            Dim selectFactura As DataGridViewRow = DGVEntradaSalida.Rows(seleccion)
 
-        ' Character code 8 is backspace. It is always let through so an entry at the decimal limit
-        ' can still be shortened.
-        If Convert.ToInt16(e.KeyChar).ToString() = 8 Then
-            e.Handled = False
-        Else
-            Dim parteDecimal As Boolean = False
-            Dim Cnt As Integer = 0
-            For x As Integer = 0 To txtCantidad.Text.Length - 1
-                If txtCantidad.Text(x) = "." Then
-                    parteDecimal = True
+            Dim AperturaCaja As String
+
+            AperturaCaja = ""
+            AperturaCaja = validarCajaUsuario()
+            ' Only the exact answers "CIERRE DIARIO" and "CERRADA" stop the flow. Any other text
+            ' is handled as an open register.
+            If AperturaCaja = "CIERRE DIARIO" Then
+
+                If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                    Dim cierre As New frmCierreCajaUsuario()
+                    cierre.ShowDialog()
                 End If
-                If parteDecimal = True Then
-                    ' Cnt is compared before its increment: the dot counts as 0, so reaching 3
-                    ' means three decimals are already typed. With "1.23" one more digit is
-                    ' allowed; with "1.234" every key except backspace is rejected, wherever the
-                    ' caret is.
-                    If Math.Min(System.Threading.Interlocked.Increment(Cnt), Cnt - 1) >= 3 Then
-                        e.Handled = True
-                        Exit Sub
-                    End If
-                End If
-            Next
-            ' Codes 48 to 57 are the digits 0 to 9. Code 46 is the dot, accepted only if the text
-            ' has none yet. Everything else, including the Enter already handled above, is
-            ' swallowed.
-            If Convert.ToInt16(e.KeyChar).ToString() >= 48 AndAlso Convert.ToInt16(e.KeyChar).ToString() <= 57 Then
-                e.Handled = False
-            ElseIf Convert.ToInt16(e.KeyChar).ToString() = 46 Then
-                e.Handled = parteDecimal
+                ' This form is disposed whether or not the user chose to close the register now.
+                MyBase.Dispose()
+            ElseIf AperturaCaja = "CERRADA" Then
+                MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
+                Dim apertura As New frmAperturaCaja()
+                apertura.ShowDialog()
+                ' This form is also disposed after the opening dialog, so the user has to reopen
+                ' it to continue.
+                MyBase.Dispose()
             Else
-                e.Handled = True
-            End If
-        End If
-    End Sub
-    Private Sub txtCantidad_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCantidad.KeyDown
-        If e.KeyCode = Keys.Up Then
-            txtcodpro.Focus()
-        End If
-        If e.KeyCode = Keys.Down Then
-            txtdesccompra.Focus()
-        End If
-    End Sub
-    Private Sub txtdesccompra_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtdesccompra.KeyPress
-        If Asc(e.KeyChar) = 13 Then '13=enter
-            btn_agregarPro_Click(sender, e)
-            txtcodpro.Focus()
-        End If
-        If Convert.ToInt16(e.KeyChar).ToString() = 8 Then
-            e.Handled = False
-        Else
-            Dim parteDecimal As Boolean = False
-            Dim Cnt As Integer = 0
-            For x As Integer = 0 To txtdesccompra.Text.Length - 1
-                If txtdesccompra.Text(x) = "." Then
-                    parteDecimal = True
+                ' Cells(n) indexes by column, not by display order, so columns the user drags
+                ' around still give branch and terminal here. Either mismatch blocks the note.
+                If (UsuarioSucursal <> selectFactura.Cells(2).Value) Or (UsuarioTerminal <> selectFactura.Cells(3).Value) Then
+                    MsgBox("Solamente el mismo usuario que hizo la factura puede crear una Nota de Débito y enviarla a Hacienda")
+                    Exit Sub
                 End If
-                If parteDecimal = True Then
-                    ' Same rule with a limit of 2: "5.25" blocks further keys, so the discount
-                    ' holds at most two decimals.
-                    If Math.Min(System.Threading.Interlocked.Increment(Cnt), Cnt - 1) >= 2 Then
-                        e.Handled = True
-                        Exit Sub
-                    End If
-                End If
-            Next
-            If Convert.ToInt16(e.KeyChar).ToString() >= 48 AndAlso Convert.ToInt16(e.KeyChar).ToString() <= 57 Then
-                e.Handled = False
-            ElseIf Convert.ToInt16(e.KeyChar).ToString() = 46 Then
-                e.Handled = parteDecimal
-            Else
-                e.Handled = True
-            End If
-        End If
-    End Sub
-    Private Sub txtdesccompra_KeyDown(sender As Object, e As KeyEventArgs) Handles txtdesccompra.KeyDown
-        If e.KeyCode = Keys.Up Then
-            txtCantidad.Focus()
-        End If
-        If e.KeyCode = Keys.Down Then
-            txtprecio.Focus()
-        End If
-    End Sub
-    Private Sub txtprecio_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtprecio.KeyPress
-        If Asc(e.KeyChar) = 13 Then '13=enter
-            btn_agregarPro_Click(sender, e)
-            txtcodpro.Focus()
-        End If
-
-        If Convert.ToInt16(e.KeyChar).ToString() = 8 Then
-            e.Handled = False
-        Else
-            Dim parteDecimal As Boolean = False
-            Dim Cnt As Integer = 0
-            For x As Integer = 0 To txtprecio.Text.Length - 1
-                If txtprecio.Text(x) = "." Then
-                    parteDecimal = True
-                End If
-                If parteDecimal = True Then
-                    ' Same rule with a limit of 5, so the price holds up to five decimals, e.g.
-                    ' "1.23456".
-                    If Math.Min(System.Threading.Interlocked.Increment(Cnt), Cnt - 1) >= 5 Then
-                        e.Handled = True
-                        Exit Sub
-                    End If
-                End If
-            Next
-            If Convert.ToInt16(e.KeyChar).ToString() >= 48 AndAlso Convert.ToInt16(e.KeyChar).ToString() <= 57 Then
-                e.Handled = False
-            ElseIf Convert.ToInt16(e.KeyChar).ToString() = 46 Then
-                e.Handled = parteDecimal
-            Else
-                e.Handled = True
-            End If
-        End If
-    End Sub
-    Private Sub txtprecio_KeyDown(sender As Object, e As KeyEventArgs) Handles txtprecio.KeyDown
-        If e.KeyCode = Keys.Up Then
-            txtcodpro.Focus()
-        End If
-        If e.KeyCode = Keys.Down Then
-            txtdesccompra.Focus()
-        End If
-    End Sub
-
-
-#End Region
-
-#Region "Cerrar Formulario"
-    Private Sub frmNCCliente_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If vISNCNueva = True Then
-            Dim cerrar As DialogResult
-            cerrar = MessageBox.Show("Desea Cerrar la Nota de Débito?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            If cerrar = DialogResult.Yes Then
-                ' An unfinished new note ("N") is deleted through EliminarNCSinTerminar before the
-                ' form goes away. An existing note is only closed.
-                If vindFactNueva = "N" Then
-                    EliminarNCSinTerminar()
-                    Me.Dispose()
-
-                Else
-                    Me.Dispose()
+                Dim frmEditarFactura As New frmNDProveedor
+                ' The first five columns are passed by position, so the service's column order
+                ' must stay stable. The dialog opens only when CargarEditar returns True.
+                If frmEditarFactura.CargarEditar(selectFactura.Cells(0).Value, selectFactura.Cells(1).Value, selectFactura.Cells(2).Value, selectFactura.Cells(3).Value, selectFactura.Cells(4).Value, "Factura", 0) = True Then
+                    frmEditarFactura.ShowDialog()
+                    ' This reloads the unfiltered list, which drops any filter the user had
+                    ' applied.
+                    CargarGrid(id_cliente_ws)
                 End If
             End If
-            ' Answering No keeps the form open. A note that is not being edited closes without
-            ' asking.
-            If cerrar = DialogResult.No Then
-                e.Cancel = True
-            End If
-        Else
-            Me.Dispose()
         End If
     End Sub
-#End Region
-#Region "Control de Exoneraciones"
-    Private Sub btnAgregarExoneracion_Click(sender As Object, e As EventArgs) Handles btnAgregarExoneracion.Click
-        ' The exemption check needs the supplier's id, so nothing opens until a supplier is
-        ' chosen.
-        If vcedulaCliente = "" Then
-            MessageBox.Show("Debe seleccionar un Proveedor para verificar la exoneración con hacienda.")
-            Exit Sub
-        End If
-
-        Dim exoneracion As New ValraVo.frmExoneracionFactura With {
-            .frmEditar = True,
-            .cedula = vcedulaCliente
-        }
-
-
-        exoneracion.ShowDialog()
-        ' All exemption fields are copied back after the dialog closes, however it was closed.
-        ' They overwrite any earlier exemption.
-        exoneracionImpuestoActivo = exoneracion.exoneracionImpuestoActivo
-        codigoTipoExoneracion = exoneracion.codigoTipoExoneracion
-        codigoAutorizacionExoneracion = exoneracion.codigoAutorizacionExoneracion
-        nombreInstitucionExoneracion = exoneracion.nombreInstitucionExoneracion
-        porcentajeExoneracion = exoneracion.porcentajeExoneracion
-        fechaEmisionExoneracion = exoneracion.fechaEmisionExoneracion
-
-        ' The label mirrors the flag so the user can see an exemption will be applied.
-        If exoneracionImpuestoActivo = True Then
-            lblExoneracionActiva.Visible = True
-        Else
-            lblExoneracionActiva.Visible = False
-        End If
-    End Sub
-#End Region
-    Private Sub frmNCCliente_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' The shared button logger is registered once, when the form loads, so clicks on this
-        ' screen are recorded.
-        Application.AddMessageFilter(VariablesLocales._ButtonLogger)
-    End Sub
-
-
-
 End Class
