@@ -80,11 +80,8 @@ namespace AccesoLocalDB
                 // a missing procedure or a parameter mismatch. e.ToString() includes the exception
                 // type, message and stack trace, so the returned string can be long and
                 // multi-line.
-                return "Error DB:" + e.ToString();
-            }
-            finally
-            {
                 myConnection.Close();
+                return "Error DB:" + e.ToString();
             }
         }
         /// <summary>
@@ -157,11 +154,8 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
-                return "Error DB:" + e.ToString();
-            }
-            finally
-            {
                 myConnection.Close();
+                return "Error DB:" + e.ToString();
             }
         }
         /// <summary>
@@ -847,11 +841,8 @@ namespace AccesoLocalDB
             }
             catch (Exception e)
             {
-                return "Error DB:" + e.ToString();
-            }
-            finally
-            {
                 myConnection.Close();
+                return "Error DB:" + e.ToString();
             }
         }
         /// <summary>
