@@ -3,9 +3,11 @@ Imports ValraVo.WSwolkPV
 
 Public Class FentabexToolsServiceClientInstance
     Private Shared _instancia As FentabexToolsServiceClient = Nothing
+    Private Shared ReadOnly _lock As New Object()
 
     Public Shared ReadOnly Property Instancia() As FentabexToolsServiceClient
         Get
+            SyncLock _lock
             If _instancia Is Nothing Then
                 AttemptToConnect()
 
@@ -15,6 +17,7 @@ Public Class FentabexToolsServiceClientInstance
                 AttemptToConnect()
             End If
             Return _instancia
+            End SyncLock
         End Get
     End Property
 
@@ -29,11 +32,13 @@ Public Class FentabexToolsServiceClientInstance
 
     Public Shared Function AttemptToConnect() As Boolean
         Dim connected As Boolean
+        SyncLock _lock
         Try
             If (_instancia IsNot Nothing) Then
                 ' Unhooks the old channel so a later fault on it cannot start another
                 ' reconnect loop.
                 RemoveHandler _instancia.InnerChannel.Faulted, AddressOf ProxyChannelFaulted
+                _instancia.Abort()
             End If
             _instancia = New FentabexToolsServiceClient
             _instancia.ClientCredentials.UserName.UserName = "YOUR_SERVICE_USERNAME"
@@ -47,6 +52,7 @@ Public Class FentabexToolsServiceClientInstance
         Catch ex As ServiceModel.CommunicationException
             connected = False
         End Try
+        End SyncLock
         Return connected
     End Function
 End Class
