@@ -397,7 +397,7 @@ Public Class FilePrintGenerator
 
     Public Sub EncabezadoVentaP258(Print2 As String)
         'Muestra el Encabezado
-        ticket &= "DESCRIPCION                   " & vbLf
+        ticket = "DESCRIPCION                   " & vbLf
         ticket &= "           CANTIDAD        TOTAL" & vbLf
         RawPrinterHelper.SendStringToPrinter(Print2, ticket)
     End Sub
