@@ -155,10 +155,10 @@ Public Class frmAfiliadosES
         drpTipoIdentifica.SelectedValue = pTipoId.ToString
         txtNumIdentificacion.Text = pId
         txtTeléfono.Text = pTelefono
-        ' Invariant N2 formatting, e.g. 1500 becomes "1,500.00".
-        txtLimite.Text = (pLimite.ToString("N2", System.Globalization.CultureInfo.InvariantCulture))
+        ' N2 formatting in the current culture, e.g. 1500 becomes "1,500.00" in en-US.
+        txtLimite.Text = (pLimite.ToString("N2"))
         txtDias.Text = pDias
-        txtSaldo.Text = (pSaldo.ToString("N2", System.Globalization.CultureInfo.InvariantCulture))
+        txtSaldo.Text = (pSaldo.ToString("N2"))
 
         ' Any value other than "SI" or "NO" leaves the checkbox as it was: Activo starts checked
         ' and Crédito unchecked.
@@ -184,7 +184,7 @@ Public Class frmAfiliadosES
 
         ' Baseline for the lower-than-balance check in txtLimite_Leave, taken from the limit just
         ' loaded.
-        vLimiteAnterior = txtLimite.Text
+        vLimiteAnterior = pLimite
 
         frmEditar = True
 
@@ -208,17 +208,21 @@ Public Class frmAfiliadosES
 
 
         Dim d As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        Dim vDias As Short
         Try
             ValidarCampos()
 
             If validacion = False Then
                 MsgBox(RspuestaValidacion)
 
+            ElseIf Not Short.TryParse(txtDias.Text, vDias) Then
+                MsgBox("Debe digitar una cantidad de días válida.")
+
             Else
                 'proceso de guardar afiliado
                 If d.ProcesoAfiliados(id_cliente_ws, txtCodigo.Text, txtNomCliente.Text, txtDireccion.Text,
                                   drpTipoIdentifica.SelectedValue.ToString, txtNumIdentificacion.Text, txtTeléfono.Text,
-                                  chkCredito.CheckState, CDec(txtLimite.Text), CShort(txtDias.Text), CDec(txtSaldo.Text),
+                                  chkCredito.CheckState, CDec(txtLimite.Text), vDias, CDec(txtSaldo.Text),
                                   chkActivo.CheckState, Usuario, ZonaHoraria) = False Then
                     MsgBox("ERROR: Favor comunicarse con el área de tecnología.")
                     Me.Close()
@@ -258,7 +262,11 @@ Public Class frmAfiliadosES
     ''' back 1,000.00, while entering 500 is kept.
     ''' </summary>
     Private Sub txtLimite_Leave(sender As Object, e As EventArgs) Handles txtLimite.Leave
-        Dim vlimiteActual As Decimal = Convert.ToDecimal(txtLimite.Text)
+        Dim vlimiteActual As Decimal
+        If Not Decimal.TryParse(txtLimite.Text, vlimiteActual) Then
+            txtLimite.Text = FormatNumber(vLimiteAnterior, 2)
+            Exit Sub
+        End If
         Dim vdiferencia As Decimal = vlimiteActual - vLimiteAnterior
         Dim vSaldoActual As Decimal = Convert.ToDecimal(txtSaldo.Text)
 
@@ -285,7 +293,7 @@ Public Class frmAfiliadosES
                                ByVal e As System.Windows.Forms.KeyPressEventArgs) _
                            Handles txtDias.KeyPress
         ' Only digits and control keys such as Backspace get through, so the days box holds no
-        ' signs or decimals when it is read with CShort on save.
+        ' signs or decimals when it is read on save.
         e.Handled = (Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar))
     End Sub
 
