@@ -189,6 +189,7 @@ Partial Public Class frmBoleteriaEventos
 
         Dim indexRow As Integer
         ' The row comes from the current cell rather than from the event arguments.
+        If DGV_entradas_evento.CurrentCell Is Nothing Then Exit Sub
         indexRow = DGV_entradas_evento.CurrentCell.RowIndex
 
 
@@ -215,14 +216,19 @@ Partial Public Class frmBoleteriaEventos
         Dim URL As String
         URL = row.Cells("url_imagen_detalle").Value.ToString
 
-        Dim wc As New Net.WebClient()
-        ' With an empty URL the picture box keeps the previous image. Otherwise the image is
-        ' downloaded on the UI thread, and the form waits for it.
-        If Not URL = "" Then
-            Dim bmp As Bitmap
-            bmp = Bitmap.FromStream(New MemoryStream(wc.DownloadData(URL)))
-            pic_url_imagen_detalle.Image = bmp
-        End If
+        Using wc As New Net.WebClient()
+            ' With an empty URL the picture box keeps the previous image. Otherwise the image is
+            ' downloaded on the UI thread, and the form waits for it.
+            If Not URL = "" Then
+                Try
+                    Dim bmp As Bitmap
+                    bmp = Bitmap.FromStream(New MemoryStream(wc.DownloadData(URL)))
+                    pic_url_imagen_detalle.Image = bmp
+                Catch ex As Exception
+                    ' The picture box keeps the previous image when this one cannot be loaded.
+                End Try
+            End If
+        End Using
         'FIN DE CAPTURA DE IMAGENES
 
 
@@ -554,7 +560,7 @@ Partial Public Class frmBoleteriaEventos
         ' Capacity is rows × seats, with a blank counted as 0. For example, 12 rows and 20 seats
         ' give 240, and a blank seat field gives 0. Any capacity typed by hand is replaced on each
         ' key.
-        val = Convert.ToInt32(IIf(txt_filas.Text = "", 0, txt_filas.Text)) * Convert.ToInt32(IIf(txt_asientos_filas.Text = "", 0, txt_asientos_filas.Text))
+        val = CInt(Fix(Microsoft.VisualBasic.Conversion.Val(txt_filas.Text))) * CInt(Fix(Microsoft.VisualBasic.Conversion.Val(txt_asientos_filas.Text)))
         TXT_cantidad_maximo.Text = val
     End Sub
 
@@ -563,7 +569,7 @@ Partial Public Class frmBoleteriaEventos
     ''' </summary>
     Private Sub txt_asientos_filas_KeyUp(sender As Object, e As KeyEventArgs) Handles txt_asientos_filas.KeyUp
         Dim val As Integer = 0
-        val = Convert.ToInt32(IIf(txt_filas.Text = "", 0, txt_filas.Text)) * Convert.ToInt32(IIf(txt_asientos_filas.Text = "", 0, txt_asientos_filas.Text))
+        val = CInt(Fix(Microsoft.VisualBasic.Conversion.Val(txt_filas.Text))) * CInt(Fix(Microsoft.VisualBasic.Conversion.Val(txt_asientos_filas.Text)))
         TXT_cantidad_maximo.Text = val
     End Sub
 
