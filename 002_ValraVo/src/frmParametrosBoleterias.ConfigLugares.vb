@@ -11,6 +11,7 @@ Partial Public Class frmParametrosBoleterias
     Private Sub DGVBoleterias_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVBoleterias.CellClick
         ' The row comes from CurrentCell, not e.RowIndex. Clicking a header (RowIndex -1)
         ' therefore reloads the row that is already current.
+        If DGVBoleterias.CurrentCell Is Nothing Then Exit Sub
         Dim rowIndexB As Integer = DGVBoleterias.CurrentCell.RowIndex
         Dim row As DataGridViewRow = DGVBoleterias.Rows(rowIndexB)
 
@@ -30,12 +31,16 @@ Partial Public Class frmParametrosBoleterias
         Dim myWebClientLogoEmpresa As New WebClient()
 
         ' With an empty URL the previous logo stays in the picture box. The download runs on the
-        ' UI thread, and a failed download throws out of this handler.
+        ' UI thread, and a failed download clears the logo.
         If MyUrlLogoEmpresa <> "" Then
-            Dim byteArrayLogoEmpresas As Byte() = myWebClientLogoEmpresa.DownloadData(MyUrlLogoEmpresa)
-            Dim mslogo As New MemoryStream(byteArrayLogoEmpresas)
-            Dim bmlogo As Bitmap = DirectCast(Bitmap.FromStream(mslogo), Bitmap)
-            logoempresaclientes.Image = bmlogo
+            Try
+                Dim byteArrayLogoEmpresas As Byte() = myWebClientLogoEmpresa.DownloadData(MyUrlLogoEmpresa)
+                Dim mslogo As New MemoryStream(byteArrayLogoEmpresas)
+                Dim bmlogo As Bitmap = DirectCast(Bitmap.FromStream(mslogo), Bitmap)
+                logoempresaclientes.Image = bmlogo
+            Catch ex As WebException
+                logoempresaclientes.Image = Nothing
+            End Try
         End If
 
         lbltexto_background.Text = row.Cells("url_imagen_background").Value.ToString
@@ -43,10 +48,14 @@ Partial Public Class frmParametrosBoleterias
         Dim myWebClientBackground As New WebClient()
 
         If MyUrlBackground <> "" Then
-            Dim bytePictureBackgrounds As Byte() = myWebClientLogoEmpresa.DownloadData(MyUrlBackground)
-            Dim msbackground As New MemoryStream(bytePictureBackgrounds)
-            Dim bmlogoBackground As Bitmap = DirectCast(Bitmap.FromStream(msbackground), Bitmap)
-            pick_imagen_background.Image = bmlogoBackground
+            Try
+                Dim bytePictureBackgrounds As Byte() = myWebClientLogoEmpresa.DownloadData(MyUrlBackground)
+                Dim msbackground As New MemoryStream(bytePictureBackgrounds)
+                Dim bmlogoBackground As Bitmap = DirectCast(Bitmap.FromStream(msbackground), Bitmap)
+                pick_imagen_background.Image = bmlogoBackground
+            Catch ex As WebException
+                pick_imagen_background.Image = Nothing
+            End Try
         End If
 
         ' ColorTranslator.FromHtml accepts "#RRGGBB" and named colours. The raw text is kept in
@@ -140,10 +149,14 @@ Partial Public Class frmParametrosBoleterias
                 If logoempresaURL <> "" Then
                     ' The preview is downloaded from the returned address, not read from the local
                     ' file, so it shows the stored copy.
-                    Dim byteImageLogoEmpresa As Byte() = myWebClientLogoEmpresa.DownloadData(logoempresaURL)
-                    Dim msIMages As New MemoryStream(byteImageLogoEmpresa)
-                    Dim bmLogoEmpresa As Bitmap = DirectCast(Bitmap.FromStream(msIMages), Bitmap)
-                    Picture_url_imagen_lugar.Image = bmLogoEmpresa
+                    Try
+                        Dim byteImageLogoEmpresa As Byte() = myWebClientLogoEmpresa.DownloadData(logoempresaURL)
+                        Dim msIMages As New MemoryStream(byteImageLogoEmpresa)
+                        Dim bmLogoEmpresa As Bitmap = DirectCast(Bitmap.FromStream(msIMages), Bitmap)
+                        Picture_url_imagen_lugar.Image = bmLogoEmpresa
+                    Catch ex As WebException
+                        Picture_url_imagen_lugar.Image = Nothing
+                    End Try
 
                 End If
 
@@ -180,10 +193,14 @@ Partial Public Class frmParametrosBoleterias
                 Dim myWebClientLogoEmpresa As New WebClient()
 
                 If logoempresaURL <> "" Then
-                    Dim byteImageLogoEmpresa As Byte() = myWebClientLogoEmpresa.DownloadData(logoempresaURL)
-                    Dim msIMages As New MemoryStream(byteImageLogoEmpresa)
-                    Dim bmLogoEmpresa As Bitmap = DirectCast(Bitmap.FromStream(msIMages), Bitmap)
-                    pic_url_imagen_detalle.Image = bmLogoEmpresa
+                    Try
+                        Dim byteImageLogoEmpresa As Byte() = myWebClientLogoEmpresa.DownloadData(logoempresaURL)
+                        Dim msIMages As New MemoryStream(byteImageLogoEmpresa)
+                        Dim bmLogoEmpresa As Bitmap = DirectCast(Bitmap.FromStream(msIMages), Bitmap)
+                        pic_url_imagen_detalle.Image = bmLogoEmpresa
+                    Catch ex As WebException
+                        pic_url_imagen_detalle.Image = Nothing
+                    End Try
 
                 End If
 
@@ -317,6 +334,7 @@ Partial Public Class frmParametrosBoleterias
     End Sub
 
     Private Sub DGV_Config_lugares_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Config_lugares.CellClick
+        If DGV_Config_lugares.CurrentCell Is Nothing Then Exit Sub
         Dim rowIndexB As Integer = DGV_Config_lugares.CurrentCell.RowIndex
         Dim row As DataGridViewRow = DGV_Config_lugares.Rows(rowIndexB)
 
@@ -343,10 +361,14 @@ Partial Public Class frmParametrosBoleterias
 
         ' An empty URL leaves the previous venue picture in place.
         If MyUrl <> "" Then
-            Dim bytePictureImgLugar As Byte() = myWebClient.DownloadData(MyUrl)
-            Dim msA As New MemoryStream(bytePictureImgLugar)
-            Dim bmA As Bitmap = DirectCast(Bitmap.FromStream(msA), Bitmap)
-            Picture_url_imagen_lugar.Image = bmA
+            Try
+                Dim bytePictureImgLugar As Byte() = myWebClient.DownloadData(MyUrl)
+                Dim msA As New MemoryStream(bytePictureImgLugar)
+                Dim bmA As Bitmap = DirectCast(Bitmap.FromStream(msA), Bitmap)
+                Picture_url_imagen_lugar.Image = bmA
+            Catch ex As WebException
+                Picture_url_imagen_lugar.Image = Nothing
+            End Try
         End If
 
 
