@@ -18,20 +18,20 @@ Public Class Login
         '= todas las validaciones que se van a necsitar en esta parte essten como perdonadas "true" sino se comple sera falsa la validacion.
         validacionPro = True
         RspuestaValidacionPro = ""
-        If (Trim(txtpass.Text = "")) Then
+        If (Trim(txtpass.Text) = "") Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar una Contraseña"
         End If
 
 
-        If (Trim(txtuser.Text = "")) Then
+        If (Trim(txtuser.Text) = "") Then
 
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar un Usuario"
         End If
 
 
-        If (Trim(txtclienteWS.Text = "")) Then
+        If (Trim(txtclienteWS.Text) = "") OrElse Not IsNumeric(txtclienteWS.Text) Then
 
             validacionPro = False
             RspuestaValidacionPro = "Comunícate con el soporte técnico Fentabex +506 5555 0100 : REGISTRATE O CONTACTANOS PARA PROPORSIONARTE TU ID CLIENTE FENTABEX"
