@@ -22,11 +22,11 @@ Public Class LoginAutorizacion
     Private Sub ValidarCampos()
         validacionPro = True
         RspuestaValidacionPro = ""
-        If Trim(txtpass.Text = "") Then
+        If Trim(txtpass.Text) = "" Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar una Contraseña"
         End If
-        If Trim(txtuser.Text = "") Then
+        If Trim(txtuser.Text) = "" Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar un Usuario"
         End If
@@ -99,9 +99,11 @@ Public Class LoginAutorizacion
                     usuariosvalidacion = localWS.SelectUSUARIOSActivosFiltro(id_cliente_ws, UsuarioUbicacion, "").Tables(0)
                     For Each user As DataRow In usuariosvalidacion.Rows
                         If user("Password").ToString.ToUpper = txtpass.Text.ToUpper Then
-                            UsuarioRolAutorizador = user("CodRol")
-                            Me.Hide()
-                            Exit Sub
+                            If validaciones.Contains(user("CodRol")) Then
+                                UsuarioRolAutorizador = user("CodRol")
+                                Me.Hide()
+                                Exit Sub
+                            End If
                         End If
                     Next
                     Me.Hide()
