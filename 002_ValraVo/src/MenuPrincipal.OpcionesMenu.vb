@@ -7,6 +7,8 @@ Imports Microsoft.Win32
 Partial Public Class MenuPrincipal
     Inherits System.Windows.Forms.Form
 
+    Private colaImpresionEnProceso As Integer = 0
+
     ''' <summary>
     ''' vCodRol starts empty. Unless it is set before Load, CargarOpcionesMenu matches no role.
     ''' </summary>
@@ -293,7 +295,15 @@ Partial Public Class MenuPrincipal
     ''' </summary>
     Private Sub VerificarColaImpresion()
         Dim instancia As ValraVo.WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-        VerificarColaImpresionSucursal = IIf(FentabexToolsServiceClientInstance.Instancia.ObtenerParametroEmpresaPorClave(id_cliente_ws, "HabilitarProcesoColaImpresion") = "True", True, False)
+        Try
+            VerificarColaImpresionSucursal = IIf(FentabexToolsServiceClientInstance.Instancia.ObtenerParametroEmpresaPorClave(id_cliente_ws, "HabilitarProcesoColaImpresion") = "True", True, False)
+        Catch ex As System.TimeoutException
+            instancia.Abort()
+        Catch ex As ServiceModel.FaultException
+            instancia.Abort()
+        Catch ex As ServiceModel.CommunicationException
+            instancia.Abort()
+        End Try
 
         If VerificarColaImpresionSucursal Then
             Timer3.Interval = SegundosColaImpresionSucursal * 1000
@@ -310,11 +320,18 @@ Partial Public Class MenuPrincipal
     Private Sub ProcesarColaImpresion(sender As Object, e As EventArgs)
         Dim instancia As ValraVo.WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
+            If System.Threading.Interlocked.CompareExchange(colaImpresionEnProceso, 1, 0) <> 0 Then
+                Return
+            End If
             Task.Run(
                 Sub()  'run async func parallely
-                    If Not String.IsNullOrEmpty(IdAcceso) Then
-                        Call ImpresionCola()
-                    End If
+                    Try
+                        If Not String.IsNullOrEmpty(IdAcceso) Then
+                            Call ImpresionCola()
+                        End If
+                    Finally
+                        System.Threading.Interlocked.Exchange(colaImpresionEnProceso, 0)
+                    End Try
                 End Sub)
         Catch ex As System.TimeoutException
             instancia.Abort()
@@ -436,7 +453,7 @@ Partial Public Class MenuPrincipal
                         instanciaTarea.VerificarSesionActiva(id_cliente_ws, UsuarioUbicacion, IdAcceso, FentabexToolsServiceClientInstance.Instancia)
                     Else
                         instanciaTarea.CerrarSesion()
-                        Me.Close()
+                        Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
                     End If
                 End Sub)
         Catch ex As System.TimeoutException
