@@ -55,6 +55,10 @@ Partial Public Class MenuPrincipal
                         End If
                     End If
                 Catch ex As Exception
+                    ' Keep exactly one subscription so the session check runs again on the next resume.
+                    RemoveHandler Microsoft.Win32.SystemEvents.PowerModeChanged, AddressOf OnPowerModeChange
+                    AddHandler Microsoft.Win32.SystemEvents.PowerModeChanged, AddressOf OnPowerModeChange
+                    MsgBox(ex.Message)
                 End Try
             ' Suspend and status changes are ignored.
             Case Else
