@@ -15,6 +15,7 @@ Partial Public Class Utils
     ''' in the Catch at the bottom.
     ''' </summary>
     Public Shared Sub PrintTicketRapido(pData As DataSet, pPagaCon As Decimal, pVuelto As Decimal, pClave As String, Optional pReimpresion As Boolean = False)
+        Try
         Dim _dtPrinc As DataTable = pData.Tables(0)
         Dim _dtResolucion As DataTable = pData.Tables(4)
         ' IIf evaluates both branches, so a new DataTable is built every time. When "Table6" is
@@ -55,7 +56,6 @@ Partial Public Class Utils
             direccionSucursal = _dtResolucion.Rows(0)("DireccionSucursal").ToString
         End If
 
-        Try
             ' Only the exact value "58" selects the narrow *58 methods; any other value prints the
             ' wide layout. Both branches print the same content in the same order, so a change to
             ' one must be copied to the other.
@@ -167,7 +167,7 @@ Partial Public Class Utils
                 _ticketQR.TextoIzquierda58("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
                 ' The placeholder is matched after Trim and ToUpper, so " sin observaciones " is
                 ' also left off the ticket.
-                If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones")) And pData.Tables(2).Rows(0)("observaciones").ToString().Trim().ToUpper() <> "SIN OBSERVACIONES" Then
+                If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString()) And pData.Tables(2).Rows(0)("observaciones").ToString().Trim().ToUpper() <> "SIN OBSERVACIONES" Then
                     _ticketQR.TextoIzquierda58("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                 End If
                 _ticketQR.LineasGuion58()
@@ -332,7 +332,7 @@ Partial Public Class Utils
                 End If
                 _ticketQR.TextoIzquierda("Factura de: " & pData.Tables(2).Rows(0)("condicion_venta"))
                 _ticketQR.TextoIzquierda("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
-                If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones")) And pData.Tables(2).Rows(0)("observaciones").ToString().Trim().ToUpper() <> "SIN OBSERVACIONES" Then
+                If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString()) And pData.Tables(2).Rows(0)("observaciones").ToString().Trim().ToUpper() <> "SIN OBSERVACIONES" Then
                     _ticketQR.TextoIzquierda("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                 End If
                 _ticketQR.LineasGuion()
