@@ -183,7 +183,7 @@ Partial Public Class Utils
 
                     ' Observations reading "SIN OBSERVACIONES", in any letter case and with
                     ' surrounding spaces, count as none.
-                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones")) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
+                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
                         m_Ticket.TextoIzquierda58("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                     End If
                     m_Ticket.LineasGuion58()
@@ -237,7 +237,7 @@ Partial Public Class Utils
                         m_Ticket.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
                         m_Ticket.TextoCentro58("del 20 de junio ")
                         m_Ticket.TextoCentro58("de 2019 de la DGTD v.4.3")
-                    ElseIf ConsecutivoMH <> "0" Then
+                    ElseIf ConsecutivoMH <> "0" And ConsecutivoMH <> "" Then
                         m_Ticket.CambioLinea()
                         m_Ticket.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
                         m_Ticket.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
@@ -367,7 +367,7 @@ Partial Public Class Utils
 
                     m_Ticket.TextoIzquierda("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
 
-                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones")) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
+                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
                         m_Ticket.TextoIzquierda("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                     End If
                     m_Ticket.LineasGuion()
@@ -412,7 +412,7 @@ Partial Public Class Utils
                         m_Ticket.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
                         m_Ticket.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
                         m_Ticket.TextoCentro("de 2019 de la DGTD v.4.3")
-                    ElseIf ConsecutivoMH <> "0" Then
+                    ElseIf ConsecutivoMH <> "0" And ConsecutivoMH <> "" Then
                         m_Ticket.CambioLinea()
                         m_Ticket.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
                         m_Ticket.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
