@@ -99,7 +99,7 @@ Partial Public Class Utils
                     ticket.TextoIzquierda58("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
 
                     'observaciones
-                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones")) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
+                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
                         ticket.TextoIzquierda58("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                     End If
 
@@ -186,7 +186,7 @@ Partial Public Class Utils
                     ticket.TextoIzquierda("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
 
                     'observaciones
-                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones")) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
+                    If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString) And pData.Tables(2).Rows(0)("observaciones").ToString.Trim.ToUpper <> "SIN OBSERVACIONES" Then
                         ticket.TextoIzquierda("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                     End If
 
