@@ -384,7 +384,7 @@ Partial Public Class Utils
                         End If
                     Next
                 Else
-                    ticket.TextoCentro("No hay detalles para mostrar.")
+                    ticket.TextoCentroP258("No hay detalles para mostrar.", Print2)
                 End If
 
                 ticket.LineasGuionP258(Print2)
@@ -459,7 +459,7 @@ Partial Public Class Utils
                         End If
                     Next
                 Else
-                    ticket.TextoCentro("No hay detalles para mostrar.")
+                    ticket.TextoCentroP2("No hay detalles para mostrar.", Print2)
                 End If
 
                 ticket.LineasGuionP2(Print2)
@@ -518,8 +518,8 @@ Partial Public Class Utils
     End Function
 
     Public Shared Function TraerPesoRomana(puerto As String) As String
+        Dim serialPort As New System.IO.Ports.SerialPort()
         Try
-            Dim serialPort As New System.IO.Ports.SerialPort()
 
 
             ' If any scale setting is empty, the whole device configuration is loaded again before
@@ -538,7 +538,7 @@ Partial Public Class Utils
             If VariablesLocales.VG_parity = "None" Then
                 serialPort.Parity = IO.Ports.Parity.None
             Else
-                serialPort.Parity = IO.Ports.Parity.None
+                serialPort.Parity = CType([Enum].Parse(GetType(IO.Ports.Parity), VariablesLocales.VG_parity, True), IO.Ports.Parity)
             End If
 
             'StopBits
@@ -559,6 +559,7 @@ Partial Public Class Utils
         Catch ex As Exception
             ' Any failure, from configuration to the read, ends here and the function returns ""
             ' instead of a weight.
+            If serialPort.IsOpen Then serialPort.Close()
             MsgBox("Error al intentar conectar a la balanza. Detalles: " & ex.Message)
             Return ""
         End Try
