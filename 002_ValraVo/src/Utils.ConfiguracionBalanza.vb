@@ -288,13 +288,14 @@ Partial Public Class Utils
     Public Shared Async Function GetPublicIp() As Task(Of String)
         Task.Run(Function() As Task
                      Try
-                         Dim client As New WebClient
+                         Using client As New WebClient
                          ' An empty reply or any exception, including having no network, falls
                          ' back to GetLocalIp.
                          VariablesLocales.CurrentIPAddress = client.DownloadString("https://ipinfo.io/ip").Replace(" ", "")
                          If String.IsNullOrEmpty(VariablesLocales.CurrentIPAddress) Then
                              VariablesLocales.CurrentIPAddress = GetLocalIp()
                          End If
+                         End Using
                      Catch ex As Exception
                          VariablesLocales.CurrentIPAddress = GetLocalIp()
                      End Try
