@@ -136,8 +136,9 @@ Module VariablesLocales
 
     Public Sub DATAGRIDVIEW_TO_EXCEL(ByVal DGV As DataGridView)
 
-        ' This switches the UI thread to en-US and does not switch it back, so later formatting on
-        ' this thread uses en-US.
+        ' This switches the UI thread to en-US while Excel is driven; the original culture is put
+        ' back at the end.
+        Dim _CulturaOriginal As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.CreateSpecificCulture("en-US")
         'Corregido para que excel no nos lo convierta en formato Numerico
         Dim _ForzarCambio As Boolean = False
@@ -164,11 +165,17 @@ Module VariablesLocales
             appExcel.Visible = True
             wbExcel.Worksheets(1).range("A1").Select()
             wbExcel.Worksheets(1).Paste()
+            ' The spreadsheet stand-in used under Mono is no COM object and holds nothing to release.
+            If Runtime.InteropServices.Marshal.IsComObject(wbExcel) Then Runtime.InteropServices.Marshal.ReleaseComObject(wbExcel)
+            wbExcel = Nothing
+            If Runtime.InteropServices.Marshal.IsComObject(appExcel) Then Runtime.InteropServices.Marshal.ReleaseComObject(appExcel)
+            appExcel = Nothing
 
         End If
         If _ForzarCambio Then
             DGV.MultiSelect = False
         End If
+        Threading.Thread.CurrentThread.CurrentCulture = _CulturaOriginal
     End Sub
     Public Function EmailAddressCheck(ByVal emailAddress As String) As Boolean
         'Verificar si el correo es valido
