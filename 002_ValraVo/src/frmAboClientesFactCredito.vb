@@ -167,6 +167,7 @@ Public Class frmAboClientesFactCredito
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Dates go to the service as text with day first, then month, then a four-digit year;
         ' changing the format string changes what the service receives.
+        If txtFormaPago.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtFormaPago.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
     End Sub
 
@@ -174,6 +175,7 @@ Public Class frmAboClientesFactCredito
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Runs the same filtered query as the Ver button, so every change to the search text makes
         ' one service call with all current filter values.
+        If txtFormaPago.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtFormaPago.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
     End Sub
 
