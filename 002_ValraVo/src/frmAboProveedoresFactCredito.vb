@@ -147,11 +147,13 @@ Public Class frmAboProveedoresFactCredito
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Both combos must have a selected value because SelectedValue.ToString() is called on
         ' each. The 5th of March becomes "05/03/" plus the four-digit year.
+        If txtFormaPago.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Return
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtFormaPago.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Every keystroke makes a service call. Clearing the box sends an empty search text.
+        If txtFormaPago.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Return
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtFormaPago.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 End Class
