@@ -100,6 +100,8 @@ Public Class frmAfiliados
             ' rebinds the grid.
             dst = FentabexToolsServiceClientInstance.Instancia.SelectAfiliadosWSFiltro(VariablesLocales.id_cliente_ws, txtFiltroAfiliados.Text)
             DGVCate.DataSource = dst.Tables(0)
+            DGVCate.Columns("Limite Crédito").DefaultCellStyle.Format = "N2"
+            DGVCate.Columns("Saldo").DefaultCellStyle.Format = "N2"
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.RowsDefaultCellStyle.BackColor = colorDGPRI
