@@ -81,7 +81,12 @@ Public Class frmAperturaCaja
 
             ' Branch, terminal, location and user come from the shared values, not from the
             ' disabled boxes.
-            respuesta = wsrespuesta.ProcesoAperturaCaja(id_cliente_ws, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, CDec(txtmonto.Text), Usuario, ZonaHoraria)
+            Dim montoApertura As Decimal
+            If Not Decimal.TryParse(txtmonto.Text, Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, montoApertura) Then
+                MsgBox("Debe indicar el monto de apertura de Caja Diaria")
+                Exit Sub
+            End If
+            respuesta = wsrespuesta.ProcesoAperturaCaja(id_cliente_ws, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, montoApertura, Usuario, ZonaHoraria)
 
 
             If respuesta = False Then
@@ -138,6 +143,11 @@ Public Class frmAperturaCaja
 
             End If
 
+        End If
+
+        If validadorUsuario Is Nothing Then
+            Me.Dispose()
+            Exit Sub
         End If
 
         ' A till still open, or a daily close not done, blocks the opening.
@@ -277,8 +287,8 @@ Public Class frmAperturaCaja
         End Try
 
 
-        ' When one of the service errors is caught, this returns Nothing, which matches neither
-        ' state tested in Load.
+        ' When one of the service errors is caught, this returns Nothing, which Load treats
+        ' as a refusal.
         Return respuestaCaja
 
     End Function
