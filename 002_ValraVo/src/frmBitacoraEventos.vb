@@ -109,13 +109,13 @@ Public Class frmBitacoraEventos
     End Sub
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
-        ' Requires a user to be selected; with an empty list SelectedValue is Nothing and ToString
-        ' throws. Dates go to the service as day-first text, for example 05/03/2024.
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), txtCodProd.Text)
+        ' With an empty list SelectedValue is Nothing and an empty user text is sent.
+        ' Dates go to the service as day-first text, for example 05/03/2024.
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), Convert.ToString(CBCondicionVenta.SelectedValue), txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Every keystroke sends a full remote query with the current dates, user and text.
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), Convert.ToString(CBCondicionVenta.SelectedValue), txtCodProd.Text)
     End Sub
 End Class
