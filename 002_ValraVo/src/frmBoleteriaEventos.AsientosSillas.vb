@@ -186,7 +186,7 @@ Partial Public Class frmBoleteriaEventos
                     cbk_asientos_pares.Checked = False
                 End If
             Else
-                cbk_asientos_impares.Checked = False
+                cbk_asientos_pares.Checked = False
             End If
 
             'ENVIOHACIENDAHASTAFINALDELEVENTO
@@ -290,6 +290,7 @@ Partial Public Class frmBoleteriaEventos
 
         ' The row comes from the current cell rather than from e, so it follows the grid's
         ' selection.
+        If DGV_Asientos_apagados.CurrentCell Is Nothing Then Exit Sub
         Dim currentRowIndex As Integer = DGV_Asientos_apagados.CurrentCell.RowIndex
         Dim row = DGV_Asientos_apagados.Rows(currentRowIndex)
 
