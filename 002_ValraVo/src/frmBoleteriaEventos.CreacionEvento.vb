@@ -107,8 +107,14 @@ Partial Public Class frmBoleteriaEventos
                 If url_Imagen <> "" Then
                     ' The preview is downloaded back from the returned URL, so it shows the stored
                     ' copy, not the local file.
-                    Dim downloadedImage = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
-                    pick_imagen_evento.Image = downloadedImage
+                    Try
+                        Dim downloadedImage = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
+                        pick_imagen_evento.Image = downloadedImage
+                    Catch ex As WebException
+                        pick_imagen_evento.Image = Nothing
+                    Catch ex As ArgumentException
+                        pick_imagen_evento.Image = Nothing
+                    End Try
                 End If
 
 
@@ -164,8 +170,14 @@ Partial Public Class frmBoleteriaEventos
 
         ' An empty URL leaves the previous picture in the box.
         If url_Imagen <> "" Then
-            Dim downloadedImage As Bitmap = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
-            pick_imagen_evento.Image = downloadedImage
+            Try
+                Dim downloadedImage As Bitmap = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
+                pick_imagen_evento.Image = downloadedImage
+            Catch ex As WebException
+                pick_imagen_evento.Image = Nothing
+            Catch ex As ArgumentException
+                pick_imagen_evento.Image = Nothing
+            End Try
         End If
 
 
@@ -189,7 +201,10 @@ Partial Public Class frmBoleteriaEventos
                                                                         IIf(txt_cod_localiza_evento_afuera.Text = "", 0, txt_cod_localiza_evento_afuera.Text))
 
 
-            ' At least one row is expected, and only the first row is read.
+            ' Only the first row is read. With no row the place fields are left as they are.
+            If ds.Tables(0).Rows.Count = 0 Then
+                Exit Sub
+            End If
             txt_cod_localiza_evento_afuera.Text = ds.Tables(0).Rows(0)("cod_localiza_evento").ToString
             txt_id_localidad_Evento.Text = ds.Tables(0).Rows(0)("id_localidad_Evento").ToString
             txt_cod_localiza_evento.Text = ds.Tables(0).Rows(0)("cod_localiza_evento").ToString
@@ -212,8 +227,14 @@ Partial Public Class frmBoleteriaEventos
 
             ' An empty URL leaves the previous place picture in the box.
             If url_Imagen <> "" Then
-                Dim downloadedImage As Bitmap = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
-                Picture_url_imagen_lugar.Image = downloadedImage
+                Try
+                    Dim downloadedImage As Bitmap = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
+                    Picture_url_imagen_lugar.Image = downloadedImage
+                Catch ex As WebException
+                    Picture_url_imagen_lugar.Image = Nothing
+                Catch ex As ArgumentException
+                    Picture_url_imagen_lugar.Image = Nothing
+                End Try
             End If
 
             ' Same integer-to-CheckState mapping as the event's activo flag.
