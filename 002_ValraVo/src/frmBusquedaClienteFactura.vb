@@ -148,8 +148,27 @@ Public Class frmBusquedaClienteFactura
 
                     Dim dataset As New DataSet
 
-                    Dim dtTarifas As DataSet = clientSoap.SelecttarifasTipoCambio(id_cliente_ws, MonedaGlobal)
-                    ' Only the first row is read; an empty table throws here.
+                    Dim dtTarifas As DataSet = Nothing
+                    Try
+                        dtTarifas = clientSoap.SelecttarifasTipoCambio(id_cliente_ws, MonedaGlobal)
+                    Catch ex As TimeoutException
+                        MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+                        clientSoap.Abort()
+                        Exit Sub
+                    Catch ex As FaultException
+                        MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
+                        clientSoap.Abort()
+                        Exit Sub
+                    Catch ex As CommunicationException
+                        MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
+                        clientSoap.Abort()
+                        Exit Sub
+                    End Try
+                    ' Only the first row is read; with no rows the problem is reported and the form stays open.
+                    If dtTarifas Is Nothing OrElse dtTarifas.Tables.Count = 0 OrElse dtTarifas.Tables(0).Rows.Count = 0 Then
+                        MsgBox("No se encontró el tipo de cambio para la moneda seleccionada.")
+                        Exit Sub
+                    End If
                     Dim tarifaTipoCambio As String = dtTarifas.Tables(0).Rows(0)("tarifa").ToString
                     ' Only the limit is multiplied by the rate; the used amount is subtracted as
                     ' stored. Example: limit 1000, tarifa 2, used 300 gives 1700. The string rate
