@@ -12,10 +12,8 @@ Public Class frmCategoriasES
     ''' </summary>
     Dim frmEditar As Boolean = False
     Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
-        Dim categorias As New frmCategorias
-
-        categorias.Show()
-        Me.Hide()
+        ' Closing raises FormClosed, which reopens the category list.
+        Me.Close()
     End Sub
     Private Sub ProcesarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProcesarToolStripMenuItem.Click
         Dim WS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
