@@ -677,7 +677,7 @@ Public Class frmConfiguracionRecepcionDocumentosCorreo
         Else
             host = tbxHost.Text
         End If
-        Dim paraTodasLocalizaciones = DGVCorreos.CurrentRow.Cells("Para todas las loc. activas").Value = "SI"
+        Dim paraTodasLocalizaciones = DGVCorreos.CurrentRow IsNot Nothing AndAlso DGVCorreos.CurrentRow.Cells("Para todas las loc. activas").Value = "SI"
         Dim puerto As String = tbxPuerto.Text
         Dim usuarioCorreo As String = tbxUsuario.Text
         Dim password As String = tbxPassword.Text
@@ -706,23 +706,23 @@ Public Class frmConfiguracionRecepcionDocumentosCorreo
     Public Async Function ObtenerDataDesdeCorreo(puerto As String, Usuario As String, password As String, localizacion As String, host As String) As Task(Of Boolean)
         Dim myWs As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            If String.IsNullOrEmpty(host) Or String.IsNullOrEmpty(puerto) Or String.IsNullOrEmpty(Usuario) Or String.IsNullOrEmpty(password) Or String.IsNullOrEmpty(localizacion) Then
+            If String.IsNullOrEmpty(host) Or String.IsNullOrEmpty(puerto) Or String.IsNullOrEmpty(Usuario) Or String.IsNullOrEmpty(password) Or String.IsNullOrEmpty(localizacion) OrElse Not Integer.TryParse(puerto, Nothing) Then
                 MsgBox("Por favor seleccione un correo de la lista.", MsgBoxStyle.Exclamation, "Falta información")
                 Return False
             End If
             myWs.RecepcionDocumentos_ObtenerDesdeCorreo(CInt(puerto), Usuario, password, localizacion, host, id_cliente_ws)
         Catch ex As TimeoutException
-            lblloagind.Visible = False
-            btnConectar.Enabled = True
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             myWs.Abort()
+            Return False
         Catch ex As ServiceModel.FaultException
-            lblloagind.Visible = False
-            btnConectar.Enabled = True
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             myWs.Abort()
+            Return False
         Catch ex As ServiceModel.CommunicationException
-            lblloagind.Visible = False
-            btnConectar.Enabled = True
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             myWs.Abort()
+            Return False
         End Try
         Return True
     End Function
