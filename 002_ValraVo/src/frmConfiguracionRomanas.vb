@@ -100,14 +100,17 @@ Public Class frmConfiguracionRomanas
         Dim x As String = txtPuerto.Text
         ' txtPuerto must hold a whole number, and txtDireccionIp an IPv4 address, since the socket
         ' is InterNetwork.
+        Dim server As Socket = Nothing
+        Dim networkStream As NetworkStream = Nothing
+        Try
         Dim Port As Integer = CInt(x)
 
 
         Dim endpoint As New IPEndPoint(IPAddress.Parse(ip), Port)
-        Dim server As New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+        server = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
         ' Connect blocks the UI thread until it connects or fails.
         server.Connect(endpoint)
-        Dim networkStream As New NetworkStream(server)
+        networkStream = New NetworkStream(server)
 
         If networkStream.CanRead Then
             ' In VB, 1024 is the upper bound, so the buffer holds 1025 bytes.
@@ -130,6 +133,12 @@ Public Class frmConfiguracionRomanas
         Else
             MsgBox("No puedes leer desde el NetWorkSteam.")
         End If
+        Catch ex As Exception
+            MsgBox("No se pudo comunicar con la romana : " & ex.Message)
+        Finally
+            If networkStream IsNot Nothing Then networkStream.Close()
+            If server IsNot Nothing Then server.Close()
+        End Try
 
 
 
