@@ -305,7 +305,7 @@ Partial Public Class frmConfiguracionesVarias
             cbk_PrecioFinalDescuentoIncluido.Enabled = True
         End If
         ' Categories must be loaded before CargarProductosSinCabys, which reads
-        ' CBCategorias.SelectedValue and calls ToString on it.
+        ' CBCategorias.SelectedValue and converts it to text.
         CargarCategorias()
         chbxTodasCategorias.Checked = True
         CargarProductosSinCabys()
@@ -313,7 +313,7 @@ Partial Public Class frmConfiguracionesVarias
     End Sub
 
     Private Sub CargarProductosSinCabys()
-        Dim respuesta As DataSet = FentabexToolsServiceClientInstance.Instancia.SelectProductosPVSinCabys(VariablesLocales.id_cliente_ws, CBCategorias.SelectedValue.ToString, filtrarConCabys)
+        Dim respuesta As DataSet = FentabexToolsServiceClientInstance.Instancia.SelectProductosPVSinCabys(VariablesLocales.id_cliente_ws, Convert.ToString(CBCategorias.SelectedValue), filtrarConCabys)
         dgvProductosSinCabys.DataSource = respuesta.Tables.Item(0)
         ' The row count is an Integer and is converted implicitly to the label text.
         lblCantidadActualizar.Text = respuesta.Tables.Item(0).Rows.Count
