@@ -280,6 +280,7 @@ Partial Public Class frmConfiguracionesVarias
 
     Private Sub DG_TiendasOnline_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG_TiendasOnline.CellClick
         'traer el codigo del registro seleccionado
+        If Me.DG_TiendasOnline.CurrentCell Is Nothing Then Exit Sub
         Dim PosicionSeleccionada As Integer = Me.DG_TiendasOnline.CurrentCell.RowIndex
         Dim RowDatos As DataGridViewRow = Me.DG_TiendasOnline.Rows(PosicionSeleccionada)
         Dim clienteWSTienda As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
