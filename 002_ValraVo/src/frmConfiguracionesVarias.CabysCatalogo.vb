@@ -76,9 +76,9 @@ Partial Public Class frmConfiguracionesVarias
                 vistaFPrecio.TabControl1.SelectedIndex = 6
                 vistaFPrecio.TabControl1.SelectedTab = vistaFPrecio.TabControl1.TabPages(6)
             End If
-            ' Show is modeless, so the reload below runs immediately, before any edit in the
-            ' product form is saved.
-            vistaFPrecio.Show()
+            ' ShowDialog is modal, so the reload below runs only after the product form is
+            ' closed.
+            vistaFPrecio.ShowDialog()
             CargarProductosSinCabys()
         End If
     End Sub
