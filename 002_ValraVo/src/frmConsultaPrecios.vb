@@ -184,7 +184,9 @@ Public Class frmConsultaPrecios
                 Ds_forma = ws.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, jkl.ToString)
                 ' Only the first row's "tarifa" is used. Writing it triggers
                 ' txttipocambio_TextChanged.
-                txttipocambio.Text = Ds_forma.Tables(0).Rows(0)("tarifa").ToString
+                If Ds_forma.Tables(0).Rows.Count > 0 Then
+                    txttipocambio.Text = Ds_forma.Tables(0).Rows(0)("tarifa").ToString
+                End If
             End If
 
         Catch ex As TimeoutException
