@@ -38,15 +38,15 @@ Public Class frmCuentasFormasPagoES
 
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +000 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
-            Me.Hide()
+            Me.Close()
             ClienteWsFentabex.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +000 0000 0000 : Problema con el Servidor Dase de Datos : StackTrace")
-            Me.Hide()
+            Me.Close()
             ClienteWsFentabex.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +000 0000 0000 : Problema comunicación : commProblem")
-            Me.Hide()
+            Me.Close()
             ClienteWsFentabex.Abort()
         End Try
     End Sub
