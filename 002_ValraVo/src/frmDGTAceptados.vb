@@ -32,6 +32,7 @@ Public Class frmDGTAceptados
             dtgTiquetes.DataSource = dsGlobal.Tables(0)
             TotalCheckBoxesTickets = dtgTiquetes.RowCount
             TotalCheckedCheckBoxesTickets = 0
+            HeaderCheckBoxTickets.Checked = False
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgTiquetes.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgTiquetes.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -67,6 +68,7 @@ Public Class frmDGTAceptados
             dgvFacturas.DataSource = dsGlobal.Tables(1)
             TotalCheckBoxesFacturas = dgvFacturas.RowCount
             TotalCheckedCheckBoxesFacturas = 0
+            HeaderCheckBoxFacturas.Checked = False
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgvFacturas.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgvFacturas.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -92,6 +94,7 @@ Public Class frmDGTAceptados
             dtgNotas.DataSource = dsGlobal.Tables(2)
             TotalCheckBoxesNotas = dtgNotas.RowCount
             TotalCheckedCheckBoxesNotas = 0
+            HeaderCheckBoxNotas.Checked = False
             dtgNotas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotas.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotas.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -117,6 +120,7 @@ Public Class frmDGTAceptados
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
             TotalCheckBoxesFacturasCompra = dtgFacturasCompra.RowCount
             TotalCheckedCheckBoxesFacturasCompra = 0
+            HeaderCheckBoxFacturasCompra.Checked = False
             dtgFacturasCompra.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgFacturasCompra.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgFacturasCompra.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -142,6 +146,7 @@ Public Class frmDGTAceptados
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
             TotalCheckBoxesNotasDebito = dtgNotasDebito.RowCount
             TotalCheckedCheckBoxesNotasDebito = 0
+            HeaderCheckBoxNotasDebito.Checked = False
             dtgNotasDebito.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotasDebito.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotasDebito.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -178,6 +183,7 @@ Public Class frmDGTAceptados
             dtgTiquetes.DataSource = dsGlobal.Tables(0)
             TotalCheckBoxesTickets = dtgTiquetes.RowCount
             TotalCheckedCheckBoxesTickets = 0
+            HeaderCheckBoxTickets.Checked = False
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgTiquetes.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgTiquetes.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -203,6 +209,7 @@ Public Class frmDGTAceptados
             dgvFacturas.DataSource = dsGlobal.Tables(1)
             TotalCheckBoxesFacturas = dgvFacturas.RowCount
             TotalCheckedCheckBoxesFacturas = 0
+            HeaderCheckBoxFacturas.Checked = False
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgvFacturas.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgvFacturas.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -228,6 +235,7 @@ Public Class frmDGTAceptados
             dtgNotas.DataSource = dsGlobal.Tables(2)
             TotalCheckBoxesNotas = dtgNotas.RowCount
             TotalCheckedCheckBoxesNotas = 0
+            HeaderCheckBoxNotas.Checked = False
             dtgNotas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotas.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotas.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -253,6 +261,7 @@ Public Class frmDGTAceptados
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
             TotalCheckBoxesFacturasCompra = dtgFacturasCompra.RowCount
             TotalCheckedCheckBoxesFacturasCompra = 0
+            HeaderCheckBoxFacturasCompra.Checked = False
             dtgFacturasCompra.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgFacturasCompra.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgFacturasCompra.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -278,6 +287,7 @@ Public Class frmDGTAceptados
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
             TotalCheckBoxesNotasDebito = dtgNotasDebito.RowCount
             TotalCheckedCheckBoxesNotasDebito = 0
+            HeaderCheckBoxNotasDebito.Checked = False
             dtgNotasDebito.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotasDebito.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgNotasDebito.RowsDefaultCellStyle.BackColor = colorDGPRI
@@ -323,6 +333,7 @@ Public Class frmDGTAceptados
     ''' </summary>
     Public Sub ActualizarGrids()
         Me.CargarTiquetesPendientes()
+        If dsGlobal.Tables.Count = 0 Then Exit Sub
         Me.CargarFacturasPendientes()
         Me.CargarNotasCreditoPendientes()
         Me.CargarFacturasCompraPendientes()
@@ -996,7 +1007,7 @@ Public Class frmDGTAceptados
                     Dim correoReceptor As String = String.Empty
                     ' Fetches recipient name and addresses for this one document. Only the first
                     ' row of the result is read, and an empty result throws, which ends the whole
-                    ' batch through the empty Catch with no summary shown.
+                    ' batch and shows the error message in place of the summary.
                     drEmisorReceptor = wcfwolk.SelectCorreosDocumento(id_cliente_ws, row.Cells("id_documentoPVFacturas").Value, "01", "", "", "")
                     ' A row with no stored addresses (DBNull) is listed as failed without trying
                     ' to send.
@@ -1027,7 +1038,7 @@ Public Class frmDGTAceptados
                 MessageBox.Show("Correo enviado satisfactoriamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error de Envío", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1049,7 +1060,7 @@ Public Class frmDGTAceptados
                     If IsDBNull(drEmisorReceptor.Rows(0)("correos_factura")) = False Then
                         correoReceptor = drEmisorReceptor.Rows(0)("correos_factura")
                         Dim enviado As Boolean
-                        enviado = wcfwolk.EnviarCorreo("01", correoReceptor, row.Cells("id_documentoPVNotas").Value, row.Cells("xml_documentoNotas").Value, row.Cells("xml_respuesta_haciendaNotas").Value, row.Cells("num_consecutivoNotas").Value, row.Cells("fecha_utc_nc").Value, "ACEPTADO", row.Cells("claveNotas").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
+                        enviado = wcfwolk.EnviarCorreo("03", correoReceptor, row.Cells("id_documentoPVNotas").Value, row.Cells("xml_documentoNotas").Value, row.Cells("xml_respuesta_haciendaNotas").Value, row.Cells("num_consecutivoNotas").Value, row.Cells("fecha_utc_nc").Value, "ACEPTADO", row.Cells("claveNotas").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
                         If enviado = False Then
                             mostrarMensajeError = True
                             mensajeError = mensajeError & row.Cells("num_consecutivoNotas").Value & Environment.NewLine
@@ -1066,7 +1077,7 @@ Public Class frmDGTAceptados
                 MessageBox.Show("Correo enviado satisfactoriamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error de Envío", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1087,7 +1098,7 @@ Public Class frmDGTAceptados
                     If IsDBNull(drEmisorReceptor.Rows(0)("correos_factura")) = False Then
                         correoReceptor = drEmisorReceptor.Rows(0)("correos_factura")
                         Dim enviado As Boolean
-                        enviado = wcfwolk.EnviarCorreo("01", correoReceptor, row.Cells("id_documentoPVNotasDebito").Value, row.Cells("xml_documentoNotasDebito").Value, row.Cells("xml_respuesta_haciendaNotasDebito").Value, row.Cells("num_consecutivoNotasDebito").Value, row.Cells("fecha_utc_nd").Value, "ACEPTADO", row.Cells("claveNotasDebito").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
+                        enviado = wcfwolk.EnviarCorreo("02", correoReceptor, row.Cells("id_documentoPVNotasDebito").Value, row.Cells("xml_documentoNotasDebito").Value, row.Cells("xml_respuesta_haciendaNotasDebito").Value, row.Cells("num_consecutivoNotasDebito").Value, row.Cells("fecha_utc_nd").Value, "ACEPTADO", row.Cells("claveNotasDebito").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
                         If enviado = False Then
                             mostrarMensajeError = True
                             mensajeError = mensajeError & row.Cells("num_consecutivoNotasDebito").Value & Environment.NewLine
@@ -1104,7 +1115,7 @@ Public Class frmDGTAceptados
                 MessageBox.Show("Correo enviado satisfactoriamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error de Envío", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
