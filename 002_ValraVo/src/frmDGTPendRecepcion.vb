@@ -20,6 +20,7 @@ Public Class frmDGTPendRecepcion
             ' restarts at zero for the new list.
             TotalCheckBoxesTickets = dtgTiquetes.RowCount
             TotalCheckedCheckBoxesTickets = 0
+            If HeaderCheckBoxTickets IsNot Nothing Then HeaderCheckBoxTickets.Checked = False
 
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgTiquetes.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -54,6 +55,7 @@ Public Class frmDGTPendRecepcion
             dtgTiquetes.DataSource = dsGlobal.Tables(0)
             TotalCheckBoxesTickets = dtgTiquetes.RowCount
             TotalCheckedCheckBoxesTickets = 0
+            If HeaderCheckBoxTickets IsNot Nothing Then HeaderCheckBoxTickets.Checked = False
 
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dtgTiquetes.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -102,6 +104,7 @@ Public Class frmDGTPendRecepcion
             ActualizarGrids()
 
         Catch ex As Exception
+            MsgBox("No se pudo actualizar el estado de los documentos seleccionados : " & ex.Message)
         End Try
     End Sub
 
