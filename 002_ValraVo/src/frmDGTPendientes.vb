@@ -72,6 +72,7 @@ Public Class frmDGTPendientes
             ' empty row would be counted too.
             TotalCheckBoxesTickets = dtgTiquetes.RowCount
             TotalCheckedCheckBoxesTickets = 0
+            HeaderCheckBoxTickets.Checked = False
 
             '' Asigna el alineamiento
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -113,6 +114,7 @@ Public Class frmDGTPendientes
             dgvFacturas.DataSource = dsGlobal.Tables(1)
             TotalCheckBoxesFacturas = dgvFacturas.RowCount
             TotalCheckedCheckBoxesFacturas = 0
+            HeaderCheckBoxFacturas.Checked = False
 
             '' Asigna el alineamiento
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -147,6 +149,7 @@ Public Class frmDGTPendientes
             dtgNotas.DataSource = dsGlobal.Tables(2)
             TotalCheckBoxesNotas = dtgNotas.RowCount
             TotalCheckedCheckBoxesNotas = 0
+            HeaderCheckBoxNotas.Checked = False
 
             '' Asigna el alineamiento
             dtgNotas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -181,6 +184,7 @@ Public Class frmDGTPendientes
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
             TotalCheckBoxesFacturasCompra = dtgFacturasCompra.RowCount
             TotalCheckedCheckBoxesFacturasCompra = 0
+            HeaderCheckBoxFacturasCompra.Checked = False
 
             '' Asigna el alineamiento
             dtgFacturasCompra.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -215,6 +219,7 @@ Public Class frmDGTPendientes
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
             TotalCheckBoxesNotasDebito = dtgNotasDebito.RowCount
             TotalCheckedCheckBoxesNotasDebito = 0
+            HeaderCheckBoxNotasDebito.Checked = False
 
             '' Asigna el alineamiento
             dtgNotasDebito.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -257,6 +262,7 @@ Public Class frmDGTPendientes
             dtgTiquetes.DataSource = dsGlobal.Tables(0)
             TotalCheckBoxesTickets = dtgTiquetes.RowCount
             TotalCheckedCheckBoxesTickets = 0
+            HeaderCheckBoxTickets.Checked = False
 
             '' Asigna el alineamiento
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -292,6 +298,7 @@ Public Class frmDGTPendientes
             dgvFacturas.DataSource = dsGlobal.Tables(1)
             TotalCheckBoxesFacturas = dgvFacturas.RowCount
             TotalCheckedCheckBoxesFacturas = 0
+            HeaderCheckBoxFacturas.Checked = False
 
             '' Asigna el alineamiento
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -325,6 +332,7 @@ Public Class frmDGTPendientes
             dtgNotas.DataSource = dsGlobal.Tables(2)
             TotalCheckBoxesNotas = dtgNotas.RowCount
             TotalCheckedCheckBoxesNotas = 0
+            HeaderCheckBoxNotas.Checked = False
 
             '' Asigna el alineamiento
             dtgNotas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -358,6 +366,7 @@ Public Class frmDGTPendientes
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
             TotalCheckBoxesFacturasCompra = dtgFacturasCompra.RowCount
             TotalCheckedCheckBoxesFacturasCompra = 0
+            HeaderCheckBoxFacturasCompra.Checked = False
 
             '' Asigna el alineamiento
             dtgFacturasCompra.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -391,6 +400,7 @@ Public Class frmDGTPendientes
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
             TotalCheckBoxesNotasDebito = dtgNotasDebito.RowCount
             TotalCheckedCheckBoxesNotasDebito = 0
+            HeaderCheckBoxNotasDebito.Checked = False
 
             '' Asigna el alineamiento
             dtgNotasDebito.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -420,6 +430,7 @@ Public Class frmDGTPendientes
     ''' </summary>
     Sub ActualizarGrids()
         CargarTiquetesPendientes()
+        If dsGlobal.Tables.Count < 5 Then Exit Sub
         CargarFacturasPendientes()
         CargarNotasCreditoPendientes()
         CargarFacturasCompraPendientes()
@@ -487,9 +498,10 @@ Public Class frmDGTPendientes
             ' Reloading rebinds every grid, which resets the checked counters to zero.
             ActualizarGrids()
         Catch ex As Exception
-            ' Any exception stops the remaining calls and skips the reload without a message.
-            ' Calls sent before the failure are not repeated, and the grids keep the list shown
-            ' before the click.
+            ' Any exception stops the remaining calls, shows its message and reloads the grids.
+            ' Calls sent before the failure are not repeated.
+            MsgBox("No se pudo completar la consulta de estado de los documentos: " & ex.Message)
+            ActualizarGrids()
             Exit Sub
         End Try
 
