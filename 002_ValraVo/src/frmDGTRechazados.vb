@@ -66,7 +66,7 @@ Public Class frmDGTRechazados
             ' This is the only call in the unfiltered path that fetches data. The other four
             ' loaders bind tables 1 to 4 of whatever DataSet is stored here, so this must run
             ' before them. If it throws, dsGlobal keeps its previous DataSet, which on first load
-            ' is the empty one from the declaration, and the other loaders bind that.
+            ' is the empty one from the declaration, and then the other loaders are skipped.
             dsGlobal = client.SelectDocumentosEnviadosHacienda(id_cliente_ws, "R"c)
             dtgTiquetes.DataSource = dsGlobal.Tables(0)
 
@@ -75,6 +75,7 @@ Public Class frmDGTRechazados
             ' the rows.
             Me.TotalCheckBoxesTickets = dtgTiquetes.RowCount
             Me.TotalCheckedCheckBoxesTickets = 0
+            Me.HeaderCheckBoxTickets.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -115,6 +116,7 @@ Public Class frmDGTRechazados
 
             Me.TotalCheckBoxesFacturas = dgvFacturas.RowCount
             Me.TotalCheckedCheckBoxesFacturas = 0
+            Me.HeaderCheckBoxFacturas.Checked = False
 
             'Se modifica el aspecto de los dtg
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -147,6 +149,7 @@ Public Class frmDGTRechazados
 
             Me.TotalCheckBoxesNotas = dtgNotas.RowCount
             Me.TotalCheckedCheckBoxesNotas = 0
+            Me.HeaderCheckBoxNotas.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgNotas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -179,6 +182,7 @@ Public Class frmDGTRechazados
 
             Me.TotalCheckBoxesFacturasCompra = dtgFacturasCompra.RowCount
             Me.TotalCheckedCheckBoxesFacturasCompra = 0
+            Me.HeaderCheckBoxFacturasCompra.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgFacturasCompra.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -211,6 +215,7 @@ Public Class frmDGTRechazados
 
             Me.TotalCheckBoxesNotasDebito = dtgNotasDebito.RowCount
             Me.TotalCheckedCheckBoxesNotasDebito = 0
+            Me.HeaderCheckBoxNotasDebito.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgNotasDebito.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -247,6 +252,7 @@ Public Class frmDGTRechazados
 
             Me.TotalCheckBoxesTickets = dtgTiquetes.RowCount
             Me.TotalCheckedCheckBoxesTickets = 0
+            Me.HeaderCheckBoxTickets.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgTiquetes.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -280,6 +286,7 @@ Public Class frmDGTRechazados
             dgvFacturas.DataSource = dsGlobal.Tables(1)
             Me.TotalCheckBoxesFacturas = dgvFacturas.RowCount
             Me.TotalCheckedCheckBoxesFacturas = 0
+            Me.HeaderCheckBoxFacturas.Checked = False
 
             'Se modifica el aspecto de los dtg
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -310,6 +317,7 @@ Public Class frmDGTRechazados
             dtgNotas.DataSource = dsGlobal.Tables(2)
             Me.TotalCheckBoxesNotas = dtgNotas.RowCount
             Me.TotalCheckedCheckBoxesNotas = 0
+            Me.HeaderCheckBoxNotas.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgNotas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -340,6 +348,7 @@ Public Class frmDGTRechazados
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
             Me.TotalCheckBoxesFacturasCompra = dtgFacturasCompra.RowCount
             Me.TotalCheckedCheckBoxesFacturasCompra = 0
+            Me.HeaderCheckBoxFacturasCompra.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgFacturasCompra.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -370,6 +379,7 @@ Public Class frmDGTRechazados
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
             Me.TotalCheckBoxesNotasDebito = dtgNotasDebito.RowCount
             Me.TotalCheckedCheckBoxesNotasDebito = 0
+            Me.HeaderCheckBoxNotasDebito.Checked = False
 
             'Se modifica el aspecto de los dtg
             dtgNotasDebito.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -397,6 +407,7 @@ Public Class frmDGTRechazados
         ' Tickets first for the same reason as in ActualizarGrids: the filtered tickets loader is
         ' the only one that fetches.
         CargarTiquetesPendientesfiltros()
+        If dsGlobal.Tables.Count = 0 Then Exit Sub
         CargarFacturasPendientesfiltros()
         CargarNotasCreditoPendientesfiltros()
         CargarNotasDebitoPendientesfiltros()
@@ -408,6 +419,7 @@ Public Class frmDGTRechazados
         ' rebind its tables. Debit notes (table 4) load before purchase invoices (table 3), and
         ' that order does not matter because both read the same set.
         CargarTiquetesPendientes()
+        If dsGlobal.Tables.Count = 0 Then Exit Sub
         CargarFacturasPendientes()
         CargarNotasCreditoPendientes()
         CargarNotasDebitoPendientes()
