@@ -3,15 +3,20 @@ Imports ValraVo.WSwolkPV
 Partial Public Class frmDividirCuentaFactura
     Inherits System.Windows.Forms.Form
 
+    Private errorCargaServicio As Boolean
+
     Private Sub frmDividirCuentaFactura_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim WSToolsSvcProxy As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Dim salidaCajaUsuario As String = ""
 
-        ' If the service call fails, validarCajaUsuario returns Nothing, so neither check below
-        ' matches and loading goes on.
+        ' If the service call fails, validarCajaUsuario returns Nothing and the form closes.
         salidaCajaUsuario = validarCajaUsuario()
+        If salidaCajaUsuario Is Nothing Then
+            Me.Close()
+            Exit Sub
+        End If
 
         ' Only the exact strings "CIERRE DIARIO" and "CERRADA" stop the form. Any other value lets
         ' it load.
@@ -21,16 +26,16 @@ Partial Public Class frmDividirCuentaFactura
                 Dim CierreCaja As New frmCierreCajaUsuario()
                 CierreCaja.ShowDialog()
             End If
-            ' The form is disposed whether or not the daily close was done, so the cashier has to
+            ' The form is closed whether or not the daily close was done, so the cashier has to
             ' open the screen again.
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
         If salidaCajaUsuario = "CERRADA" Then
             MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
             Dim AbrirCaja As New frmAperturaCaja()
             AbrirCaja.ShowDialog()
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 
@@ -42,7 +47,15 @@ Partial Public Class frmDividirCuentaFactura
             ' This creates the new invoice header and sets id_facturaPVNueva before the parent's
             ' products are loaded.
             CargarEncabezadoFactura()
+            If errorCargaServicio Then
+                Me.Close()
+                Exit Sub
+            End If
             CargarProductosFacturaPadre()
+            If errorCargaServicio Then
+                Me.Close()
+                Exit Sub
+            End If
 
             'BOTONES DESABILITADOS 
             btnImprimir.Enabled = False
@@ -70,7 +83,7 @@ Partial Public Class frmDividirCuentaFactura
             traertarifastotales()
 
             ' This must run after CargarProductosFacturaPadre binds the parent grid. If that load
-            ' failed, the parent grid has no columns to copy and the new grid stays empty.
+            ' failed, the form closes before reaching this point.
             For Each columna As DataGridViewColumn In DGVFacturaPadre.Columns
                 DGVFacturaNueva.Columns.Add(columna.Clone)
             Next
@@ -134,14 +147,17 @@ Partial Public Class frmDividirCuentaFactura
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
             WSToolsSvcProxy.Abort()
+            errorCargaServicio = True
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
             WSToolsSvcProxy.Abort()
+            errorCargaServicio = True
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             Me.Hide()
             WSToolsSvcProxy.Abort()
+            errorCargaServicio = True
         End Try
     End Sub
     Private Sub GuardarRelacionVentaVendedor()
@@ -192,14 +208,17 @@ Partial Public Class frmDividirCuentaFactura
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
             WSToolsSvcProxy.Abort()
+            errorCargaServicio = True
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
             WSToolsSvcProxy.Abort()
+            errorCargaServicio = True
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             Me.Hide()
             WSToolsSvcProxy.Abort()
+            errorCargaServicio = True
         End Try
     End Sub
     Private Function validarCajaUsuario() As String
