@@ -255,11 +255,11 @@ Partial Public Class frmDividirCuentaFactura
 
     ''' <summary>
     ''' Only one grid holds a selection at a time. ClearSelection on the other grid can raise that
-    ''' grid's SelectionChanged handler, which clears this grid in turn. Any change to either
-    ''' handler must keep that in mind.
+    ''' grid's SelectionChanged handler, so each handler clears the other grid only while its own
+    ''' grid holds a selection. Any change to either handler must keep that in mind.
     ''' </summary>
     Private Sub DGVFacturaPadre_SelectionChanged(sender As Object, e As EventArgs) Handles DGVFacturaPadre.SelectionChanged
-        DGVFacturaNueva.ClearSelection()
+        If DGVFacturaPadre.SelectedRows.Count > 0 Then DGVFacturaNueva.ClearSelection()
         btnDevolverTotal.Enabled = False
         btnDevolverUnidad.Enabled = False
         btnQuitarManual.Enabled = True
@@ -298,7 +298,7 @@ Partial Public Class frmDividirCuentaFactura
     End Sub
 
     Private Sub DGVFacturaNueva_SelectionChanged(sender As Object, e As EventArgs) Handles DGVFacturaNueva.SelectionChanged
-        DGVFacturaPadre.ClearSelection()
+        If DGVFacturaNueva.SelectedRows.Count > 0 Then DGVFacturaPadre.ClearSelection()
         btnQuitarTotal.Enabled = False
         btnQuitarUnidad.Enabled = False
         btnQuitarManual.Enabled = False
