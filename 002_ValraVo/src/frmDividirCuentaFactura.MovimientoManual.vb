@@ -125,6 +125,9 @@ Partial Public Class frmDividirCuentaFactura
 
     Private Sub frmDividirCuentaFactura_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
+        ' A form closed by its Load before the products were loaded has no split to undo.
+        If DTFacturaNueva Is Nothing Then Return
+
         ' Only "N" takes the cancel path that undoes the split; any other value, including an
         ' unset field, goes to the plain close path below.
         If vIndFacturaDividida = "N" Then
@@ -246,7 +249,7 @@ Partial Public Class frmDividirCuentaFactura
 
         tbxCantidadManual.Focus()
         ' Decrementing stops at 1, and an empty box is left as it is.
-        If String.IsNullOrEmpty(tbxCantidadManual.Text) Or tbxCantidadManual.Text = "1" Then
+        If String.IsNullOrEmpty(tbxCantidadManual.Text) OrElse CType(tbxCantidadManual.Text, Integer) <= 1 Then
             Return
         End If
 
@@ -255,9 +258,10 @@ Partial Public Class frmDividirCuentaFactura
 
     Private Sub btnQuitarManual_Click(sender As Object, e As EventArgs) Handles btnQuitarManual.Click
 
-        ' Only "" and "0" are rejected here. The other limit is checked against the selected row
-        ' below.
-        If tbxCantidadManual.Text = "" Or tbxCantidadManual.Text = "0" Then
+        ' Empty, non-numeric and non-positive amounts are rejected here. The other limit is checked
+        ' against the selected row below.
+        Dim vCantidadValida As Decimal
+        If Not Decimal.TryParse(tbxCantidadManual.Text, vCantidadValida) OrElse vCantidadValida <= 0 Then
             MsgBox("La cantidad debe ser mayor a cero.", vbExclamation)
             Return
         End If
@@ -269,7 +273,7 @@ Partial Public Class frmDividirCuentaFactura
             Return
         End If
 
-        Dim vCantidadManual As Decimal = tbxCantidadManual.Text
+        Dim vCantidadManual As Decimal = vCantidadValida
         ' Cells(3) is taken as the quantity column and Cells(1) as the product code. The grid's
         ' column order must match the table.
         Dim vCantidadPadre As Decimal = DGVSelectedRow(0).Cells(3).Value.ToString()
@@ -342,7 +346,8 @@ Partial Public Class frmDividirCuentaFactura
 
     Private Sub btnDevolverManual_Click(sender As Object, e As EventArgs) Handles btnDevolverManual.Click
 
-        If tbxCantidadManual.Text = "" Or tbxCantidadManual.Text = "0" Then
+        Dim vCantidadValida As Decimal
+        If Not Decimal.TryParse(tbxCantidadManual.Text, vCantidadValida) OrElse vCantidadValida <= 0 Then
             MsgBox("La cantidad debe ser mayor a cero.", vbExclamation)
             Return
         End If
@@ -354,7 +359,7 @@ Partial Public Class frmDividirCuentaFactura
             Return
         End If
 
-        Dim vCantidadManual As Decimal = tbxCantidadManual.Text
+        Dim vCantidadManual As Decimal = vCantidadValida
         ' Here the limit is the selected row's quantity on the new invoice.
         Dim vCantidadPadre As Decimal = DGVSelectedRow(0).Cells(3).Value.ToString()
 
@@ -394,12 +399,6 @@ Partial Public Class frmDividirCuentaFactura
             rowsFactPadre2.Item("Precio Ingresado") = vrowPFN.Item("Precio Ingresado")
             DTFacturaPadre.Rows.Add(rowsFactPadre2)
 
-            ' The box is cleared and the buttons disabled only when a parent row has to be
-            ' created. When the quantity merges into an existing parent row, the entered amount
-            ' stays in the box.
-            tbxCantidadManual.Text = ""
-            btnQuitarManual.Enabled = False
-            btnDevolverManual.Enabled = False
         End If
 
         ' As with the forward move, the line on the new invoice is removed once it reaches zero.
@@ -410,6 +409,11 @@ Partial Public Class frmDividirCuentaFactura
 
         DGVFacturaPadre.DataSource = DTFacturaPadre
         DGVFacturaNueva.DataSource = DTFacturaNueva
+
+        ' The box is cleared and the buttons disabled after every return.
+        tbxCantidadManual.Text = ""
+        btnQuitarManual.Enabled = False
+        btnDevolverManual.Enabled = False
         ProcesarMovimiento()
 
     End Sub
