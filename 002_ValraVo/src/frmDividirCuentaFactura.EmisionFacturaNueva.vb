@@ -115,6 +115,9 @@ Partial Public Class frmDividirCuentaFactura
         ' Totals must be loaded before payment, because FinalizarPagoFacturaNueva reads
         ' lbltotaltotal.Text as the amount to charge.
         traertarifastotales()
+        If Not totalesCargados Then
+            Exit Sub
+        End If
         FinalizarPagoFacturaNueva()
         GuardarRelacionVentaVendedor()
 
@@ -214,7 +217,9 @@ Partial Public Class frmDividirCuentaFactura
         txtnombreCliente.Enabled = False
         btnImpuestoServ.Enabled = False
     End Sub
+    Private totalesCargados As Boolean = False
     Private Sub traertarifastotales()
+        totalesCargados = False
         Dim proxy As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         ' Only WCF timeout, fault and communication errors are caught. An empty totals table
         ' throws out of this method.
@@ -231,6 +236,7 @@ Partial Public Class frmDividirCuentaFactura
             'Calcular total otras monedas.
 
             CargarTotalesOtrasMonedas()
+            totalesCargados = True
 
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
