@@ -203,8 +203,8 @@ Partial Public Class frmDividirCuentaFactura
                     id_tipoidentificacion_nueva = frmBusquedaSolonombreCliente.valuecoditipocedula
                     identificacion_cliente_nueva = frmBusquedaSolonombreCliente.valuecedulacliente
 
-                    ' creditoClienteDisponible is not recomputed on this path. It holds the result
-                    ' of the last search that set it.
+                    'verificamos el disponible del credito del cliente.
+                    creditoClienteDisponible = IIf(frmBusquedaSolonombreCliente.valueMontoDisponibleCredito >= 0, True, False)
                     If creditoClienteDisponible = False Then
 
                         If ValidacionesCreditoFacturaActivas() AndAlso ((VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
