@@ -5,7 +5,7 @@ Partial Public Class frmDividirCuentaFactura
     Private Sub btnImpuestoServ_Click(sender As Object, e As EventArgs) Handles btnImpuestoServ.Click
         ' The service-tax amount is the subtotal times the ISW percentage. For example, a subtotal
         ' of 10000 with ISW "10" gives 1000.
-        Dim calculo As Decimal = CDec(lblsubtotal2.Text) * (CDec(ISW) / 100)
+        Dim calculo As Decimal = If(lblsubtotal2.Text = "", 0D, CDec(lblsubtotal2.Text)) * (CDec(ISW) / 100)
         Dim dr As DataRow
         ' On the first press the ISW line is added on the server. Later presses remove it and add
         ' it again, so the amount follows the current subtotal.
@@ -27,19 +27,23 @@ Partial Public Class frmDividirCuentaFactura
                     traertarifastotales()
                 Else
                     MsgBox("MENSAJE:" & mistring.ToString)
+                    Return
                 End If
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : " & "Problema con el TIEMPO de espera de la conexión. : " & "timeProblem")
                 Me.Hide()
                 proxy.Abort()
+                Return
             Catch ex As FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : " & "Problema con el Servidor Dase de Datos : " & "StackTrace")
                 Me.Hide()
                 proxy.Abort()
+                Return
             Catch ex As CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : " & "Problema comunicación : " & "commProblem")
                 Me.Hide()
                 proxy.Abort()
+                Return
             End Try
         Else
             Dim proxy2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -51,19 +55,23 @@ Partial Public Class frmDividirCuentaFactura
                     traertarifastotales()
                 Else
                     MsgBox("MENSAJE:" & mistring.ToString)
+                    Return
                 End If
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : " & "Problema con el TIEMPO de espera de la conexión. : " & "timeProblem")
                 Me.Hide()
                 proxy2.Abort()
+                Return
             Catch ex As FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : " & "Problema con el Servidor Dase de Datos : " & "StackTrace")
                 Me.Hide()
                 proxy2.Abort()
+                Return
             Catch ex As CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : " & "Problema comunicación : " & "commProblem")
                 Me.Hide()
                 proxy2.Abort()
+                Return
             End Try
             Dim proxy As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
@@ -349,8 +357,9 @@ Partial Public Class frmDividirCuentaFactura
         ' rebuilt.
         traertarifastotales()
         GuardarRelacionVentaVendedor()
-        ' The service-tax button stays available only while the new invoice has lines.
-        If DTFacturaNueva.Rows.Count > 0 Then
+        ' The service-tax button stays available only while the new invoice has lines and a
+        ' service-tax percentage is configured.
+        If DTFacturaNueva.Rows.Count > 0 AndAlso ISW <> "" Then
             btnImpuestoServ.Enabled = True
         Else
             btnImpuestoServ.Enabled = False
