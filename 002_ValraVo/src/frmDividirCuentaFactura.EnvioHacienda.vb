@@ -373,10 +373,12 @@ Partial Public Class frmDividirCuentaFactura
                                 resul = cliente.NotificationMailSimplificado("01", correoJson, id_facturaPVNueva, id_facturaPVNueva, DateTime.Now.ToString, dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                             Else
                                 MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
                             End If
 
                         ElseIf dtFactura.Rows(0)("estado") = "RECHAZADO" Then
                             MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
                         Else
                             ' All document data is taken from the first returned row only.
                             resul = cliente.NotificationMail("01", correoJson, id_facturaPVNueva, dtFactura.Rows(0)("xml_documento"), dtFactura.Rows(0)("xml_respuesta_hacienda"), dtFactura.Rows(0)("num_consecutivo"), dtFactura.Rows(0)("fecha_envio"), dtFactura.Rows(0)("estado"), dtFactura.Rows(0)("clave"), dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
