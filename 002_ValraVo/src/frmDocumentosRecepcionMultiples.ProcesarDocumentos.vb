@@ -26,54 +26,69 @@ Partial Public Class frmDocumentosRecepcionMultiples
                 ' combos get Nothing, which throws and stops the batch at this row.
                 ' Convert.ToDecimal parses the percentage text with the current culture.
                 lblRespuesta.Text = ProcesarMasivo(txtArchivo.Text, cmbTipoMensaje.SelectedValue, txtDetalleMensaje.Text, checkEsGasto.Checked, cmbCondicionImpuesto.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje.SelectedValue.ToString))
+                If Not lblRespuesta.Text.EndsWith(" - Error") Then txtDetalleMensaje.Text = ""
             End If
             If txtArchivo2.Text <> "" And txtDetalleMensaje2.Text <> "" Then
                 lblRespuesta2.Text = ProcesarMasivo(txtArchivo2.Text, cmbTipoMensaje2.SelectedValue, txtDetalleMensaje2.Text, checkEsGasto2.Checked, cmbCondicionImpuesto2.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje2.SelectedValue.ToString))
+                If Not lblRespuesta2.Text.EndsWith(" - Error") Then txtDetalleMensaje2.Text = ""
             End If
             If txtArchivo3.Text <> "" And txtDetalleMensaje3.Text <> "" Then
                 lblRespuesta3.Text = ProcesarMasivo(txtArchivo3.Text, cmbTipoMensaje3.SelectedValue, txtDetalleMensaje3.Text, checkEsGasto3.Checked, cmbCondicionImpuesto3.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje3.SelectedValue.ToString))
+                If Not lblRespuesta3.Text.EndsWith(" - Error") Then txtDetalleMensaje3.Text = ""
             End If
             If txtArchivo4.Text <> "" And txtDetalleMensaje4.Text <> "" Then
                 lblRespuesta4.Text = ProcesarMasivo(txtArchivo4.Text, cmbTipoMensaje4.SelectedValue, txtDetalleMensaje4.Text, checkEsGasto4.Checked, cmbCondicionImpuesto4.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje4.SelectedValue.ToString))
+                If Not lblRespuesta4.Text.EndsWith(" - Error") Then txtDetalleMensaje4.Text = ""
             End If
 
 
             If txtArchivo5.Text <> "" And txtDetalleMensaje5.Text <> "" Then
                 lblRespuesta5.Text = ProcesarMasivo(txtArchivo5.Text, cmbTipoMensaje5.SelectedValue, txtDetalleMensaje5.Text, checkEsGasto5.Checked, cmbCondicionImpuesto5.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje5.SelectedValue.ToString))
+                If Not lblRespuesta5.Text.EndsWith(" - Error") Then txtDetalleMensaje5.Text = ""
             End If
             If txtArchivo6.Text <> "" And txtDetalleMensaje6.Text <> "" Then
                 lblRespuesta6.Text = ProcesarMasivo(txtArchivo6.Text, cmbTipoMensaje6.SelectedValue, txtDetalleMensaje6.Text, checkEsGasto6.Checked, cmbCondicionImpuesto6.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje6.SelectedValue.ToString))
+                If Not lblRespuesta6.Text.EndsWith(" - Error") Then txtDetalleMensaje6.Text = ""
             End If
             If txtArchivo7.Text <> "" And txtDetalleMensaje7.Text <> "" Then
                 lblRespuesta7.Text = ProcesarMasivo(txtArchivo7.Text, cmbTipoMensaje7.SelectedValue, txtDetalleMensaje7.Text, checkEsGasto7.Checked, cmbCondicionImpuesto7.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje7.SelectedValue.ToString))
+                If Not lblRespuesta7.Text.EndsWith(" - Error") Then txtDetalleMensaje7.Text = ""
             End If
             If txtArchivo8.Text <> "" And txtDetalleMensaje8.Text <> "" Then
                 lblRespuesta8.Text = ProcesarMasivo(txtArchivo8.Text, cmbTipoMensaje8.SelectedValue, txtDetalleMensaje8.Text, checkEsGasto8.Checked, cmbCondicionImpuesto8.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje8.SelectedValue.ToString))
+                If Not lblRespuesta8.Text.EndsWith(" - Error") Then txtDetalleMensaje8.Text = ""
             End If
             If txtArchivo9.Text <> "" And txtDetalleMensaje9.Text <> "" Then
                 lblRespuesta9.Text = ProcesarMasivo(txtArchivo9.Text, cmbTipoMensaje9.SelectedValue, txtDetalleMensaje9.Text, checkEsGasto9.Checked, cmbCondicionImpuesto9.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje9.SelectedValue.ToString))
+                If Not lblRespuesta9.Text.EndsWith(" - Error") Then txtDetalleMensaje9.Text = ""
             End If
 
 
             If txtArchivo10.Text <> "" And txtDetalleMensaje10.Text <> "" Then
                 lblRespuesta10.Text = ProcesarMasivo(txtArchivo10.Text, cmbTipoMensaje10.SelectedValue, txtDetalleMensaje10.Text, checkEsGasto10.Checked, cmbCondicionImpuesto10.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje10.SelectedValue.ToString))
+                If Not lblRespuesta10.Text.EndsWith(" - Error") Then txtDetalleMensaje10.Text = ""
             End If
             If txtArchivo11.Text <> "" And txtDetalleMensaje11.Text <> "" Then
                 lblRespuesta11.Text = ProcesarMasivo(txtArchivo11.Text, cmbTipoMensaje11.SelectedValue, txtDetalleMensaje11.Text, checkEsGasto11.Checked, cmbCondicionImpuesto11.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje11.SelectedValue.ToString))
+                If Not lblRespuesta11.Text.EndsWith(" - Error") Then txtDetalleMensaje11.Text = ""
             End If
             If txtArchivo12.Text <> "" And txtDetalleMensaje12.Text <> "" Then
                 lblRespuesta12.Text = ProcesarMasivo(txtArchivo12.Text, cmbTipoMensaje12.SelectedValue, txtDetalleMensaje12.Text, checkEsGasto12.Checked, cmbCondicionImpuesto12.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje12.SelectedValue.ToString))
+                If Not lblRespuesta12.Text.EndsWith(" - Error") Then txtDetalleMensaje12.Text = ""
             End If
             If txtArchivo13.Text <> "" And txtDetalleMensaje13.Text <> "" Then
                 lblRespuesta13.Text = ProcesarMasivo(txtArchivo13.Text, cmbTipoMensaje13.SelectedValue, txtDetalleMensaje13.Text, checkEsGasto13.Checked, cmbCondicionImpuesto13.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje13.SelectedValue.ToString))
+                If Not lblRespuesta13.Text.EndsWith(" - Error") Then txtDetalleMensaje13.Text = ""
             End If
             If txtArchivo14.Text <> "" And txtDetalleMensaje14.Text <> "" Then
                 lblRespuesta14.Text = ProcesarMasivo(txtArchivo14.Text, cmbTipoMensaje14.SelectedValue, txtDetalleMensaje14.Text, checkEsGasto14.Checked, cmbCondicionImpuesto14.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje14.SelectedValue.ToString))
+                If Not lblRespuesta14.Text.EndsWith(" - Error") Then txtDetalleMensaje14.Text = ""
             End If
 
 
             If txtArchivo15.Text <> "" And txtDetalleMensaje15.Text <> "" Then
                 lblRespuesta15.Text = ProcesarMasivo(txtArchivo15.Text, cmbTipoMensaje15.SelectedValue, txtDetalleMensaje15.Text, checkEsGasto15.Checked, cmbCondicionImpuesto15.SelectedValue.ToString, Convert.ToDecimal(cbmPorcentaje15.SelectedValue.ToString))
+                If Not lblRespuesta15.Text.EndsWith(" - Error") Then txtDetalleMensaje15.Text = ""
             End If
 
         Catch ex As Exception
