@@ -90,7 +90,20 @@ Public Class frmExoneracionFactura
 
         ' Only the customer ID and authorization code are sent. The type, institution and date the
         ' cashier entered do not affect the result.
-        Dim response As Dictionary(Of String, String) = serviceClient.ValidarExoneracion(Me.cedula, codigoAutorizacionExoneracion)
+        Dim response As Dictionary(Of String, String) = Nothing
+        Try
+            response = serviceClient.ValidarExoneracion(Me.cedula, codigoAutorizacionExoneracion)
+        Catch ex As TimeoutException
+            MsgBox("Problema con el TIEMPO de espera de la conexión. : timeProblem", , "Error en Validación")
+            exoneracionImpuestoActivo = False
+            serviceClient.Abort()
+            Exit Sub
+        Catch ex As ServiceModel.CommunicationException
+            MsgBox("Problema comunicación : commProblem", , "Error en Validación")
+            exoneracionImpuestoActivo = False
+            serviceClient.Abort()
+            Exit Sub
+        End Try
 
         Select Case response.Item("status").ToString
             Case "0"
@@ -131,7 +144,7 @@ Public Class frmExoneracionFactura
         End If
         Dim porcentaje As Integer = 0
         If txtPorcentaje.Text <> "" Then
-            porcentaje = Convert.ToInt32(txtPorcentaje.Text)
+            Integer.TryParse(txtPorcentaje.Text, porcentaje)
         End If
 
         ' Each failing check overwrites the message, so only the last failure found is returned.
@@ -152,7 +165,7 @@ Public Class frmExoneracionFactura
     Private Sub txtPorcentaje_KeyUp(sender As Object, e As KeyEventArgs) Handles txtPorcentaje.KeyUp
         Dim porcentaje As Integer = 0
         If txtPorcentaje.Text <> "" Then
-            porcentaje = Convert.ToInt32(txtPorcentaje.Text)
+            Integer.TryParse(txtPorcentaje.Text, porcentaje)
         End If
 
         ' This warns only above 100. The stricter 13% limit is enforced in validarCampos.
