@@ -71,7 +71,15 @@ Public Class frmExoneracionFacturaLocal
             dict.Add("status", "1")
             dict.Add("mensaje", "Exoneración activada correctamente, recuerde que los datos sin conexión no han sido validados con Hacienda.")
         Else
-            dict = cliente.ValidarExoneracion(cedula, codigoAutorizacionExoneracion)
+            Try
+                dict = cliente.ValidarExoneracion(cedula, codigoAutorizacionExoneracion)
+            Catch x As TimeoutException
+                MsgBox("Problema con el tiempo de espera de la conexión.", MsgBoxStyle.OkOnly, "Error en Validación")
+                Exit Sub
+            Catch ex As ServiceModel.CommunicationException
+                MsgBox("Problema de comunicación con el servicio.", MsgBoxStyle.OkOnly, "Error en Validación")
+                Exit Sub
+            End Try
         End If
 
         Select Case dict("status").ToString()
@@ -125,7 +133,7 @@ Public Class frmExoneracionFacturaLocal
 
         Dim cant As Integer = 0
         If (txtPorcentaje.Text <> "") Then
-            cant = Convert.ToInt32(txtPorcentaje.Text)
+            Integer.TryParse(txtPorcentaje.Text, cant)
         End If
         If (cant > 13 Or cant < 1) Then
             message = "El porcentaje de exoneración debe ser entre 1% y 13%"
@@ -141,7 +149,7 @@ Public Class frmExoneracionFacturaLocal
     Private Sub txtPorcentaje_KeyUp(sender As Object, e As KeyEventArgs) Handles txtPorcentaje.KeyUp
         Dim cant As Integer = 0
         If (txtPorcentaje.Text <> "") Then
-            cant = Convert.ToInt32(txtPorcentaje.Text)
+            Integer.TryParse(txtPorcentaje.Text, cant)
         End If
 
         If (cant > 100) Then
