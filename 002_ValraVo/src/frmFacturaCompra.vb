@@ -1252,6 +1252,7 @@ Public Class frmFacturaCompra
         If e.KeyCode = Keys.Delete Then
             e.Handled = True
             Dim DGV = DirectCast(sender, DataGridView)
+            If DGV.CurrentRow Is Nothing Then Exit Sub
             Dim FilaActual = DGV.CurrentRow.Index
             Dim KNA As FentabexToolsServiceClient
             KNA = FentabexToolsServiceClientInstance.Instancia
@@ -1300,9 +1301,10 @@ Public Class frmFacturaCompra
         End If
     End Sub
     Private Sub btn_pantallanueva_Click(sender As Object, e As EventArgs) Handles btn_pantallanueva.Click
-        ' Close runs FormClosing with its prompt, and the new form is shown even if the answer was
-        ' No.
+        ' Close runs FormClosing with its prompt, and the new form is shown only if this one was
+        ' closed.
         Close()
+        If Not Me.IsDisposed Then Exit Sub
         UsuarioRolAutorizador = "03"
         Dim VFacturav As New frmFacturaCompra
         VFacturav.Show()
@@ -1466,8 +1468,17 @@ Public Class frmFacturaCompra
 
             End Select
 
+        Catch ex As TimeoutException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+            WS.Abort()
+        Catch ex As ServiceModel.FaultException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
+            WS.Abort()
+        Catch ex As ServiceModel.CommunicationException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
+            WS.Abort()
         Catch ex As Exception
-
+            MsgBox("No se pudo consultar el estado del documento: " + ex.Message)
         End Try
 
     End Sub
