@@ -35,6 +35,9 @@ Partial Public Class frmFacturaCompraVer
         Dim vRespuestaCaja As String = ""
 
         vRespuestaCaja = validarCajaUsuario()
+        If vRespuestaCaja Is Nothing Then
+            Exit Sub
+        End If
         If vRespuestaCaja = "CIERRE DIARIO" Then
             If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Dim nuevoform As New frmCierreCajaUsuario
@@ -84,6 +87,7 @@ Partial Public Class frmFacturaCompraVer
                     lblmontoPE.Text = 0
                     LblNEWMonto.Text = 0
                 End If
+                frmfinalizarcompra.Dispose()
                 ' The invoice is reloaded even when the payment is not complete, since a partial
                 ' payment may have been saved.
                 traerDatosVerFactura()
