@@ -63,7 +63,7 @@ Public Class frmFacturaCreditoClientes
         ' placeholder row.
         If Me.DGVEntradaSalida.RowCount <> 0 Then
             Dim i As Integer
-            i = Me.DGVEntradaSalida.CurrentCell.RowIndex
+            If Me.DGVEntradaSalida.CurrentCell IsNot Nothing Then i = Me.DGVEntradaSalida.CurrentCell.RowIndex
             Dim dtrwV As DataGridViewRow
             dtrwV = Me.DGVEntradaSalida.Rows(i)
 
@@ -151,11 +151,12 @@ Public Class frmFacturaCreditoClientes
             Dim dtrw As DataGridViewRow
             dtrw = Me.DGVEntradaSalida.Rows(i)
 
-            Dim frm As New frmFacturaVentaVer
-            ' Cells 0, 2, 3 and 4 are passed by position and must match the order CargarEditar
-            ' expects.
-            frm.CargarEditar(CInt(dtrw.Cells(0).Value), CStr(dtrw.Cells(2).Value), CStr(dtrw.Cells(3).Value), CStr(dtrw.Cells(4).Value))
-            frm.ShowDialog()
+            Using frm As New frmFacturaVentaVer
+                ' Cells 0, 2, 3 and 4 are passed by position and must match the order CargarEditar
+                ' expects.
+                frm.CargarEditar(CInt(dtrw.Cells(0).Value), CStr(dtrw.Cells(2).Value), CStr(dtrw.Cells(3).Value), CStr(dtrw.Cells(4).Value))
+                frm.ShowDialog()
+            End Using
             ' Reloads with the unfiltered call, so any date, currency or search filter is dropped
             ' after a payment is recorded.
             CargarGrid(VariablesLocales.id_cliente_ws)
