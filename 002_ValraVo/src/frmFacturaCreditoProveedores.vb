@@ -56,7 +56,7 @@ Public Class frmFacturaCreditoProveedores
         Me.lblVVTotalVentaNeta.Text = 0
         ' Nothing for an Integer is 0, so this checks that the grid has at least one row.
         If Me.DGVEntradaSalida.RowCount <> Nothing Then
-            Dim indiceF As Integer = Me.DGVEntradaSalida.CurrentCell.RowIndex
+            Dim indiceF As Integer = If(Me.DGVEntradaSalida.CurrentCell Is Nothing, 0, Me.DGVEntradaSalida.CurrentCell.RowIndex)
             Dim indiceFila As DataGridViewRow = DGVEntradaSalida.Rows.Item(indiceF)
             Dim contadorRegistros, totalCAJA, totalDESCUENTO, totalNETO As Decimal
             contadorRegistros = Nothing
