@@ -659,6 +659,9 @@ Public Class frmFacturaFinalizarPago
                             vGlobalClave = "0"
                         End If
                         'Cambio Ticket Rapido
+                        If Not vGlobalEsExpress Then
+                            DTInform.Tables.Remove(DTInform.Tables("Table6"))
+                        End If
 
                         PrintTicketRapido(DTInform, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                     End If
@@ -698,6 +701,8 @@ Public Class frmFacturaFinalizarPago
 
                 grbTipoDocumento.Enabled = False
 
+                vPagaConLocal = CDec(txtmontocliente.Text)
+                vVueltoLocal = CDec(lblviuelto.Text)
                 btn_pago.Enabled = False
                 cbxTipoPago.Enabled = False
 
@@ -784,6 +789,9 @@ Public Class frmFacturaFinalizarPago
 
                             If vGlobalClave = Nothing Then
                                 vGlobalClave = "0"
+                            End If
+                            If Not vGlobalEsExpress Then
+                                DTInform.Tables.Remove(DTInform.Tables("Table6"))
                             End If
 
                             PrintTicketRapido(DTInform, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
@@ -1013,6 +1021,7 @@ Public Class frmFacturaFinalizarPago
                 ' Example: balance 40,000 plus an invoice of 15,000 gives 55,000, which is over a
                 ' limit of 50,000, so the sale is stopped.
                 If (vSaldoAfiliado + Convert.ToDecimal(lblMontoFinal.Text)) > vLimiteAfiliado Then
+                    gbpago.Enabled = True
                     MessageBox.Show("El monto de la factura más el saldo del afiliado sobrepasa el límite de crédito permitido.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
@@ -1170,7 +1179,7 @@ Public Class frmFacturaFinalizarPago
                 Btn_pagoCompleto_Click(sender, e)
 
             Case Keys.F2
-                If Btn_pagarContado.Enabled = False Then Exit Sub
+                If Btn_pagarContado.Enabled = False Or vGlobalVentanaOrigen = "C" Then Exit Sub
                 Btn_pagarContado_Click(sender, e)
 
             Case Keys.Escape
@@ -1587,8 +1596,8 @@ Public Class frmFacturaFinalizarPago
             Dim linkPago As String = myproxy.PaypalGenerarUrlPago(correoUsuario, vid_moneda, Convert.ToDecimal(montoAbonar), "pvw", "paypal", id_cliente_ws, vid_facturaPV, IIf(videntificacion_cliente = "", 0, videntificacion_cliente), 0, 0, "", "", "", "", parametrosAdicionales)
 
             Dim msjLinkPago = "Estimado Cliente, a continuación enviamos el link de pago correspondiente a la factura" & vid_facturaPV.ToString & ", para abonar: "
-            ' The message and the payment link go into the text parameter as plain text.
-            linkWhatsapp = $"{linkWhatsapp}&text={msjLinkPago}{linkPago}"
+            ' The message and the payment link go into the text parameter, URL-encoded.
+            linkWhatsapp = $"{linkWhatsapp}&text={Uri.EscapeDataString(msjLinkPago & linkPago)}"
 
             Process.Start(linkWhatsapp)
 
@@ -1633,7 +1642,7 @@ Public Class frmFacturaFinalizarPago
 
         Dim frmConfirmacion As New frmFacturaFinalizarPagoConfirmacionPaypal With {.clientePuedeAbonarCredito = clientePuedeAbonarCredito, .mensajeNoPuedeAbonarCredito = mensajeNoPuedeAbonarCredito}
 
-        vPagaConLocal = VerificarMontoAbonar()
+        vPagaConLocal = CDec(txtmontocliente.Text)
         vVueltoLocal = CDec(lblviuelto.Text)
         frmConfirmacion.monto = vPagaConLocal
 
