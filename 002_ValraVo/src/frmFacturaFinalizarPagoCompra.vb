@@ -66,7 +66,7 @@ Public Class frmFacturaFinalizarPagoCompra
             Else
                 ' Confirming an amount commits to a partial payment. F1 and F2 are disabled
                 ' because they refuse a filled amount box.
-                Calculovueltol(txtmontocliente.Text)
+                Calculovueltol(Decimal.Parse(txtmontocliente.Text, System.Globalization.CultureInfo.InvariantCulture))
                 txtvoucherpago.Focus()
                 btn_pago.Enabled = True
                 Btn_pagoCompleto.Enabled = False
@@ -152,8 +152,8 @@ Public Class frmFacturaFinalizarPagoCompra
     Private Sub frmFacturaFinalizarPago_Load(sender As Object, e As EventArgs) Handles Me.Load
         'cargamos COMBOBOXSS
         CargarComboCuentasFormasPago()
-        ' Preselects the second row, so the list must hold at least two rows.
-        txtFormaPago.SelectedIndex = 1
+        ' Preselects the second row when the list holds at least two rows.
+        If txtFormaPago.Items.Count > 1 Then txtFormaPago.SelectedIndex = 1
 
         btn_pago.Enabled = False
         btnImprimir.Enabled = False
@@ -404,7 +404,9 @@ Public Class frmFacturaFinalizarPagoCompra
             ' re-enabled only when no method is chosen.
             gbpago.Enabled = False
 
+            Dim vPendienteActual As String = lblpendite.Text
             txtmontocliente.Text = ""
+            lblpendite.Text = vPendienteActual
 
             Dim ServicioWs2 = FentabexToolsServiceClientInstance.Instancia
             Dim DsCobro As New DataSet
