@@ -560,6 +560,11 @@ Public Class frmFacturaFinalizarPagoLocal
                             If vGlobalClave = vbNullString Then
                                 vGlobalClave = "0"
                             End If
+                            If Not vGlobalEsExpress Then
+                                'Elimina la tabla #7 del TicketFACILEXPRESS para que no se imprima y muestre las OP 
+                                Dim binariaPost = dSet.Tables("Table6")
+                                dSet.Tables.Remove(binariaPost)
+                            End If
                             Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                         End If
 
@@ -586,6 +591,8 @@ Public Class frmFacturaFinalizarPagoLocal
                 Else 'Multiple
 
                     grbTipoDocumento.Enabled = False
+                    vPagaConLocal = txtmontocliente.Text
+                    vVueltoLocal = lblviuelto.Text
                     btn_pago.Enabled = False
                     cbxTipoPago.Enabled = False
 
@@ -653,6 +660,9 @@ Public Class frmFacturaFinalizarPagoLocal
                                 vGlobalTipoDocumentoEnviado = "04"
                                 If vGlobalClave = vbNullString Then
                                     vGlobalClave = "0"
+                                End If
+                                If Not vGlobalEsExpress Then
+                                    dSet.Tables.Remove(dSet.Tables("Table6"))
                                 End If
                                 Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                             End If
@@ -879,6 +889,7 @@ Public Class frmFacturaFinalizarPagoLocal
                 ' Locking the group here makes a repeated F1 report the payment as completed.
                 gbpago.Enabled = False
                 If Not ValidarCreditoAfiliado() Then
+                    gbpago.Enabled = True
                     Exit Sub
                 End If
 
@@ -1004,7 +1015,7 @@ Public Class frmFacturaFinalizarPagoLocal
                 If Btn_pagoCompleto.Enabled = False Then Return
                 Btn_pagoCompleto_Click(sender, e)
             Case Keys.F2
-                If Btn_pagarContado.Enabled = False Then Return
+                If Btn_pagarContado.Enabled = False Or vGlobalVentanaOrigen = "C" Then Return
                 Btn_pagarContado_Click(sender, e)
             Case Keys.Escape
                 ' Escape hides the form without the warning btn_volver gives for an unfinished
@@ -1360,7 +1371,7 @@ Public Class frmFacturaFinalizarPagoLocal
         pantallaFacturaPagoConPaypalConfirmacionPaypal.mensajeNoPuedeAbonarCredito = mensajeClientePuedeHacerCredito
 
         ' The amount charged through PayPal is also what the ticket shows as paid.
-        vPagaConLocal = VerificarMontoAbonar()
+        vPagaConLocal = txtmontocliente.Text
         vVueltoLocal = lblviuelto.Text
 
         pantallaFacturaPagoConPaypalConfirmacionPaypal.monto = vPagaConLocal
