@@ -10,7 +10,8 @@ Public Class frmFacturaFinalizarPagoMasivo
         ' Enter runs the calculation. PAGAR is only enabled after a calculation, and it then
         ' disables PAGAR COMPLETO.
         If Asc(e.KeyChar) = 13 Then
-            If txtmontocliente.Text = "" Then
+            Dim montoIngresado As Decimal
+            If Not Decimal.TryParse(txtmontocliente.Text, montoIngresado) Then
                 MsgBox("Debes indicar una Cantidad")
                 lblpendite.Text = GbloMontoPendiente.ToString("N2")
                 lblviuelto.Text = 0
@@ -110,7 +111,9 @@ Public Class frmFacturaFinalizarPagoMasivo
         CargarComboCuentasFormasPago()
 
         ' Preselects the second row, so the service must return at least two rows.
-        txtFormaPago.SelectedIndex = 1
+        If txtFormaPago.DataSource IsNot Nothing Then
+            txtFormaPago.SelectedIndex = 1
+        End If
         btn_pago.Enabled = False
     End Sub
 
@@ -228,10 +231,12 @@ Public Class frmFacturaFinalizarPagoMasivo
 
     Private Sub txtmontocliente_TextChanged(sender As Object, e As EventArgs) Handles txtmontocliente.TextChanged
 
-        ' Clearing the field zeroes both labels; other edits recalculate only on Enter.
+        ' Any edit disables PAGAR until Enter recalculates; clearing the field also zeroes both labels.
+        btn_pago.Enabled = False
         If String.IsNullOrEmpty(Me.txtmontocliente.Text) Then
             Me.lblpendite.Text = 0
             Me.lblviuelto.Text = 0
+            btnPagarCompleto.Enabled = True
             Return
         End If
     End Sub
