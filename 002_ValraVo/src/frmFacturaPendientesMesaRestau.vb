@@ -211,9 +211,10 @@ Public Class frmFacturaPendientesMesaRestau
 
     Private Function NuevaFacturaParaMesa() As String
 
-        ' The register state is read once. The dialogs below do not stop the sale form from
-        ' opening afterwards.
+        ' The register state is read again after the open-register dialog, and the sale form
+        ' opens only if the register is no longer closed.
         Dim estadoCaja = validarCajaUsuario()
+        If estadoCaja Is Nothing Then Exit Function
 
         If estadoCaja = "CIERRE DIARIO" Then
             If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", vbYesNo) = vbYes Then
@@ -227,6 +228,8 @@ Public Class frmFacturaPendientesMesaRestau
 
             Dim frm As New frmAperturaCaja
             frm.ShowDialog()
+            estadoCaja = validarCajaUsuario()
+            If estadoCaja Is Nothing OrElse estadoCaja = "CERRADA" Then Exit Function
 
         End If
         Dim frmVenta As New frmFacturaVentaRestau
@@ -268,7 +271,7 @@ Public Class frmFacturaPendientesMesaRestau
         End Try
 
         ' After a caught service failure this returns Nothing. Nothing matches neither state, so
-        ' callers go straight on to open their form.
+        ' callers stop without opening their form.
         Return estadoCaja
 
     End Function
@@ -287,14 +290,15 @@ Public Class frmFacturaPendientesMesaRestau
 
     Private Sub DGVEntradaSalida_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVEntradaSalida.CellClick
 
-        If DGVEntradaSalida.RowCount <> 0 Then
+        If DGVEntradaSalida.RowCount <> 0 AndAlso e.RowIndex >= 0 Then
 
-            Dim filaActual As Integer = DGVEntradaSalida.CurrentCell.RowIndex
+            Dim filaActual As Integer = e.RowIndex
             Dim row = DGVEntradaSalida.Rows(filaActual)
 
             ' Clicking a row runs the same register check as adding an invoice before the editor
             ' opens.
             Dim estadoCaja = validarCajaUsuario()
+            If estadoCaja Is Nothing Then Exit Sub
 
             If estadoCaja = "CIERRE DIARIO" Then
                 If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", vbYesNo) = vbYes Then
@@ -308,6 +312,8 @@ Public Class frmFacturaPendientesMesaRestau
 
                 Dim frm As New frmAperturaCaja
                 frm.ShowDialog()
+                estadoCaja = validarCajaUsuario()
+                If estadoCaja Is Nothing OrElse estadoCaja = "CERRADA" Then Exit Sub
 
             End If
 
