@@ -142,11 +142,13 @@ Public Class frmFacturaPendinetesCajaUbica
             ' rows holding zero open the editor.
             If row.Cells(1).Value <> 0 Then
                 MsgBox("La factura ya fue enviada a Hacienda, si desea realizar un abono dirigirse a la sesion de | Clientes | Facturas Pendientes ")
+                SouForm.Dispose()
             Else
 
                 SouForm.CargarEditar(CInt(row.Cells(0).Value), CStr(row.Cells(2).Value), CStr(row.Cells(3).Value),
                                      CStr(row.Cells(4).Value), CDec(row.Cells(15).Value), CStr(row.Cells(1).Value))
                 SouForm.ShowDialog()
+                SouForm.Dispose()
 
                 ' Reloading here restores the fifteen-day window, even if F1 had narrowed the list
                 ' to today.
