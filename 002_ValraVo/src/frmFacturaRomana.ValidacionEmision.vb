@@ -14,6 +14,11 @@ Imports System.Drawing.Imaging
 Partial Public Class frmFacturaRomana
     Inherits System.Windows.Forms.Form
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
 
     Private Function validarCajaUsuario() As String
         Dim vconfirmacionUS As String
@@ -129,7 +134,7 @@ Partial Public Class frmFacturaRomana
             ' The total plus the current balance may reach the limit but not pass it. With a limit
             ' of 100000 and a balance of 80000, a total of 20000 passes and a total of 25000 is
             ' rejected.
-            If Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
+            If lbltotaltotal.Text <> "" AndAlso Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
             End If
@@ -145,8 +150,11 @@ Partial Public Class frmFacturaRomana
         If Trim(txtdesccompra.Text) = "" And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
-            Dim Descn As Decimal = CDec(IIf(txtdesccompra.Text.Trim() = "", "0", txtdesccompra.Text.Trim()))
-            txtdesccompra.Text = (CDec(desc_fijo_cliente) + Descn).ToString
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim Descn As Decimal = CDec(IIf(txtdesccompra.Text.Trim() = "", "0", txtdesccompra.Text.Trim()))
+                txtdesccompra.Text = (CDec(desc_fijo_cliente) + Descn).ToString
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
         ElseIf Trim(txtdesccompra.Text) = "" Then
             txtdesccompra.Text = "0"
         End If
