@@ -98,7 +98,7 @@ Partial Public Class frmFacturaRomana
 
                 If guardadoID = 0 Then
 
-                    Dim frmTotal As New frmFacturaFinalizarPago
+                    Using frmTotal As New frmFacturaFinalizarPago
 
                     Dim Datoscorreo As Dictionary(Of String, String) = ObtenerDatosCorreo()
 
@@ -246,6 +246,7 @@ Partial Public Class frmFacturaRomana
                         btnenviaremail.Enabled = True
 
                     End If
+                    End Using
 
                 Else
 
