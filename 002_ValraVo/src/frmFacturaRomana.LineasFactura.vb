@@ -250,6 +250,7 @@ Partial Public Class frmFacturaRomana
 
         ' The values are read even if the search dialog was closed without choosing anything.
         BuscarProdutoCallback(frm3.valuePro, frm3.valueLocali, frm3.valpreciosinim)
+        frm3.Dispose()
     End Sub
     ''' <summary>
     ''' Choosing a product clears quantity, discount and exemption so nothing is carried over from
