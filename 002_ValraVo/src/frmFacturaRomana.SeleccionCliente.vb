@@ -58,6 +58,7 @@ Partial Public Class frmFacturaRomana
                                 '//GESTIÓN CORREOS 27-02-2020 FIN
 
                                 '//07-04-2021 Precio Venta por cliente
+                                Dim precioVentaAnterior = precioVentaDefault
                                 precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                                 AsignarPrecioVentaDefault(precioVentaDefault)
                                 '//07-04-2021 Precio Venta por cliente
@@ -82,11 +83,14 @@ Partial Public Class frmFacturaRomana
                                                         txtnombreCliente.Text = ""
                                                         vcedulaTipo = ""
                                                         vcedulaCliente = ""
+                                                        desc_fijo_cliente = ""
+                                                        vCorreoCliente = ""
+                                                        precioVentaDefault = precioVentaAnterior
+                                                        AsignarPrecioVentaDefault(precioVentaDefault)
                                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                         ' Leaving here skips the discount and email
-                                                        ' assignments after this block. The price list from
-                                                        ' AsignarPrecioVentaDefault has already been applied
-                                                        ' above.
+                                                        ' assignments after this block. The price list applied
+                                                        ' above has been set back to the previous one.
                                                         Exit Sub
                                                     End If
                                                 Case "03"
@@ -94,6 +98,10 @@ Partial Public Class frmFacturaRomana
                                                         txtnombreCliente.Text = ""
                                                         vcedulaTipo = ""
                                                         vcedulaCliente = ""
+                                                        desc_fijo_cliente = ""
+                                                        vCorreoCliente = ""
+                                                        precioVentaDefault = precioVentaAnterior
+                                                        AsignarPrecioVentaDefault(precioVentaDefault)
                                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                         Exit Sub
                                                     End If
@@ -151,6 +159,7 @@ Partial Public Class frmFacturaRomana
 
 
                             '//07-04-2021 Precio Venta por cliente
+                            Dim precioVentaAnterior = precioVentaDefault
                             precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                             AsignarPrecioVentaDefault(precioVentaDefault)
                             '//07-04-2021 Precio Venta por cliente
@@ -169,6 +178,10 @@ Partial Public Class frmFacturaRomana
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
+                                                    desc_fijo_cliente = ""
+                                                    vCorreoCliente = ""
+                                                    precioVentaDefault = precioVentaAnterior
+                                                    AsignarPrecioVentaDefault(precioVentaDefault)
                                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                     Exit Sub
                                                 End If
@@ -177,6 +190,10 @@ Partial Public Class frmFacturaRomana
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
+                                                    desc_fijo_cliente = ""
+                                                    vCorreoCliente = ""
+                                                    precioVentaDefault = precioVentaAnterior
+                                                    AsignarPrecioVentaDefault(precioVentaDefault)
                                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                     Exit Sub
                                                 End If
@@ -220,6 +237,7 @@ Partial Public Class frmFacturaRomana
                         '//GESTIÓN CORREOS 27-02-2020 FIN
 
                         '//07-04-2021 Precio Venta por cliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
                         '//07-04-2021 Precio Venta por cliente
@@ -238,6 +256,10 @@ Partial Public Class frmFacturaRomana
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
+                                                precioVentaDefault = precioVentaAnterior
+                                                AsignarPrecioVentaDefault(precioVentaDefault)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -246,6 +268,10 @@ Partial Public Class frmFacturaRomana
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
+                                                precioVentaDefault = precioVentaAnterior
+                                                AsignarPrecioVentaDefault(precioVentaDefault)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -288,6 +314,7 @@ Partial Public Class frmFacturaRomana
 
 
                     '//07-04-2021 Precio Venta por cliente
+                    Dim precioVentaAnterior = precioVentaDefault
                     precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
                     '//07-04-2021 Precio Venta por cliente
@@ -306,6 +333,10 @@ Partial Public Class frmFacturaRomana
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
+                                            precioVentaDefault = precioVentaAnterior
+                                            AsignarPrecioVentaDefault(precioVentaDefault)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -314,6 +345,10 @@ Partial Public Class frmFacturaRomana
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
+                                            precioVentaDefault = precioVentaAnterior
+                                            AsignarPrecioVentaDefault(precioVentaDefault)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -360,14 +395,14 @@ Partial Public Class frmFacturaRomana
             txtCantidad.Text = fila.Cells(3).Value
 
             '//27-02-2020 - Precio Descuento Fijo Cliente
-            Dim precioDescuentoFijoDelCliente As Integer = 0
+            Dim precioDescuentoFijoDelCliente As Decimal = 0
             ' An empty discount leaves the fixed discount at 0.
             If desc_fijo_cliente = "" Then
 
             Else
-                ' The string is converted implicitly to Integer using the current culture, with
-                ' banker's rounding. For example, "10.000" gives 10, "5.500" gives 6 and "2.500"
-                ' gives 2. Non-numeric text throws InvalidCastException.
+                ' The string is converted implicitly to Decimal using the current culture, the one
+                ' the customer search wrote it with. For example, "10.000" gives 10 and "5.500"
+                ' gives 5.5. Non-numeric text throws InvalidCastException.
                 precioDescuentoFijoDelCliente = desc_fijo_cliente
             End If
 
@@ -390,9 +425,10 @@ Partial Public Class frmFacturaRomana
             '//12-08-2022 Nuevo Parametro Venta Precios Sin Impuestos
 
             If nombreDescuento > 0 Then
-                ' Only a positive remainder is shown. Otherwise txtdesccompra keeps its previous
-                ' text.
+                ' Only a positive remainder is shown. Otherwise txtdesccompra is cleared.
                 txtdesccompra.Text = nombreDescuento
+            Else
+                txtdesccompra.Text = ""
             End If
 
             '//24-02-2020 exoneracion impuestos
