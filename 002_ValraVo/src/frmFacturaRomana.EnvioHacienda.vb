@@ -53,6 +53,10 @@ Partial Public Class frmFacturaRomana
                 lbltotaltotalOM.Text = (CDec(lbltotaltotal.Text) * CDec(txttipocambio.Text)).ToString("N2")
 
             Else
+                If Not IsNumeric(txttipocambio.Text) OrElse CDec(txttipocambio.Text) = 0 Then
+                    gbtotalesmonedext.Visible = False
+                    Exit Sub
+                End If
                 If lblsubtotal1.Text = "" Then lblsubtotal1.Text = "0"
                 If lbldescuentos.Text = "" Then lbldescuentos.Text = "0"
                 If lblimpuestos.Text = "" Then lblimpuestos.Text = "0"
@@ -108,9 +112,9 @@ Partial Public Class frmFacturaRomana
             ' Only the characters from the point onward are counted. Min(Increment(n), n - 1)
             ' yields n as it was before the increment, like a post-increment. With "12.34", the
             ' point reads 0, "3" reads 1 and "4" reads 2, so once two decimals follow the point
-            ' every further key is rejected, wherever the caret is. Backspace and Enter are
-            ' handled before this loop, so they still work.
-            If isPoint = True AndAlso Math.Min(Threading.Interlocked.Increment(decimalAmount), decimalAmount - 1) >= 2 Then
+            ' every further key typed after the point with nothing selected is rejected. Backspace
+            ' and Enter are handled before this loop, so they still work.
+            If isPoint = True AndAlso txtdesccompra.SelectionLength = 0 AndAlso txtdesccompra.SelectionStart > txtdesccompra.Text.IndexOf(".") AndAlso Math.Min(Threading.Interlocked.Increment(decimalAmount), decimalAmount - 1) >= 2 Then
                 e.Handled = True
                 Exit Sub
             End If
@@ -347,7 +351,7 @@ Partial Public Class frmFacturaRomana
             End If
 
         Else
-            frmBusAfi.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            frmBusAfi.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
         frmBusAfi.ShowDialog()
         ' The label is built before knowing whether a member was chosen. It is cleared below when
