@@ -211,6 +211,8 @@ Partial Public Class frmFacturaRomanaLocal
 
                     End If
 
+                    _frmLocalPago.Dispose()
+
                 Else
                     txtDocu.Text = resultado.ToString
                 End If
