@@ -483,14 +483,13 @@ Partial Public Class frmFacturaRomanaLocal
             Dim TotalLinea = CDec(dgrow.Cells("Total Linea").Value)
             Dim Cantidad = CDec(dgrow.Cells("Cantidad").Value)
             txtCantidad.Text = Cantidad.ToString
-            Dim Porcentaje_desc_fijo As Integer = 0
+            Dim Porcentaje_desc_fijo As Decimal = 0
 
             If desc_fijo_cliente <> "" Then
-                Porcentaje_desc_fijo = CInt(desc_fijo_cliente)
+                Porcentaje_desc_fijo = CDec(desc_fijo_cliente)
             End If
             ' Column 11 holds the line discount; the customer's fixed discount is subtracted so
-            ' only the extra part is shown, e.g. 15 - 10 = 5. Zero or less leaves the discount box
-            ' unchanged.
+            ' only the extra part is shown, e.g. 15 - 10 = 5. Zero or less clears the discount box.
             Dim Descuento As Decimal = dgrow.Cells(11).Value - Porcentaje_desc_fijo
             Dim PrecioSinDescuento As Decimal
             ' With CambioPrecioSinImpuesto "1" the price is taken from column 4, otherwise from
@@ -503,6 +502,8 @@ Partial Public Class frmFacturaRomanaLocal
 
             If Descuento > 0 Then
                 txtdesccompra.Text = Descuento
+            Else
+                txtdesccompra.Text = ""
             End If
 
             ' With an active tax exemption the price box is left empty instead of showing the line
@@ -515,7 +516,14 @@ Partial Public Class frmFacturaRomanaLocal
 
 
         Catch ex As Exception
-
+            txtcodpro.Text = ""
+            txtCantidad.Text = ""
+            txtdesccompra.Text = ""
+            txtprecio.Text = ""
+            txtcodpro.Enabled = True
+            txtCantidad.Enabled = True
+            btn_agregarPro.Enabled = True
+            btn_quitarPro.Enabled = False
         End Try
 
 
