@@ -31,7 +31,7 @@ Partial Public Class frmFacturaRomanaLocal
                     ' stored. Otherwise the user is asked whether to restart the invoice.
                     If txtnombreCliente.Text = "" And desc_fijo_cliente = "" Then
 
-                        Dim frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
+                        Using frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
                         frmbs.ShowDialog()
                         txtnombreCliente.Text = frmbs.valueNombreCliente
 
@@ -48,9 +48,10 @@ Partial Public Class frmFacturaRomanaLocal
                             ' An available credit of exactly zero still counts as available. Only
                             ' a negative amount triggers the authorization path.
                             creditoClienteDisponible = IIf(frmbs.valueMontoDisponibleCredito >= 0, True, False)
+                            Dim precioVentaAnterior = precioVentaDefault
                             precioVentaDefault = frmbs.valuePrecioVentaCliente
-                            ' The price level is applied before the credit check. It stays in
-                            ' effect even if the authorization below is rejected.
+                            ' The price level is applied before the credit check. It is set back
+                            ' to the previous one if the authorization below is rejected.
                             AsignarPrecioVentaDefault(precioVentaDefault)
 
                             If creditoClienteDisponible = False AndAlso ValidacionesCreditoFacturaActivas() Then
@@ -60,13 +61,15 @@ Partial Public Class frmFacturaRomanaLocal
                                     Select Case VariablesLocales.UsuarioRolAutorizador
                                         Case "02"
                                             If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
-                                                ' On rejection the client name and ID are cleared.
-                                                ' The exit happens before desc_fijo_cliente and
-                                                ' vCorreoCliente are copied, so those keep the
-                                                ' values of the previous client.
+                                                ' On rejection the client name, ID, discount and
+                                                ' e-mail are cleared.
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
+                                                precioVentaDefault = precioVentaAnterior
+                                                AsignarPrecioVentaDefault(precioVentaDefault)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -75,6 +78,10 @@ Partial Public Class frmFacturaRomanaLocal
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
+                                                precioVentaDefault = precioVentaAnterior
+                                                AsignarPrecioVentaDefault(precioVentaDefault)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -88,6 +95,7 @@ Partial Public Class frmFacturaRomanaLocal
                         vCorreoCliente = (frmbs.valueCorreoCliente)
 
                         txtcodpro.Focus()
+                        End Using
 
                     Else
                         ' Answering Yes closes this form and opens frmFacturaVentaGrande. The
@@ -108,7 +116,7 @@ Partial Public Class frmFacturaRomanaLocal
                     End If
 
                 Else
-                    Dim frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
+                    Using frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
                     frmbs.ShowDialog()
                     txtnombreCliente.Text = frmbs.valueNombreCliente
 
@@ -121,6 +129,7 @@ Partial Public Class frmFacturaRomanaLocal
                         vcedulaTipo = frmbs.valuecoditipocedula
                         vcedulaCliente = frmbs.valuecedulacliente
                         creditoClienteDisponible = IIf(frmbs.valueMontoDisponibleCredito >= 0, True, False)
+                        Dim precioVentaAnterior = precioVentaDefault
                         precioVentaDefault = frmbs.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
 
@@ -134,6 +143,10 @@ Partial Public Class frmFacturaRomanaLocal
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
+                                            precioVentaDefault = precioVentaAnterior
+                                            AsignarPrecioVentaDefault(precioVentaDefault)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -142,6 +155,10 @@ Partial Public Class frmFacturaRomanaLocal
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
+                                            precioVentaDefault = precioVentaAnterior
+                                            AsignarPrecioVentaDefault(precioVentaDefault)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -156,10 +173,11 @@ Partial Public Class frmFacturaRomanaLocal
 
 
                     txtcodpro.Focus()
+                    End Using
 
                 End If
             Else
-                Dim frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
+                Using frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
                 frmbs.ShowDialog()
                 txtnombreCliente.Text = frmbs.valueNombreCliente
 
@@ -172,6 +190,7 @@ Partial Public Class frmFacturaRomanaLocal
                     vcedulaTipo = frmbs.valuecoditipocedula
                     vcedulaCliente = frmbs.valuecedulacliente
                     creditoClienteDisponible = IIf(frmbs.valueMontoDisponibleCredito >= 0, True, False)
+                    Dim precioVentaAnterior = precioVentaDefault
                     precioVentaDefault = frmbs.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
 
@@ -185,6 +204,10 @@ Partial Public Class frmFacturaRomanaLocal
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
+                                        desc_fijo_cliente = ""
+                                        vCorreoCliente = ""
+                                        precioVentaDefault = precioVentaAnterior
+                                        AsignarPrecioVentaDefault(precioVentaDefault)
                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                         Exit Sub
                                     End If
@@ -193,6 +216,10 @@ Partial Public Class frmFacturaRomanaLocal
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
+                                        desc_fijo_cliente = ""
+                                        vCorreoCliente = ""
+                                        precioVentaDefault = precioVentaAnterior
+                                        AsignarPrecioVentaDefault(precioVentaDefault)
                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                         Exit Sub
                                     End If
@@ -206,12 +233,13 @@ Partial Public Class frmFacturaRomanaLocal
                 vCorreoCliente = (frmbs.valueCorreoCliente)
 
                 txtcodpro.Focus()
+                End Using
 
             End If
 
         Else
 
-            Dim frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
+            Using frmbs As frmBusquedaClienteFacturaLocal = New frmBusquedaClienteFacturaLocal()
 
             frmbs.ShowDialog()
 
@@ -226,6 +254,7 @@ Partial Public Class frmFacturaRomanaLocal
                 vcedulaTipo = frmbs.valuecoditipocedula
                 vcedulaCliente = frmbs.valuecedulacliente
                 creditoClienteDisponible = IIf(frmbs.valueMontoDisponibleCredito >= 0, True, False)
+                Dim precioVentaAnterior = precioVentaDefault
                 precioVentaDefault = frmbs.valuePrecioVentaCliente
                 AsignarPrecioVentaDefault(precioVentaDefault)
 
@@ -239,6 +268,10 @@ Partial Public Class frmFacturaRomanaLocal
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
+                                    desc_fijo_cliente = ""
+                                    vCorreoCliente = ""
+                                    precioVentaDefault = precioVentaAnterior
+                                    AsignarPrecioVentaDefault(precioVentaDefault)
                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                     Exit Sub
                                 End If
@@ -247,6 +280,10 @@ Partial Public Class frmFacturaRomanaLocal
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
+                                    desc_fijo_cliente = ""
+                                    vCorreoCliente = ""
+                                    precioVentaDefault = precioVentaAnterior
+                                    AsignarPrecioVentaDefault(precioVentaDefault)
                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                     Exit Sub
                                 End If
@@ -261,6 +298,7 @@ Partial Public Class frmFacturaRomanaLocal
             vCorreoCliente = (frmbs.valueCorreoCliente)
 
             txtcodpro.Focus()
+            End Using
 
         End If
 
@@ -359,6 +397,10 @@ Partial Public Class frmFacturaRomanaLocal
                 lbltotaltotalOM.Text = (CDec(lbltotaltotal.Text) * CDec(txttipocambio.Text)).ToString("N2")
             Else
 
+                If Not IsNumeric(txttipocambio.Text) OrElse CDec(txttipocambio.Text) = 0 Then
+                    gbtotalesmonedext.Visible = False
+                    Exit Sub
+                End If
 
                 If lblsubtotal1.Text = "" Then lblsubtotal1.Text = "0"
                 If lbldescuentos.Text = "" Then lbldescuentos.Text = "0"
@@ -409,7 +451,8 @@ Partial Public Class frmFacturaRomanaLocal
 
             For i As Integer = 0 To txtdesccompra.Text.Length - 1
 
-                If Entero = True AndAlso Math.Min(System.Threading.Interlocked.Increment(aux), aux - 1) >= 2 Then
+                If txtdesccompra.Text(i) = "."c Then Entero = True
+                If Entero = True AndAlso txtdesccompra.SelectionLength = 0 AndAlso txtdesccompra.SelectionStart > txtdesccompra.Text.IndexOf(".") AndAlso Math.Min(System.Threading.Interlocked.Increment(aux), aux - 1) >= 2 Then
                     e.Handled = True
                     Exit Sub
                 End If
