@@ -4,6 +4,12 @@ Imports ValraVo.WSwolkPV
 Partial Public Class frmFacturaVenta
     Inherits System.Windows.Forms.Form
 
+    Private vDescFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescFijoAplicado Then vDescFijoAplicado = Nothing
+    End Sub
+
     ''' <summary>
     ''' Returns the "respuestacaja" value from the first row of the first table. On a timeout, fault
     ''' or communication error the user is told, the form is hidden, the client is aborted and
@@ -119,7 +125,7 @@ Partial Public Class frmFacturaVenta
 
             ' Example: a total of 50000 plus an affiliate balance of 120000 gives 170000, which is
             ' rejected when the limit is 150000.
-            If Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
+            If Trim(lbltotaltotal.Text) <> "" AndAlso Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
 
@@ -143,7 +149,8 @@ Partial Public Class frmFacturaVenta
                 ' IIf evaluates both arguments, and the string result is converted to Decimal on
                 ' assignment.
                 vvalorev = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
-                txtdesccompra.Text = (CDec(desc_fijo_cliente) + vvalorev).ToString
+                If vDescFijoAplicado Is Nothing Then txtdesccompra.Text = (CDec(desc_fijo_cliente) + vvalorev).ToString
+                vDescFijoAplicado = txtdesccompra.Text
             Else
                 If Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = "." Then
                     txtdesccompra.Text = "0"
