@@ -258,6 +258,8 @@ Partial Public Class frmFacturaVenta
                         End Select
                     End If
 
+                    cargartotal.Dispose()
+
                     ' This runs after the status checks so that this regime always ends with both
                     ' send buttons disabled, whatever the checks set.
                     If UsuarioRegimen = "SimplificadoSinHacienda" Then
