@@ -69,7 +69,7 @@ Partial Public Class frmFacturaVenta
     '---------------------------------------------------------------------------------
 
     Private Sub txttipocambio_TextChanged(sender As Object, e As EventArgs) Handles txttipocambio.TextChanged
-        ' This runs on every keystroke in the rate field, so partial input reaches CDec.
+        ' This runs on every keystroke in the rate field, so it sees partial input.
         CargarTotalesOtrasMonedas()
     End Sub
 
@@ -77,6 +77,9 @@ Partial Public Class frmFacturaVenta
 
     Sub CargarTotalesOtrasMonedas()
         Dim vMonedaTotales As String
+        If Not IsNumeric(txttipocambio.Text) Then
+            Exit Sub
+        End If
         ' The test is on the text, so only exactly "1.00" hides the panel; "1" or "1.0" still show
         ' it.
         If txttipocambio.Text <> "1.00" Then
@@ -150,6 +153,9 @@ Partial Public Class frmFacturaVenta
                 lblmonedaExtrangera3.Text = txtmondeda.SelectedValue.ToString
                 lblmonedaExtrangera4.Text = txtmondeda.SelectedValue.ToString
 
+                If CDec(txttipocambio.Text) = 0 Then
+                    Exit Sub
+                End If
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) / CDec(txttipocambio.Text)).ToString("N2")
@@ -504,7 +510,7 @@ Partial Public Class frmFacturaVenta
                 dato.SetTotal(0, 0)
             End If
         Else
-            dato.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            dato.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
 
         End If
 
