@@ -72,11 +72,13 @@ Partial Public Class frmFacturaVenta
                                     "Información",
                                     MessageBoxButtons.OK,
                                     MessageBoxIcon.Information)
+                    Exit Sub
                 ElseIf documentoHacienda.Rows(0)("estado") = "RECHAZADO" Then
                     MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.",
                                     "Información",
                                     MessageBoxButtons.OK,
                                     MessageBoxIcon.Information)
+                    Exit Sub
                 Else
                     notificadoEnvio = _
                     servicioFentabexCliente.NotificationMail("01",
@@ -434,7 +436,7 @@ Partial Public Class frmFacturaVenta
         Try
 
             ' The key must be at least 41 characters long, since Substring(21, 20) reads up to
-            ' index 40. A shorter or empty key throws here, and the empty Catch below swallows it.
+            ' index 40. A shorter or empty key throws here, and the Catch below reports it.
             Dim ConsultarDocDHacienda As String = servicioFentabexCliente.ConsultarEstadoDocumentoHacienda(txtDocu.Text, vverClaveHacienda.Substring(29, 2), vverClaveHacienda, vverClaveHacienda.Substring(21, 20), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
             lblHacienda.Text = "Clave: " & vverClaveHacienda & Environment.NewLine &
@@ -449,7 +451,7 @@ Partial Public Class frmFacturaVenta
             End Select
 
         Catch ex As Exception
-
+            MessageBox.Show("Comunícate con el soporte técnico Fentabex +506 5550 0100." & Environment.NewLine & Environment.NewLine & "Se ha producido un inconveniente: " & Environment.NewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
