@@ -137,7 +137,7 @@ Partial Public Class frmFacturaVentaGrande
             End If
             ' Passes when total plus balance equals the limit exactly. Example: total 100, balance
             ' 450, limit 500 gives 550, which is rejected.
-            If (Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado) Then
+            If (Trim(lbltotaltotal.Text) <> "" AndAlso Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado) Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
             End If
@@ -146,21 +146,31 @@ Partial Public Class frmFacturaVentaGrande
 
     End Sub
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
     ''' <summary>
-    ''' Discount and quantity are normalised before the required fields are checked. The text boxes
-    ''' hold the adjusted values even when validation fails.
+    ''' Discount and quantity are normalised before the required fields are checked. The quantity box
+    ''' holds the adjusted value even when validation fails; the discount box gets back the typed value.
     ''' </summary>
     Private Sub ValidarCamposProducto()
         validacionPro = True
         RspuestaValidacionPro = ""
+        Dim desc_tecleado As String = txtdesccompra.Text
 
         If (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
             ' A typed discount that is blank or a lone "." counts as 0 before the client's fixed
             ' discount is added. Example: fixed "5.000" plus typed "2" gives "7.000".
-            Dim desc_nuevo_pro As Decimal = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
-            txtdesccompra.Text = (CDec(desc_fijo_cliente) + desc_nuevo_pro).ToString()
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim desc_nuevo_pro As Decimal = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
+                txtdesccompra.Text = (CDec(desc_fijo_cliente) + desc_nuevo_pro).ToString()
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
         ElseIf (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") Then
             txtdesccompra.Text = "0"
         End If
@@ -181,6 +191,8 @@ Partial Public Class frmFacturaVentaGrande
             validacionPro = False
             RspuestaValidacionPro = "Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema Factura NO asignada Correctamente Acción: Cerrar y Abrir Nuevamente"
         End If
+
+        If Not validacionPro Then txtdesccompra.Text = desc_tecleado
 
     End Sub
 
