@@ -95,7 +95,7 @@ Partial Public Class frmFacturaVentaGrande
                 If respuesta = 0 Then
 
                     'FINALIZAR PAGO
-                    Dim fff As New frmFacturaFinalizarPago
+                    Using fff As New frmFacturaFinalizarPago
 
                     Dim datosCorreo = ObtenerDatosCorreo()
 
@@ -255,6 +255,7 @@ Partial Public Class frmFacturaVentaGrande
                     End If
 
 
+                    End Using
                 Else
                     txtDocu.Text = respuesta.ToString
 
