@@ -138,11 +138,10 @@ Partial Public Class frmFacturaVentaGrande
             txtcodpro.Text = prodSelected.Cells(1).Value
             txtCantidad.Text = prodSelected.Cells(3).Value
 
-            Dim desc_numero_cliente As Integer = 0
+            Dim desc_numero_cliente As Decimal = 0
 
             ' An empty fixed discount counts as zero. Otherwise the text is implicitly converted
-            ' to a whole number, so a fractional fixed discount is rounded before it is
-            ' subtracted.
+            ' to a Decimal, so a fractional fixed discount is subtracted as it is.
             If Not desc_fijo_cliente = "" Then
                 desc_numero_cliente = desc_fijo_cliente
             End If
@@ -162,9 +161,11 @@ Partial Public Class frmFacturaVentaGrande
                 precioCambio = prodSelected.Cells(12).Value
             End If
 
-            ' A zero or negative result leaves txtdesccompra unchanged rather than clearing it.
+            ' A zero or negative result shows 0.
             If desc_cliente_temporal > 0 Then
                 txtdesccompra.Text = desc_cliente_temporal
+            Else
+                txtdesccompra.Text = "0"
             End If
 
             ' With tax exemption active the price box is left blank instead of showing the line
