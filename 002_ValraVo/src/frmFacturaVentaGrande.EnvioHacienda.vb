@@ -12,7 +12,9 @@ Partial Public Class frmFacturaVentaGrande
     ''' </summary>
     Public Sub CargarTotalesOtrasMonedas()
         ' This is a text comparison, so only the exact string "1.00" hides the second-currency
-        ' totals; a rate typed as "1" or "1.0" still shows them.
+        ' totals; a rate typed as "1" or "1.0" still shows them. A non-numeric rate leaves the
+        ' totals as they were.
+        If Not IsNumeric(txttipocambio.Text) Then Exit Sub
         If txttipocambio.Text <> "1.00" Then
             If MonedaLocal <> MonedaGlobal Then 'no coinciden las monedas local con global 
                 Label26.Text = MonedaGlobal
@@ -83,8 +85,9 @@ Partial Public Class frmFacturaVentaGrande
                 lblmonedaExtrangera3.Text = txtmondeda.SelectedValue.ToString
                 lblmonedaExtrangera4.Text = txtmondeda.SelectedValue.ToString
                 ' When local and global currencies are equal, totals are divided by the rate: 100
-                ' at 2.5 shows 40.00. A rate of "0" passes the "1.00" check and makes these
-                ' divisions throw DivideByZeroException.
+                ' at 2.5 shows 40.00. A rate of "0" passes the "1.00" check and leaves the totals
+                ' as they were.
+                If CDec(txttipocambio.Text) = 0 Then Exit Sub
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) / CDec(txttipocambio.Text)).ToString("N2")
@@ -112,6 +115,7 @@ Partial Public Class frmFacturaVentaGrande
         Dim PuntoDecimal As Boolean = False
         Dim n As Integer = 0
         For i As Integer = 0 To txtdesccompra.Text.Length - 1
+            If txtdesccompra.Text(i) = "."c Then PuntoDecimal = True
             If PuntoDecimal = True Then
                 If Math.Min(Threading.Interlocked.Increment(n), n - 1) >= 2 Then
                     e.Handled = True
@@ -364,7 +368,7 @@ Partial Public Class frmFacturaVentaGrande
                 frm_afiliados.SetTotal(0D, 0)
             End If
         Else
-            frm_afiliados.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            frm_afiliados.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
         frm_afiliados.ShowDialog()
         ' The label is filled before the code is checked. An empty code clears it and drops any
