@@ -398,7 +398,7 @@ Partial Public Class frmFacturaVentaGrande
             Dim resultadoEstado As String
 
             ' The key must be at least 41 characters for these Substring calls. Any exception,
-            ' including a missing or short key, is swallowed and leaves the label unchanged.
+            ' including a missing or short key, is reported and leaves the label unchanged.
             resultadoEstado = client.ConsultarEstadoDocumentoHacienda(Me.txtDocu.Text, vverClaveHacienda.Substring(29, 2), vverClaveHacienda, vverClaveHacienda.Substring(21, 20), id_cliente_ws, Usuario, ZonaHoraria)
 
             lblHacienda.Text = "Clave: " + vverClaveHacienda + Environment.NewLine + "Estado: " + resultadoEstado.ToUpper
@@ -410,7 +410,7 @@ Partial Public Class frmFacturaVentaGrande
             End Select
 
         Catch ex As Exception
-
+            MsgBox("MENSAJE: No se pudo actualizar el estado del documento. " + ex.Message)
         End Try
 
 
