@@ -225,7 +225,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
 
         ' CInt and CDec throw if the document number or exchange rate text is not numeric.
         GuardarFacturaCompleta(CInt(Me.txtDocu.Text), Me.vverClaveHacienda, Me.vcedulaTipo, Me.vcedulaCliente, Me.txtsucursal.Text, Me.txtterminal.Text, VariablesLocales.UsuarioUbicacion.ToString, Me.txtnombreCliente.Text, CType(Me.txtCondicionVenta.SelectedValue, String), CInt(Me.txtplazocredito.SelectedValue), CType(Me.txtmedioPago.SelectedValue, String), CType(Me.txtmondeda.SelectedValue, String), CDec(Me.txttipocambio.Text), Me.txtobservaciones.Text, vindFactNueva, CType(Me.CBActividadEconomica.SelectedValue, String))
-        Dim facturaPVFuncionaLINQ = FentabexToolsServiceClientInstance.Instancia.SelecttraerDatosVerFactura(VariablesLocales.id_cliente_ws, CInt(Me.txtDocu.Text), VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString)
+        Dim facturaPVFuncionaLINQ = FentabexToolsServiceClientInstance.Instancia.SelecttraerDatosVerFactura(VariablesLocales.id_cliente_ws, CInt(Me.txtDocu.Text), Me.txtsucursal.Text, Me.txtterminal.Text, VariablesLocales.UsuarioUbicacion.ToString)
 
         'para cargar el medio de pago ya seleccionado en el update de la factura
         If (facturaPVFuncionaLINQ.Tables.Count > 0 = True) AndAlso (facturaPVFuncionaLINQ.Tables(0).Rows.Count > 0 = True) Then
