@@ -7,6 +7,12 @@ Imports System.ServiceModel
 Partial Public Class frmFacturaVentaGrandeEditar
     Inherits Form
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
     ''' <summary>
     ''' Every failed check overwrites RspuestaValidacion, so only the last failing check's message
     ''' is kept. With no currency and no product, the message is about the product. New checks
@@ -62,10 +68,10 @@ Partial Public Class frmFacturaVentaGrandeEditar
                 RspuestaValidacion = "El plazo del crédito es mayor al asignado para el afilaido seleccionado"
             End If
 
-            ' This runs even when an earlier check has failed, so the total label must still parse
-            ' as a decimal. Example: total 50000 plus balance 120000 gives 170000, which fails
+            ' This runs even when an earlier check has failed, and is skipped when the total label
+            ' is empty. Example: total 50000 plus balance 120000 gives 170000, which fails
             ' against a limit of 150000.
-            If System.Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
+            If Trim(lbltotaltotal.Text) <> "" AndAlso System.Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
             End If
@@ -83,12 +89,14 @@ Partial Public Class frmFacturaVentaGrandeEditar
         If (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
-            Dim variable00 As Decimal
-            variable00 = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
-            ' Each call adds the client's fixed discount to whatever the box already holds, so a
-            ' second call adds it again: fixed 5.000 with 2 typed gives 7, and validating again
-            ' gives 12.
-            txtdesccompra.Text = (CType(desc_fijo_cliente, Decimal) + variable00).ToString
+            ' The client's fixed discount is added once to the typed one: fixed 5.000 with 2
+            ' typed gives 7, and validating again keeps 7, since the box still holds that sum.
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim variable00 As Decimal
+                variable00 = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
+                txtdesccompra.Text = (CType(desc_fijo_cliente, Decimal) + variable00).ToString
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
         ElseIf Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = "." Then
             txtdesccompra.Text = "0"
         End If
@@ -299,6 +307,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                             btnenviaremail.Enabled = True
                         End If
                     End If
+                    pantallaFinalizarPago.Dispose()
 
                 Else
                     ' Storing the new number here is what lets ValidarCamposProducto pass its
