@@ -25,9 +25,9 @@ Partial Public Class frmFacturaVentaGrandeEditar
         txtcodpro.Text = dgrow.Cells(1).Value
         txtCantidad.Text = dgrow.Cells(3).Value
 
-        Dim descPorcentajeActual = 0
+        Dim descPorcentajeActual As Decimal = 0
         If desc_fijo_cliente <> "" Then
-            descPorcentajeActual = CInt(desc_fijo_cliente)
+            descPorcentajeActual = CDec(desc_fijo_cliente)
         End If
         ' Cell 11 holds the line's total discount percent. Subtracting the customer's fixed
         ' discount leaves the extra part entered by hand. For example, 15 in the cell minus a
@@ -40,9 +40,11 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Else
             precio = dgrow.Cells(12).Value
         End If
-        ' If the extra discount is 0 or less, txtdesccompra keeps whatever text it already had.
+        ' If the extra discount is 0 or less, txtdesccompra is set to 0.
         If descPorcentaje > 0 Then
             txtdesccompra.Text = descPorcentaje
+        Else
+            txtdesccompra.Text = "0"
         End If
         ' With a tax exemption active, the price field is left empty and must be entered again.
         If exoneracionImpuestoActivo = True Then
@@ -89,6 +91,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                             vcedulaCliente = pantallaclientes.valuecedulacliente
                             ' Only a negative available amount counts as over the limit. An amount
                             ' of exactly 0 still allows credit.
+                            Dim precioVentaAnterior = precioVentaDefault
                             creditoClienteDisponible = IIf(pantallaclientes.valueMontoDisponibleCredito >= 0, True, False)
                             precioVentaDefault = pantallaclientes.valuePrecioVentaCliente
                             AsignarPrecioVentaDefault(precioVentaDefault)
@@ -108,9 +111,9 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                                 If RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS" Then
                                                 Else
                                                     ' Exit Sub skips the assignments after the credit
-                                                    ' check. desc_fijo_cliente and vCorreoCliente keep
-                                                    ' the previous customer's values, and the price
-                                                    ' default applied just above stays in effect.
+                                                    ' check, so the discount, email and price default
+                                                    ' are put back here.
+                                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
@@ -120,6 +123,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                             Case "03" 'Dueño
                                                 If RolCambioCreditoCliente = "TODOS" Then
                                                 Else
+                                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
@@ -159,6 +163,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                     Else
                         vcedulaTipo = pantallaclientes.valuecoditipocedula
                         vcedulaCliente = pantallaclientes.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         creditoClienteDisponible = IIf(pantallaclientes.valueMontoDisponibleCredito >= 0, True, False)
                         precioVentaDefault = pantallaclientes.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -172,6 +177,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                         Case "02" 'Administrador
                                             If RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS" Then
                                             Else
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -181,6 +187,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                         Case "03" 'Dueño
                                             If RolCambioCreditoCliente = "TODOS" Then
                                             Else
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -212,6 +219,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                 Else
                     vcedulaTipo = pantallaclientes.valuecoditipocedula
                     vcedulaCliente = pantallaclientes.valuecedulacliente
+                    Dim precioVentaAnterior = precioVentaDefault
                     creditoClienteDisponible = IIf(pantallaclientes.valueMontoDisponibleCredito >= 0, True, False)
                     precioVentaDefault = pantallaclientes.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
@@ -225,6 +233,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                     Case "02" 'Administrador
                                         If RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS" Then
                                         Else
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -234,6 +243,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                     Case "03" 'Dueño
                                         If RolCambioCreditoCliente = "TODOS" Then
                                         Else
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -263,6 +273,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
             Else
                 vcedulaTipo = pantallaclientes.valuecoditipocedula
                 vcedulaCliente = pantallaclientes.valuecedulacliente
+                Dim precioVentaAnterior = precioVentaDefault
                 creditoClienteDisponible = IIf(pantallaclientes.valueMontoDisponibleCredito >= 0, True, False)
                 precioVentaDefault = pantallaclientes.valuePrecioVentaCliente
                 AsignarPrecioVentaDefault(precioVentaDefault)
@@ -276,6 +287,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                 Case "02" 'Administrador
                                     If RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS" Then
                                     Else
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -285,6 +297,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                                 Case "03" 'Dueño
                                     If RolCambioCreditoCliente = "TODOS" Then
                                     Else
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -306,6 +319,13 @@ Partial Public Class frmFacturaVentaGrandeEditar
 
     End Sub
 
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
+    End Sub
+
     Private Sub txtmondeda_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles txtmondeda.SelectionChangeCommitted
         traertarifasTipoCambio()
     End Sub
@@ -325,7 +345,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Try
             Dim Variables_DS_Locales As New DataSet
             Variables_DS_Locales = FentabexToolsServiceClientInstance.Instancia.SelectClientesdeClientesActivosFiltro(id_cliente_ws, identificacioncliente)
-            If (CondicionVentas.Tables.Count <> 0) Then
+            If (Variables_DS_Locales.Tables.Count <> 0) AndAlso Variables_DS_Locales.Tables(0).Rows.Count <> 0 Then
                 ' Only the first row of the first table is used. Another matching row is ignored.
                 desc_fijo_cliente = CDec(Variables_DS_Locales.Tables(0).Rows(0)("% Desc Fijo")).ToString("N3")
             End If
