@@ -12,8 +12,10 @@ Partial Public Class frmFacturaVentaGrandeEditar
         ' This is called before the rate text is read, so the check below sees the text as it
         ' stands after this call.
         traertarifasTipoCambio()
-        ' Only the exact text "1.00" hides the other-currency totals. Any other text, including
-        ' "1" or "1.0", goes on to convert.
+        ' Only the exact text "1.00" hides the other-currency totals. Any other numeric text,
+        ' including "1" or "1.0", goes on to convert; a non-numeric rate leaves the totals as
+        ' they were.
+        If Not IsNumeric(txttipocambio.Text) Then Exit Sub
         If txttipocambio.Text <> "1.00" Then
 
             ' When the local currency differs from MonedaGlobal, totals are multiplied by the
@@ -55,7 +57,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
 
             Else
                 ' When they match, totals are divided instead. A total of 10000 with rate 500
-                ' shows 20.00. A rate of zero makes the division throw DivideByZeroException.
+                ' shows 20.00. A rate of zero leaves the totals as they were.
                 If lblsubtotal1.Text = "" Then lblsubtotal1.Text = "0"
                 If lbldescuentos.Text = "" Then lbldescuentos.Text = "0"
                 If lblimpuestos.Text = "" Then lblimpuestos.Text = "0"
@@ -69,6 +71,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                 lblmonedaExtrangera3.Text = txtmondeda.SelectedValue.ToString
                 lblmonedaExtrangera4.Text = txtmondeda.SelectedValue.ToString
 
+                If CDec(txttipocambio.Text) = 0 Then Exit Sub
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) / CDec(txttipocambio.Text)).ToString("N2")
@@ -368,7 +371,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
             End If
         Else
             ' Otherwise the selected credit term is converted to Int16 and passed with the total.
-            f.SetTotal(Convert.ToDecimal(Me.lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            f.SetTotal(If(Me.lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(Me.lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
 
         f.ShowDialog()
