@@ -12,6 +12,12 @@ Partial Public Class frmFacturaVentaLocalEditar
 
     'Variables locales para copiar monto que paga y vuelto
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
 #Region "METODOS"
 
 #Region ""
@@ -71,7 +77,7 @@ Partial Public Class frmFacturaVentaLocalEditar
 
             ' The invoice total plus the affiliate's existing balance must not exceed the limit.
             ' For example, 50000 + 30000 = 80000 against a limit of 75000 fails.
-            If (Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado) > vLimiteAfiliado Then
+            If lbltotaltotal.Text <> "" AndAlso (Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado) > vLimiteAfiliado Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
             End If
@@ -91,8 +97,11 @@ Partial Public Class frmFacturaVentaLocalEditar
         If (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
-            Dim vdescuentoProducto As Decimal = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
-            txtdesccompra.Text = (CDec(desc_fijo_cliente) + vdescuentoProducto).ToString
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim vdescuentoProducto As Decimal = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
+                txtdesccompra.Text = (CDec(desc_fijo_cliente) + vdescuentoProducto).ToString
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
         ElseIf Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = "." Then
             txtdesccompra.Text = "0"
         End If
@@ -293,9 +302,10 @@ Partial Public Class frmFacturaVentaLocalEditar
                     btEnviarHacienda.Enabled = False
                 End If
                 ' E-mail is enabled here regardless of the Hacienda state checks above.
-                If VariablesLocales.UsuarioRegimen = "SimplificadoSinHacienda" Or VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda" And PagoguardadoP = True Then
+                If (VariablesLocales.UsuarioRegimen = "SimplificadoSinHacienda" Or VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda") And PagoguardadoP = True Then
                     btnenviaremail.Enabled = True
                 End If
+                vFacturaFinalizarPagoLocal.Dispose()
             Else
                 ' The positive result replaces the document number shown on the form.
                 txtDocu.Text = ConsultaInsert.ToString
