@@ -214,7 +214,7 @@ Partial Public Class frmFacturaVentaLocalEditar
         Dim _frmBusquedaAfiliados As New frmBusquedaAfiliados
 
         ' With no credit term the search form gets the total and 0 days; an empty total is passed
-        ' as zero. With a term, the total label must hold a number or Convert.ToDecimal throws.
+        ' as zero, with a term as well.
         If txtplazocredito.Text = "No aplica" Then
             If Not lbltotaltotal.Text = String.Empty Then
                 _frmBusquedaAfiliados.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), 0)
@@ -222,7 +222,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                 _frmBusquedaAfiliados.SetTotal(Decimal.Zero, 0)
             End If
         Else
-            _frmBusquedaAfiliados.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            _frmBusquedaAfiliados.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
 
         _frmBusquedaAfiliados.ShowDialog()
@@ -299,9 +299,11 @@ Partial Public Class frmFacturaVentaLocalEditar
 
             ElseIf tablaDocumentosHacienda.Rows.Count = 0 Then
                 MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
 
             ElseIf tablaDocumentosHacienda.Rows(0).Item("estado") = "RECHAZADO" Then
                 MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
 
             Else
 
