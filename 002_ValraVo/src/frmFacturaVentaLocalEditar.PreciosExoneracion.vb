@@ -281,7 +281,7 @@ Partial Public Class frmFacturaVentaLocalEditar
         Try
 
             ' The key must be at least 41 characters for both Substring calls. A shorter or unset
-            ' key throws, the empty Catch swallows it, and the label keeps its old text.
+            ' key throws, the Catch reports it to the user, and the label keeps its old text.
             Dim response As String = FentabexToolsClient.ConsultarEstadoDocumentoHacienda(
             txtDocu.Text, vverClaveHacienda.Substring(29, 2), vverClaveHacienda, vverClaveHacienda.Substring(21, 20),
             id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
@@ -301,6 +301,7 @@ Partial Public Class frmFacturaVentaLocalEditar
 
 
         Catch ex As Exception
+            MsgBox("MENSAJE: No se pudo actualizar el estado del documento. " & ex.Message)
         End Try
 
     End Sub
