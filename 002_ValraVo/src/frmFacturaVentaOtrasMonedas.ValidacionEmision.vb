@@ -4,6 +4,12 @@ Imports System.Data.Sql
 Partial Public Class frmFacturaVentaOtrasMonedas
     Inherits System.Windows.Forms.Form
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
     Private Function validarCajaUsuario() As String
         Dim res As String
         Dim cliente_ws As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -100,7 +106,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             ' Fails only when total plus balance exceeds the limit; reaching it exactly is
             ' allowed. Example: total 300, balance 800, limit 1000 gives 1100, so the invoice is
             ' rejected.
-            If Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
+            If lbltotaltotal.Text <> "" AndAlso Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
             End If
@@ -113,11 +119,14 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
             ' An empty or "." typed discount counts as 0 before the customer's fixed discount is
-            ' added.
-            Dim vtmpPorcDesc As Decimal = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
-            ' The fixed customer discount is added to the typed one. Example: fixed "5.000" and
-            ' typed "2" give 7.
-            txtdesccompra.Text = (CDec(desc_fijo_cliente) + vtmpPorcDesc).ToString
+            ' added. A box that still holds the sum from an earlier validation is left as it is.
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim vtmpPorcDesc As Decimal = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
+                ' The fixed customer discount is added to the typed one. Example: fixed "5.000" and
+                ' typed "2" give 7.
+                txtdesccompra.Text = (CDec(desc_fijo_cliente) + vtmpPorcDesc).ToString
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
         ElseIf Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = "." Then
             txtdesccompra.Text = "0"
         End If
