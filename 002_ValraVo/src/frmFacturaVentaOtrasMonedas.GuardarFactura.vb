@@ -113,7 +113,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                 ' form, zero means the invoice was processed and payment can start, and a positive
                 ' value is a document number written to txtDocu (1532 becomes "1532").
                 If respu = 0 Then
-                    Dim NuevafrmFacturaFinalizarPago As New frmFacturaFinalizarPago
+                    Using NuevafrmFacturaFinalizarPago As New frmFacturaFinalizarPago
                     ' The dictionary must hold the keys "Cliente" and "Correos". A missing key
                     ' throws KeyNotFoundException, which is not caught here.
                     Dim DatosCleinte As Dictionary(Of String, String) = ObtenerDatosCorreo()
@@ -271,6 +271,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                     If (UsuarioRegimen = "SimplificadoSinHacienda" Or UsuarioRegimen = "SimplificadoConHacienda") AndAlso PagoguardadoP = True Then
                         btnenviaremail.Enabled = True
                     End If
+                    End Using
                 Else
                     txtDocu.Text = respu.ToString
                 End If
