@@ -17,15 +17,15 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             Dim row As DataGridViewRow = DGVFACTURA.Rows(rowIndex)
             txtcodpro.Text = row.Cells(1).Value
             txtCantidad.Text = row.Cells(3).Value
-            Dim descuento_cliente As Integer = 0
-            ' An empty value means no fixed discount. CInt("0.000") gives 0, and fractions are
-            ' rounded to the nearest whole number.
+            Dim descuento_cliente As Decimal = 0
+            ' An empty value means no fixed discount. CDec("0.000") gives 0, and fractions are
+            ' kept.
             If desc_fijo_cliente <> "" Then
-                descuento_cliente = CInt(desc_fijo_cliente)
+                descuento_cliente = CDec(desc_fijo_cliente)
             End If
             ' Column 11 holds the line's full discount. Removing the customer's fixed part leaves
-            ' the discount typed by hand. For example, 15 with a fixed 10 shows 5. Nothing is
-            ' shown when the result is zero or less.
+            ' the discount typed by hand. For example, 15 with a fixed 10 shows 5. A result of
+            ' zero or less shows 0.
             Dim descuento_personal As Decimal = CDec(row.Cells(11).Value - descuento_cliente)
             Dim precio_unitario As Decimal
             ' The setting "1" takes the price from column 4; any other value takes column 12.
@@ -38,6 +38,8 @@ Partial Public Class frmFacturaVentaOtrasMonedas
 
             If descuento_personal > 0 Then
                 Me.txtdesccompra.Text = descuento_personal
+            Else
+                Me.txtdesccompra.Text = "0"
             End If
             ' With an exemption active the price box is left blank instead of showing the stored
             ' price.
@@ -269,8 +271,8 @@ Partial Public Class frmFacturaVentaOtrasMonedas
     End Sub
 
     Private Sub txttipocambio_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txttipocambio.TextChanged
-        ' This runs on every keystroke in the rate box, so partial input passes through the
-        ' conversion.
+        ' This runs on every keystroke in the rate box, so partial input reaches the totals
+        ' method.
         Call CargarTotalesOtrasMonedas()
     End Sub
 
@@ -279,7 +281,8 @@ Partial Public Class frmFacturaVentaOtrasMonedas
         Dim monedaPredeterminada As String
 
         ' This is a text comparison, so "1" or "1.0" still shows the converted totals. An empty or
-        ' non-numeric rate reaches CDec below and throws.
+        ' non-numeric rate leaves the totals as they were.
+        If Not IsNumeric(txttipocambio.Text) Then Exit Sub
         If txttipocambio.Text <> "1.00" Then
 
             If MonedaLocal <> MonedaGlobal Then
@@ -353,7 +356,8 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                 lblmonedaExtrangera4.Text = txtmondeda.SelectedValue.ToString
 
                 ' In this branch totals are divided by the rate. For example, 100 at 2 shows
-                ' 50.00, and a rate of 0 throws a divide-by-zero error.
+                ' 50.00, and a rate of 0 leaves the totals as they were.
+                If CDec(txttipocambio.Text) = 0 Then Exit Sub
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) / CDec(txttipocambio.Text)).ToString("N2")
