@@ -216,9 +216,8 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             Exit Sub
         End If
         Dim vfrmAfiliado = New frmBusquedaAfiliados()
-        ' With "No aplica" the credit term is 0 and an empty total becomes 0. On the credit branch
-        ' the total label must hold a number, or Convert.ToDecimal throws. SelectedValue must also
-        ' fit Int16 (-32768 to 32767).
+        ' With "No aplica" the credit term is 0 and an empty total becomes 0, on the credit branch
+        ' as well. SelectedValue must fit Int16 (-32768 to 32767).
         If txtplazocredito.Text = "No aplica" Then
             If lbltotaltotal.Text <> String.Empty Then
                 vfrmAfiliado.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), 0)
@@ -226,7 +225,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                 vfrmAfiliado.SetTotal(0, 0)
             End If
         Else
-            vfrmAfiliado.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            vfrmAfiliado.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
         vfrmAfiliado.ShowDialog()
         ' The label text is written before the code is checked, and the Else branch clears it
@@ -281,8 +280,8 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             Else
                 Dim dtXml = FentabexWebService.SelectDocumentoHacienda(id_cliente_ws, txtDocu.Text)
                 Dim dtDatosEmisor = FentabexWebService.ObtenerDatosEmisor(id_cliente_ws)
-                ' enviocorreo stays False on the not-sent and rejected branches, so the failure
-                ' message below also appears after those notices.
+                ' enviocorreo stays False on the not-sent and rejected branches; those branches
+                ' leave after their notice, so the failure message below is not shown for them.
                 Dim enviocorreo As Boolean
                 ' Or and And evaluate both sides, so dtXml must not be Nothing even under
                 ' SimplificadoSinHacienda. The simplified mail is used for that regime, and for
@@ -294,8 +293,10 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                     ' Only the first row of the stored document is read.
                     If dtXml.Rows.Count = 0 Then
                         MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     ElseIf dtXml.Rows(0)("estado") = "RECHAZADO" Then
                         MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     Else
                         enviocorreo = FentabexWebService.NotificationMail("01", CorreoEnvio, txtDocu.Text, dtXml.Rows(0)("xml_documento"), dtXml.Rows(0)("xml_respuesta_hacienda"), dtXml.Rows(0)("num_consecutivo"), dtXml.Rows(0)("fecha_envio"), dtXml.Rows(0)("estado"), dtXml.Rows(0)("clave"), dtDatosEmisor, vnombreCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
                     End If
