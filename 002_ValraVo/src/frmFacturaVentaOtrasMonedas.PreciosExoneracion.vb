@@ -274,7 +274,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
         Try
             ' vverClaveHacienda must hold at least 41 characters, because the call takes 2
             ' characters from index 29 and 20 from index 21 besides the whole key. A shorter or
-            ' unset key throws, and the empty catch leaves the label as it was.
+            ' unset key throws, and the catch shows the error and leaves the label as it was.
             Dim vestado = servicio.ConsultarEstadoDocumentoHacienda(txtDocu.Text, vverClaveHacienda.Substring(29, 2), vverClaveHacienda, vverClaveHacienda.Substring(21, 20), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             lblHacienda.Text = "Clave: " & vverClaveHacienda & Environment.NewLine & "Estado: " & vestado.ToUpper
             ' RECIBIDO, PROCESANDO and CONSULTANDO keep the button visible so the status can be
@@ -291,6 +291,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             End Select
         Catch ex As Exception
             ' fallo
+            MsgBox("ERROR: No se pudo consultar el estado del documento. " & ex.Message)
         End Try
     End Sub
     Private Sub btn_buscar_otras_sucr_Click(sender As Object, e As EventArgs) Handles btn_buscar_otras_sucr.Click
