@@ -206,8 +206,8 @@ Partial Public Class frmFacturaVentaRestau
         Try
             ' vverClaveHacienda must be at least 41 characters long. Substring(21, 20) takes
             ' positions 21 to 40, and Substring(29, 2) takes 29 and 30, inside that slice. A
-            ' shorter key throws, and the empty catch below leaves the label and button as they
-            ' were.
+            ' shorter key throws, and the catch below shows the error and leaves the label and
+            ' button as they were.
             respuestaPVApi = serviceClient.ConsultarEstadoDocumentoHacienda(txtDocu.Text, vverClaveHacienda.Substring(29, 2), vverClaveHacienda, vverClaveHacienda.Substring(21, 20), id_cliente_ws, Usuario, ZonaHoraria)
             lblHacienda.Text = "Clave: " & vverClaveHacienda & Environment.NewLine & "Estado: " & respuestaPVApi.ToUpper
             Select Case respuestaPVApi.ToUpper
@@ -219,6 +219,7 @@ Partial Public Class frmFacturaVentaRestau
                     Btn_actualziar_estado.Visible = False
             End Select
         Catch ex As Exception
+            MsgBox("MENSAJE:" & ex.Message)
         End Try
 
     End Sub
