@@ -8,6 +8,13 @@ Imports System.Management
 Partial Public Class frmFacturaVentaRestau
     Inherits System.Windows.Forms.Form
 
+    ' Discount text last produced by adding the fixed client discount to the line discount.
+    Private vDescLineaConFijo As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text.Trim() <> vDescLineaConFijo Then vDescLineaConFijo = Nothing
+    End Sub
+
     ''' <summary>
     ''' Sends the invoice lines to the kitchen order service. A product with no order for this
     ''' invoice is inserted, and a product that already has one is resent with its updated amounts.
@@ -82,6 +89,8 @@ Partial Public Class frmFacturaVentaRestau
                     If txtcodpro.Text.Trim() = vDetalle.Item("codigo_producto") Then
                         If (tbxObservacionesPedido.Text.Trim() <> String.Empty) Then
                             vObservaciones = tbxObservacionesPedido.Text.Trim()
+                        Else
+                            vObservaciones = vDetallesFacturaCopySubset.ElementAt(0)("observaciones")
                         End If
 
                         vIndImpreso = Char.Parse(vDetallesFacturaCopySubset.ElementAt(0)("para_llevar").ToString().Trim())
@@ -288,8 +297,12 @@ Partial Public Class frmFacturaVentaRestau
             ' A fixed client discount other than "0.000" is added to the discount typed on the
             ' line. For example, a fixed 5 plus a typed 2 gives 7. A blank or "." entry counts as
             ' 0.
-            Dim vLinea_actual As Decimal = CDec(IIf(txtdesccompra.Text.Trim() = "" Or txtdesccompra.Text.Trim() = ".", "0", txtdesccompra.Text.Trim()))
-            txtdesccompra.Text = (CDec(desc_fijo_cliente) + (vLinea_actual)).ToString()
+            ' A value that already holds the fixed discount is left as it is.
+            If vDescLineaConFijo Is Nothing OrElse txtdesccompra.Text.Trim() <> vDescLineaConFijo Then
+                Dim vLinea_actual As Decimal = CDec(IIf(txtdesccompra.Text.Trim() = "" Or txtdesccompra.Text.Trim() = ".", "0", txtdesccompra.Text.Trim()))
+                txtdesccompra.Text = (CDec(desc_fijo_cliente) + (vLinea_actual)).ToString()
+                vDescLineaConFijo = txtdesccompra.Text.Trim()
+            End If
 
         ElseIf Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = "." Then
 
