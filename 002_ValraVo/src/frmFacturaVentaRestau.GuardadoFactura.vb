@@ -14,7 +14,7 @@ Partial Public Class frmFacturaVentaRestau
     ''' </summary>
     Private Sub ValidaProductoBotones()
         validacionProBOTO = True
-        RspuestaValidacionPro = ""
+        RspuestaValidacionProBOTO = ""
 
         ' The typed discount is never kept. The field ends as the client's fixed discount when one
         ' other than "" or "0.000" exists, and "0" otherwise.
@@ -168,7 +168,7 @@ Partial Public Class frmFacturaVentaRestau
 
                 If resp = 0 Then
                     'Se abre pantalla para recibir pago
-                    Dim objFacturaFinalizar As New frmFacturaFinalizarPago
+                    Using objFacturaFinalizar As New frmFacturaFinalizarPago
                     ' The dictionary must hold the keys "Cliente" and "Correos". A missing key
                     ' throws KeyNotFoundException, which none of the handlers below catch.
                     Dim datosCorreo As Dictionary(Of String, String) = ObtenerDatosCorreo()
@@ -376,6 +376,7 @@ Partial Public Class frmFacturaVentaRestau
                     If (UsuarioRegimen = "SimplificadoSinHacienda" Or UsuarioRegimen = "SimplificadoConHacienda") AndAlso PagoguardadoP = True Then
                         btnenviaremail.Enabled = True
                     End If
+                    End Using
                 Else
                     txtDocu.Text = resp.ToString
                 End If
