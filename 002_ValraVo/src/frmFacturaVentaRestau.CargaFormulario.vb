@@ -245,6 +245,7 @@ Partial Public Class frmFacturaVentaRestau
             ' The form is disposed after the opening dialog closes, so the user must open the
             ' invoice screen again.
             Me.Dispose()
+            Exit Sub
 
         Else
 
@@ -257,6 +258,10 @@ Partial Public Class frmFacturaVentaRestau
                 ' The header is created first, so txtDocu already holds the invoice number for the
                 ' steps that follow.
                 CargarEncabezadoFactura()
+                If Service.State <> ServiceModel.CommunicationState.Opened Then
+                    Me.Dispose()
+                    Exit Sub
+                End If
                 GuardarRelacionVentaVendedor()
 
                 txtsucursal.Text = VariablesLocales.UsuarioSucursal.ToString
@@ -327,6 +332,7 @@ Partial Public Class frmFacturaVentaRestau
                         "Estos cambios solo los puede realizar el administrador del sistema.")
 
                 Me.Dispose()
+                Exit Sub
             End If
 
             txtcodpro.Select()
