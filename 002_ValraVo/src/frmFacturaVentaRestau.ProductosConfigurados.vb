@@ -295,6 +295,7 @@ Partial Public Class frmFacturaVentaRestau
         ' The callback runs whatever way the dialog was closed, with the values the dialog holds
         ' at that moment.
         BuscarProdutoCallback(frmBusquedaproducto.valuePro, frmBusquedaproducto.valueLocali, frmBusquedaproducto.valpreciosinim)
+        frmBusquedaproducto.Dispose()
 
     End Sub
 
@@ -573,8 +574,8 @@ Partial Public Class frmFacturaVentaRestau
     End Sub
 
     ''' <summary>
-    ''' The F9 path deletes only the unfinished invoice. Unlike the FormClosing path it leaves the
-    ''' order and the seller link in place.
+    ''' The F9 path deletes the unfinished invoice, its order and, if set, its seller link, as the
+    ''' FormClosing path does.
     ''' </summary>
     Private Sub eventoCerrarFacctura()
 
@@ -585,6 +586,10 @@ Partial Public Class frmFacturaVentaRestau
         If result = DialogResult.Yes Then
             If vindFactNueva = "N" Then
                 EliminarFacturaSinTerminar()
+                EliminarPedidoCompleto()
+                If (VariablesLocales.UsuarioVenta <> String.Empty) Then
+                    EliminarRelacionVentaVendedor()
+                End If
                 Me.Dispose()
             Else
                 Me.Dispose()
