@@ -41,9 +41,6 @@ Partial Public Class frmFacturaVentaRestau
                                 ' a negative amount leads to the authorization check.
                                 creditoClienteDisponible = IIf(form14.valueMontoDisponibleCredito >= 0, True, False)
 
-                                precioVentaDefault = form14.valuePrecioVentaCliente
-                                AsignarPrecioVentaDefault(precioVentaDefault)
-
                                 If creditoClienteDisponible = False AndAlso ValidacionesCreditoFacturaActivas() = True Then
 
                                     If (VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
@@ -58,7 +55,7 @@ Partial Public Class frmFacturaVentaRestau
                                                 If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And
                                                     VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
                                                     ' On rejection only the name and ID fields are
-                                                    ' cleared. The price list above is already applied,
+                                                    ' cleared. The price list is not applied yet,
                                                     ' and Exit Sub skips the discount and email
                                                     ' assignment below, so those keep the values they
                                                     ' had before this pick.
@@ -82,6 +79,9 @@ Partial Public Class frmFacturaVentaRestau
                                         End Select
                                     End If
                                 End If
+
+                                precioVentaDefault = form14.valuePrecioVentaCliente
+                                AsignarPrecioVentaDefault(precioVentaDefault)
                             End If
 
 
@@ -124,9 +124,6 @@ Partial Public Class frmFacturaVentaRestau
                             vcedulaCliente = form14.valuecedulacliente
                             creditoClienteDisponible = IIf(form14.valueMontoDisponibleCredito >= 0, True, False)
 
-                            precioVentaDefault = form14.valuePrecioVentaCliente
-                            AsignarPrecioVentaDefault(precioVentaDefault)
-
                             If creditoClienteDisponible = False AndAlso ValidacionesCreditoFacturaActivas() = True Then
 
                                 If (VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
@@ -159,6 +156,9 @@ Partial Public Class frmFacturaVentaRestau
                                     End Select
                                 End If
                             End If
+
+                            precioVentaDefault = form14.valuePrecioVentaCliente
+                            AsignarPrecioVentaDefault(precioVentaDefault)
                         End If
 
 
@@ -185,9 +185,6 @@ Partial Public Class frmFacturaVentaRestau
                         vcedulaTipo = form14.valuecoditipocedula
                         vcedulaCliente = form14.valuecedulacliente
                         creditoClienteDisponible = IIf(form14.valueMontoDisponibleCredito >= 0, True, False)
-
-                        precioVentaDefault = form14.valuePrecioVentaCliente
-                        AsignarPrecioVentaDefault(precioVentaDefault)
 
                         If creditoClienteDisponible = False AndAlso ValidacionesCreditoFacturaActivas() = True Then
 
@@ -221,6 +218,9 @@ Partial Public Class frmFacturaVentaRestau
                                 End Select
                             End If
                         End If
+
+                        precioVentaDefault = form14.valuePrecioVentaCliente
+                        AsignarPrecioVentaDefault(precioVentaDefault)
                     End If
 
 
@@ -247,9 +247,6 @@ Partial Public Class frmFacturaVentaRestau
                     vcedulaTipo = form14.valuecoditipocedula
                     vcedulaCliente = form14.valuecedulacliente
                     creditoClienteDisponible = IIf(form14.valueMontoDisponibleCredito >= 0, True, False)
-
-                    precioVentaDefault = form14.valuePrecioVentaCliente
-                    AsignarPrecioVentaDefault(precioVentaDefault)
 
                     If creditoClienteDisponible = False AndAlso ValidacionesCreditoFacturaActivas() = True Then
 
@@ -283,6 +280,9 @@ Partial Public Class frmFacturaVentaRestau
                             End Select
                         End If
                     End If
+
+                    precioVentaDefault = form14.valuePrecioVentaCliente
+                    AsignarPrecioVentaDefault(precioVentaDefault)
                 End If
 
 
@@ -325,7 +325,7 @@ Partial Public Class frmFacturaVentaRestau
                 Label38.Text = VariablesLocales.MonedaGlobal
 
                 ' Blank totals become "0" so that the CDec calls below can parse them.
-                ' txttipocambio.Text must also parse as a decimal, or CDec throws.
+                ' When txttipocambio.Text does not parse as a decimal, the converted totals stay as they are.
                 If lblsubtotal1.Text = "" Then
                     lblsubtotal1.Text = "0"
                 End If
@@ -359,6 +359,8 @@ Partial Public Class frmFacturaVentaRestau
                 lblmonedaExtrangera3.Text = mon
                 lblmonedaExtrangera4.Text = mon
 
+                Dim tasa As Decimal
+                If Not Decimal.TryParse(txttipocambio.Text, tasa) Then Exit Sub
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) * CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) * CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) * CDec(txttipocambio.Text)).ToString("N2")
@@ -390,6 +392,8 @@ Partial Public Class frmFacturaVentaRestau
                 lblmonedaExtrangera5.Text = txtmondeda.SelectedValue.ToString
                 lblmonedaExtrangera3.Text = txtmondeda.SelectedValue.ToString
                 lblmonedaExtrangera4.Text = txtmondeda.SelectedValue.ToString
+                Dim tasa As Decimal
+                If Not Decimal.TryParse(txttipocambio.Text, tasa) OrElse tasa = 0 Then Exit Sub
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) / CDec(txttipocambio.Text)).ToString("N2")
