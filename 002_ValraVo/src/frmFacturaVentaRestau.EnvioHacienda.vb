@@ -225,7 +225,7 @@ Partial Public Class frmFacturaVentaRestau
 
 
         ' "No aplica" is passed with a term of 0, and an empty total becomes 0. Any other term
-        ' converts both the total label and the selected value, so a non-numeric text throws here.
+        ' converts the selected value and any non-empty total label, so a non-numeric text throws here.
         If txtplazocredito.Text = "No aplica" Then
             If lbltotaltotal.Text <> String.Empty Then
                 frm.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), 0)
@@ -234,7 +234,7 @@ Partial Public Class frmFacturaVentaRestau
             End If
 
         Else
-            frm.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            frm.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
         frm.ShowDialog()
 
