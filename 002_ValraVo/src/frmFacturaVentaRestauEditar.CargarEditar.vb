@@ -202,7 +202,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                     Btn_actualziar_estado.Visible = False
             End Select
         Catch ex As Exception
-
+            MsgBox("MENSAJE:" & ex.Message)
         End Try
     End Sub
 
