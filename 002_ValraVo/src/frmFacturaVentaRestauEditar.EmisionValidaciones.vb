@@ -84,6 +84,9 @@ Partial Public Class frmFacturaVentaRestauEditar
               txtmedioPago.SelectedValue, MonedaGlobal, TipoCambioGlobla, CBActividadEconomica.SelectedValue,
               txtobservaciones.Text, vindFactNueva)
         GuardarRelacionVentaVendedor()
+        If IsDisposed Then
+            Exit Sub
+        End If
 
         'GUARDAR DATOS DE MESA - SI EXISTE MESA
         If id_mesa <> "" Then
@@ -213,6 +216,13 @@ Partial Public Class frmFacturaVentaRestauEditar
     End Sub
 
 
+    ' Discount text last produced by adding the fixed client discount to the line discount.
+    Private vDescLineaConFijo As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text.Trim() <> vDescLineaConFijo Then vDescLineaConFijo = Nothing
+    End Sub
+
     Private Sub ValidarCamposProducto()
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -221,9 +231,13 @@ Partial Public Class frmFacturaVentaRestauEditar
         If (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then ''DESCUENTO FIJO DEL CLIENTE
-            Dim x As Decimal
-            x = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
-            txtdesccompra.Text = CDec(desc_fijo_cliente) + x
+            ' A value that already holds the fixed discount is left as it is.
+            If vDescLineaConFijo Is Nothing OrElse txtdesccompra.Text.Trim() <> vDescLineaConFijo Then
+                Dim x As Decimal
+                x = IIf(txtdesccompra.Text.Trim = "" Or txtdesccompra.Text.Trim = ".", "0", txtdesccompra.Text.Trim)
+                txtdesccompra.Text = CDec(desc_fijo_cliente) + x
+                vDescLineaConFijo = txtdesccompra.Text.Trim()
+            End If
         ElseIf Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = "." Then
             txtdesccompra.Text = "0"
         End If
