@@ -39,7 +39,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                 'BUSCAMOS SI ESTA AUTOMATICO ENVIO DE HACIENDA
                 verFormaEnvioHacienda = WsFacturaNueva.SelectFormaEnvioHacienda(VariablesLocales.id_cliente_ws, "EnvioTiqueteHacienda")
                 If result = 0 Then
-                    Dim frmFacturaFinalizar As New frmFacturaFinalizarPago()
+                    Using frmFacturaFinalizar As New frmFacturaFinalizarPago()
                     Dim datoscliente As Dictionary(Of String, String)
                     ' The dictionary must contain the keys "Cliente" and "Correos". A missing key
                     ' throws KeyNotFoundException, and none of the catch blocks handles it.
@@ -245,6 +245,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                         End If
                     End If
 
+                    End Using
                 Else
                     ' The positive result becomes the document number shown to the user, and no
                     ' payment dialog opens.
