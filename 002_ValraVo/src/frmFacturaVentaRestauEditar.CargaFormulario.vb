@@ -179,6 +179,7 @@ Partial Public Class frmFacturaVentaRestauEditar
             Dim ventana2 As New frmAperturaCaja
             ventana2.ShowDialog()
             Me.Dispose()
+            Exit Sub
 
         Else
 
@@ -258,6 +259,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                 ' then the form is disposed.
                 MsgBox("No se pueden generar facturas, se presentaron las siguientes inconsistencias:" & Environment.NewLine & Environment.NewLine & rvalidarDEDatosEmpresarial & Environment.NewLine & Environment.NewLine & "Acceder a la opción del Menú: Utilidades/Configuraciones/Parámetros Sistema/Parámetros Empresa  para ingresar los datos requeridos." & Environment.NewLine & "Estos cambios solo los puede realizar el administrador del sistema.")
                 Dispose()
+                Exit Sub
             End If
 
             txtcodpro.Select()
