@@ -83,12 +83,13 @@ Partial Public Class frmFacturaVentaRestauEditar
 
                     ' Only the product currently typed in the code box takes the screen's notes
                     ' and take-away choice. Every other line keeps what its stored record has. For
-                    ' this product, blank screen notes leave observaciones empty, so the stored
-                    ' notes are not sent.
+                    ' this product, blank screen notes keep the stored notes.
                     If (txtcodpro.Text.Trim = detalle_factura("codigo_producto")) Then
                         'Si contiene observaciones el que se ingresó por pantallas, prioriza esa.
                         If tbxObservacionesPedido.Text.Trim <> String.Empty Then
                             observaciones = tbxObservacionesPedido.Text.Trim
+                        Else
+                            observaciones = delete_detalles_query(0)("observaciones")
                         End If
 
                         macro = Char.Parse(delete_detalles_query(0)("para_llevar").ToString.Trim)
