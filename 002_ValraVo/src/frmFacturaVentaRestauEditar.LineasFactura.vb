@@ -71,15 +71,15 @@ Partial Public Class frmFacturaVentaRestauEditar
                     If ck_sinCovar.Checked = True Then
                         ' A weighed-item barcode must be exactly 12 characters. The first six are
                         ' the article code with leading zeros stripped, the next two are the whole
-                        ' part of the quantity, and the rest are the decimals.
+                        ' part of the quantity, and the next three are the decimals.
                         If Len(Trim(txtcodpro.Text)) = 12 Then
                             Dim str As String = txtcodpro.Text
                             Dim parte1 As String = str.Substring(0, 6)
                             Dim parte2 As String = str.Substring(6, 2)
-                            ' Substring(8) keeps every character from index 8 on. For
+                            ' Only three characters from index 8 are kept. For
                             ' "000123012500" the code becomes "123" and the quantity becomes
-                            ' "1.2500".
-                            Dim parte3 As String = str.Substring(8)
+                            ' "1.250".
+                            Dim parte3 As String = str.Substring(8, 3)
                             Dim resultado As String = parte2 & "." & parte3
                             Dim codArt As String = parte1.TrimStart("0"c)
                             Dim resultcantidad As String = resultado.TrimStart("0"c)
@@ -93,10 +93,10 @@ Partial Public Class frmFacturaVentaRestauEditar
                     End If
 
 
-                    ' This sends codigo as passed in or picked, not txtcodpro.Text, so the article
-                    ' code split off a weighed barcode is not what reaches the service. The
-                    ' quantity does come from the rewritten txtCantidad.
-                    respuestatraerImpuesto = service.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, CInt(txtDocu.Text), codigo, UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), cbk_exonerarimp2, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, Usuario, ZonaHoraria)
+                    ' This sends txtcodpro.Text, so the article code split off a weighed barcode
+                    ' is what reaches the service. The quantity comes from the rewritten
+                    ' txtCantidad.
+                    respuestatraerImpuesto = service.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), cbk_exonerarimp2, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, Usuario, ZonaHoraria)
 
                     ' Only the exact reply "EXITO" counts as success; any other text is shown to
                     ' the user as the service's message.
@@ -198,6 +198,7 @@ Partial Public Class frmFacturaVentaRestauEditar
 
         dialog.ShowDialog()
         BuscarProdutoCallback(dialog.valuePro, dialog.valueLocali, dialog.valpreciosinim)
+        dialog.Dispose()
     End Sub
 
     ''' <summary>
