@@ -26,10 +26,10 @@ Partial Public Class frmFacturaVentaRestauEditar
             ' 12 price with tax. They must match the grid layout.
             txtcodpro.Text = CStr(row.Cells(1).Value) 'code 
             txtCantidad.Text = CStr(row.Cells(3).Value) 'cantidad
-            ' This is inferred as Integer, so CInt turns the fixed discount into a whole number.
-            Dim descuento_client = 0
+            ' This is a Decimal, so the fixed discount keeps its fractional part.
+            Dim descuento_client As Decimal = 0
             If desc_fijo_cliente <> "" Then
-                descuento_client = CInt(desc_fijo_cliente)
+                descuento_client = CDec(desc_fijo_cliente)
             End If
             ' The customer's fixed discount is taken off so the box shows only the extra discount
             ' given on this line. For example, 15 on the line with 10 fixed shows 5.
@@ -44,9 +44,11 @@ Partial Public Class frmFacturaVentaRestauEditar
                 precioEmpresa = CDec(row.Cells(12).Value) 'precioConImpuestos
             End If
 
-            ' At zero or below, the discount box keeps whatever text it already had.
+            ' At zero or below, the discount box is cleared.
             If descuentoAplicadoEnLinea > 0 Then
                 txtdesccompra.Text = descuentoAplicadoEnLinea
+            Else
+                txtdesccompra.Text = ""
             End If
 
             ' With tax exemption active, the price box is left empty.
@@ -96,8 +98,6 @@ Partial Public Class frmFacturaVentaRestauEditar
                                 ' negative amount, such as -20, leads to the authorization check
                                 ' below.
                                 creditoClienteDisponible = IIf(FRM.valueMontoDisponibleCredito >= 0, True, False)
-                                precioVentaDefault = FRM.valuePrecioVentaCliente
-                                AsignarPrecioVentaDefault(precioVentaDefault)
                                 If creditoClienteDisponible = False Then
                                     If Utils.ValidacionesCreditoFacturaActivas() Then
                                         If (VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
@@ -129,6 +129,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                         End If
                                     End If
                                 End If
+                                precioVentaDefault = FRM.valuePrecioVentaCliente
+                                AsignarPrecioVentaDefault(precioVentaDefault)
 
                             End If
                             desc_fijo_cliente = FRM.desc_cliente
@@ -160,8 +162,6 @@ Partial Public Class frmFacturaVentaRestauEditar
                             vcedulaTipo = FRM.valuecoditipocedula
                             vcedulaCliente = FRM.valuecedulacliente
                             creditoClienteDisponible = IIf(FRM.valueMontoDisponibleCredito >= 0, True, False)
-                            precioVentaDefault = FRM.valuePrecioVentaCliente
-                            AsignarPrecioVentaDefault(precioVentaDefault)
                             If creditoClienteDisponible = False Then
                                 If Utils.ValidacionesCreditoFacturaActivas() Then
                                     If (VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
@@ -191,6 +191,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                     End If
                                 End If
                             End If
+                            precioVentaDefault = FRM.valuePrecioVentaCliente
+                            AsignarPrecioVentaDefault(precioVentaDefault)
 
                         End If
                         desc_fijo_cliente = FRM.desc_cliente
@@ -211,8 +213,6 @@ Partial Public Class frmFacturaVentaRestauEditar
                         vcedulaTipo = FRM.valuecoditipocedula
                         vcedulaCliente = FRM.valuecedulacliente
                         creditoClienteDisponible = IIf(FRM.valueMontoDisponibleCredito >= 0, True, False)
-                        precioVentaDefault = FRM.valuePrecioVentaCliente
-                        AsignarPrecioVentaDefault(precioVentaDefault)
                         If creditoClienteDisponible = False Then
                             If Utils.ValidacionesCreditoFacturaActivas() Then
                                 If (VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
@@ -242,6 +242,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                 End If
                             End If
                         End If
+                        precioVentaDefault = FRM.valuePrecioVentaCliente
+                        AsignarPrecioVentaDefault(precioVentaDefault)
 
                     End If
                     desc_fijo_cliente = FRM.desc_cliente
@@ -262,8 +264,6 @@ Partial Public Class frmFacturaVentaRestauEditar
                     vcedulaTipo = FRM.valuecoditipocedula
                     vcedulaCliente = FRM.valuecedulacliente
                     creditoClienteDisponible = IIf(FRM.valueMontoDisponibleCredito >= 0, True, False)
-                    precioVentaDefault = FRM.valuePrecioVentaCliente
-                    AsignarPrecioVentaDefault(precioVentaDefault)
                     If creditoClienteDisponible = False Then
                         If Utils.ValidacionesCreditoFacturaActivas() Then
                             If (VariablesLocales.RolCambioCreditoCliente = "" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "DUENO") And VariablesLocales.UsuarioRol <> "01" Or
@@ -293,6 +293,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                             End If
                         End If
                     End If
+                    precioVentaDefault = FRM.valuePrecioVentaCliente
+                    AsignarPrecioVentaDefault(precioVentaDefault)
 
                 End If
 
@@ -319,10 +321,12 @@ Partial Public Class frmFacturaVentaRestauEditar
     End Sub
 
     ''' <summary>
-    ''' Shows the invoice totals in a second currency. It runs on every change of the rate text, so
-    ''' that text must already parse as a decimal, and must not be zero when the branch divides.
+    ''' Shows the invoice totals in a second currency. It runs on every change of the rate text;
+    ''' while that text does not parse as a nonzero decimal, the totals are left as they are.
     ''' </summary>
     Public Sub CargarTotalesOtrasMonedas()
+        Dim tipoCambio As Decimal
+        If Not Decimal.TryParse(txttipocambio.Text, tipoCambio) OrElse tipoCambio = 0 Then Exit Sub
         ' The rate is compared as text, so only exactly "1.00" hides the panel. "1" or "1.000"
         ' still shows it, with the amounts unchanged.
         If txttipocambio.Text <> "1.00" Then
