@@ -252,7 +252,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                 ventana.SetTotal(0D, 0)
             End If
         Else
-            ventana.SetTotal(Convert.ToDecimal(Me.lbltotaltotal.Text), Convert.ToInt16(Me.txtplazocredito.SelectedValue))
+            ventana.SetTotal(If(Me.lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(Me.lbltotaltotal.Text), 0D), Convert.ToInt16(Me.txtplazocredito.SelectedValue))
         End If
 
         ventana.ShowDialog()
@@ -320,6 +320,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                                                             datosEmisor, receptor, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
                     ElseIf vDatos.Rows.Count = 0 Then
                         MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     Else
                         ' A rejected document is never mailed. Accepted and still-pending states
                         ' both send the stored XML and response.
@@ -330,6 +331,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                                                             datosEmisor, receptor, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
                             Case "RECHAZADO"
                                 MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
                             Case Else
                                 success = fentabexTools.NotificationMail("01", correosString, txtDocu.Text,
                                                             vDatos.Rows(0)("xml_documento"), vDatos.Rows(0)("xml_respuesta_hacienda"), vDatos.Rows(0)("num_consecutivo"), vDatos.Rows(0)("fecha_envio"), vDatos.Rows(0)("estado"), vDatos.Rows(0)("clave"),
@@ -337,8 +339,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                         End Select
                     End If
 
-                    ' success stays False on the branches that only show a notice, but those never
-                    ' reach this check unless the regime branch ran.
+                    ' success stays False on the branches that only show a notice, but those leave
+                    ' the handler before reaching this check.
                     If success Then
                         MessageBox.Show("Correo enviado satisfactoriamente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
