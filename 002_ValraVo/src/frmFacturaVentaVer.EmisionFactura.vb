@@ -52,7 +52,12 @@ Partial Public Class frmFacturaVentaVer
         Dim SubmitNeeded = ""
         SubmitNeeded = validarCajaUsuario()
 
-        ' Only the exact answers "CIERRE DIARIO" and "CERRADA" stop the sale here. Any other
+        ' Without an answer from the service the state of the register is unknown, so the sale stops.
+        If SubmitNeeded Is Nothing Then
+            Exit Sub
+        End If
+
+        ' Of the answers, only "CIERRE DIARIO" and "CERRADA" stop the sale here. Any other
         ' answer goes on to field validation.
         If SubmitNeeded = "CIERRE DIARIO" Then
             Dim dialogoarqueo As MsgBoxResult
@@ -83,7 +88,7 @@ Partial Public Class frmFacturaVentaVer
         Else
             'validaciones listas!
             'abrir siguente formulario para continuar con el proceso de pago 
-            Dim PantallaBuscarCliente As New frmFacturaFinalizarPago
+            Using PantallaBuscarCliente As New frmFacturaFinalizarPago
 
             ' With nothing paid and nothing pending, this is the first payment, so the whole
             ' invoice amount becomes pending. For example, 0 paid, 0 pending and 15,000.00
@@ -114,6 +119,7 @@ Partial Public Class frmFacturaVentaVer
                 LblNEWMonto.Text = 0
 
             End If
+            End Using
 
             ' Runs after every close of the payment dialog, whether or not the payment was
             ' completed.
