@@ -160,7 +160,7 @@ Partial Public Class frmParametrosBoleterias
                     cbk_asientos_pares.Checked = False
                 End If
             Else
-                cbk_asientos_impares.Checked = False
+                cbk_asientos_pares.Checked = False
             End If
 
 
@@ -240,6 +240,7 @@ Partial Public Class frmParametrosBoleterias
 
     Private Sub DGV_Asientos_apagados_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Asientos_apagados.CellClick
         Dim row As Integer
+        If DGV_Asientos_apagados.CurrentCell Is Nothing Then Exit Sub
         row = DGV_Asientos_apagados.CurrentCell.RowIndex 'El numero de la fila
         Dim fila As DataGridViewRow = DGV_Asientos_apagados.Rows(row) 'seleccionamos la fila
         ' Clicking a row only copies its values into the edit fields. Nothing is saved until the
