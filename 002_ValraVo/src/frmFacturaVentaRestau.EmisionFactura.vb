@@ -72,6 +72,9 @@ Partial Public Class frmFacturaVentaRestau
         GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, CInt(txtplazocredito.SelectedValue), txtmedioPago.SelectedValue, VariablesLocales.MonedaGlobal, TipoCambioGlobla, CBActividadEconomica.SelectedValue, txtobservaciones.Text, vindFactNueva)
         ' The seller and table links are saved after the invoice they refer to.
         GuardarRelacionVentaVendedor()
+        If IsDisposed Then
+            Exit Sub
+        End If
 
         ' A Nothing id_mesa also equals "" here, so no table is linked.
         If Not id_mesa = "" Then
