@@ -425,16 +425,17 @@ Partial Public Class frmFacturaVentaRestau
 
                 If ck_sinCovar.Checked = True Then
                     ' A variable-weight code must be exactly 12 characters. The first six are the
-                    ' product code and the rest is the quantity: two integer digits, then four
-                    ' decimals. For "000123015000" the boxes get code "123" and quantity "1.5000".
-                    ' Leading zeros are trimmed, so "00" before the point leaves ".5000".
+                    ' product code, then the quantity: two integer digits and three decimals; the
+                    ' last character is ignored. For "000123015000" the boxes get code "123" and
+                    ' quantity "1.500". Leading zeros are trimmed, so "00" before the point leaves
+                    ' ".500".
                     If Len(Trim(txtcodpro.Text)) = 12 Then
                         Dim miText As String = txtcodpro.Text
                         Dim Prim6, Ult4 As String
                         Dim Secund2, LaCantidad As String
                         Prim6 = miText.Substring(0, 6)
                         Secund2 = miText.Substring(6, 2)
-                        Ult4 = miText.Substring(8)
+                        Ult4 = miText.Substring(8, 3)
                         LaCantidad = Secund2 + "." + Ult4
 
                         txtcodpro.Text = Prim6.TrimStart("0"c)
@@ -445,10 +446,11 @@ Partial Public Class frmFacturaVentaRestau
                     End If
                 End If
 
-                ' The call sends codigo, the touched or category-picked code, together with the
-                ' document-level exemption fields. The service answers "EXITO" on success, and any
-                ' other text is shown to the user as the reason.
-                Dim comando As String = service_Tablas2.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(VariablesLocales.id_cliente_ws, txtDocu.Text, codigo, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), exonerarImp, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                ' The call sends txtcodpro.Text, the touched or category-picked code (the article
+                ' code of a weighed barcode), together with the document-level exemption fields.
+                ' The service answers "EXITO" on success, and any other text is shown to the user
+                ' as the reason.
+                Dim comando As String = service_Tablas2.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(VariablesLocales.id_cliente_ws, txtDocu.Text, txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), exonerarImp, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
                 If comando.ToString = "EXITO" Then
                     ' The local cache is written only after the service accepts the line.
