@@ -414,7 +414,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Try
 
             ' Both Substring calls need a key of at least 41 characters. A shorter or missing key
-            ' throws, and the empty Catch leaves the label and button unchanged. This local
+            ' throws, and the Catch reports it and leaves the label and button unchanged. This local
             ' shadows the field, so the field keeps the status from the last send.
             Dim vverEstadoHacienda = ws.ConsultarEstadoDocumentoHacienda(txtDocu.Text, vverClaveHacienda.Substring(29, 2), vverClaveHacienda, vverClaveHacienda.Substring(21, 20), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             lblHacienda.Text = "Clave: " & vverClaveHacienda & Environment.NewLine & "Estado: " & vverEstadoHacienda.ToUpper
@@ -426,7 +426,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                     Btn_actualziar_estado.Visible = False
             End Select
         Catch ex As Exception
-
+            MsgBox("MENSAJE: No se pudo actualizar el estado del documento. " & ex.Message)
         End Try
     End Sub
 
