@@ -162,7 +162,7 @@ Partial Public Class frmFacturaVenta
 
                 Dim indice As Integer
                 Dim filas As DataGridViewRow
-                Dim desc_clienteX As Integer = 0
+                Dim desc_clienteX As Decimal = 0
 
                 ' Cells are read by position: 1 is the code, 3 the quantity, 11 the discount.
                 ' Reordering grid columns changes what gets loaded.
@@ -170,8 +170,7 @@ Partial Public Class frmFacturaVenta
                 filas = DGVFACTURA.Rows.Item(indice)
 
                 If desc_fijo_cliente <> "" Then
-                    ' CInt rounds, so a fractional fixed discount is subtracted as a whole number.
-                    desc_clienteX = CInt(desc_fijo_cliente)
+                    desc_clienteX = CDec(desc_fijo_cliente)
                 End If
 
                 ' Takes the customer's fixed discount out of the line's discount. For example, 15
@@ -181,9 +180,11 @@ Partial Public Class frmFacturaVenta
                 txtcodpro.Text = filas.Cells(1).Value
                 txtCantidad.Text = filas.Cells(3).Value
 
-                ' At zero or below, txtdesccompra keeps whatever text it already had.
+                ' At zero or below, txtdesccompra shows 0.
                 If monto_sin_descuento_fijo > 0 Then
                     txtdesccompra.Text = monto_sin_descuento_fijo
+                Else
+                    txtdesccompra.Text = "0"
                 End If
             Else
 
@@ -201,11 +202,10 @@ Partial Public Class frmFacturaVenta
                 txtcodpro.Text = filas.Cells(1).Value
                 txtCantidad.Text = filas.Cells(3).Value
 
-                Dim desc_clienteX As Integer = 0
+                Dim desc_clienteX As Decimal = 0
 
-                ' CInt rounds, so a fractional fixed discount is subtracted as a whole number.
                 If desc_fijo_cliente <> "" Then
-                    desc_clienteX = CInt(desc_fijo_cliente)
+                    desc_clienteX = CDec(desc_fijo_cliente)
                 End If
 
                 Dim monto_sin_descuento_fijo As Decimal = (filas.Cells(11).Value - desc_clienteX)
@@ -219,9 +219,11 @@ Partial Public Class frmFacturaVenta
                     precioProductoEditable = filas.Cells(12).Value
                 End If
 
-                ' At zero or below, txtdesccompra keeps whatever text it already had.
+                ' At zero or below, txtdesccompra shows 0.
                 If monto_sin_descuento_fijo > 0 Then
                     txtdesccompra.Text = monto_sin_descuento_fijo
+                Else
+                    txtdesccompra.Text = "0"
                 End If
 
                 'Validación para que no aparezca precio del producto si el cliente tiene activo exoneración de IVA
