@@ -494,9 +494,9 @@ Partial Public Class frmFacturaVentaLocalEditar
         ' 12 the price. A change to the grid's column order must be reflected here.
         txtcodpro.Text = Row.Cells(1).Value
         txtCantidad.Text = Row.Cells(3).Value
-        Dim descuentoClienteFijo As Integer = 0
+        Dim descuentoClienteFijo As Decimal = 0
         If Not desc_fijo_cliente = "" Then
-            ' desc_fijo_cliente must be an integer string, otherwise this conversion throws.
+            ' desc_fijo_cliente must be a number string, otherwise this conversion throws.
             descuentoClienteFijo = desc_fijo_cliente
         End If
 
@@ -511,9 +511,11 @@ Partial Public Class frmFacturaVentaLocalEditar
             precio = CDec(Row.Cells(12).Value)
         End If
 
-        ' A discount of zero or less leaves txtdesccompra unchanged rather than clearing it.
+        ' A discount of zero or less shows 0.
         If descuento > 0 Then
             txtdesccompra.Text = descuento.ToString
+        Else
+            txtdesccompra.Text = "0"
         End If
 
 
