@@ -340,7 +340,8 @@ ByVal e As EventArgs) Handles txtmondeda.SelectionChangeCommitted
         traertarifasTipoCambio()
 
         ' This is a text comparison, so the panel is hidden only for exactly "1.00"; "1" or "1.0"
-        ' still shows it.
+        ' still shows it. A non-numeric rate leaves the totals as they were.
+        If Not IsNumeric(txttipocambio.Text) Then Exit Sub
         If txttipocambio.Text <> "1.00" Then
             ' When the local currency differs from the global one the totals are multiplied by the
             ' rate; otherwise they are divided. With a subtotal of 100 and a rate of 540,
@@ -429,7 +430,8 @@ ByVal e As EventArgs) Handles txtmondeda.SelectionChangeCommitted
                 lblmonedaExtrangera3.Text = txtmondeda.SelectedValue.ToString
                 lblmonedaExtrangera4.Text = txtmondeda.SelectedValue.ToString
 
-                ' A rate of 0 throws DivideByZeroException here.
+                ' A rate of 0 leaves the totals as they were.
+                If CDec(txttipocambio.Text) = 0 Then Exit Sub
                 lblsubtotal1OM.Text = (CDec(lblsubtotal1.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lbldescuentosOM.Text = (CDec(lbldescuentos.Text) / CDec(txttipocambio.Text)).ToString("N2")
                 lblimpuestosOM.Text = (CDec(lblimpuestos.Text) / CDec(txttipocambio.Text)).ToString("N2")
