@@ -10,6 +10,12 @@ Imports FontAwesome.Sharp
 Partial Public Class frmFacturaVentalLocal
     Inherits System.Windows.Forms.Form
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
     ''' <summary>
     ''' Asks the service for the user's cash-register answer, read from column "respuestacaja" of
     ''' the first row of the first table.
@@ -183,8 +189,11 @@ Partial Public Class frmFacturaVentalLocal
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
 
 
-            Dim txtDescuentoClienteCompraActual As Decimal = IIf(Me.txtdesccompra.Text.Trim = "" Or Me.txtdesccompra.Text.Trim = ".", "0", Me.txtdesccompra.Text.Trim)
-            Me.txtdesccompra.Text = (CDec(desc_fijo_cliente) + txtDescuentoClienteCompraActual).ToString
+            If vDescuentoFijoAplicado Is Nothing OrElse Me.txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim txtDescuentoClienteCompraActual As Decimal = IIf(Me.txtdesccompra.Text.Trim = "" Or Me.txtdesccompra.Text.Trim = ".", "0", Me.txtdesccompra.Text.Trim)
+                Me.txtdesccompra.Text = (CDec(desc_fijo_cliente) + txtDescuentoClienteCompraActual).ToString
+                vDescuentoFijoAplicado = Me.txtdesccompra.Text
+            End If
 
         Else
             If Trim(Me.txtdesccompra.Text) = "" Or Trim(Me.txtdesccompra.Text) = "." Then
