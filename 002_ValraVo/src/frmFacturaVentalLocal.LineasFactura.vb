@@ -481,10 +481,10 @@ Partial Public Class frmFacturaVentalLocal
             Dim cantidades As Decimal = row.Cells("Cantidad").Value
             txtCantidad.Text = cantidades.ToString
 
-            Dim VariableDescuentoFijoClienteFact As Integer = 0
+            Dim VariableDescuentoFijoClienteFact As Decimal = 0
 
             If desc_fijo_cliente <> "" Then
-                VariableDescuentoFijoClienteFact = CInt(desc_fijo_cliente)
+                VariableDescuentoFijoClienteFact = CDec(desc_fijo_cliente)
             End If
 
             ' Column 11 holds the line's discount including the client's fixed discount, which is
@@ -505,9 +505,11 @@ Partial Public Class frmFacturaVentalLocal
             End If
 
 
-            ' A zero or negative discount leaves txtdesccompra as it was.
+            ' A zero or negative discount shows 0.
             If DescuentoCorrecto > 0 Then
                 txtdesccompra.Text = DescuentoCorrecto
+            Else
+                txtdesccompra.Text = "0"
             End If
 
             ' With an active exoneration the price box is left blank.
