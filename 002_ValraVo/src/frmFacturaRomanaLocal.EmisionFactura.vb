@@ -18,6 +18,12 @@ Imports System.Security.Cryptography
 Partial Public Class frmFacturaRomanaLocal
     Inherits System.Windows.Forms.Form
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
     ''' <summary>
     ''' Returns the "respuestacaja" field of the first row the service sends back. On a timeout,
     ''' fault or communication error it shows a message, aborts the shared client and returns
@@ -160,8 +166,11 @@ Partial Public Class frmFacturaRomanaLocal
         If (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
-            Dim valor1 As Decimal = IIf(txtdesccompra.Text.Trim() = "" Or txtdesccompra.Text.Trim() = ".", "0", txtdesccompra.Text.Trim())
-            txtdesccompra.Text = (CDec(desc_fijo_cliente) + valor1).ToString
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim valor1 As Decimal = IIf(txtdesccompra.Text.Trim() = "" Or txtdesccompra.Text.Trim() = ".", "0", txtdesccompra.Text.Trim())
+                txtdesccompra.Text = (CDec(desc_fijo_cliente) + valor1).ToString
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
         ElseIf (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") Then
             txtdesccompra.Text = "0"
         End If
