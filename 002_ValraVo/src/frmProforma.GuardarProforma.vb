@@ -5,6 +5,12 @@ Imports ValraVo.WSwolkPV
 Partial Public Class frmProforma
     Inherits System.Windows.Forms.Form
 
+    Private vDescuentoFijoAplicado As String = Nothing
+
+    Private Sub txtdesccompra_TextChanged(sender As Object, e As EventArgs) Handles txtdesccompra.TextChanged
+        If txtdesccompra.Text <> vDescuentoFijoAplicado Then vDescuentoFijoAplicado = Nothing
+    End Sub
+
     ''' <summary>
     ''' Returns the "respuestacaja" value from the first row of the first table. After a handled
     ''' service error, Nothing is returned. An empty table throws an exception that these handlers
@@ -131,10 +137,13 @@ Partial Public Class frmProforma
         If Trim(txtdesccompra.Text) = "" And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
-            Dim val1 As Decimal = IIf(txtdesccompra.Text.Trim = "", "0", txtdesccompra.Text.Trim)
+            If vDescuentoFijoAplicado Is Nothing OrElse txtdesccompra.Text <> vDescuentoFijoAplicado Then
+                Dim val1 As Decimal = IIf(txtdesccompra.Text.Trim = "", "0", txtdesccompra.Text.Trim)
 
-            Dim sum = CDec(desc_fijo_cliente) + val1
-            txtdesccompra.Text = sum.ToString
+                Dim sum = CDec(desc_fijo_cliente) + val1
+                txtdesccompra.Text = sum.ToString
+                vDescuentoFijoAplicado = txtdesccompra.Text
+            End If
 
         ElseIf Trim(txtdesccompra.Text) = "" Then
             txtdesccompra.Text = "0"
