@@ -103,6 +103,8 @@ Public Class InicioTests
     Public Sub SinDatosPideElIdDeCliente()
         Dim textos = Iniciar("", "", "")
         Assert.Equal({"Comunícate con el soporte técnico Fentabex +506 5555 0100 : REGISTRATE O CONTACTANOS PARA PROPORSIONARTE TU ID CLIENTE FENTABEX"}, textos)
+        ' A client number that is not a number gets the same answer, with user and password given.
+        Assert.Equal(textos, Iniciar("abc", "admin", "admin123"))
     End Sub
 
     <Fact>
