@@ -312,6 +312,15 @@ Public Class InicioTests
         Elemento(Of TextBox)(frm, "txtpass").Text = "super101"
         Assert.Empty(Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
         Assert.Equal("02", Variable("UsuarioRolAutorizador"))
+        ' Asking for the password only ("C"), the cashier's password does not authorize either.
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRolAutorizador").SetValue(Nothing, "")
+        frm.tipoAutenticacion = "C"
+        Elemento(Of TextBox)(frm, "txtpass").Text = "cajero101"
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
+        Assert.Equal("", Variable("UsuarioRolAutorizador"))
+        Elemento(Of TextBox)(frm, "txtpass").Text = "super101"
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
+        Assert.Equal("02", Variable("UsuarioRolAutorizador"))
         frm.Dispose()
     End Sub
 
