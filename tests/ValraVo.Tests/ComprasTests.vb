@@ -87,11 +87,13 @@ Public Class ComprasTests
         Assert.Equal(2D, Existencia("B" & sufijo))
         Assert.Equal(1000D, CDec(Consultar("SELECT precio_compra FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, "A" & sufijo)))
 
-        ' Emitir saves it and opens the payment dialog, where the whole amount is paid.
+        ' Emitir saves it and opens the payment dialog, where the whole amount is paid (F1), with an
+        ' amount typed before but not confirmed with Enter.
         Dim pagado As Boolean = False
         Mensajes(Sub() Invocar(frm, "btnEmitir_Click", frm, EventArgs.Empty), DialogResult.OK,
                  Sub(f)
                      If TypeOf f Is frmFacturaFinalizarPagoCompra Then
+                         Elemento(Of TextBox)(f, "txtmontocliente").Text = "1000"
                          Invocar(f, "Btn_pagoCompleto_Click", f, EventArgs.Empty)
                          pagado = DirectCast(f, frmFacturaFinalizarPagoCompra).PagoCompletado
                          f.Hide()
