@@ -158,6 +158,21 @@ Public Class RecepcionTests
         Assert.StartsWith("Confirmación 0010000107", Elemento(Of Label)(frm, "lblRespuesta2").Text)
         Assert.Equal("1", Consultar("SELECT tipo_mensaje FROM recepcion_documentos WHERE clave = @p0", clave1))
         Assert.Equal("3", Consultar("SELECT tipo_mensaje FROM recepcion_documentos WHERE clave = @p0", clave2))
+
+        ' A third file in the next free row and Procesar again: only that one is sent, the two
+        ' confirmed before are not confirmed a second time.
+        Dim clave3 As String = ""
+        Dim respuesta1 = Elemento(Of Label)(frm, "lblRespuesta").Text
+        Elemento(Of TextBox)(frm, "txtArchivo3").Text = Archivo(XmlProveedor("01", clave3, "DC-A", "DC-B"))
+        Elemento(Of ComboBox)(frm, "cmbTipoMensaje3").SelectedValue = "1"
+        Elemento(Of TextBox)(frm, "txtDetalleMensaje3").Text = "Conforme"
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "ProcesarToolStripMenuItem_Click", frm, EventArgs.Empty)))
+        For Each claveAnterior In {clave1, clave2}
+            Assert.Equal(1L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM recepcion_documentos WHERE clave = @p0", claveAnterior)))
+        Next
+        Assert.Equal(respuesta1, Elemento(Of Label)(frm, "lblRespuesta").Text)
+        Assert.StartsWith("Confirmación 0010000105", Elemento(Of Label)(frm, "lblRespuesta3").Text)
+        Assert.Equal("1", Consultar("SELECT tipo_mensaje FROM recepcion_documentos WHERE clave = @p0", clave3))
         frm.Close()
     End Sub
 
