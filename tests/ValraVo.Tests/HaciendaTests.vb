@@ -19,11 +19,11 @@ Public Class HaciendaTests
     End Sub
 
     ''' <summary>
-    ''' The company's own invoice (tipo 01) number documento, handed to the tax authority. With
-    ''' cuadra False its TotalComprobante is not TotalVentaNeta + TotalImpuesto.
+    ''' The company's own invoice (tipo 01; 03 a credit note, 02 a debit note) number documento, handed
+    ''' to the tax authority. With cuadra False its TotalComprobante is not TotalVentaNeta + TotalImpuesto.
     ''' </summary>
-    Private Shared Function Enviar(documento As Integer, cuadra As Boolean, Optional correos As String = "") As String
-        Dim consecutivo = "0010000101" & NumeroNuevo()
+    Private Shared Function Enviar(documento As Integer, cuadra As Boolean, Optional correos As String = "", Optional tipo As String = "01") As String
+        Dim consecutivo = "00100001" & tipo & NumeroNuevo()
         Dim claveFactura = Clave(CedulaEmpresa, consecutivo)
         Dim xml = "<?xml version=""1.0"" encoding=""utf-8""?><FacturaElectronica><Clave>" & claveFactura & "</Clave><NumeroConsecutivo>" & consecutivo &
                   "</NumeroConsecutivo><Emisor><Nombre>Comercial Demo</Nombre><Identificacion><Tipo>02</Tipo><Numero>" & CedulaEmpresa &
@@ -34,12 +34,13 @@ Public Class HaciendaTests
         ' tax authority, which keeps it without verdict.
         Using cn As New MySqlConnector.MySqlConnection("Server=127.0.0.1;User ID=valravo;Password=valravo;Database=fentabexws;AllowUserVariables=True")
             cn.Open()
-            Using cmd As New MySqlConnector.MySqlCommand("CALL hacienda_recibir(1, @p0, '01', @p1, @p2, @p3, @p4, 'Cliente de prueba', 'admin', @estado)", cn)
+            Using cmd As New MySqlConnector.MySqlCommand("CALL hacienda_recibir(1, @p0, @p5, @p1, @p2, @p3, @p4, 'Cliente de prueba', 'admin', @estado)", cn)
                 cmd.Parameters.AddWithValue("@p0", documento)
                 cmd.Parameters.AddWithValue("@p1", claveFactura)
                 cmd.Parameters.AddWithValue("@p2", consecutivo)
                 cmd.Parameters.AddWithValue("@p3", xml)
                 cmd.Parameters.AddWithValue("@p4", correos)
+                cmd.Parameters.AddWithValue("@p5", tipo)
                 cmd.ExecuteNonQuery()
             End Using
         End Using
@@ -142,6 +143,20 @@ Public Class HaciendaTests
         Assert.NotNull(idCorreo)
         Assert.Equal(2L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM correos_adjuntos WHERE id_correo = @p0", idCorreo)))
         Assert.Contains("<Mensaje>1</Mensaje>", CStr(Consultar("SELECT contenido FROM correos_adjuntos WHERE id_correo = @p0 AND nombre LIKE '%respuesta%'", idCorreo)))
+
+        ' An accepted credit note (03) and debit note (02) are mailed with their own document type.
+        Dim correoNC = "cliente" & NumeroNuevo() & "@example.test", correoND = "cliente" & NumeroNuevo() & "@example.test"
+        Dim claveNC = Enviar(DocumentoNuevo(), True, correoNC, "03"), claveND = Enviar(DocumentoNuevo(), True, correoND, "02")
+        Consultar("CALL ConsultarEstadoDocumentoHacienda('', '03', @p0, '', 1, 'admin', '')", claveNC)
+        Consultar("CALL ConsultarEstadoDocumentoHacienda('', '02', @p0, '', 1, 'admin', '')", claveND)
+        aceptadas = Abrir(Of frmDGTAceptados)()
+        Fila(Elemento(Of DataGridView)(aceptadas, "dtgNotas"), "claveNotas", claveNC).Cells("chkBxSelectNotas").Value = True
+        Fila(Elemento(Of DataGridView)(aceptadas, "dtgNotasDebito"), "claveNotasDebito", claveND).Cells("chkBxSelectNotasDebito").Value = True
+        Assert.Equal({"Correo enviado satisfactoriamente."}, Mensajes(Sub() Invocar(aceptadas, "btnEnviarCorreoNC_Click", aceptadas, EventArgs.Empty)))
+        Assert.Equal({"Correo enviado satisfactoriamente."}, Mensajes(Sub() Invocar(aceptadas, "btnEnviarCorreoND_Click", aceptadas, EventArgs.Empty)))
+        aceptadas.Close()
+        Assert.Equal("DOCUMENTO03", Consultar("SELECT tipo FROM correos_enviados WHERE destinatarios = @p0", correoNC))
+        Assert.Equal("DOCUMENTO02", Consultar("SELECT tipo FROM correos_enviados WHERE destinatarios = @p0", correoND))
     End Sub
 
     <Fact>
