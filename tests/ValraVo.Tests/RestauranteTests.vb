@@ -151,6 +151,13 @@ Public Class RestauranteTests
         Dim olla = padre.Rows.Cast(Of DataGridViewRow).Single(Function(f) f.Cells("Código Producto").Value.ToString() = "OLL" & sufijo)
         padre.ClearSelection()
         olla.Selected = True
+        ' A quantity of zero typed on the keypad ("00") moves nothing.
+        Invocar(frm, "btn_0_Click", frm, EventArgs.Empty)
+        Invocar(frm, "btn_0_Click", frm, EventArgs.Empty)
+        Assert.Equal({"La cantidad debe ser mayor a cero."}, Mensajes(Sub() Invocar(frm, "btnQuitarManual_Click", frm, EventArgs.Empty)))
+        Assert.Equal(0, frm.DTFacturaNueva.Rows.Count)
+        Assert.Equal(3, padre.Rows.Count)
+        Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", frm.id_facturaPVNueva)))
         Assert.Empty(Mensajes(Sub() Invocar(frm, "btnQuitarTotal_Click", frm, EventArgs.Empty)))
         Assert.Equal(1, frm.DTFacturaNueva.Rows.Count)
 
