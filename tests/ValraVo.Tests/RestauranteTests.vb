@@ -124,6 +124,23 @@ Public Class RestauranteTests
         Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND (impreso = '0' OR cantidad_no_impresa <> 0)", factura)))
         Assert.Empty(CType(Invocar(frm, "GetCachedDetallesParaImprimir", "IMPRESORA1"), DataSet).Tables(1).Rows.Cast(Of DataRow))
         frm.Dispose()
+
+        ' A sale still in progress, with its order and waiter, closed with F9: nothing of it is left.
+        Dim enCurso = CInt(Consultar("CALL ProcesoFacturasPV(9, 0, '0', '', '', '001', '00001', 'PRINCIPAL', '', '', 0, '', '', 0, '', 'N', NULL, '', '', 'admin')"))
+        Consultar("CALL ProcesoDetalleFacturasPVConExoneracionPrecioExtra(9, @p0, @p1, 'PRINCIPAL', 1, 0, 0, '0', 0, '', '', '', 0, '', '', 'admin', '')", enCurso, "CAS" & sufijo)
+        Dim venta As New frmFacturaVentaRestau() With {.id_mesa = mesaOcupada.ToString()}
+        Elemento(Of TextBox)(venta, "txtDocu").Text = enCurso.ToString()
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetProperty("UsuarioVenta").SetValue(Nothing, "mesero")
+        Assert.Empty(Mensajes(Sub()
+                                  Invocar(venta, "SaveDetallesFacturaCache")
+                                  Invocar(venta, "GuardarRelacionVentaVendedor")
+                              End Sub))
+        Assert.Equal(1L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
+        Assert.Equal({"Desea Cerrar la Factura?"}, Mensajes(Sub() Invocar(venta, "frmFacturaVenta_KeyDown", venta, New KeyEventArgs(Keys.F9)), DialogResult.Yes))
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetProperty("UsuarioVenta").SetValue(Nothing, "")
+        Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
+        Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
+        Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM ventas_vendedor WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
     End Sub
 
     <Fact>
