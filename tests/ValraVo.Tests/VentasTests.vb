@@ -214,8 +214,17 @@ Public Class VentasTests
         Assert.Equal({"Seleccionar un producto para Venta"}, Emitir(frm, Sub(pago)
                                                                      End Sub))
         Assert.Equal("TEMPORAL", Consultar("SELECT estado FROM facturas_pv WHERE id_facturaPV = @p0", documento))
-        ' A product that is not at the location is refused with the service's reason.
-        Assert.Equal({"MENSAJE:El producto NOEXISTE no existe en la localización PRINCIPAL."}, Agregar(frm, "NOEXISTE", "1"))
+        ' A product that is not at the location is refused with the service's reason. The customer's
+        ' fixed 5% is added once to the typed 2%, also when the line is retried with a real code
+        ' without retyping; a later line typed with that same sum (7%) gets 5 + 7.
+        Consultar("UPDATE clientes SET descuento = 5 WHERE id_cliente_ws = 7 AND identificacion_cliente = @p0", clienteContado)
+        ElegirCliente(frm, clienteContado)
+        Assert.Equal({"MENSAJE:El producto NOEXISTE no existe en la localización PRINCIPAL."}, Agregar(frm, "NOEXISTE", "1", "2"))
+        Dim suma = Elemento(Of TextBox)(frm, "txtdesccompra").Text
+        Elemento(Of TextBox)(frm, "txtcodpro").Text = martillo
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "btn_agregarPro_Click", frm, EventArgs.Empty)))
+        Assert.Empty(Agregar(frm, clavos, "1", suma))
+        Assert.Equal("7.000,12.000", Consultar("SELECT GROUP_CONCAT(descuento_factura ORDER BY linea) FROM detalle_facturas_pv WHERE id_cliente_ws = 7 AND id_facturaPV = @p0", documento))
         frm.Dispose()
     End Sub
 
