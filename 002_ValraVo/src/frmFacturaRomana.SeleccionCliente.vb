@@ -83,10 +83,7 @@ Partial Public Class frmFacturaRomana
                                                         txtnombreCliente.Text = ""
                                                         vcedulaTipo = ""
                                                         vcedulaCliente = ""
-                                                        desc_fijo_cliente = ""
-                                                        vCorreoCliente = ""
-                                                        precioVentaDefault = precioVentaAnterior
-                                                        AsignarPrecioVentaDefault(precioVentaDefault)
+                                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                         ' Leaving here skips the discount and email
                                                         ' assignments after this block. The price list applied
@@ -98,10 +95,7 @@ Partial Public Class frmFacturaRomana
                                                         txtnombreCliente.Text = ""
                                                         vcedulaTipo = ""
                                                         vcedulaCliente = ""
-                                                        desc_fijo_cliente = ""
-                                                        vCorreoCliente = ""
-                                                        precioVentaDefault = precioVentaAnterior
-                                                        AsignarPrecioVentaDefault(precioVentaDefault)
+                                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                         Exit Sub
                                                     End If
@@ -178,10 +172,7 @@ Partial Public Class frmFacturaRomana
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
-                                                    desc_fijo_cliente = ""
-                                                    vCorreoCliente = ""
-                                                    precioVentaDefault = precioVentaAnterior
-                                                    AsignarPrecioVentaDefault(precioVentaDefault)
+                                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                     Exit Sub
                                                 End If
@@ -190,10 +181,7 @@ Partial Public Class frmFacturaRomana
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
-                                                    desc_fijo_cliente = ""
-                                                    vCorreoCliente = ""
-                                                    precioVentaDefault = precioVentaAnterior
-                                                    AsignarPrecioVentaDefault(precioVentaDefault)
+                                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                     Exit Sub
                                                 End If
@@ -256,10 +244,7 @@ Partial Public Class frmFacturaRomana
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
-                                                desc_fijo_cliente = ""
-                                                vCorreoCliente = ""
-                                                precioVentaDefault = precioVentaAnterior
-                                                AsignarPrecioVentaDefault(precioVentaDefault)
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -268,10 +253,7 @@ Partial Public Class frmFacturaRomana
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
-                                                desc_fijo_cliente = ""
-                                                vCorreoCliente = ""
-                                                precioVentaDefault = precioVentaAnterior
-                                                AsignarPrecioVentaDefault(precioVentaDefault)
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -333,10 +315,7 @@ Partial Public Class frmFacturaRomana
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
-                                            desc_fijo_cliente = ""
-                                            vCorreoCliente = ""
-                                            precioVentaDefault = precioVentaAnterior
-                                            AsignarPrecioVentaDefault(precioVentaDefault)
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -345,10 +324,7 @@ Partial Public Class frmFacturaRomana
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
-                                            desc_fijo_cliente = ""
-                                            vCorreoCliente = ""
-                                            precioVentaDefault = precioVentaAnterior
-                                            AsignarPrecioVentaDefault(precioVentaDefault)
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", 0, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -594,4 +570,12 @@ Partial Public Class frmFacturaRomana
         Call CargarTotalesOtrasMonedas()
 
     End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
+    End Sub
+
 End Class

@@ -66,10 +66,7 @@ Partial Public Class frmFacturaRomanaLocal
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
-                                                desc_fijo_cliente = ""
-                                                vCorreoCliente = ""
-                                                precioVentaDefault = precioVentaAnterior
-                                                AsignarPrecioVentaDefault(precioVentaDefault)
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -78,10 +75,7 @@ Partial Public Class frmFacturaRomanaLocal
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
-                                                desc_fijo_cliente = ""
-                                                vCorreoCliente = ""
-                                                precioVentaDefault = precioVentaAnterior
-                                                AsignarPrecioVentaDefault(precioVentaDefault)
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                                 Exit Sub
                                             End If
@@ -143,10 +137,7 @@ Partial Public Class frmFacturaRomanaLocal
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
-                                            desc_fijo_cliente = ""
-                                            vCorreoCliente = ""
-                                            precioVentaDefault = precioVentaAnterior
-                                            AsignarPrecioVentaDefault(precioVentaDefault)
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -155,10 +146,7 @@ Partial Public Class frmFacturaRomanaLocal
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
-                                            desc_fijo_cliente = ""
-                                            vCorreoCliente = ""
-                                            precioVentaDefault = precioVentaAnterior
-                                            AsignarPrecioVentaDefault(precioVentaDefault)
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                             Exit Sub
                                         End If
@@ -204,10 +192,7 @@ Partial Public Class frmFacturaRomanaLocal
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
-                                        desc_fijo_cliente = ""
-                                        vCorreoCliente = ""
-                                        precioVentaDefault = precioVentaAnterior
-                                        AsignarPrecioVentaDefault(precioVentaDefault)
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                         Exit Sub
                                     End If
@@ -216,10 +201,7 @@ Partial Public Class frmFacturaRomanaLocal
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
-                                        desc_fijo_cliente = ""
-                                        vCorreoCliente = ""
-                                        precioVentaDefault = precioVentaAnterior
-                                        AsignarPrecioVentaDefault(precioVentaDefault)
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                         Exit Sub
                                     End If
@@ -268,10 +250,7 @@ Partial Public Class frmFacturaRomanaLocal
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
-                                    desc_fijo_cliente = ""
-                                    vCorreoCliente = ""
-                                    precioVentaDefault = precioVentaAnterior
-                                    AsignarPrecioVentaDefault(precioVentaDefault)
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                     Exit Sub
                                 End If
@@ -280,10 +259,7 @@ Partial Public Class frmFacturaRomanaLocal
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
-                                    desc_fijo_cliente = ""
-                                    vCorreoCliente = ""
-                                    precioVentaDefault = precioVentaAnterior
-                                    AsignarPrecioVentaDefault(precioVentaDefault)
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
                                     Exit Sub
                                 End If
@@ -524,6 +500,13 @@ Partial Public Class frmFacturaRomanaLocal
 
         End If
 
+    End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
     End Sub
 
 End Class
