@@ -153,13 +153,12 @@ Partial Public Class frmFacturaVentaGrande
     End Sub
 
     ''' <summary>
-    ''' Discount and quantity are normalised before the required fields are checked. The quantity box
-    ''' holds the adjusted value even when validation fails; the discount box gets back the typed value.
+    ''' Discount and quantity are normalised before the required fields are checked. The text boxes
+    ''' hold the adjusted values even when validation fails.
     ''' </summary>
     Private Sub ValidarCamposProducto()
         validacionPro = True
         RspuestaValidacionPro = ""
-        Dim desc_tecleado As String = txtdesccompra.Text
 
         If (Trim(txtdesccompra.Text) = "" Or Trim(txtdesccompra.Text) = ".") And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
@@ -191,8 +190,6 @@ Partial Public Class frmFacturaVentaGrande
             validacionPro = False
             RspuestaValidacionPro = "Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema Factura NO asignada Correctamente Acción: Cerrar y Abrir Nuevamente"
         End If
-
-        If Not validacionPro Then txtdesccompra.Text = desc_tecleado
 
     End Sub
 
