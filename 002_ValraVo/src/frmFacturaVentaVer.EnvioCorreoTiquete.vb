@@ -252,6 +252,10 @@ Partial Public Class frmFacturaVentaVer
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show("Hubo un inconveniente a la hora de enviar el correo, inténtelo de nuevo o comuniquese con el soporte técnico Fentabex +506 5555 0100" & Environment.NewLine & ex.Message,
+                            "Error",
+                            MessageBoxButtons.OK,
+                            MessageBoxIcon.Error)
 
         End Try
     End Sub
