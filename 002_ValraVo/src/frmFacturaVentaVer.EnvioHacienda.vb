@@ -201,6 +201,7 @@ Partial Public Class frmFacturaVentaVer
 
     Private Sub DGVHistorypagos_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVHistorypagos.CellClick
         ' The row is taken from the current cell, not from the event arguments.
+        If DGVHistorypagos.CurrentCell Is Nothing Then Exit Sub
         Dim currRowIx As Integer = DGVHistorypagos.CurrentCell.RowIndex
         Dim currRow As DataGridViewRow
         currRow = DGVHistorypagos.Rows(currRowIx)
