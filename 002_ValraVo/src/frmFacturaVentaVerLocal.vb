@@ -76,7 +76,7 @@ Public Class frmFacturaVentaVerLocal
     End Function
     Private Sub btnEmitir_Click(sender As Object, e As EventArgs) Handles btnEmitir.Click
         ''Valido que la caja este abierta
-        Dim vValidCaja As String = ""
+        Dim vValidCaja As String = validarCajaUsuario()
         If vValidCaja = "CIERRE DIARIO" Then
             If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) =
                       MsgBoxResult.Yes Then
