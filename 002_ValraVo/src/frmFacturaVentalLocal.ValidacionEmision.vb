@@ -162,7 +162,7 @@ Partial Public Class frmFacturaVentalLocal
 
             ' The invoice total plus the affiliate's balance may equal the limit but not exceed
             ' it. For example, 50,000 + 30,000 against a limit of 75,000 is rejected.
-            If Convert.ToDecimal(Me.lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
+            If Me.lbltotaltotal.Text <> "" AndAlso Convert.ToDecimal(Me.lbltotaltotal.Text) + vSaldoAfiliado > vLimiteAfiliado Then
 
                 validacion = False
 
