@@ -372,11 +372,11 @@ Partial Public Class frmFacturaVentalLocal
     End Sub
 
     ''' <summary>
-    ''' The cache is a single string, not one per currency. After the first hit, every later call
-    ''' returns it whatever moneda is passed.
+    ''' The cache is a single string, the rate of MonedaGlobal. Any other moneda is looked up
+    ''' on every call and not cached.
     ''' </summary>
     Private Function traertarifasTipoCambioGlobal(moneda As String) As String
-        If VariablesLocales.TarifaTipoCambioMonedaGlobal = "" Then
+        If VariablesLocales.TarifaTipoCambioMonedaGlobal = "" OrElse moneda <> MonedaGlobal Then
             Dim VServicioWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 ' "1" is returned when the combo has no items or no row matches. Nothing is cached
@@ -391,7 +391,7 @@ Partial Public Class frmFacturaVentalLocal
                         Return TipoCambio
                     End If
                     TipoCambio = selectedTarifaTipoCambioCliente.Item("tarifa").ToString
-                    VariablesLocales.TarifaTipoCambioMonedaGlobal = TipoCambio
+                    If moneda = MonedaGlobal Then VariablesLocales.TarifaTipoCambioMonedaGlobal = TipoCambio
 
                 End If
                 Return TipoCambio
