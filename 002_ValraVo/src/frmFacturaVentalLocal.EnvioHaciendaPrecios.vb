@@ -121,7 +121,7 @@ Partial Public Class frmFacturaVentalLocal
             Else
                 ' SelectedValue must convert to Int16 as the credit term in days. With "No aplica"
                 ' the term passed is 0, and an empty total is passed as 0.
-                c.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue)) 'No esta permitiendo hacer manual la factura porque no selecciona un plazo de crédito, no debe tener depósitos ya seleccionado, usar el que seleccione el vendedor'
+                c.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue)) 'No esta permitiendo hacer manual la factura porque no selecciona un plazo de crédito, no debe tener depósitos ya seleccionado, usar el que seleccione el vendedor'
             End If
             c.ShowDialog()
 
