@@ -18,6 +18,11 @@ Public Class frmGestionPassword
         End If
 
 
+        If Trim(txtpass.Text) = "" Then
+            validacionPro = False
+            RspuestaValidacionPro = "Debe indicar la Nueva Contraseña"
+        End If
+
         If Trim(txtviejopas.Text) = "" Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar la Contraseña Anterior"
