@@ -20,6 +20,8 @@ Public Class frmHistCierresCaja
         lblcantArticulos.Text = 0
         lblinversion.Text = 0
         lblproyeccionve.Text = 0
+        lblcajasdifere.Text = 0
+        lblbalance.Text = 0
 
         Dim total_cant As Decimal
         Dim monto_fisicocaja As Decimal
@@ -54,7 +56,10 @@ Public Class frmHistCierresCaja
             lblbalance.Text = total_balace.ToString("N2")
         End If 'fin SI EXISTEN FILAS QUE RECORRA
     End Sub
+    Private ultimoFiltro As String() = Nothing
+
     Public Sub CargarGrid()
+        ultimoFiltro = Nothing
         Dim WSwolkPV = FentabexToolsServiceClientInstance.Instancia
         Try
 
@@ -87,6 +92,7 @@ Public Class frmHistCierresCaja
     End Sub
 
     Public Sub CargarGridFiltro(id_cliente_ws As Integer, Fecha_ini As String, Fecha_fin As String, FiltroCodiPro As String)
+        ultimoFiltro = {Fecha_ini, Fecha_fin, FiltroCodiPro}
         Dim WSwolkPV = FentabexToolsServiceClientInstance.Instancia
         Try
 
@@ -122,12 +128,12 @@ Public Class frmHistCierresCaja
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Dates go to the service as day-first text with two-digit day and month, so the service
         ' must parse that same format.
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Every keystroke queries the service again.
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), txtCodProd.Text)
     End Sub
 
     Private Sub VerFacturaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerFacturaToolStripMenuItem.Click
@@ -140,9 +146,13 @@ Public Class frmHistCierresCaja
             ' order also breaks the detail view.
             frmEditarcierrecaja.CargarEditar(selectedRow.Cells(0).Value, selectedRow.Cells(2).Value, selectedRow.Cells(3).Value, selectedRow.Cells(4).Value, selectedRow.Cells(5).Value, selectedRow.Cells(6).Value, selectedRow.Cells(7).Value, selectedRow.Cells(8).Value, selectedRow.Cells(9).Value, selectedRow.Cells(10).Value, selectedRow.Cells(11).Value, selectedRow.Cells(13).Value)
             frmEditarcierrecaja.ShowDialog()
-            ' Reloads with empty filters, so the current date range and search text are dropped
+            ' Reloads with the last filters used, so the current date range and search text are kept
             ' after the dialog closes.
-            CargarGrid()
+            If ultimoFiltro Is Nothing Then
+                CargarGrid()
+            Else
+                CargarGridFiltro(id_cliente_ws, ultimoFiltro(0), ultimoFiltro(1), ultimoFiltro(2))
+            End If
         End If
     End Sub
 End Class
