@@ -183,6 +183,7 @@ Public Class frmHistNCProveedores
             ' calls throw.
             Hijo.CargarEditar(Integer.Parse(CStr(selectedRow.Cells("N° Factura").Value)), Integer.Parse(CStr(selectedRow.Cells("N° NC").Value)), selectedRow.Cells("Consecutivo Hacienda").Value, selectedRow.Cells("Sucursal").Value, selectedRow.Cells("N° Terminal").Value, selectedRow.Cells("Localización").Value, selectedRow.Cells("CodVerificador").Value, Decimal.Parse(CStr(selectedRow.Cells("Tipo de Cambio").Value)), selectedRow.Cells("Observaciones").Value, selectedRow.Cells("Referencia Factura Hacienda").Value)
             Hijo.ShowDialog()
+            Hijo.Dispose()
             ' After the dialog closes, the grid reloads with the initial unfiltered history, so
             ' any filter the user applied is not kept.
             CargarGrid(VariablesLocales.id_cliente_ws)
