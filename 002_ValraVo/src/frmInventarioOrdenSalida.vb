@@ -682,6 +682,9 @@ Public Class frmInventarioOrdenSalida
                             txtcodigoPro.Text = ""
                             MsgBox("MENSAJE: Procesado Exitosamente")
                         Else
+                            objClient.ProcesoEntradaSalidaInventarioProductosPV(VariablesLocales.id_cliente_ws, txtnunOrden.Text, txtcodigoPro.Text, CBLocalizacionOrigen.SelectedValue, txtcantidad.Text, "S",
+                                                                                "", Vusuario_origen, Vusuario_destino, CBLocalizacionOrigen.SelectedValue, CBLocalizacionDestino.SelectedValue,
+                                                                                indAnular, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                             MsgBox("MENSAJE:" & RespuestaENTRADA.ToString)
                         End If
 
@@ -813,6 +816,8 @@ Public Class frmInventarioOrdenSalida
 
                 ' Every other exit type resets both locations and both responsible people to the
                 ' logged-in user, since their boxes are locked.
+                Vusuario_origen = VariablesLocales.Usuario
+                Vusuario_destino = VariablesLocales.Usuario
                 CBLocalizacionOrigen.SelectedValue = VariablesLocales.UsuarioUbicacion
                 CBLocalizacionDestino.SelectedValue = VariablesLocales.UsuarioUbicacion
                 lbl_user_origen.Text = VariablesLocales.Usuario & "-" & VariablesLocales.NombreUsuario
@@ -927,6 +932,12 @@ Public Class frmInventarioOrdenSalida
                 vf_proceso_entrada = objClient.ProcesoEntradaSalidaInventarioPV(VariablesLocales.id_cliente_ws, txt_orden_Entrada_directa.Text, txtfecha.Text, "E", "11",
                                                                       "", Vusuario_origen, Vusuario_destino, CBLocalizacionOrigen.SelectedValue, CBLocalizacionDestino.SelectedValue,
                                                                       0, "Entrada Directa " & txtObservaciones.Text, indAnular, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+
+                If vf_proceso_entrada < 0 Then
+                    MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
+                    Me.Close()
+                    Exit Sub
+                End If
 
                 vf_proceso = objClient.ProcesoEntradaSalidaInventarioPV(VariablesLocales.id_cliente_ws, txtnunOrden.Text, txtfecha.Text, "S", "06",
                                                                       "", Vusuario_origen, Vusuario_destino, CBLocalizacionOrigen.SelectedValue, CBLocalizacionDestino.SelectedValue,
