@@ -202,7 +202,7 @@ Public Class frmInventariolocal
     End Sub
 
     Private Sub DGVCate_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVCate.CellDoubleClick
-        Dim forma As New frmVerProductosES
+        Dim forma As New frmVerProductosESlocal("0")
         If DGVCate.RowCount <> 0 Then
             Dim COLD1 As Integer = DGVCate.CurrentCell.RowIndex
             Dim fila1 As DataGridViewRow = DGVCate.Rows(COLD1)
