@@ -14,7 +14,7 @@ Public Class frmMesasES
             Try
                 With FentabexToolsServiceClientInstance.Instancia
 
-                    If Trim(String.IsNullOrEmpty(tbxMesaNombre.Text)) Then
+                    If String.IsNullOrEmpty(Trim(tbxMesaNombre.Text)) Then
                         MsgBox("Ingrese un nombre para la mesa")
                         Return
                     End If
