@@ -182,7 +182,7 @@ Public Class frmMesasTactil
         ' The current cell is painted without its border, and a 4-pixel khaki frame is drawn in
         ' its place. The rectangle shrinks by 2 so the right and bottom edges of the centered pen
         ' stay inside the cell.
-        If e.ColumnIndex = GVMesas.CurrentCell.ColumnIndex AndAlso e.RowIndex = GVMesas.CurrentCell.RowIndex Then
+        If GVMesas.CurrentCell IsNot Nothing AndAlso e.ColumnIndex = GVMesas.CurrentCell.ColumnIndex AndAlso e.RowIndex = GVMesas.CurrentCell.RowIndex Then
             e.Paint(e.CellBounds, _
                     DataGridViewPaintParts.ContentForeground Or _
                     DataGridViewPaintParts.Background Or _
@@ -241,8 +241,12 @@ Public Class frmMesasTactil
             Try
                 Dim ws2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
                 ' An answer of CIERRE DIARIO offers the daily close, and CERRADA forces the
-                ' opening dialog. In every case the flow then goes on to open the table.
+                ' opening dialog. Unless the check fails or the register stays closed, the flow
+                ' then goes on to open the table.
                 Dim respuestaCaja As String = validarCajaUsuario()
+                If respuestaCaja Is Nothing Then
+                    Exit Sub
+                End If
                 If respuestaCaja = "CIERRE DIARIO" Then
                     If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         Dim cuc2 As New frmCierreCajaUsuario
@@ -255,6 +259,10 @@ Public Class frmMesasTactil
                     MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
                     Dim af As New frmAperturaCaja
                     af.ShowDialog()
+                    respuestaCaja = validarCajaUsuario()
+                    If respuestaCaja Is Nothing OrElse respuestaCaja = "CERRADA" Then
+                        Exit Sub
+                    End If
 
                 Else
 
@@ -335,9 +343,11 @@ Public Class frmMesasTactil
     End Sub
 
     Private Sub GVMesas_KeyDown(sender As Object, e As KeyEventArgs) Handles GVMesas.KeyDown
-        ' Enter opens the table directly, without the cash register check or the soloSeleccion
-        ' close done on click.
+        ' Enter opens the table directly, without the cash register check done on click.
         If e.KeyCode = Keys.Enter Then
+            If GVMesas.SelectedCells.Count = 0 Then
+                Exit Sub
+            End If
             For Each celda As DataGridViewCell In GVMesas.SelectedCells
                 If celda.Value = Nothing Then
                     Exit Sub
@@ -350,6 +360,10 @@ Public Class frmMesasTactil
                 ultimaMesaSeleccionada = idObjVen(0)
 
             Next
+            If soloSeleccion Then
+                Me.Close()
+                Exit Sub
+            End If
             Dim ws As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim ws2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -458,11 +472,28 @@ Public Class frmMesasTactil
             MsgBox("No es posible acceder a esta opción. Usted no se encuentra logueado en el sistema")
             Exit Sub
         End If
-        Dim datos1 As DataSet = ws.SelectUsuario(id_cliente_ws, Usuario)
-        ' The web base address is read from the first row of the second table returned.
-        Dim uw = datos1.Tables(1).Rows(0)("url_web")
-        Dim URL As String = String.Format("{0}/Restaurante/Pedidos/ConsultaPendientesDesdePV?id_cliente_ws={1}&usuario={2}&nom_localizacion={3}&zonaHoraria={4}", uw, id_cliente_ws, Usuario, UsuarioUbicacion, ZonaHoraria)
-        NavigateWebURL(URL)
+        Try
+            Dim datos1 As DataSet = ws.SelectUsuario(id_cliente_ws, Usuario)
+            ' The web base address is read from the first row of the second table returned.
+            Dim uw = datos1.Tables(1).Rows(0)("url_web")
+            Dim URL As String = String.Format("{0}/Restaurante/Pedidos/ConsultaPendientesDesdePV?id_cliente_ws={1}&usuario={2}&nom_localizacion={3}&zonaHoraria={4}", uw, id_cliente_ws, Usuario, Uri.EscapeDataString(UsuarioUbicacion & ""), Uri.EscapeDataString(ZonaHoraria & ""))
+            NavigateWebURL(URL)
+        Catch exTimeOut As TimeoutException
+
+            MsgBox("Comunícate con el soporte técnico Fentabex +000 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+            Me.Hide()
+            ws.Abort()
+        Catch ex As FaultException
+
+            MsgBox("Comunícate con el soporte técnico Fentabex +000 0000 0000 : Problema con el Servidor Dase de Datos : StackTrace")
+            Me.Hide()
+            ws.Abort()
+        Catch ex2 As CommunicationException
+
+            MsgBox("Comunícate con el soporte técnico Fentabex +000 0000 0000 : Problema comunicación : commProblem")
+            Me.Hide()
+            ws.Abort()
+        End Try
     End Sub
 
     ''' <summary>
