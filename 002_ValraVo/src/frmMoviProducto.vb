@@ -348,6 +348,7 @@ Public Class frmMoviProducto
         Else
             CBUbicacLocaliza.SelectedValue = FRM.valueLocali
         End If
+        FRM.Dispose()
 
     End Sub
 End Class
