@@ -267,6 +267,7 @@ Public Class frmMoviProductoCompuesto
         Else
             CBUbicacLocaliza.SelectedValue = Busquedaproducto.valueLocali
         End If
+        Busquedaproducto.Dispose()
 
     End Sub
 End Class
