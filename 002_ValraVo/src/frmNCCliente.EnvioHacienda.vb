@@ -207,10 +207,12 @@ Partial Public Class frmNCCliente
                 Else
                     If dtDocHacienda.Rows.Count = 0 Then
                         MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     Else
                         ' A rejected document is never mailed to the customer.
                         If dtDocHacienda.Rows(0)("estado") = "RECHAZADO" Then
                             MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
                         Else
                             estadoEnvio = (servicio.NotificationMail("03", vCorreoDespachar, vIdNotaCredito, dtDocHacienda.Rows(0)("xml_documento"), dtDocHacienda.Rows(0)("xml_respuesta_hacienda"),
                                                        dtDocHacienda.Rows(0)("num_consecutivo"), dtDocHacienda.Rows(0)("fecha_envio"), dtDocHacienda.Rows(0)("estado"), dtDocHacienda.Rows(0)("clave"),
