@@ -58,7 +58,7 @@ Partial Public Class frmNCCliente
                                     End If
                                 Else
                                     If txtcopiaCorreo.Text <> String.Empty Then
-                                        correoFacturaA = correoFacturaA & "," & txtcopiaCorreo.Text
+                                        correoFacturaA = txtcopiaCorreo.Text
                                     End If
                                 End If
                             End If
