@@ -273,12 +273,14 @@ Partial Public Class frmNCClienteVer
                                 "Información",
                                 MessageBoxButtons.OK,
                                 MessageBoxIcon.Information)
+                Exit Sub
 
             ElseIf dtDocumentoHacienda.Rows(0)("estado") = "RECHAZADO" Then
                 MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.",
                                 "Información",
                                 MessageBoxButtons.OK,
                                 MessageBoxIcon.Information)
+                Exit Sub
 
             Else
                 ' The authority mail attaches the signed XML and the authority's reply taken from
