@@ -137,14 +137,16 @@ Public Class frmNCClientes
     End Sub
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
-        ' SelectedValue is Nothing when a combo failed to load, and ToString then throws. Dates
+        ' SelectedValue is Nothing when a combo failed to load, and the search is then skipped. Dates
         ' are sent as day/month/four-digit-year text, which the service has to parse in that
         ' order.
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(VariablesLocales.id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Every keystroke makes a service call with the current date, terms and currency filters.
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(VariablesLocales.id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
