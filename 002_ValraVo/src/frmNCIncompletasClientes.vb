@@ -1,5 +1,5 @@
 Public Class frmNCIncompletasClientes
-    Private Sub frmFacturasIncompletas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturasIncompletas_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
         CargarGrid(id_cliente_ws)
     End Sub
 
