@@ -242,6 +242,7 @@ Partial Public Class frmNCProveedor
                         If (pregunta2 = MsgBoxResult.Yes) Then
                             Dim myForm = New frmCierreCajaUsuario()
                             myForm.ShowDialog()
+                            myForm.Dispose()
                         End If
                         ' The form closes whether or not the closing was done, so the user has to
                         ' open it again.
@@ -251,6 +252,7 @@ Partial Public Class frmNCProveedor
                         MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
                         Dim FRM As New frmAperturaCaja
                         FRM.ShowDialog()
+                        FRM.Dispose()
                         Me.Dispose()
                     Else
                         Dim respuesta = MyWSConsTS.ValidarDatosEmpresa(VariablesLocales.id_cliente_ws)
@@ -536,6 +538,7 @@ Partial Public Class frmNCProveedor
             ' because another "03" user signed in, so the fields stay locked.
             VariablesLocales.UsuarioRolAutorizador = "03"
             FLogin.ShowDialog()
+            FLogin.Dispose()
 
             If VariablesLocales.UsuarioRolAutorizador = "03" Then
                 MsgBox("No tienes los permisos suficientes para realizar esta acción.")
