@@ -13,6 +13,7 @@ Partial Public Class frmNCProveedor
         txtcodpro.Text = frm.valuePro
         vLocalizacion = frm.valueLocali
         txtprecio.Text = frm.valuePrecioCompra
+        frm.Dispose()
         btn_agregarPro.Enabled = True
         ' The previous quantity, discount and exemption are cleared so they do not carry over to
         ' the newly picked product.
