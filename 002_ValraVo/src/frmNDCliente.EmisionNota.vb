@@ -179,6 +179,12 @@ Partial Public Class frmNDCliente
                 End If
                 Me.Dispose()
                 Exit Sub
+            ElseIf vverValidacion = "CERRADA" Then
+                MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
+                Dim Respuesta = New frmAperturaCaja()
+                Respuesta.ShowDialog()
+                Me.Dispose()
+                Exit Sub
             End If
             ValidarCampos()
             If validacion = False Then
