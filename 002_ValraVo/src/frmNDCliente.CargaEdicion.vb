@@ -6,6 +6,8 @@ Imports ValraVo.WSwolkPV
 Partial Public Class frmNDCliente
     Inherits Form
 
+    Private vErrorCargaFactura As Boolean
+
     ''' <summary>
     ''' Deletes the temporary debit-note rows for the invoice in txtDocu and the note number in
     ''' txt_n_nc. A blank note number only shows the message and calls nothing.
@@ -284,6 +286,9 @@ Partial Public Class frmNDCliente
         Utils.CargarMonedas(txtmondeda)
         Utils.CargarComboPlazoCredito(txtplazocredito)
         traerDatosVerFactura()
+        If vErrorCargaFactura Then
+            Exit Sub
+        End If
         CargarHistoricoPagos()
         CargarMotivosNC()
         Utils.CargarCuentasFormasPago(txtFormaPago)
@@ -367,6 +372,7 @@ Partial Public Class frmNDCliente
         Try
             Dim Clie As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Dim dt As New DataSet
+            vErrorCargaFactura = False
             Dim var_monedaSel As String = txtmondeda.SelectedValue
             dt = Clie.SelecttraerDatosVerFactura(id_cliente_ws, vConsultaFacturaPV, vConsultaSucursal, vConsultaTerminal, vConsultaLocalizacion)
 
@@ -434,14 +440,17 @@ Partial Public Class frmNDCliente
             End If
 
         Catch ex As TimeoutException
+            vErrorCargaFactura = True
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
             clientews.Abort()
         Catch ex As ServiceModel.FaultException
+            vErrorCargaFactura = True
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
             clientews.Abort()
         Catch ex As ServiceModel.CommunicationException
+            vErrorCargaFactura = True
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             Me.Hide()
             clientews.Abort()
