@@ -224,10 +224,12 @@ Partial Public Class frmNDClienteVer
                     If Tabla.Rows.Count = 0 Then
                         MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.",
                                         "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     Else 'si está diferente de vacío
                         If Tabla.Rows(0).Item("estado") = "RECHAZADO" Then
                             MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.",
                                             "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
                         Else
                             ' Every field sent comes from the first row of the tax authority
                             ' record for this note.
