@@ -150,6 +150,7 @@ Public Class frmNDClientes
     End Sub
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Return
         ' Both combos must have a selected value. Dates are sent as text, so the fifth of March
         ' becomes "05/03/" followed by the four-digit year.
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
@@ -157,6 +158,7 @@ Public Class frmNDClientes
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Return
         ' The service is queried again on every keystroke, with the current dates and combo
         ' values.
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
@@ -208,6 +210,7 @@ Public Class frmNDClientes
             Dim Respuesta As String = ""
 
             Respuesta = validarCajaUsuario()
+            If Respuesta Is Nothing Then Exit Sub
 
             ' Any reply other than "CIERRE DIARIO" or "CERRADA" is treated as an open till.
             If Respuesta = "CIERRE DIARIO" Then
