@@ -125,6 +125,12 @@ Partial Public Class frmNDProveedor
                     frmvcierreNCNE.ShowDialog()
                 End If
                 Me.Dispose()
+            ElseIf validarCajaUsuario() = "CERRADA" Then
+                MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
+                Dim frmApertura As frmAperturaCaja
+                frmApertura = New frmAperturaCaja()
+                frmApertura.ShowDialog()
+                Me.Dispose()
             Else
                 'NE no existe en BD
                 ValidarCampos()
