@@ -6,6 +6,8 @@ Imports ValraVo.WSwolkPV
 Partial Public Class frmNDProveedor
     Inherits System.Windows.Forms.Form
 
+    Private vErrorCargaFactura As Boolean
+
     Private Sub traertarifasTipoCambio()
         Dim WS As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         ' FaultException derives from CommunicationException, so its handler must stay ahead of
@@ -228,6 +230,7 @@ Partial Public Class frmNDProveedor
             ' traerDatosVerFactura fills txtDocu, which CargarHistoricoPagos and
             ' traertarifastotalesNC both send to the service. This call must therefore come first.
             traerDatosVerFactura()
+            If vErrorCargaFactura Then Return False
             CargarHistoricoPagos()
             CargarMotivosNC()
             ' When opened from a credit note, the grid and totals come from that note's number and
@@ -261,6 +264,7 @@ Partial Public Class frmNDProveedor
             txtFormaPago.SelectedIndex = 1
             Return PrepararPantallaNotaDebito()
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -302,6 +306,7 @@ Partial Public Class frmNDProveedor
         Try
             Dim WSt As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Dim ds As New DataSet
+            vErrorCargaFactura = False
             Dim mon As String
             mon = txtmondeda.SelectedValue
             ' Table 0 holds the invoice header, table 1 an optional contact address, and table 2
@@ -360,16 +365,19 @@ Partial Public Class frmNDProveedor
 
             End If
         Catch ex As TimeoutException
+            vErrorCargaFactura = True
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
 
             WS.Abort()
         Catch ex As FaultException
+            vErrorCargaFactura = True
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
 
             WS.Abort()
         Catch ex As CommunicationException
+            vErrorCargaFactura = True
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
             WS.Abort()
