@@ -77,8 +77,10 @@ Partial Public Class frmNDProveedor
                 estadoEvioCorreo = objetoWS.NotificationMailSimplificado("02", copiaCorreo, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString, datosEmisor, nombreCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
             ElseIf docHacienda.Rows.Count = 0 Then
                 MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             ElseIf docHacienda.Rows(0)("estado") = "RECHAZADO" Then
                 MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             Else
                 ' vIdNotaCredito is only set after a successful save, so the lookup and the send
                 ' use that saved note number.
@@ -420,6 +422,8 @@ Partial Public Class frmNDProveedor
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
             objetoWS.Abort()
+        Catch ex As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
 
     End Sub
