@@ -190,6 +190,7 @@ Public Class frmNDProveedores
 
             AperturaCaja = ""
             AperturaCaja = validarCajaUsuario()
+            If AperturaCaja Is Nothing Then Exit Sub
             ' Only the exact answers "CIERRE DIARIO" and "CERRADA" stop the flow. Any other text
             ' is handled as an open register.
             If AperturaCaja = "CIERRE DIARIO" Then
