@@ -85,6 +85,7 @@ Partial Public Class frmNDProveedoresVer
             Dim vCierreCajaAux As String = ""
 
             vCierreCajaAux = validarCajaUsuario()
+            If vCierreCajaAux Is Nothing Then Exit Sub
 
             If vCierreCajaAux = "CIERRE DIARIO" Then
                 If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
