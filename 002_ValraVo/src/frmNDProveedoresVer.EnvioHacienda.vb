@@ -259,8 +259,10 @@ Partial Public Class frmNDProveedoresVer
                 ' is mailed.
                 If dtDocRechazado.Rows.Count = 0 Then
                     MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
                 ElseIf dtDocRechazado.Rows(0).Item("estado") = "RECHAZADO" Then
                     MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
 
                 Else
 
