@@ -29,13 +29,14 @@ Partial Public Class frmNDProveedoresVer
             Dim llevaPunto As Boolean = False
             Dim contador As Integer = 0
 
-            ' The scan covers the whole text, not the caret position, so the limit applies
-            ' wherever the new key would go.
-            For i = 0 To Me.txtprecio.Text.Length - 1 'Recorrer caracter por caracter el texto de la cajita del monto
-                If Me.txtprecio.Text(i) = "." Then
+            ' The scan covers the text that remains once the selection is replaced, and the limit
+            ' applies only when the new key would go after the point.
+            Dim restante As String = Me.txtprecio.Text.Remove(Me.txtprecio.SelectionStart, Me.txtprecio.SelectionLength)
+            For i = 0 To restante.Length - 1 'Recorrer caracter por caracter el texto de la cajita del monto
+                If restante(i) = "." Then
                     llevaPunto = True
                 End If
-                If llevaPunto Then 'Si detecta el punto, se asegura no ingresar más de dos decimales después del punto.
+                If llevaPunto AndAlso Me.txtprecio.SelectionStart > restante.IndexOf(".") Then 'Si detecta el punto, se asegura no ingresar más de dos decimales después del punto.
                     ' Interlocked.Increment returns the new count and contador - 1 is read after
                     ' it, so the Min is the count minus one: the point gives 0 and each later
                     ' character adds 1. With "12.34" it reaches 2 and the key is rejected.
