@@ -26,6 +26,7 @@ Public Class frmNotaCreditoRecepcionCorreoVer
     Private vISNCNueva As Boolean = False
     Private vverClaveHacienda As String = "0"
     Private vverEstadoHacienda As String = "0"
+    Private vDetallesOk As Boolean = False
 
     Dim exoneracionImpuestoActivo As Boolean = False
     Dim codigoTipoExoneracion As String = String.Empty
@@ -545,6 +546,7 @@ Public Class frmNotaCreditoRecepcionCorreoVer
     ''' the reply text is "EXITO".
     ''' </summary>
     Private Sub GuardarDetalles(ByVal id_documento_interno As Integer)
+        vDetallesOk = False
         Dim ws As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wsw As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -554,9 +556,11 @@ Public Class frmNotaCreditoRecepcionCorreoVer
                 Else
                     MsgBox("MENSAJE: El detalle: " & row.Cells("Código Producto").Value & " no se pudo guardar.  Favor comunicarse con el area de Tecnología.")
                     Me.Close()
+                    Return
                 End If
 
             Next
+            vDetallesOk = True
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
@@ -622,8 +626,8 @@ Public Class frmNotaCreditoRecepcionCorreoVer
     ''' <summary>
     ''' Two-phase save. The first call passes internal id 0 and reason "03" to create the header and
     ''' get the internal number. The details are saved next. A second call then updates that header
-    ''' with the selected reason and flag "S". The caller gets 0 both when creation returns a
-    ''' negative number and when a service exception is caught.
+    ''' with the selected reason and flag "S". The caller gets 0 when creation returns a
+    ''' negative number, when a detail line is not saved and when a service exception is caught.
     ''' </summary>
     Public Function GuardarFacturaCompleta(ByVal id_facturaPV As Integer, ByVal consecutivoMH As String, ByVal id_tipo_identificacion As String, ByVal identificacion_cliente As String,
                                            ByVal sucursal As String, ByVal nro_terminal As String, ByVal nom_localizacion As String, ByVal cliente As String,
@@ -644,6 +648,7 @@ Public Class frmNotaCreditoRecepcionCorreoVer
                 ' call, not the caller's vindFactNueva.
                 isguardado = "S"
                 GuardarDetalles(consecutivoInterno)
+                If Not vDetallesOk Then Return 0
 
                 traertarifastotalesNC(consecutivoInterno)
                 wsw.ProcesoNCParcialesProveedores(VariablesLocales.id_cliente_ws, id_facturaPV, consecutivoInterno, consecutivoMH, id_tipo_identificacion, identificacion_cliente, sucursal, nro_terminal, nom_localizacion, cliente, txtFormaPago.SelectedValue, CBMotivosNC.SelectedValue, id_condicion_venta, plazo_credito, id_medio_pago, id_moneda, tipo_cambio, observaciones, isguardado, Nothing, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
@@ -705,6 +710,9 @@ Public Class frmNotaCreditoRecepcionCorreoVer
         ' vverClaveHacienda is still "0" here and is sent as consecutivoMH. vindFactNueva is "N"
         ' for the first phase of the save.
         Dim NCinsertada = GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, txttipocambio.Text, txtobservacionNC.Text, vindFactNueva)
+        If NCinsertada = 0 Then
+            Return
+        End If
         ' The internal note already exists at this point. A failed update of the received note is
         ' only reported, and the flow goes on to show the internal note.
         Dim ncValida = ActualizarNCTemporal(idnctempRep, NCinsertada)
