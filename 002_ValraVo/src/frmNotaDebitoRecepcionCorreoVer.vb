@@ -39,6 +39,7 @@ Public Class frmNotaDebitoRecepcionCorreoVer
     Dim vCorreoCliente As String = String.Empty
     Dim vIdNotaCredito As Integer = 0
     Dim vISNCNueva As Boolean = False
+    Dim vDetallesGuardados As Boolean = True
 
 
     ''' <summary>
@@ -470,8 +471,8 @@ Public Class frmNotaDebitoRecepcionCorreoVer
             RspuestaValidacion = "Seleccionar una Condición de Venta"
         End If
 
-        ' Only the exact texts "" and "0" count as having no lines.
-        If Trim(lbltotaltotal.Text = "" Or lbltotaltotal.Text = "0") Then
+        ' An empty or zero total counts as having no lines.
+        If Trim(lbltotaltotal.Text = "" OrElse CDec(lbltotaltotal.Text) = 0) Then
             validacion = False
             RspuestaValidacion = "Seleccionar un producto para Venta"
         End If
@@ -527,26 +528,32 @@ Public Class frmNotaDebitoRecepcionCorreoVer
     Private Sub GuardarDetalles(id_documento_interno As Integer)
 
         Dim ws As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        vDetallesGuardados = True
         Try
             Dim proxy_fentabex_tools = FentabexToolsServiceClientInstance.Instancia
             For i As Integer = 0 To DGVFACTURA.Rows.Count - 1
                 Dim row As DataGridViewRow = Me.DGVFACTURA.Rows(i)
                 Dim resultado = proxy_fentabex_tools.ProcesoDetalleNDProveedores(id_cliente_ws, id_documento_interno, row.Cells("Código Producto").Value, txtubicacion.Text, row.Cells("Cantidad").Value, row.Cells("% Descuento").Value, row.Cells("Precio Unitario").Value, 0, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, "", Usuario, ZonaHoraria).ToString
-                ' Close does not leave the loop, so the remaining rows are still sent.
+                ' A rejected row stops the loop, so the remaining rows are not sent.
                 If resultado <> "EXITO" Then
                     MsgBox("MENSAJE: El detalle: " & row.Cells("Código Producto").Value & " no se pudo guardar.  Favor comunicarse con el area de Tecnología.")
+                    vDetallesGuardados = False
                     Me.Close()
+                    Exit For
                 End If
             Next
         Catch ex1 As TimeoutException
+            vDetallesGuardados = False
             MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : Problema con el TIEMPO de espera de la conexión. : " & "timeProblem")
             Me.Hide()
             ws.Abort()
         Catch ex2 As FaultException
+            vDetallesGuardados = False
             MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : Problema con el Servidor Dase de Datos : " & "StackTrace")
             Me.Hide()
             ws.Abort()
         Catch ex3 As CommunicationException
+            vDetallesGuardados = False
             MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : Problema comunicación : " & "commProblem")
             Me.Hide()
             ws.Abort()
@@ -600,7 +607,7 @@ Public Class frmNotaDebitoRecepcionCorreoVer
     ''' Two service calls build the note. The first, with id 0, creates the header and returns its
     ''' new id, where a negative id means failure. The details are saved next. The second call, with
     ''' the new id, the chosen motive and "S", completes the note. On failure or a caught exception
-    ''' the function ends without Return and yields 0.
+    ''' the function yields 0.
     ''' </summary>
     Public Function GuardarFacturaCompleta(id_facturaPV As Integer, consecutivoMH As String, id_tipo_identificacion As String, identificacion_cliente As String, sucursal As String, nro_terminal As String, nom_localizacion As String, cliente As String, id_condicion_venta As String, plazo_credito As Integer, id_medio_pago As String, id_moneda As String, tipo_cambio As Decimal, observaciones As String, isguardado As String) As Integer
         Dim ws As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -615,6 +622,9 @@ Public Class frmNotaDebitoRecepcionCorreoVer
                 Me.Close()
             Else
                 GuardarDetalles(id_factura_nuevaPV)
+                If Not vDetallesGuardados Then
+                    Return 0
+                End If
                 traertarifastotalesND(id_factura_nuevaPV)
 
 
@@ -676,6 +686,9 @@ Public Class frmNotaDebitoRecepcionCorreoVer
         ' The received note's number, kept for linking after the internal note exists.
         Dim consulNCRealPV = txt_n_nc.Text
         Dim codigoNCRealPV As Integer = GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal.ToString(), UsuarioTerminal.ToString(), UsuarioUbicacion.ToString(), txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
+        If codigoNCRealPV = 0 Then
+            Return
+        End If
 
         ' A failed link only reports an error. The internal note already created is kept.
         If ActualizarNDTemporal(consulNCRealPV, codigoNCRealPV) = False Then
