@@ -144,11 +144,13 @@ Public Class frmPagosVenClientes
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Dates go to the service as day-first text in dd/MM/yyyy. SelectedValue is the id_moneda
         ' of the chosen currency, so CbMoneda must be bound first.
+        If CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Every keystroke sends a new filtered query to the service.
+        If CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
 
     End Sub
