@@ -164,6 +164,7 @@ Public Class frmPagosVenProvee
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Dates go to the service as "dd/MM/yyyy" strings, so the time part of each picker is
         ' dropped. SelectedValue is the "id_moneda" value set as ValueMember in CargarMonedas.
+        If CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
 
     End Sub
@@ -171,6 +172,7 @@ Public Class frmPagosVenProvee
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' This runs the same remote query as Consultar on every keystroke, using whatever dates
         ' and currency are currently selected.
+        If CbMoneda.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
@@ -187,6 +189,7 @@ Public Class frmPagosVenProvee
             ' service returns.
             Form.CargarEditar(row.Cells(1).Value, row.Cells(3).Value, row.Cells(4).Value, row.Cells(5).Value)
             Form.ShowDialog()
+            Form.Dispose()
 
             ' This reloads the unfiltered list, so the date, currency and text filters are no
             ' longer applied.
