@@ -168,7 +168,7 @@ Partial Public Class frmParametrosBoleterias
                     Dim imageBytes As Byte() = webClient.DownloadData(UrlImg)
                     Dim memoryStream As New System.IO.MemoryStream(imageBytes)
                     Dim img As Image = Image.FromStream(memoryStream)
-                    Dim bmp As Bitmap = CType(img, Bitmap)
+                    Dim bmp As Bitmap = New Bitmap(img)
                     logoempresaclientes.Image = bmp
                 End If
             Else
@@ -198,7 +198,7 @@ Partial Public Class frmParametrosBoleterias
                     Dim imageBytes As Byte() = webClient.DownloadData(UrlImg)
                     Dim memoryStream As New System.IO.MemoryStream(imageBytes)
                     Dim img As Image = Image.FromStream(memoryStream)
-                    Dim bmp As Bitmap = CType(img, Bitmap)
+                    Dim bmp As Bitmap = New Bitmap(img)
                     pick_imagen_background.Image = bmp
                 End If
             Else
@@ -213,10 +213,10 @@ Partial Public Class frmParametrosBoleterias
     ''' </summary>
     Private Function ValidacionesTabConficontratoBolete() As Boolean
         ' A currency value of "-" counts as no currency selected.
-        If Trim(txt_id_moneda.SelectedValue.ToString) = "-" Then
+        If txt_id_moneda.SelectedValue Is Nothing OrElse Trim(txt_id_moneda.SelectedValue.ToString) = "-" Then
             MessageBox.Show("Por favor seleccione una moneda en que se encuentra la tienda web, para continuar.")
             Return False
-        ElseIf Trim(CB_nom_localizacion.SelectedValue.ToString) = "" Then
+        ElseIf Trim(Convert.ToString(CB_nom_localizacion.SelectedValue)) = "" Then
             MessageBox.Show("Por favor elije una localizacion (Donde se configurarn los reportes de ventas y codigos de entradas), para continuar.")
             Return False
         ElseIf Trim(txt_nombre_boleteria.Text) = "" Then
