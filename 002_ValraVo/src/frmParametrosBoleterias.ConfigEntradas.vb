@@ -112,13 +112,17 @@ Partial Public Class frmParametrosBoleterias
         ' box.
         If url_complet1 <> "" Then
             ' This download runs on the UI thread and blocks the form until it finishes.
-            result = webClient.DownloadData(url_complet1)
-            Dim mstream As System.IO.MemoryStream
-            mstream = New System.IO.MemoryStream(result)
-            ' GDI+ needs the source stream open for the bitmap's whole life, so mstream must not
-            ' be disposed while the image is shown.
-            Dim bm As Bitmap = CType(Bitmap.FromStream(mstream), Bitmap)
-            Me.pic_url_imagen_detalle.Image = bm
+            Try
+                result = webClient.DownloadData(url_complet1)
+                Dim mstream As System.IO.MemoryStream
+                mstream = New System.IO.MemoryStream(result)
+                ' GDI+ needs the source stream open for the bitmap's whole life, so mstream must not
+                ' be disposed while the image is shown.
+                Dim bm As Bitmap = CType(Bitmap.FromStream(mstream), Bitmap)
+                Me.pic_url_imagen_detalle.Image = bm
+            Catch ex As System.Net.WebException
+                Me.pic_url_imagen_detalle.Image = Nothing
+            End Try
 
         End If
 
@@ -334,7 +338,7 @@ Partial Public Class frmParametrosBoleterias
         End If
         Dim punto As Boolean = False
         Dim cantidad_decimales As Integer = 0
-        ' A dot is accepted here, but the KeyUp product converts this text with Convert.ToInt32.
+        ' A dot is accepted here, but the KeyUp product uses only the whole part of this text.
         For i = 0 To txt_filas.Text.Length - 1
             If txt_filas.Text(i) = Chr(46) Then
                 punto = True
@@ -493,16 +497,16 @@ Partial Public Class frmParametrosBoleterias
     Private Sub txt_filas_KeyUp(sender As Object, e As KeyEventArgs) Handles txt_filas.KeyUp
         Dim total_col As Integer = 0
         ' Rows times seats per row, e.g. 10 rows and 20 seats give 200, which overwrites any
-        ' maximum typed by hand. An empty field counts as 0. Convert.ToInt32 needs whole-number
-        ' text, and a product above Integer.MaxValue throws OverflowException.
-        total_col = Convert.ToInt32(IIf(txt_filas.Text = "", 0, txt_filas.Text)) * Convert.ToInt32(IIf(txt_asientos_filas.Text = "", 0, txt_asientos_filas.Text))
+        ' maximum typed by hand. An empty field counts as 0. Only the whole part of each value
+        ' is used, and a product above Integer.MaxValue throws OverflowException.
+        total_col = CInt(Int(Val(txt_filas.Text))) * CInt(Int(Val(txt_asientos_filas.Text)))
         TXT_cantidad_maximo.Text = CStr(total_col)
     End Sub
 
     Private Sub txt_asientos_filas_KeyUp(sender As Object, e As KeyEventArgs) Handles txt_asientos_filas.KeyUp
         ' Same formula as txt_filas_KeyUp, so editing either field keeps the maximum in step.
         Dim total_col As Integer = 0
-        total_col = Convert.ToInt32(IIf(txt_filas.Text = "", 0, txt_filas.Text)) * Convert.ToInt32(IIf(txt_asientos_filas.Text = "", 0, txt_asientos_filas.Text))
+        total_col = CInt(Int(Val(txt_filas.Text))) * CInt(Int(Val(txt_asientos_filas.Text)))
         TXT_cantidad_maximo.Text = CStr(total_col)
     End Sub
 
