@@ -75,6 +75,7 @@ Public Class frmParametrosCorreoPersonalizado
 
     Private Sub frmParametrosCorreoPersonalizado_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim wsW As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        Try
         Dim dato As New DataTable
         dato = wsW.ObtenerDatosEmpresa(CStr(id_cliente_ws)).Tables(0)
         For Each row As DataRow In dato.Rows
@@ -97,6 +98,13 @@ Public Class frmParametrosCorreoPersonalizado
                 End Select
             End If
         Next
+        Catch ex1 As TimeoutException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+            wsW.Abort()
+        Catch ex3 As CommunicationException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
+            wsW.Abort()
+        End Try
     End Sub
 
     ''' <summary>
@@ -109,7 +117,7 @@ Public Class frmParametrosCorreoPersonalizado
             If tbxCorreoTest.Text <> String.Empty And
                         VariablesLocales.EmailAddressCheck(tbxCorreoTest.Text) Then
                 Dim cuerpo As String = "Este correo es un test de configuración del envío de correos. Verifique si la cuenta desde la que se recibió corresponde con la configuración deseada"
-                Dim envioCorreoN As Boolean = Clie.EnviarMailNotificacion(tbxCorreoTest.Text, id_cliente_ws, DateTime.Now.ToString("dd/MM/yyyy hh:mm"), "Cliente", "Test Configuración de Correo", cuerpo, "")
+                Dim envioCorreoN As Boolean = Clie.EnviarMailNotificacion(tbxCorreoTest.Text, id_cliente_ws, DateTime.Now.ToString("dd/MM/yyyy HH:mm"), "Cliente", "Test Configuración de Correo", cuerpo, "")
                 If envioCorreoN Then
                     MsgBox("Correo Test enviado correctamente. Verifica tu buzón de correo electrónico.")
                 Else
