@@ -139,7 +139,7 @@ Partial Public Class frmParametrosEmpresa
                 dg_ruta_logo = vRutaImagen
 
                 Dim URLStr As String = dg_ruta_logo
-                Dim client As New WebClient
+                Using client As New WebClient
 
                 If URLStr <> "" Then
 
@@ -150,6 +150,7 @@ Partial Public Class frmParametrosEmpresa
                     logoempresaclientes.Image = bmp
 
                 End If
+                End Using
 
             Else
                 MsgBox("No se pudo cargar la imagen, intente de nuevo o comunícate con el soporte técnico Fentabex +506 0000 0000")
