@@ -101,8 +101,9 @@ Partial Public Class frmParametrosEmpresa
 
             If findPoint Then
                 Dim n As Integer = System.Threading.Interlocked.Increment(counter)
-                ' This is the same two-decimal limit applied to the exchange rate value.
-                If Math.Min(n, n - 1) >= 2 Then
+                ' This is the same two-decimal limit applied to the exchange rate value, while the
+                ' caret is after the dot and nothing is selected.
+                If Math.Min(n, n - 1) >= 2 AndAlso txtValorCambio.SelectionLength = 0 AndAlso txtValorCambio.SelectionStart > txtValorCambio.Text.IndexOf(".") Then
                     e.Handled = True
                     Exit Sub
                 End If
@@ -193,7 +194,7 @@ Partial Public Class frmParametrosEmpresa
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
