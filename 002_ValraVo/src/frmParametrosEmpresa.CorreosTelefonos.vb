@@ -125,11 +125,12 @@ Partial Public Class frmParametrosEmpresa
         Try
             Dim svcservicio As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-            If Trim(txtNomCliente.Text.ToString = "") Then
+            If Trim(txtCorreo.Text.ToString = "") Then
                 vValidacion = False
                 vRespuestaValidacion = New StringBuilder
                 vRespuestaValidacion.AppendLine("Se identificaron los siguientes inconvenientes:")
                 vRespuestaValidacion.AppendLine("Debe digitar un correo para el cliente")
+                MsgBox(vRespuestaValidacion.ToString)
             ElseIf svcservicio.ProcesoCorreos(VariablesLocales.id_cliente_ws, Me.drpTipoIdentifica.SelectedValue.ToString(), Me.txtNumIdentificacion.Text, Me.txtCorreo.Text, Me.ind_correoP.CheckState, "S", VariablesLocales.Usuario, VariablesLocales.ZonaHoraria) = False Then
                 MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
                 Me.Close()
