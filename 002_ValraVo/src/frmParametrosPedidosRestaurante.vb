@@ -107,8 +107,7 @@ Public Class frmParametrosPedidosRestaurante
                                                                        {"PedidosPermitirGuardarSinMesa", chkPermitirGuardarSinMesa.Checked.ToString},
                                                                        {"SolicitarAutorizacionParaCancelarPedido", chkSolicitarAutenticacionParaCancelarPedidos.Checked.ToString},
                                                                        {"PedidosDiasAntiguedadMostrar", tbxDiasPedidos.Text.ToString},
-                                                                       {"PedidosSegundosRefrescoListado", tbxSegundosRefresco.Text.ToString},
-                                                                       {"PedidosNavegadorParaVersionWeb", tbxSegundosRefresco.Text.ToString}
+                                                                       {"PedidosSegundosRefrescoListado", tbxSegundosRefresco.Text.ToString}
                                                                     }
 
             ' When the service reports failure, the form closes and nothing is kept locally.
