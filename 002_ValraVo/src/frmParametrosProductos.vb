@@ -664,8 +664,8 @@ Public Class frmParametrosProductos
 
                 Dim cantidadMaximaTributacionDisponible = clienteWs.SelectFormaEnvioHacienda(id_cliente_ws, "MaximoMesasRestaurant")
                 Dim mesasActuales = clienteWs.SelectMesaPVFiltro(id_cliente_ws, "", "", Date.Now.AddDays(-15).ToString("dd/MM/yyyy"), Date.Now.AddDays(1).ToString("dd/MM/yyyy")).Tables(0).Rows.Count
-                ' If the stored limit is not a number, Convert throws and the empty Catch ends the
-                ' click without a message.
+                ' If the stored limit is not a number, Convert throws and the Catch shows the
+                ' problem to the user.
                 If mesasActuales >= Convert.ToInt32(cantidadMaximaTributacionDisponible) Then
                     MsgBox("El número máximo de opciones para el panel táctil se ha alcanzado.")
                 Else
@@ -677,6 +677,7 @@ Public Class frmParametrosProductos
                 End If
             End If
         Catch ex As Exception
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema: " + ex.Message)
         End Try
     End Sub
 
@@ -712,8 +713,9 @@ Public Class frmParametrosProductos
             Dim clienteServicio As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Dim dc = New Dictionary(Of String, String)
 
-            If txt_valor_imp_Ser.Text = "" Then
-                txt_valor_imp_Ser.Text = "10"
+            If tbxMaximoMesasPermitidos.Text = "" Then
+                MsgBox("Debe configurar el número máximo de opciones permitidas")
+                Exit Sub
             End If
             dc.Add("MaximoMesasRestaurant", tbxMaximoMesasPermitidos.Text)
 
@@ -816,6 +818,11 @@ Public Class frmParametrosProductos
             Dim index As Integer = DGVConsecutivos.CurrentCell.RowIndex
             Dim filaNueva As DataGridViewRow = DGVConsecutivos.Rows(index)
 
+            ' Cell 5 holds "0" for a category and "1" for a product, the same encoding
+            ' btn_agregarPro_Click sends. Setting Checked here raises
+            ' chbxEsCategoriaDeProducto_CheckedChanged whenever the value changes.
+            chbxEsCategoriaDeProducto.Checked = filaNueva.Cells(5).Value = "0"
+
             txt_id_boton.Text = CStr(filaNueva.Cells(0).Value)
             txt_id_boton.Update()
             txtcodpro.Text = CStr(filaNueva.Cells(1).Value)
@@ -826,11 +833,6 @@ Public Class frmParametrosProductos
             txttexboton.Update()
             txtColor1.BackColor = System.Drawing.ColorTranslator.FromHtml(CStr(filaNueva.Cells(4).Value))
             vHexColor1 = CStr(filaNueva.Cells(4).Value)
-
-            ' Cell 5 holds "0" for a category and "1" for a product, the same encoding
-            ' btn_agregarPro_Click sends. Setting Checked here raises
-            ' chbxEsCategoriaDeProducto_CheckedChanged whenever the value changes.
-            chbxEsCategoriaDeProducto.Checked = filaNueva.Cells(5).Value = "0"
             Me.cb_tipo_print.SelectedItem = filaNueva.Cells(6).Value
             Me.cb_tipo_print.Update()
         End If
