@@ -8,12 +8,12 @@ Public Class frmPedidosRestaurante
     ''' </summary>
     Public estadoAMostrar As String = "NP"
     Private Sub frmPedidosRestaurante_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        VerificarConfiguracionesPedidos()
         Dim Fentabex = FentabexToolsServiceClientInstance.Instancia
         If id_cliente_ws = 0 Or Usuario = String.Empty Or UsuarioUbicacion = String.Empty Then
             MsgBox("No es posible acceder a esta opción. Usted no se encuentra logueado en el sistema")
             Exit Sub
         End If
+        VerificarConfiguracionesPedidos()
 
         ' Expects the second table of the user data to have at least one row that holds url_web.
         Dim urlWeb = Fentabex.SelectUsuario(id_cliente_ws, Usuario).Tables(1).Rows(0)("url_web")
@@ -21,10 +21,10 @@ Public Class frmPedidosRestaurante
         ' Only "NP" and "EE" build a URL. With "NP" the title stays "Pedidos", as set in the
         ' designer.
         If estadoAMostrar = "NP" Then
-            url = $"{urlWeb}/Restaurante/Pedidos/ConsultaPendientesDesdePV?id_cliente_ws={id_cliente_ws}&usuario={Usuario}&nom_localizacion={UsuarioUbicacion}&zonaHoraria={ZonaHoraria}"
+            url = $"{urlWeb}/Restaurante/Pedidos/ConsultaPendientesDesdePV?id_cliente_ws={id_cliente_ws}&usuario={Uri.EscapeDataString(Usuario)}&nom_localizacion={Uri.EscapeDataString(UsuarioUbicacion)}&zonaHoraria={ZonaHoraria}"
         ElseIf estadoAMostrar = "EE" Then
             Me.Text = "Pedidos en espera y procesando"
-            url = $"{urlWeb}/Restaurante/Pedidos/ConsultaEnEsperaDesdePV?id_cliente_ws={id_cliente_ws}&usuario={Usuario}&nom_localizacion={UsuarioUbicacion}&zonaHoraria={ZonaHoraria}&busqueda="
+            url = $"{urlWeb}/Restaurante/Pedidos/ConsultaEnEsperaDesdePV?id_cliente_ws={id_cliente_ws}&usuario={Uri.EscapeDataString(Usuario)}&nom_localizacion={Uri.EscapeDataString(UsuarioUbicacion)}&zonaHoraria={ZonaHoraria}&busqueda="
         End If
         WebBrowser1.Navigate(url)
     End Sub
@@ -52,21 +52,21 @@ Public Class frmPedidosRestaurante
             If Not IsDBNull(fila("atributo")) Then
                 Select Case fila("atributo")
                     Case "PedidosPermitirCambioEstado"
-                        permitirCambioEstado = Convert.ToBoolean(fila("valor"))
+                        permitirCambioEstado = fila("valor")
 
                     Case "PedidosPermitirCambioEstadoDetalles"
-                        permitirCambioEstadoDetalles = Convert.ToBoolean(fila("valor"))
+                        permitirCambioEstadoDetalles = fila("valor")
 
                     Case "PedidosSolicitarConfirmacionCambioEstado"
-                        solicitarConfirmacionCambioEstado = Convert.ToBoolean(fila("valor"))
+                        solicitarConfirmacionCambioEstado = fila("valor")
 
                     Case "PedidosPermitirPedidosSinFacturaGuardada"
-                        permitirPVSinFac = Convert.ToBoolean(fila("valor"))
+                        permitirPVSinFac = fila("valor")
 
                     Case "PedidosPermitirGuardarSinMesa"
-                        permitirPVSinMesa = Convert.ToBoolean(fila("valor"))
+                        permitirPVSinMesa = fila("valor")
 
-                    ' Untyped settings take valor as is, so a DBNull valor still counts as present
+                    ' Each setting takes valor as is, so a DBNull valor still counts as present
                     ' and no default is saved.
                     Case "PedidosDiasAntiguedadMostrar"
                         diasMostrar = fila("valor")
