@@ -40,7 +40,7 @@ Public Class frmProcesoSincronizacionRemoto
 
             btnVolver.Enabled = False
         Catch ex As Exception
-
+            MsgBox("No se pudieron cargar los clientes pendientes: " & ex.Message)
         End Try
     End Function
 
@@ -71,7 +71,7 @@ Public Class frmProcesoSincronizacionRemoto
 
             btnVolver.Enabled = True
         Catch ex As Exception
-
+            MsgBox("No se pudieron cargar los productos pendientes: " & ex.Message)
         End Try
 
     End Function
@@ -101,10 +101,12 @@ Public Class frmProcesoSincronizacionRemoto
 
             If dtFacturas.Rows.Count > 0 Then
                 btnSincronizar.Enabled = True
+            Else
+                btnSincronizar.Enabled = False
             End If
 
         Catch ex As Exception
-
+            MsgBox("No se pudieron cargar las facturas pendientes: " & ex.Message)
         End Try
     End Function
 
@@ -251,8 +253,8 @@ Public Class frmProcesoSincronizacionRemoto
                 End If
 
             Catch qa_ex As Exception
-                ' The sync button is not re-enabled here. Reaching the step again through
-                ' Continuar or Volver resets it.
+                ' The sync button is re-enabled here so the step can be retried.
+                btnSincronizar.Enabled = True
                 ProgressBar1.BackColor = Color.FromArgb(150, 0, 0)
                 ProgressBar1.Value = 100
                 lblEstadoProgressBar.Text = "HA OCURRIDO UN ERROR INESPERADO. INTENTE NUEVAMENTE POR FAVOR"
