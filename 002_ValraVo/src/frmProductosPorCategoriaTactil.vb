@@ -158,7 +158,7 @@ Public Class frmProductosPorCategoriaTactil
     Private Sub GVProductos_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles GVProductos.CellPainting
         ' The current cell is drawn by hand with a khaki border. Setting Handled stops the default
         ' painting from covering it.
-        If e.ColumnIndex = GVProductos.CurrentCell.ColumnIndex AndAlso e.RowIndex = GVProductos.CurrentCell.RowIndex Then
+        If GVProductos.CurrentCell IsNot Nothing AndAlso e.ColumnIndex = GVProductos.CurrentCell.ColumnIndex AndAlso e.RowIndex = GVProductos.CurrentCell.RowIndex Then
             e.Paint(e.CellBounds, DataGridViewPaintParts.ContentForeground Or DataGridViewPaintParts.ContentBackground Or DataGridViewPaintParts.ErrorIcon Or DataGridViewPaintParts.Focus Or DataGridViewPaintParts.SelectionBackground Or DataGridViewPaintParts.Background)
             Using p = New Pen(Color.Khaki, 4)
                 Dim rc = e.CellBounds
