@@ -164,10 +164,10 @@ Partial Public Class frmProforma
         txtcodpro.Text = row.Cells(1).Value
         txtCantidad.Text = row.Cells(3).Value
 
-        Dim descfijo As Integer = 0
+        Dim descfijo As Decimal = 0
 
         If desc_fijo_cliente <> "" Then
-            ' desc_fijo_cliente is a string and is rounded to a whole number here, so "0.000"
+            ' desc_fijo_cliente is a string and is converted to a decimal number here, so "0.000"
             ' gives 0.
             descfijo = desc_fijo_cliente
         End If
@@ -427,7 +427,21 @@ Partial Public Class frmProforma
             MsgBox("El Boton esta desabilitado")
             Exit Sub
         End If
-        PrintProforma(client.ObtenerInformacionProforma(id_cliente_ws, txtDocu.Text))
+        Try
+            PrintProforma(client.ObtenerInformacionProforma(id_cliente_ws, txtDocu.Text))
+        Catch exTime As TimeoutException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+            Me.Hide()
+            client.Abort()
+        Catch fault As System.ServiceModel.FaultException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
+            Me.Hide()
+            client.Abort()
+        Catch excepcionesdecomunicacion As System.ServiceModel.CommunicationException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
+            Me.Hide()
+            client.Abort()
+        End Try
 
     End Sub
 
