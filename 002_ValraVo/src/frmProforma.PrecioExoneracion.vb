@@ -86,6 +86,7 @@ Partial Public Class frmProforma
     Private Sub DGVFACTURA_KeyDown(sender As Object, e As KeyEventArgs) Handles DGVFACTURA.KeyDown
         If e.KeyCode = Keys.Delete Then
             e.Handled = True
+            If CType(sender, DataGridView).CurrentRow Is Nothing Then Exit Sub
             Dim row As Integer = CType(sender, DataGridView).CurrentRow.Index
             ' On timeout, fault or communication errors the form is hidden and this instance is
             ' aborted. Other exceptions are not caught here.
