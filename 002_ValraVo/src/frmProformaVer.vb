@@ -871,11 +871,13 @@ Public Class frmProformaVer
     ''' conversion.
     ''' </summary>
     Public Sub CargarTotalesOtrasMonedas()
-        ' This call rewrites txttipocambio from the service for the selected currency, so the
-        ' conversion uses the service's current rate rather than the rate loaded with the quote.
+        ' For a new quote this call rewrites txttipocambio from the service for the selected
+        ' currency. A quote loaded by CargarEditar keeps the rate stored with it.
         ' Setting a different text raises TextChanged, which reenters this method once. The second
         ' pass sets the same text, raises no event, and ends the chain.
-        traertarifasTipoCambio()
+        If vConsultaProformaPV = 0 Then
+            traertarifasTipoCambio()
+        End If
 
         If Not txttipocambio.Text = "1.00" Then
             'Si el tipo de cambio es diferente a 1
