@@ -52,11 +52,16 @@ Public Class frmRecuperarPassword
                 Exit Sub
             End If
 
-            ' Integer.Parse throws FormatException on non-numeric or out-of-range text, and that
-            ' type is not among the exceptions caught below.
-            Dim dtsUsuario As DataSet = clientewolkBD.SelectUsuario(Integer.Parse(txtIdClienteWs.Text), txtUsuario.Text)
+            ' Integer.TryParse rejects non-numeric or out-of-range text without throwing.
+            Dim idCliente As Integer
+            If Not Integer.TryParse(txtIdClienteWs.Text, idCliente) Then
+                MsgBox("El ID Cliente debe ser un número válido")
+                Exit Sub
+            End If
 
-            If dtsUsuario Is Nothing Or dtsUsuario.Tables.Count = 0 Or dtsUsuario.Tables(0).Rows.Count = 0 Then
+            Dim dtsUsuario As DataSet = clientewolkBD.SelectUsuario(idCliente, txtUsuario.Text)
+
+            If dtsUsuario Is Nothing OrElse dtsUsuario.Tables.Count = 0 OrElse dtsUsuario.Tables(0).Rows.Count = 0 Then
                 MsgBox("Usuario no encontrado en el sistema")
                 Exit Sub
             End If
