@@ -185,7 +185,7 @@ Public Class frmRegistroGasto
         Dim Rcaja As String = ""
         Rcaja = validarCajaUsuario()
 
-        ' Only "CIERRE DIARIO" and "CERRADA" stop the form, and any other answer lets it load.
+        ' "CIERRE DIARIO", "CERRADA" and a failed check stop the form, and any other answer lets it load.
         If Rcaja = "CIERRE DIARIO" Then
 
 
@@ -216,6 +216,10 @@ Public Class frmRegistroGasto
 
             Me.Dispose()
             Exit Sub
+        ElseIf Rcaja Is Nothing Then
+
+            Me.Dispose()
+            Exit Sub
         End If
 
 
@@ -225,6 +229,10 @@ Public Class frmRegistroGasto
 
             ''Cuentas bloque A
             CargarMediosPagos()
+            If txtmedioPago.DataSource Is Nothing Then
+                Me.Dispose()
+                Exit Sub
+            End If
             ''Cargo las monedas
             CargarMonedas()
 
@@ -292,7 +300,9 @@ Public Class frmRegistroGasto
                     lblmonedaExtranger.Visible = True
                     lblsubtotal1OM.Visible = True
                     lblmonedaExtranger.Text = txtmondeda.SelectedValue.ToString
-                    lblsubtotal1OM.Text = (CType(txtmonto.Text, Decimal) / CType(txttipocambio.Text, Decimal)).ToString("N2")
+                    Dim montoValor As Decimal = 0
+                    Decimal.TryParse(txtmonto.Text, montoValor)
+                    lblsubtotal1OM.Text = (montoValor / CType(txttipocambio.Text, Decimal)).ToString("N2")
 
                 Else
 
@@ -303,7 +313,9 @@ Public Class frmRegistroGasto
                     lblmonedaExtranger.Visible = True
                     lblsubtotal1OM.Visible = True
                     lblmonedaExtranger.Text = VariablesLocales.MonedaLocal
-                    lblsubtotal1OM.Text = (CType(txtmonto.Text, Decimal) * CType(txttipocambio.Text, Decimal)).ToString("N2")
+                    Dim montoValor As Decimal = 0
+                    Decimal.TryParse(txtmonto.Text, montoValor)
+                    lblsubtotal1OM.Text = (montoValor * CType(txttipocambio.Text, Decimal)).ToString("N2")
 
                     'Si la seleccionada son COLONES, pasar de colones a dolares
 
@@ -498,11 +510,11 @@ Public Class frmRegistroGasto
             If txtmonto.Text(i) = "." Then
                 FoundDot = True
             End If
-            If FoundDot Then
+            If FoundDot AndAlso txtmonto.SelectionLength = 0 AndAlso txtmonto.SelectionStart > txtmonto.Text.IndexOf(".") Then
                 ' Counting starts at the dot itself, and the Min yields the count before this
                 ' increment. With "5.25" the dot, 2 and 5 score 0, 1 and 2, so any further key is
-                ' refused. The caret position is ignored, so this also blocks digits typed before
-                ' the dot.
+                ' refused. The limit applies only when the caret is after the dot and nothing is
+                ' selected.
                 If Math.Min(Threading.Interlocked.Increment(DecimalDigits), DecimalDigits - 1) >= 2 Then
                     e.Handled = True
                     Exit Sub
