@@ -199,7 +199,9 @@ Public Class frmRegistroIngresoDinero
             cbactivo.Visible = False
 
             'El medio de pago por defecto es el segundo de la lista
-            txtmedioPago.SelectedIndex = 1
+            If txtmedioPago.Items.Count() > 1 Then
+                txtmedioPago.SelectedIndex = 1
+            End If
         Else
             lbl_id_asiganado.Visible = True
             cbactivo.Visible = True
@@ -224,23 +226,25 @@ Public Class frmRegistroIngresoDinero
             If txttipocambio.Text <> "1.00" Then
                 ' The direction depends on the global currency, not on the one selected.
                 If VariablesLocales.MonedaGlobal = "USD" Then
-                    ' Writing "0" raises txtmonto.TextChanged, which runs this method again before
-                    ' the current pass finishes.
-                    If txtmonto.Text = "" Then
-                        txtmonto.Text = "0"
+                    ' An empty or incomplete amount counts as zero for the conversion; the text
+                    ' itself is left as typed.
+                    Dim vMonto As Decimal = 0
+                    If txtmonto.Text <> "" Then
+                        Decimal.TryParse(txtmonto.Text, vMonto)
                     End If
                     lblmonedaExtranger.Visible = True
                     lblsubtotal1OM.Visible = True
                     lblmonedaExtranger.Text = txtmondeda.SelectedValue.ToString
-                    lblsubtotal1OM.Text = (CDec(txtmonto.Text) / CDec(txttipocambio.Text)).ToString("N2")
+                    lblsubtotal1OM.Text = (vMonto / CDec(txttipocambio.Text)).ToString("N2")
                 Else
-                    If txtmonto.Text = "" Then
-                        txtmonto.Text = "0"
+                    Dim vMonto As Decimal = 0
+                    If txtmonto.Text <> "" Then
+                        Decimal.TryParse(txtmonto.Text, vMonto)
                     End If
                     lblmonedaExtranger.Visible = True
                     lblsubtotal1OM.Visible = True
                     lblmonedaExtranger.Text = VariablesLocales.MonedaLocal
-                    lblsubtotal1OM.Text = (CDec(txtmonto.Text) * CDec(txttipocambio.Text)).ToString("N2")
+                    lblsubtotal1OM.Text = (vMonto * CDec(txttipocambio.Text)).ToString("N2")
                 End If
             Else
                 lblmonedaExtranger.Visible = False
