@@ -22,6 +22,11 @@ Public Class frmRegistroNuevosClientesWS
             RspuestaValidacionPro = "La Contraseña debe concidir en ambos campos"
         End If
 
+        If Trim(txtcontraseña.Text) = "" Then
+            validacionPro = False
+            RspuestaValidacionPro = "Debe indicar una contraseña"
+        End If
+
         If Trim(txtemail.Text = "") Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar un correo electronico"
