@@ -120,6 +120,7 @@ Public Class frmReporImpServicio
         ' Dates are sent as day-first "dd/MM/yyyy" strings, matching the pickers' display. Both
         ' combo boxes must hold a selection, because SelectedValue is Nothing when their lists are
         ' empty.
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CBUbicacLocaliza.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(VariablesLocales.id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CBUbicacLocaliza.SelectedValue.ToString)
     End Sub
 
