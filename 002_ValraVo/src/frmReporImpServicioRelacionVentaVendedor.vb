@@ -105,6 +105,9 @@ Public Class frmReporImpServicioRelacionVentaVendedor
         lblNombreProducto.Text = ""
         ' Labels are cleared first so a query with no total row does not keep showing the previous
         ' total. Dates go as dd/MM/yyyy text, and the combos pass their ValueMember values.
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CBUbicacLocaliza.SelectedValue Is Nothing Then
+            Exit Sub
+        End If
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CBUbicacLocaliza.SelectedValue.ToString)
     End Sub
 End Class
