@@ -28,11 +28,14 @@ Public Class frmReporteProrrataPreeliminar
 
 
    Private Sub btnRecalcularGral_Click(sender As Object, e As EventArgs) Handles btnRecalcularGral.Click
-      Dim d1 As Decimal = Convert.ToDecimal(tbxTotalVentasGravadasGral.Text)
-      Dim d2 As Decimal = Convert.ToDecimal(tbxTotalVentasGral.Text)
+      Dim d1 As Decimal
+      Dim d2 As Decimal
+      If Not Decimal.TryParse(tbxTotalVentasGravadasGral.Text, d1) OrElse Not Decimal.TryParse(tbxTotalVentasGral.Text, d2) OrElse d2 = 0 Then
+         MsgBox("Los montos deben ser numéricos y el total de ventas mayor a 0")
+         Exit Sub
+      End If
 
-      ' A zero total sales value makes Decimal division throw DivideByZeroException. Empty text
-      ' throws FormatException in the conversions above.
+      ' A zero total sales value or text that is not a number is refused above.
       Dim res As Decimal = d1 / d2
 
       ' Shown as a percentage rounded to 5 places, e.g. 750000 / 1000000 = 0.75, shown as 75.
@@ -89,6 +92,7 @@ Public Class frmReporteProrrataPreeliminar
    End Sub
 
    Public Sub CargarProrratasReducida()
+      If dsGlobal Is Nothing Then Exit Sub
       Dim client = FentabexToolsServiceClientInstance.Instancia
       Try
          Dim dtMontosReducida As DataTable = dsGlobal.Tables(1)
@@ -207,8 +211,12 @@ Public Class frmReporteProrrataPreeliminar
          Dim d2 As Decimal = Convert.ToDecimal(tbxVentaGravada2.Text)
          Dim d4 As Decimal = Convert.ToDecimal(tbxVentaGravada4.Text)
          Dim d13 As Decimal = Convert.ToDecimal(tbxVentaGravada13.Text)
-         ' If all five sales are 0, the Decimal.Divide calls below throw DivideByZeroException.
+         ' If all five sales are 0, the total is refused before the Decimal.Divide calls below.
          Dim d_total As Decimal = Math.Round(d0 + d1 + d2 + d4 + d13, 5)
+         If d_total = 0 Then
+            MsgBox("El total de ventas debe ser mayor a 0")
+            Exit Sub
+         End If
 
          ' The rate factors appear here and again in prop0..prop13. Changing a rate means changing
          ' both places, the Select Case in CargarProrratasReducida and the export labels.
@@ -264,11 +272,14 @@ Public Class frmReporteProrrataPreeliminar
    End Sub
 
    ''' <summary>
-   ''' Only the five sales fields are checked. An empty or non-numeric field throws FormatException
-   ''' here instead of returning False.
+   ''' Only the five sales fields are checked. An empty or non-numeric field returns False.
    ''' </summary>
    Private Function ValidarCampos() As Boolean
       Dim ok As Boolean = True
+      Dim valor As Decimal
+      For Each tbx As Control In {tbxVentaGravada0, tbxVentaGravada1, tbxVentaGravada2, tbxVentaGravada4, tbxVentaGravada13}
+         If Not Decimal.TryParse(tbx.Text, valor) Then Return False
+      Next
       If Convert.ToDecimal(tbxVentaGravada0.Text) >= 0 Then
          If Convert.ToDecimal(tbxVentaGravada1.Text) >= 0 Then
             If Convert.ToDecimal(tbxVentaGravada2.Text) >= 0 Then
@@ -311,9 +322,9 @@ Public Class frmReporteProrrataPreeliminar
          If isPunto = True Then
             ' Interlocked.Increment returns the new count, and decLimitador - 1 is read after it,
             ' so Math.Min yields the count before this character. The point itself counts 0. With
-            ' text "12.34567" the fifth digit after the point reaches 5, and from then on every
-            ' key but backspace is refused, wherever the caret is.
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            ' text "12.34567" the fifth digit after the point reaches 5, and from then on a key is
+            ' refused only when nothing is selected and the caret is after the point.
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxTotalVentasGravadasGral.SelectionLength = 0 AndAlso tbxTotalVentasGravadasGral.SelectionStart > tbxTotalVentasGravadasGral.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
@@ -354,7 +365,7 @@ Public Class frmReporteProrrataPreeliminar
          End If
 
          If isPunto = True Then
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxTotalVentasGral.SelectionLength = 0 AndAlso tbxTotalVentasGral.SelectionStart > tbxTotalVentasGral.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
@@ -392,7 +403,7 @@ Public Class frmReporteProrrataPreeliminar
          End If
 
          If isPunto = True Then
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxVentaGravada1.SelectionLength = 0 AndAlso tbxVentaGravada1.SelectionStart > tbxVentaGravada1.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
@@ -430,7 +441,7 @@ Public Class frmReporteProrrataPreeliminar
          End If
 
          If isPunto = True Then
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxVentaGravada2.SelectionLength = 0 AndAlso tbxVentaGravada2.SelectionStart > tbxVentaGravada2.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
@@ -468,7 +479,7 @@ Public Class frmReporteProrrataPreeliminar
          End If
 
          If isPunto = True Then
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxVentaGravada4.SelectionLength = 0 AndAlso tbxVentaGravada4.SelectionStart > tbxVentaGravada4.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
@@ -506,7 +517,7 @@ Public Class frmReporteProrrataPreeliminar
          End If
 
          If isPunto = True Then
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxVentaGravada13.SelectionLength = 0 AndAlso tbxVentaGravada13.SelectionStart > tbxVentaGravada13.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
@@ -640,7 +651,7 @@ Public Class frmReporteProrrataPreeliminar
          End If
 
          If isPunto = True Then
-            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 Then
+            If Math.Min(Threading.Interlocked.Increment(decLimitador), decLimitador - 1) >= 5 AndAlso tbxVentaGravada0.SelectionLength = 0 AndAlso tbxVentaGravada0.SelectionStart > tbxVentaGravada0.Text.IndexOf("."c) Then
                e.Handled = True
                Exit Sub
             End If
