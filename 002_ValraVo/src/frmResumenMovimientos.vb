@@ -206,7 +206,7 @@ Public Class frmResumenMovimientos
             lblentrada.Text = CDec(DsCuentas.Tables(5).Rows(0)("TOTALCUENTASENTRADAS")).ToString("N2")
             txtsalida.Text = CDec(DsCuentas.Tables(6).Rows(0)("TOTALCUENTASSALIDAS")).ToString("N2")
 
-            lblbalanceTotal.Text = CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)
+            lblbalanceTotal.Text = (CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)).ToString("N2")
 
             ' Replaces the balance the handlers computed with the server's figure. Its colour
             ' stays as the handlers set it from entradas minus salidas.
@@ -239,7 +239,7 @@ Public Class frmResumenMovimientos
     End Sub
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CStr(CBCondicionVenta.SelectedValue))
 
     End Sub
 
