@@ -227,8 +227,11 @@ Public Class frmResumenMovimientosDetalles
     Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         CargarCondicionVenta()
-        ' CargarCondicionVenta must run first; SelectedValue is read with ToString, so the user
-        ' list has to leave an item selected.
+        ' CargarCondicionVenta must run first; SelectedValue is read with ToString, so loading
+        ' stops here when the user list leaves no item selected.
+        If Me.CBCondicionVenta.SelectedValue Is Nothing Then
+            Exit Sub
+        End If
         CargarGridFiltro(id_cliente_ws, Me.DTPFechaIni.Value.ToString("dd/MM/yyyy"), Me.DTPFechaFin.Value.ToString("dd/MM/yyyy"), Me.CBCondicionVenta.SelectedValue.ToString)
         Me.DGVEntradaSalida.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
@@ -239,7 +242,7 @@ Public Class frmResumenMovimientosDetalles
 
     End Sub
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
-        CargarGridFiltro(id_cliente_ws, Me.DTPFechaIni.Value.ToString("dd/MM/yyyy"), Me.DTPFechaFin.Value.ToString("dd/MM/yyyy"), Me.CBCondicionVenta.SelectedValue.ToString)
+        CargarGridFiltro(id_cliente_ws, Me.DTPFechaIni.Value.ToString("dd/MM/yyyy"), Me.DTPFechaFin.Value.ToString("dd/MM/yyyy"), CStr(Me.CBCondicionVenta.SelectedValue))
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs)
