@@ -189,9 +189,11 @@ Public Class frmResumenMovimientosEspecifico
     Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCondicionVenta()
         ' This must run after CargarCondicionVenta. If the user list is empty or failed to load,
-        ' SelectedValue is Nothing and ToString throws.
+        ' SelectedValue is Nothing and Load stops here.
+        If CBCondicionVenta.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString)
         ' Columns 1 to 3 exist only if the query above bound a table to the grid.
+        If DGVEntradaSalida.DataSource Is Nothing Then Exit Sub
         DGVEntradaSalida.Columns(1).SortMode = DataGridViewColumnSortMode.NotSortable
         DGVEntradaSalida.Columns(2).SortMode = DataGridViewColumnSortMode.NotSortable
         DGVEntradaSalida.Columns(3).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -200,7 +202,7 @@ Public Class frmResumenMovimientosEspecifico
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
 
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CStr(CBCondicionVenta.SelectedValue))
 
     End Sub
 
