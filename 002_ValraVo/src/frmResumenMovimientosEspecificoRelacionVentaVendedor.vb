@@ -181,7 +181,7 @@ Public Class frmResumenMovimientosEspecificoRelacionVentaVendedor
 
             'ACTUALIZAR TOTAL MOVIMIENTO
             'calcular balance
-            lblbalanceTotal.Text = CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)
+            lblbalanceTotal.Text = (CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)).ToString("N2")
 
             'Saldo en cuentas
             lblbalance.Text = CDec(ds.Tables(9).Rows(0)("BALANCE")).ToString("N2")
@@ -205,19 +205,25 @@ Public Class frmResumenMovimientosEspecificoRelacionVentaVendedor
 
     Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCondicionVenta()
+        If CBCondicionVenta.SelectedValue Is Nothing Then
+            Exit Sub
+        End If
         ' This reads SelectedValue right after CargarCondicionVenta, so the combo must already be
         ' bound when this line runs.
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString())
 
         ' The columns exist only once the first query has bound Tables(0), so these lines must
         ' follow it.
+        If DGVEntradaSalida.Columns.Count < 4 Then
+            Exit Sub
+        End If
         DGVEntradaSalida.Columns(1).SortMode = DataGridViewColumnSortMode.NotSortable
         DGVEntradaSalida.Columns(2).SortMode = DataGridViewColumnSortMode.NotSortable
         DGVEntradaSalida.Columns(3).SortMode = DataGridViewColumnSortMode.NotSortable
     End Sub
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString())
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CStr(CBCondicionVenta.SelectedValue))
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs)
