@@ -130,24 +130,25 @@ Partial Public Class frmTiendaVirtualProductos
 
 
                 ' With stock control on, one checked product below one unit ends the whole loop.
-                ' Products already sent earlier in this loop stay reserved, and the grids are not
+                ' Products already sent earlier in this loop stay reserved, and the grids are then
                 ' reloaded.
                 If Existencia < 1 And ControlaStock Then
                     MsgBox("La cantidad no supera la unidad para poder realizar el movimiento", MsgBoxStyle.Exclamation)
-                    Return
+                    Exit For
                 End If
 
 
-                ' One quantity from the text box applies to every checked row. An empty, zero or
-                ' negative entry counts as 1. The amount already reserved is added, so the service
+                ' One quantity from the text box applies to every checked row. An empty, non-numeric,
+                ' zero or negative entry counts as 1. The amount already reserved is added, so the service
                 ' receives the new total: typing 3 with 2 already reserved sends 5, and with
                 ' Existencia 4 the stock check rejects it.
-                Dim cantidadPasaTiendaVirtual = IIf(tbxCantidadTienda.Text <> "" AndAlso CDbl(tbxCantidadTienda.Text) > 0, tbxCantidadTienda.Text, 1)
+                Dim cantidadIngresada As Double
+                Dim cantidadPasaTiendaVirtual = IIf(Double.TryParse(tbxCantidadTienda.Text, cantidadIngresada) AndAlso cantidadIngresada > 0, tbxCantidadTienda.Text, 1)
                 'sumar lo ya reservado
                 cantidadPasaTiendaVirtual += cantidadReservadaEnTienda
                 If ControlaStock AndAlso Existencia < cantidadPasaTiendaVirtual Then
                     MsgBox("La cantidad a añadir a la reserva para la tienda, supera la cantidad disponible en la localización seleccionada.", MsgBoxStyle.Exclamation)
-                    Return
+                    Exit For
                 End If
 
                 Dim codigoProductoOrigen = filaPadre.Cells("Código Producto").Value.ToString()
@@ -234,11 +235,28 @@ Partial Public Class frmTiendaVirtualProductos
                 ' Success is only the exact reply "Transacción Exitosa DB". Any other reply is
                 ' collected as a failure, and the loop goes on with the remaining checked
                 ' products.
+                Try
                 If myService.ProcesoTiendaVirtualProductos(tvp.id, id_cliente_ws, tvp.codigo_producto_origen, tvp.nom_localizacion_virtual, tvp.nom_localizacion_origen, tvp.cantidad, tvp.sincronizado, tvp.id_producto_virtual,
                   tvp.precio_tienda_virtual, tvp.precio_tienda_rebajado, tvp.precio_origen, tvp.precio_origen_rebajado, tvp.tipo_cambio_aplicado, tvp.imagen_url, tvp.id_imagen_virtual, tvp.nombre, tvp.descripcion, tvp.descripcion_corta, tvp.codigo_categoria_origen,
                   tvp.visibilidad, tvp.gestionarstock, tvp.enstock, tvp.tipo_producto, tvp.Usuario, tvp.ZonaHoraria) <> "Transacción Exitosa DB" Then
                     ErrorEnTransaccionDB += $"El producto {tvp.nombre} no se pudo reservar."
                 End If
+                Catch ex As TimeoutException
+                    MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+                    Me.Hide()
+                    myService.Abort()
+                    Return
+                Catch ex As FaultException
+                    MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
+                    Me.Hide()
+                    myService.Abort()
+                    Return
+                Catch ex As CommunicationException
+                    MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
+                    Me.Hide()
+                    myService.Abort()
+                    Return
+                End Try
             End If
         Next
         If ErrorEnTransaccionDB <> "" Then
