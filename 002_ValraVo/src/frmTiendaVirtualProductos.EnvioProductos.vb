@@ -88,7 +88,6 @@ Partial Public Class frmTiendaVirtualProductos
                             producto.precio_origen_rebajado = Nothing : Else : producto.precio_origen_rebajado = Convert.ToDecimal(row.Cells("precio_origen_rebajado").Value) : End If
                         If String.IsNullOrEmpty(row.Cells("tipo_cambio_aplicado").Value) Then
                             producto.tipo_cambio_aplicado = Nothing : Else : producto.tipo_cambio_aplicado = Convert.ToDecimal(row.Cells("tipo_cambio_aplicado").Value) : End If
-                        producto.tipo_cambio_aplicado = Convert.ToDecimal(row.Cells("tipo_cambio_aplicado").Value)
                         producto.imagen_url = row.Cells("imagen_url").Value
                         producto.id_imagen_virtual = row.Cells("id_imagen_virtual").Value
                         producto.visibilidad = Convert.ToInt32(row.Cells("visibilidad").Value)
@@ -130,6 +129,7 @@ Partial Public Class frmTiendaVirtualProductos
                         producto.visibilidad = frm.visibilidad
                         producto.gestionarstock = frm.gestionarStock
                         producto.imagen_url = frm.urlImagen
+                        frm.Dispose()
 
                         ' Yes pushes the edit to the shop. No sends it through
                         ' ProcesoTiendaVirtualProductos with False in the slot that the
@@ -147,8 +147,8 @@ Partial Public Class frmTiendaVirtualProductos
                                 ' This replaces any text gathered so far; with one selected row
                                 ' nothing has been gathered yet.
                                 MensajeError = "Procesado correctamente"
+                                Utils.DeleteImageFromBlob(UrlImagenAnterior, id_cliente_ws.ToString)
                             End If
-                            Utils.DeleteImageFromBlob(UrlImagenAnterior, id_cliente_ws.ToString)
                         ElseIf result = MsgBoxResult.No Then
                             ' Success is recognised only by this exact return text; any other
                             ' string counts as failure.
@@ -186,8 +186,8 @@ Partial Public Class frmTiendaVirtualProductos
                 For Each row As DataGridViewRow In Me.DGVProductosTienda.Rows
                     If CBool(DirectCast(row.Cells("checkProductoTienda"), DataGridViewCheckBoxCell).Value) Then
                         ' The same URL is passed to the shop call, and its blob is deleted
-                        ' afterwards whether or not the call succeeded. The blob must not be
-                        ' needed once the call returns.
+                        ' afterwards only when the call succeeded. The blob must not be needed
+                        ' once the call returns.
                         Dim UrlImagenAnterior = row.Cells("imagen_url").Value
                         ' Prices and the exchange rate go through Convert.ToDecimal without the
                         ' empty checks of the edit path. An empty string in any of those cells
@@ -196,8 +196,9 @@ Partial Public Class frmTiendaVirtualProductos
                         If Not WSW.TiendaVirtualAgregarEditarProducto(row.Cells("id").Value, id_cliente_ws, cbxTiendaDestino.Text, row.Cells("nombre").Value, row.Cells("codigo_producto_origen").Value, Convert.ToInt32(row.Cells("id_producto_virtual").Value), row.Cells("descripcion").Value, row.Cells("descripcion_corta").Value, Convert.ToDecimal(row.Cells("precio_tienda_virtual").Value), Convert.ToDecimal(row.Cells("precio_tienda_rebajado").Value), Convert.ToDecimal(row.Cells("precio_origen").Value), Convert.ToDecimal(row.Cells("precio_origen_rebajado").Value), Convert.ToDecimal(row.Cells("tipo_cambio_aplicado").Value), row.Cells("imagen_url").Value, row.Cells("id_imagen_virtual").Value, Convert.ToInt32(row.Cells("visibilidad").Value),
                        Convert.ToInt32(row.Cells("gestionarstock").Value), Convert.ToInt32(row.Cells("cantidad").Value), Convert.ToInt32(row.Cells("enstock").Value), row.Cells("codigo_categoria_origen").Value, row.Cells("tipo_producto").Value, Convert.ToString(row.Cells("nom_localizacion_origen").Value), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria) Then
                             MensajeError = MensajeError & String.Format("El producto {0} no se pudo sincronizar con la tienda. ", row.Cells("nombre").Value)
+                        Else
+                            Utils.DeleteImageFromBlob(UrlImagenAnterior, id_cliente_ws.ToString)
                         End If
-                        Utils.DeleteImageFromBlob(UrlImagenAnterior, id_cliente_ws.ToString)
                     End If
                 Next
                 ' This always reloads the reserved or synchronised view, the layout whose columns
