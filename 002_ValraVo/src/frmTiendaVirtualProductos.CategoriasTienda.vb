@@ -166,7 +166,7 @@ Partial Public Class frmTiendaVirtualProductos
 
     ''' <summary>
     ''' Copies one reserved store product into the PV catalogue, then writes the changed code and
-    ''' quantity back to the store line. Returns True only when both steps are reached. A failed
+    ''' quantity back to the store line. Returns True only when both steps succeed. A failed
     ''' ValidarCombos exits without setting a result, so it returns the default False. It changes
     ''' codigo_producto_origen, cantidad, sincronizado and possibly codigo_categoria_origen on the
     ''' instance it receives.
@@ -213,7 +213,7 @@ Partial Public Class frmTiendaVirtualProductos
                 Next
             End If
 
-            ' Only the store update in the Else branch below receives this replaced category code.
+            ' Both the PV insert and the store update below receive this replaced category code.
             If Existencia = False Then
                 nuevoProducto.codigo_categoria_origen = "CDF"
             End If
@@ -222,7 +222,7 @@ Partial Public Class frmTiendaVirtualProductos
             ' Only a tipo_producto of exactly "Servicio" selects the first of the two values. The
             ' store price fills both price slots.
             If ws2.ProcesoProductosPV(id_cliente_ws, nuevoProducto.codigo_producto_origen, nuevoProducto.nombre, "04", "0DF",
-                nuevoProducto.tipo_producto, "CDF", nuevoProducto.nom_localizacion_origen, IIf(nuevoProducto.tipo_producto = "Servicio",
+                nuevoProducto.tipo_producto, nuevoProducto.codigo_categoria_origen, nuevoProducto.nom_localizacion_origen, IIf(nuevoProducto.tipo_producto = "Servicio",
                 "6", "85"), "DF", "", "1", "0", "0", nuevoProducto.precio_tienda_virtual, "0", nuevoProducto.precio_tienda_virtual,
                                            "0", "0", "0", nuevoProducto.descripcion, "1", "0", 0, Usuario, ZonaHoraria) = False Then
 
@@ -233,14 +233,14 @@ Partial Public Class frmTiendaVirtualProductos
 
             Else
                 'como paso a PV debe cambiar el codigo de la línea de la tienda virtual, basta con igualarlo, por un insert
-                ws2.ProcesoTiendaVirtualProductos(nuevoProducto.id, id_cliente_ws, nuevoProducto.codigo_producto_origen, nuevoProducto.nom_localizacion_virtual,
+                Dim resultadoTienda As String = ws2.ProcesoTiendaVirtualProductos(nuevoProducto.id, id_cliente_ws, nuevoProducto.codigo_producto_origen, nuevoProducto.nom_localizacion_virtual,
                                                                nuevoProducto.nom_localizacion_origen, nuevoProducto.cantidad, nuevoProducto.sincronizado, nuevoProducto.id_producto_virtual, nuevoProducto.precio_tienda_virtual,
                                                                nuevoProducto.precio_tienda_rebajado, nuevoProducto.precio_origen, nuevoProducto.precio_origen_rebajado, nuevoProducto.tipo_cambio_aplicado,
                                                                nuevoProducto.imagen_url, nuevoProducto.id_imagen_virtual, nuevoProducto.nombre, nuevoProducto.descripcion, nuevoProducto.descripcion_corta,
                                                                nuevoProducto.codigo_categoria_origen, nuevoProducto.visibilidad, nuevoProducto.gestionarstock, nuevoProducto.enstock, nuevoProducto.tipo_producto,
                                                                nuevoProducto.Usuario, nuevoProducto.ZonaHoraria)
 
-                PasarProductoReservadoAPV = True
+                PasarProductoReservadoAPV = (resultadoTienda = "Transacción Exitosa DB")
 
             End If
         Catch ex As TimeoutException
