@@ -130,6 +130,7 @@ Partial Class frmTiendaVirtualProductos
                                         msgLoteError = msgLoteError & String.Format("El CLIENTE {0} no se pudo actualizar en la reserva.", nuevoCliente.nombre & " " & nuevoCliente.apellido)
                                     End If
                                 End If
+                                If frmVerCliente IsNot Nothing Then frmVerCliente.Dispose()
                             End With
                         End If
 
