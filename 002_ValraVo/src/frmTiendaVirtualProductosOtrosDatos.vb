@@ -42,9 +42,12 @@ Public Class frmTiendaVirtualProductosOtrosDatos
         ' download ends.
         If urlImagen <> ("") Then
             lblUrlImagen.Text = urlImagen
-            Dim wc As New WebClient
-            Dim bmp As Bitmap = CType(Image.FromStream(New IO.MemoryStream(wc.DownloadData(urlImagen))), Bitmap)
-            pbImagenProducto.Image = bmp
+            Try
+                Dim wc As New WebClient
+                Dim bmp As Image = Image.FromStream(New IO.MemoryStream(wc.DownloadData(urlImagen)))
+                pbImagenProducto.Image = bmp
+            Catch ex As Exception
+            End Try
         End If
     End Sub
 
@@ -95,7 +98,7 @@ Public Class frmTiendaVirtualProductosOtrosDatos
                 urlImagen = pathImagen
                 Dim wc As New WebClient
 
-                Dim bmp As Bitmap = CType(Image.FromStream(New IO.MemoryStream(wc.DownloadData(pathImagen))), Bitmap)
+                Dim bmp As Image = Image.FromStream(New IO.MemoryStream(wc.DownloadData(pathImagen)))
                 pbImagenProducto.Image = bmp
             Else
                 MsgBox("No se pudo cargar la imagen, intente de nuevo o comunícate con el soporte técnico Fentabex +000 5550 0100")
