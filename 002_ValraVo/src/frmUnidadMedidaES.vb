@@ -1,12 +1,10 @@
 Imports ValraVo.WSwolkPV
 Public Class frmUnidadMedidaES
     ''' <summary>
-    ''' Hide rather than Close, because Close would fire FormClosed and open a second list.
+    ''' Close the form; FormClosed opens the unit list, so it is not opened here as well.
     ''' </summary>
     Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
-        Dim frm As New frmUnidadMedida
-        frm.Show()
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub ProcesarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProcesarToolStripMenuItem.Click
         Dim frmC As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
