@@ -151,7 +151,7 @@ Public Class frmUsuariosActivosTactil
     Private Sub GVUsuarios_CellPainting(sender As Object, e As DataGridViewCellPaintingEventArgs) Handles GVUsuarios.CellPainting
         ' Only the current cell is drawn with the thick border. Setting Handled skips the default
         ' painting for that cell.
-        If e.ColumnIndex = GVUsuarios.CurrentCell.ColumnIndex AndAlso e.RowIndex = GVUsuarios.CurrentCell.RowIndex Then
+        If GVUsuarios.CurrentCell IsNot Nothing AndAlso e.ColumnIndex = GVUsuarios.CurrentCell.ColumnIndex AndAlso e.RowIndex = GVUsuarios.CurrentCell.RowIndex Then
             e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.ContentBackground Or DataGridViewPaintParts.ContentForeground Or DataGridViewPaintParts.ErrorIcon Or DataGridViewPaintParts.Focus Or DataGridViewPaintParts.SelectionBackground)
 
             Using focusPen As Pen = New Pen(Color.Khaki, 4)
