@@ -17,7 +17,7 @@ Public Class frmUsuariosES
         validacionPro = True
         RspuestaValidacionPro = ""
 
-        If Trim(txtsucursal.Text = "-") = True Then
+        If txtsucursal.SelectedValue Is Nothing OrElse txtsucursal.SelectedValue.ToString = "-" Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar la sucursal"
         End If
@@ -27,9 +27,8 @@ Public Class frmUsuariosES
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar la terminal"
         End If
-        ' This needs a bound list with a row selected, because SelectedValue is Nothing otherwise
-        ' and ToString throws.
-        If Trim(CBUbicacLocaliza.SelectedValue.ToString = "") = True Then
+        ' With no row selected SelectedValue is Nothing, which counts as a missing location.
+        If CBUbicacLocaliza.SelectedValue Is Nothing OrElse Trim(CBUbicacLocaliza.SelectedValue.ToString = "") = True Then
             validacionPro = False
             RspuestaValidacionPro = "Debe indicar una localización / Ubicación para el Usuario"
         End If
@@ -72,7 +71,7 @@ Public Class frmUsuariosES
         ' runs after the checks, so the "-" written here is what gets sent for an inactive
         ' account.
         If CBIndActivo.CheckState = False Then
-            txtsucursal.Text = "-"
+            txtsucursal.SelectedValue = "-"
             txtterminal.Text = "-"
         End If
 
@@ -535,13 +534,13 @@ Public Class frmUsuariosES
             CargarComboModoConexion()
             ' A new account starts on the first mode, ESTANDAR.
             cmbModoConexion.SelectedIndex = 0
-        End If
 
-        Utils.CargarComboProtocolosbalanza(Me.cbl_Protocolosbalanza)
-        Utils.CargarComboCOMPortName(Me.cbl_COMPortName)
-        Utils.CargarComboBaudRate(Me.cbl_baudrate)
-        Utils.CargarComboParity(Me.cbl_Parity)
-        Utils.CargarComboStopBit(Me.cbl_StopBit)
+            Utils.CargarComboProtocolosbalanza(Me.cbl_Protocolosbalanza)
+            Utils.CargarComboCOMPortName(Me.cbl_COMPortName)
+            Utils.CargarComboBaudRate(Me.cbl_baudrate)
+            Utils.CargarComboParity(Me.cbl_Parity)
+            Utils.CargarComboStopBit(Me.cbl_StopBit)
+        End If
 
     End Sub
     ''' <summary>
