@@ -77,6 +77,7 @@ Public Class frmVerClientes
             Dim PDS As DataSet = New DataSet
             PDS = FentabexToolsServiceClientInstance.Instancia().SelectClientesdeClientesWSFiltro(id_cliente_ws, txtbuscarprov.Text, Nothing)
             Me.DGVCate.DataSource = PDS.Tables(0)
+            DGVCate.Columns("correo").Visible = False
 
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
