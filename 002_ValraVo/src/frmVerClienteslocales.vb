@@ -69,6 +69,8 @@ Public Class frmVerClienteslocales
 
             'Mostrando datos en el DatagridView
             Me.DGVCate.DataSource = Tabla.Tables(0)
+            'Ocultando columnas
+            Me.DGVCate.Columns("correo").Visible = False
 
             'Estilo para Celdas
             Me.DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
