@@ -135,6 +135,7 @@ Partial Public Class frmVerProductosES
         ' An empty box becomes "0" so the price conversions below get a number.
         If txtPrecioVenta2.Text = "" Then
             txtPrecioVenta2.Text = 0
+            txtPrecioVenta2.SelectionStart = txtPrecioVenta2.Text.Length
         End If
         flag = False
         ' Discounts are applied before taxes; the label shows 2 decimals although entry allows 5.
@@ -144,6 +145,7 @@ Partial Public Class frmVerProductosES
     Private Sub txtPrecioVenta3_KeyUp(sender As Object, e As KeyEventArgs) Handles txtPrecioVenta3.KeyUp
         If txtPrecioVenta3.Text = "" Then
             txtPrecioVenta3.Text = 0
+            txtPrecioVenta3.SelectionStart = txtPrecioVenta3.Text.Length
         End If
         flag = False
         precioVenta3ConIVA.Text = ObtenerPrecioConDescuentos(txtPrecioVenta3.Text)
