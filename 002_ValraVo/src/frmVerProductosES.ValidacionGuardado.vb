@@ -627,10 +627,16 @@ Partial Public Class frmVerProductosES
                 Dim wcImagen As New System.Net.WebClient()
 
                 ' DownloadData blocks the form until the image arrives. With an empty URL the
-                ' picture box keeps whatever image it already held.
+                ' picture box is cleared.
                 If rutaImagen <> "" Then
-                    Dim ImagenProductoTienda As Bitmap = Bitmap.FromStream(New MemoryStream(wcImagen.DownloadData(rutaImagen)))
-                    imagenProductoTiendaVirtual.Image = ImagenProductoTienda
+                    Try
+                        Dim ImagenProductoTienda As Bitmap = Bitmap.FromStream(New MemoryStream(wcImagen.DownloadData(rutaImagen)))
+                        imagenProductoTiendaVirtual.Image = ImagenProductoTienda
+                    Catch ex As WebException
+                        imagenProductoTiendaVirtual.Image = Nothing
+                    End Try
+                Else
+                    imagenProductoTiendaVirtual.Image = Nothing
                 End If
 
                 If lblRutaImagenTienda.Text = String.Empty Then
