@@ -103,21 +103,24 @@ Partial Public Class frmVerProductosES
                         MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                         Me.Hide()
                         servReplicaciones.Abort()
+                        Return False
                     Catch Err As System.ServiceModel.FaultException
                         MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace")
                         Me.Hide()
                         servReplicaciones.Abort()
+                        Return False
                     Catch Err As System.ServiceModel.CommunicationException
                         MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
                         Me.Hide()
                         servReplicaciones.Abort()
+                        Return False
                     End Try
                 End If
             End If
         End If
 
-        ' This is also reached after one of the Catch blocks above, so the caller gets True in
-        ' that case too.
+        ' The Catch blocks above return False, so this is reached only when no replication was
+        ' attempted.
         Return True
     End Function
     Private Sub ReplicarCambioPrecioLocalizaciones()
