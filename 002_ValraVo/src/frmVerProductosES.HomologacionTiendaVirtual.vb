@@ -134,8 +134,8 @@ Partial Public Class frmVerProductosES
             If MsgBox("¿Desea crear la homologación en las demás Localizaciones activas?", MsgBoxStyle.YesNo, "Homologación de producto") = MsgBoxResult.Yes Then
 
                 Dim localidadesActivasSeleccion As New frmLocalidadesActivasSeleccion
-                ' The selection dialog excludes the main location chosen on the general tab.
-                localidadesActivasSeleccion.localidadAExcluir = CBUbicacion.SelectedValue
+                ' The selection dialog excludes the mapping's own location.
+                localidadesActivasSeleccion.localidadAExcluir = CBUbicacionProdHomologacion.SelectedValue
                 localidadesActivasSeleccion.ShowDialog()
 
                 If localidadesActivasSeleccion.localidadesSeleccionadas.Rows.Count > 0 Then
@@ -235,7 +235,7 @@ Partial Public Class frmVerProductosES
 
 
                         Dim SavePath As String = Fotografia
-                        Dim webClient As New System.Net.WebClient
+                        Using webClient As New System.Net.WebClient
                         If SavePath <> "" Then
                             ' The preview is downloaded back from the returned blob address rather
                             ' than read from the local file.
@@ -243,6 +243,7 @@ Partial Public Class frmVerProductosES
                             imagenProductoTiendaVirtual.SizeMode = PictureBoxSizeMode.StretchImage
                             imagenProductoTiendaVirtual.Image = image
                         End If
+                        End Using
                     Else
                         MsgBox("No se pudo cargar la imagen, intente de nuevo o comunícate con el soporte técnico Fentabex +506 5550 0100")
                     End If
@@ -436,7 +437,7 @@ Partial Public Class frmVerProductosES
             tbxPorcentajeDescuentoTienda.Text = "0"
         End If
 
-        Dim precioEnTienda As Decimal = tbxPrecioEnTienda.Text
+        Dim precioEnTienda As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
         Dim porcentajeDescuento As Decimal = tbxPorcentajeDescuentoTienda.Text
         Dim sumatoriaDescuentos As String = ObtenerDescuentos()
         ' The field's own percentage is added to the summed discounts from ObtenerDescuentos.
@@ -465,7 +466,7 @@ Partial Public Class frmVerProductosES
             tbxPorcentajeDescuentoTienda.Text = "0"
         End If
 
-        Dim precioEnTienda As Decimal = tbxPrecioEnTienda.Text
+        Dim precioEnTienda As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
         Dim porcentajeDescuento As Decimal = tbxPorcentajeDescuentoTienda.Text
         Dim sumatoriaDescuentos As String = ObtenerDescuentos()
         Dim descuentos As Double = porcentajeDescuento + sumatoriaDescuentos
