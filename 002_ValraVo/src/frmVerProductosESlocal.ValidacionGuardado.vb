@@ -297,7 +297,7 @@ Partial Public Class frmVerProductosESlocal
             RspuestaValidacion = "Indica la existencia actual del producto"
         End If
 
-        If Trim(CBMedidaInternaPro.SelectedValue.ToString = "") Then
+        If IsNothing(CBMedidaInternaPro.SelectedValue) OrElse Trim(CBMedidaInternaPro.SelectedValue.ToString = "") Then
             validacion = False
             RspuestaValidacion = "Seleccionar una Unidad de medida para el producto : Si no tienes Unidad de medida, debes CREAR el respectivo en el Aréa de PROVEEDORES"
         End If
@@ -321,23 +321,23 @@ Partial Public Class frmVerProductosESlocal
 
 
         ' The reverse rule: a SERVICIO product must use a unit from UnidadesMedidaComoServicios.
-        If Trim(CBTipoPro.SelectedValue.ToString.ToUpper() = "SERVICIO") AndAlso
+        If Not IsNothing(CBTipoPro.SelectedValue) AndAlso Trim(CBTipoPro.SelectedValue.ToString.ToUpper() = "SERVICIO") AndAlso
             Not UnidadesMedidaComoServicios.Contains(CBUnidadMedida.SelectedValue) Then
             validacion = False
             RspuestaValidacion = "La unidad de medida seleccionada debe ser un Servicio"
         End If
 
-        If Trim(CBUbicacion.SelectedValue.ToString = "") Then
+        If IsNothing(CBUbicacion.SelectedValue) OrElse Trim(CBUbicacion.SelectedValue.ToString = "") Then
             validacion = False
             RspuestaValidacion = "Seleccionar una Ubicación para el producto : Si no tienes Localizaciones, debes CREAR la respectiva en el Aréa de PROVEEDORES"
         End If
 
-        If Trim(CBCategoria.SelectedValue.ToString = "") Then
+        If IsNothing(CBCategoria.SelectedValue) OrElse Trim(CBCategoria.SelectedValue.ToString = "") Then
             validacion = False
             RspuestaValidacion = "Seleccionar una Categoria para el producto : Si no tienes Categorias, debes CREAR la respectiva en el Aréa de PROVEEDORES"
         End If
 
-        If Trim(drpProveedores.SelectedValue.ToString = "") Then
+        If IsNothing(drpProveedores.SelectedValue) OrElse Trim(drpProveedores.SelectedValue.ToString = "") Then
             validacion = False
             RspuestaValidacion = "Seleccionar un Proveedor para él producto : Si no tienes proveedores, debes CREAR el respectivo en el Aréa de PROVEEDORES"
         End If
@@ -494,11 +494,15 @@ Partial Public Class frmVerProductosESlocal
                 ' The image is downloaded synchronously, so the form waits for the transfer. This
                 ' is skipped when no URL is stored.
                 If url_logo <> "" Then
-                    Dim theBytes As Byte() = webClient.DownloadData(url_logo)
-                    Dim streamImagen As System.IO.Stream = New System.IO.MemoryStream(theBytes)
-                    Dim bmp As Bitmap
-                    bmp = System.Drawing.Image.FromStream(streamImagen)
-                    Me.imagenProductoTiendaVirtual.Image = bmp
+                    Try
+                        Dim theBytes As Byte() = webClient.DownloadData(url_logo)
+                        Dim streamImagen As System.IO.Stream = New System.IO.MemoryStream(theBytes)
+                        Dim bmp As Bitmap
+                        bmp = System.Drawing.Image.FromStream(streamImagen)
+                        Me.imagenProductoTiendaVirtual.Image = bmp
+                    Catch exWeb As System.Net.WebException
+                        Me.imagenProductoTiendaVirtual.Image = Nothing
+                    End Try
                 End If
 
                 ' The label reflects whether a URL is stored, not whether the download produced an
