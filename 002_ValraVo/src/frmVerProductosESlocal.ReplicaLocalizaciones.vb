@@ -18,12 +18,11 @@ Partial Public Class frmVerProductosESlocal
         If (LocalizacionesActivasAux.Rows.Count = 0) Then
             LocalidadesActivas = ServicioFentabex.SelectLocalizacionPVActivas(id_cliente_ws).Tables(0)
         Else
-            LocalidadesActivas = LocalizacionesActivasAux
+            LocalidadesActivas = LocalizacionesActivasAux.Copy()
         End If
 
-        ' When LocalizacionesActivasAux was used, this removes its first row too, because both
-        ' names refer to the same DataTable. Each call therefore drops another row from it. An
-        ' empty table makes RemoveAt throw.
+        ' This removes the first row from the working table only, so LocalizacionesActivasAux
+        ' keeps all its rows. An empty table makes RemoveAt throw.
         LocalidadesActivas.Rows.RemoveAt(0)
 
         Dim haylocalizacionesCreadas As Boolean = False
@@ -87,14 +86,15 @@ Partial Public Class frmVerProductosESlocal
                         Me.Hide()
                         ServicioFentabex2.Abort()
                     End Try
+                    Return False
 
                 End If
             End If
 
         End If
 
-        ' This is also reached when the user declines, selects nothing, there is no other
-        ' location, or one of the service exceptions above was handled.
+        ' This is also reached when the user declines, selects nothing, or there is no other
+        ' location.
         Return True
 
     End Function
