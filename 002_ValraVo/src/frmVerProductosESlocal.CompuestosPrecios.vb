@@ -49,13 +49,15 @@ Partial Public Class frmVerProductosESlocal
 
             '-----------------------------------------Llenado de Existencia---------------------------------------
             Dim existProdCompuest As Decimal = 0
+            Dim primerComponente As Boolean = True
             txtProductoCompuestoCantidadPosible.Text = existProdCompuest
             For Each row As DataGridViewRow In rowsDgvPcompu
                 If Decimal.Parse(row.Cells(3).Value) >= 0 Then
                     existProdCompuest = row.Cells(6).Value / Decimal.Parse(row.Cells(3).Value)
-                    ' The box reading "0" marks that no component has been taken yet. The first
+                    ' primerComponente marks that no component has been taken yet. The first
                     ' quotient is taken as is, and later ones only when smaller.
-                    If txtProductoCompuestoCantidadPosible.Text = "0" Then
+                    If primerComponente Then
+                        primerComponente = False
                         txtProductoCompuestoCantidadPosible.Text = existProdCompuest
                         txtexistenciaActual.Text = existProdCompuest
                     ElseIf CDbl(existProdCompuest) < CDbl(txtProductoCompuestoCantidadPosible.Text) Then
@@ -503,6 +505,7 @@ Partial Public Class frmVerProductosESlocal
     End Sub
 
     Private Sub DGVProductosHomologados_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVProductosHomologados.CellClick
+        If DGVProductosHomologados.CurrentCell Is Nothing Then Exit Sub
         Dim fila As Integer = DGVProductosHomologados.CurrentCell.RowIndex
         Dim d = DGVProductosHomologados.Rows.Item(fila)
         ' Cells are read by header text, so renaming a grid column breaks this handler.
@@ -527,6 +530,7 @@ Partial Public Class frmVerProductosESlocal
             formProdSearchUbica.ubicacionseleccionada = CBUbicacionProdHomologacion.SelectedValue
             formProdSearchUbica.ShowDialog()
             Dim productoSeleccionadoCat As String = formProdSearchUbica.valuePro
+            formProdSearchUbica.Dispose()
             tbxCodProducto.Text = productoSeleccionadoCat
 
         End If
