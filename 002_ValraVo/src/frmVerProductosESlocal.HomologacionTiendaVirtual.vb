@@ -126,7 +126,7 @@ Partial Public Class frmVerProductosESlocal
 
                 Dim frmLocalidadesActivasSeleccion As New frmLocalidadesActivasSeleccion
 
-                frmLocalidadesActivasSeleccion.localidadAExcluir = CBUbicacion.SelectedValue
+                frmLocalidadesActivasSeleccion.localidadAExcluir = CBUbicacionProdHomologacion.SelectedValue
 
                 frmLocalidadesActivasSeleccion.ShowDialog()
 
@@ -427,8 +427,8 @@ Partial Public Class frmVerProductosESlocal
             tbxPorcentajeDescuentoTienda.Text = "0"
         End If
 
-        Dim precioSinIVA As Decimal = CDec(tbxPrecioEnTienda.Text)
-        Dim porcentajeDescuento As Decimal = CDec(tbxPorcentajeDescuentoTienda.Text)
+        Dim precioSinIVA As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
+        Dim porcentajeDescuento As Decimal = If(tbxPorcentajeDescuentoTienda.Text = ".", 0D, CDec(tbxPorcentajeDescuentoTienda.Text))
         ' Example: price 10000 and discount 15 give 10000 - 1500 = 8500. The promotional price is
         ' overwritten on every key release in the price or discount box.
         Dim precioFinal As Decimal = precioSinIVA - ((precioSinIVA * porcentajeDescuento) / 100)
@@ -449,8 +449,8 @@ Partial Public Class frmVerProductosESlocal
             tbxPorcentajeDescuentoTienda.Text = "0"
         End If
 
-        Dim precioSinIVA As Decimal = CDec(tbxPrecioEnTienda.Text)
-        Dim porcentajeDescuento As Decimal = CDec(tbxPorcentajeDescuentoTienda.Text)
+        Dim precioSinIVA As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
+        Dim porcentajeDescuento As Decimal = If(tbxPorcentajeDescuentoTienda.Text = ".", 0D, CDec(tbxPorcentajeDescuentoTienda.Text))
         Dim precioFinal As Decimal = precioSinIVA - ((precioSinIVA * porcentajeDescuento) / 100)
         tbxPrecioPromocion.Text = precioFinal
 
