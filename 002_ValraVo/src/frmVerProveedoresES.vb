@@ -2,8 +2,8 @@ Imports System.ComponentModel
 Imports System.ServiceModel
 Imports ValraVo.WSwolkPV
 ''' <summary>
-''' Supplier record form. It runs in new mode until CargarEditar loads an existing supplier and sets
-''' frmEditar.
+''' Supplier record form. It runs in new mode until CargarEditar loads an existing supplier or a new
+''' supplier is saved, either of which sets frmEditar.
 ''' </summary>
 Public Class frmVerProveedoresES
 
@@ -208,6 +208,7 @@ Public Class frmVerProveedoresES
                 txtCodigo.Enabled = False
                 txtcedula.Enabled = False
                 drpTipoIdentifica.Enabled = False
+                frmEditar = True
 
                 ' The temporary entry is removed only after the real save succeeds, using the
                 ' cedula and type just saved.
@@ -1189,6 +1190,7 @@ Public Class frmVerProveedoresES
             ' unchecked rows.
             TotalCheckBoxesFacturas = dgvFacturas.RowCount()
             TotalCheckedCheckBoxesFacturas = 0
+            HeaderCheckBoxFacturas.Checked = False
             'Format grid
             dgvFacturas.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             dgvFacturas.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -1440,6 +1442,7 @@ Public Class frmVerProveedoresES
     ''' or "0".
     ''' </summary>
     Private Sub DGVCorreosRecepcion_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVCorreosRecepcion.CellClick
+        If DGVCorreosRecepcion.CurrentCell Is Nothing Then Exit Sub
         Dim value As Integer = DGVCorreosRecepcion.CurrentCell.RowIndex
         Dim row As DataGridViewRow = DGVCorreosRecepcion.Rows(value)
         tbxCorreoRecepcion.Text = row.Cells(0).Value
