@@ -55,7 +55,6 @@ Partial Public Class Utils
                             ticket.TextoIzquierda58(" E: " & CDec(t.Item("Entrada")).ToString("N2"))
                             ticket.TextoIzquierda58(" S: " & CDec(t.Item("Salida")).ToString("N2"))
                             ticket.TextoCentro58("* * * * *")
-                            ticket.TextoIzquierda58("Cant: " & t.Item("Cant transacciones").ToString & " E: " & CDec(t.Item("Entrada")).ToString("N2") & " S: " & CDec(t.Item("Salida")).ToString("N2"))
                         Next
                     End If
                     ticket.LineasGuion58()
@@ -175,7 +174,7 @@ Partial Public Class Utils
             If Not IsDBNull(row("atributo")) AndAlso row("atributo") = configuracion Then
                 ' IIf evaluates both branches before choosing, so ToString runs even when the test
                 ' is true.
-                retorno = IIf(String.IsNullOrEmpty(row("valor")), "", row("valor").ToString)
+                retorno = IIf(IsDBNull(row("valor")), "", row("valor").ToString)
             End If
         Next
 
