@@ -335,12 +335,12 @@ Partial Public Class frmFacturaRomanaLocal
     End Sub
 
     ''' <summary>
-    ''' The first rate found is cached in TarifaTipoCambioMonedaGlobal and then returned for any
-    ''' later currency code. Clear the cache before asking for a different currency.
+    ''' The rate of MonedaGlobal is cached in TarifaTipoCambioMonedaGlobal. Any other currency
+    ''' code is looked up on every call and not cached.
     ''' </summary>
     Private Function traertarifasTipoCambioGlobal(ByVal moneda As String) As String
 
-        If TarifaTipoCambioMonedaGlobal = "" Then
+        If TarifaTipoCambioMonedaGlobal = "" OrElse moneda <> MonedaGlobal Then
             Dim _objComServicio As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
             Dim strTarifa As String = "1"
@@ -359,7 +359,7 @@ Partial Public Class frmFacturaRomanaLocal
                     End If
 
                     strTarifa = dr1("tarifa").ToString 'Aqui tenemos la fila
-                    TarifaTipoCambioMonedaGlobal = strTarifa
+                    If moneda = MonedaGlobal Then TarifaTipoCambioMonedaGlobal = strTarifa
                 End If
 
 
