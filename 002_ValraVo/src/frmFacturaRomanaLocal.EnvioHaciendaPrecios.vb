@@ -119,9 +119,9 @@ Partial Public Class frmFacturaRomanaLocal
                 afiliarClientes.SetTotal(New Decimal(0.0), 0)
             End If
         Else
-            ' With a credit term, the total label must hold a number, because it is converted
-            ' without the empty check used above. SelectedValue gives the term in days.
-            afiliarClientes.SetTotal(Convert.ToDecimal(lbltotaltotal.Text), Convert.ToInt16(txtplazocredito.SelectedValue))
+            ' With a credit term, an empty total is passed as 0 too. SelectedValue gives the term
+            ' in days.
+            afiliarClientes.SetTotal(If(lbltotaltotal.Text <> String.Empty, Convert.ToDecimal(lbltotaltotal.Text), 0D), Convert.ToInt16(txtplazocredito.SelectedValue))
         End If
 
         afiliarClientes.ShowDialog()
