@@ -978,6 +978,7 @@ Public Class frmFacturaVentaVerLocal
     ''' leave the previous selection in place.
     ''' </summary>
     Private Sub DGVHistorypagos_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVHistorypagos.CellClick
+        If DGVHistorypagos.CurrentCell Is Nothing Then Exit Sub
         Dim currentrowIndex As Integer = DGVHistorypagos.CurrentCell.RowIndex
 
         Dim rowPago As DataGridViewRow = DGVHistorypagos.Rows(currentrowIndex)
