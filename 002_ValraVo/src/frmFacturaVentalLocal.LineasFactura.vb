@@ -7,7 +7,7 @@ Partial Public Class frmFacturaVentalLocal
     Private Sub frmFacturaVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CentrarFormulario(Me)
         Dim wsSQLite = FentabexToolsServiceClientInstance.Instancia
-        Dim resultadoCierreCajaDiario As String = ""
+        Dim resultadoCierreCajaDiario As String = validarCajaUsuario()
 
         Select Case resultadoCierreCajaDiario
             ' The form is disposed whether or not the cashier chooses to close the register now.
