@@ -308,6 +308,7 @@ Partial Public Class frmNCProveedorVer
                         If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", 4) = 6 Then
                             Dim dfond As New frmCierreCajaUsuario
                             dfond.ShowDialog()
+                            dfond.Dispose()
                         End If
                         Me.Dispose()
                         Exit Sub
@@ -315,6 +316,7 @@ Partial Public Class frmNCProveedorVer
                         MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
                         Dim dfond As New frmAperturaCaja
                         dfond.ShowDialog()
+                        dfond.Dispose()
                         Me.Dispose()
                     Else
                         ' An empty message means the company data is complete. Any text is shown
@@ -438,6 +440,7 @@ Partial Public Class frmNCProveedorVer
             Dim frm4 As New LoginAutorizacion
             VariablesLocales.UsuarioRolAutorizador = "03"
             frm4.ShowDialog()
+            frm4.Dispose()
             If VariablesLocales.UsuarioRolAutorizador = "03" Then
                 MsgBox("No tienes los permisos suficientes para realizar esta acción.")
                 txtdesccompra.Enabled = False
