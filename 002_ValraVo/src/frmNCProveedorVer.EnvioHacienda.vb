@@ -418,6 +418,7 @@ Partial Public Class frmNCProveedorVer
         txtcodpro.Text = frmbuscarpro.valuePro
         vLocalizacion = frmbuscarpro.valueLocali
         txtprecio.Text = frmbuscarpro.valpreciosinim
+        frmbuscarpro.Dispose()
         btn_agregarPro.Enabled = True
         btn_quitarPro.Enabled = False
         txtcodpro.Enabled = True
