@@ -146,6 +146,7 @@ Public Class frmNDClientesDeNC
     End Sub
 
     Private Sub btn_mirar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_mirar.Click
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Return
 
         ' The combo ids (ValueMember), not their display text, go to the service. Dates are sent
         ' day first as "dd/MM/yyyy", so the service must parse them in that same order.
@@ -154,6 +155,7 @@ Public Class frmNDClientesDeNC
     End Sub
 
     Private Sub txtCodProd_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtCodProd.TextChanged
+        If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Return
         ' Every keystroke calls the service again with all the current filters.
         CargarGridFiltro(VariablesLocales.id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
 
