@@ -50,6 +50,7 @@ Partial Public Class frmNDProveedor
 
                 Dim strvscajaUsuario As String = ""
                 strvscajaUsuario = validarCajaUsuario()
+                If strvscajaUsuario Is Nothing Then Exit Sub
 
                 ' validarCajaUsuario returns "CIERRE DIARIO", "CERRADA" or another value. Only
                 ' another value lets the note be issued.
