@@ -121,8 +121,7 @@ Partial Public Class frmNDProveedoresVer
                 exoneracionImpuesto = "1"
             End If
 
-            ' A blank price is sent as zero. CDec on empty text would throw, and none of the
-            ' handlers catch that.
+            ' A blank price is sent as zero, because CDec on empty text would throw.
             If Trim(txtprecio.Text) = "" Then
                 txtprecio.Text = "0"
             End If
@@ -164,6 +163,8 @@ Partial Public Class frmNDProveedoresVer
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             Me.Hide()
             client.Abort()
+        Catch generatedExceptionName As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
     End Sub
     ''' <summary>
