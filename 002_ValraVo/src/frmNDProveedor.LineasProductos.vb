@@ -300,12 +300,14 @@ Partial Public Class frmNDProveedor
         Else
             Dim parteDecimal As Boolean = False
             Dim Cnt As Integer = 0
-            For x As Integer = 0 To txtprecio.Text.Length - 1
-                If txtprecio.Text(x) = "." Then
+            Dim restante As String = txtprecio.Text.Remove(txtprecio.SelectionStart, txtprecio.SelectionLength)
+            For x As Integer = 0 To restante.Length - 1
+                If restante(x) = "." Then
                     parteDecimal = True
                 End If
-                If parteDecimal = True Then
-                    ' Same rule with a limit of 5, so the price holds up to five decimals, e.g.
+                If parteDecimal = True AndAlso txtprecio.SelectionStart > restante.IndexOf(".") Then
+                    ' Same rule with a limit of 5, but only for a key going after the point
+                    ' once the selection is replaced. The price holds up to five decimals, e.g.
                     ' "1.23456".
                     If Math.Min(System.Threading.Interlocked.Increment(Cnt), Cnt - 1) >= 5 Then
                         e.Handled = True
