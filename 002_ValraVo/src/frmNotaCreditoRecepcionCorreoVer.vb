@@ -489,7 +489,7 @@ Public Class frmNotaCreditoRecepcionCorreoVer
             RspuestaValidacion = "Seleccionar una Condición de Venta"
         End If
 
-        If Trim(lbltotaltotal.Text = "" Or lbltotaltotal.Text = "0") Then
+        If Trim(lbltotaltotal.Text = "" OrElse CDec(lbltotaltotal.Text) = 0) Then
             validacion = False
             RspuestaValidacion = "Seleccionar un producto para Venta"
         End If
