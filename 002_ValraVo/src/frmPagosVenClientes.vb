@@ -164,6 +164,7 @@ Public Class frmPagosVenClientes
             ' order.
             mirarventa.CargarEditar(row.Cells(1).Value, row.Cells(3).Value, row.Cells(4).Value, row.Cells(5).Value)
             mirarventa.ShowDialog()
+            mirarventa.Dispose()
             ' After the dialog closes, the list reloads without filters so a new payment shows up.
             ' The date, currency and text filters are not reapplied.
             CargarGrid(id_cliente_ws)
