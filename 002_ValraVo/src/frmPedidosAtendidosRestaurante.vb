@@ -17,7 +17,7 @@ Public Class frmPedidosAtendidosRestaurante
 
         Dim url As String
 
-        url = String.Format("{0}/Restaurante/Pedidos/ConsultaAtendidosDesdePV?id_cliente_ws={1}&usuario={2}&nom_localizacion={3}&zonaHoraria={4}", url_base, id_cliente_ws, Usuario, Uri.EscapeDataString(UsuarioUbicacion), zonaHoraria)
+        url = String.Format("{0}/Restaurante/Pedidos/ConsultaAtendidosDesdePV?id_cliente_ws={1}&usuario={2}&nom_localizacion={3}&zonaHoraria={4}", url_base, id_cliente_ws, Uri.EscapeDataString(Usuario), Uri.EscapeDataString(UsuarioUbicacion), zonaHoraria)
 
         WebBrowser1.Navigate(url)
 
