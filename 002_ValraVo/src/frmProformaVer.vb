@@ -976,8 +976,23 @@ Public Class frmProformaVer
     Private Sub btnImprimir_Click(sender As Object, e As EventArgs) Handles btnImprimir.Click
         ' Print data is fetched from the service by the quote number in txtDocu, not taken from
         ' the screen.
-        Dim dsInfo As DataSet = FentabexToolsServiceClientInstance.Instancia.ObtenerInformacionProforma(id_cliente_ws, txtDocu.Text)
-        PrintProforma(dsInfo)
+        Dim proxy As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+        Try
+            Dim dsInfo As DataSet = FentabexToolsServiceClientInstance.Instancia.ObtenerInformacionProforma(id_cliente_ws, txtDocu.Text)
+            PrintProforma(dsInfo)
+        Catch TimeoutException As TimeoutException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
+            Me.Hide()
+            proxy.Abort()
+        Catch ex As FaultException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0000 : Problema con el Servidor Dase de Datos : StackTrace")
+            Me.Hide()
+            proxy.Abort()
+        Catch ex As System.ServiceModel.CommunicationException
+            MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0000 : Problema comunicación : commProblem")
+            Me.Hide()
+            proxy.Abort()
+        End Try
     End Sub
 
     Private Sub btnConvertirFactura_Click(sender As Object, e As EventArgs) Handles btnConvertirFactura.Click
