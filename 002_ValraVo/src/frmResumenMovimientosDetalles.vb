@@ -233,6 +233,7 @@ Public Class frmResumenMovimientosDetalles
             Exit Sub
         End If
         CargarGridFiltro(id_cliente_ws, Me.DTPFechaIni.Value.ToString("dd/MM/yyyy"), Me.DTPFechaFin.Value.ToString("dd/MM/yyyy"), Me.CBCondicionVenta.SelectedValue.ToString)
+        If Me.DGVEntradaSalida.DataSource Is Nothing Then Exit Sub
         Me.DGVEntradaSalida.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         Me.DGVEntradaSalida.Columns(1).SortMode = DataGridViewColumnSortMode.NotSortable
