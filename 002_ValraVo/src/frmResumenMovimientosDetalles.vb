@@ -196,9 +196,9 @@ Public Class frmResumenMovimientosDetalles
 
 
             ' The assignments above already raise the TextChanged handlers, which set this label
-            ' in N2 format; this line then replaces that text with the unformatted difference,
-            ' parsed back from the N2 label texts using the current culture.
-            lblbalanceTotal.Text = CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)
+            ' in N2 format; this line writes the same difference again in N2, parsed back from the
+            ' N2 label texts using the current culture.
+            lblbalanceTotal.Text = (CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)).ToString("N2")
 
             ' This runs after the lblentrada and txtsalida handlers have computed the balance, so
             ' the server's BALANCE value is what stays on screen.
