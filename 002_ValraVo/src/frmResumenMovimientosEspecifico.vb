@@ -169,7 +169,7 @@ Public Class frmResumenMovimientosEspecifico
             txtsalida.Text = CDec(_dataset.Tables(6).Rows(0).Item("TOTALCUENTASSALIDAS")).ToString("N2")
             ' This must run after the entry and exit labels are filled, because it parses their
             ' text.
-            lblbalanceTotal.Text = CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)
+            lblbalanceTotal.Text = (CDec(lbltotalentrada.Text) - CDec(lbltotalsalida.Text)).ToString("N2")
             lblbalance.Text = CDec(_dataset.Tables(9).Rows(0).Item("BALANCE")).ToString("N2")
         Catch e1 As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +000 555 0100 : Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
