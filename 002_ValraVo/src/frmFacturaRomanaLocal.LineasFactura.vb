@@ -11,7 +11,7 @@ Partial Public Class frmFacturaRomanaLocal
 
         Dim servicioWS = FentabexToolsServiceClientInstance.Instancia
 
-        Dim respuesta As String = ""
+        Dim respuesta As String = validarCajaUsuario()
         ' With "CIERRE DIARIO" the form closes whether or not the user runs the daily close now.
         If respuesta = "CIERRE DIARIO" Then
             Dim inquiry As MsgBoxResult = MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo)
