@@ -438,7 +438,7 @@ Partial Public Class frmVerProductosES
         End If
 
         Dim precioEnTienda As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
-        Dim porcentajeDescuento As Decimal = tbxPorcentajeDescuentoTienda.Text
+        Dim porcentajeDescuento As Decimal = If(tbxPorcentajeDescuentoTienda.Text = ".", 0D, CDec(tbxPorcentajeDescuentoTienda.Text))
         Dim sumatoriaDescuentos As String = ObtenerDescuentos()
         ' The field's own percentage is added to the summed discounts from ObtenerDescuentos.
         Dim descuentos As Double = porcentajeDescuento + sumatoriaDescuentos
@@ -467,7 +467,7 @@ Partial Public Class frmVerProductosES
         End If
 
         Dim precioEnTienda As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
-        Dim porcentajeDescuento As Decimal = tbxPorcentajeDescuentoTienda.Text
+        Dim porcentajeDescuento As Decimal = If(tbxPorcentajeDescuentoTienda.Text = ".", 0D, CDec(tbxPorcentajeDescuentoTienda.Text))
         Dim sumatoriaDescuentos As String = ObtenerDescuentos()
         Dim descuentos As Double = porcentajeDescuento + sumatoriaDescuentos
 
