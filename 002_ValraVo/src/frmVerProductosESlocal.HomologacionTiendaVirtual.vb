@@ -219,7 +219,7 @@ Partial Public Class frmVerProductosESlocal
                     lblRutaImagenTienda.Text = imgLocation
 
                     Dim LatLonReference As String = imgLocation
-                    Dim client As New WebClient()
+                    Using client As New WebClient()
                     Dim bm As Bitmap
 
                     If LatLonReference <> "" Then
@@ -231,6 +231,7 @@ Partial Public Class frmVerProductosESlocal
                         imagenProductoTiendaVirtual.SizeMode = PictureBoxSizeMode.StretchImage
                         imagenProductoTiendaVirtual.Image = bm
                     End If
+                    End Using
                 Else
                     MsgBox("No se pudo cargar la imagen, intente de nuevo o comunícate con el soporte técnico Fentabex +506 5550 0100")
                 End If
