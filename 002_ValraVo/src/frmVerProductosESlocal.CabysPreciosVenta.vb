@@ -169,7 +169,7 @@ Partial Public Class frmVerProductosESlocal
     End Sub
     Private Sub txtPrecioVenta2_KeyUp(sender As Object, e As KeyEventArgs) Handles txtPrecioVenta2.KeyUp
 
-        If txtPrecioVenta2.Text = "" Then txtPrecioVenta2.Text = 0
+        If txtPrecioVenta2.Text = "" Then txtPrecioVenta2.Text = 0 : txtPrecioVenta2.SelectionStart = txtPrecioVenta2.Text.Length
         flag = False
         precioVenta2ConIVA.Text = ObtenerPrecioConDescuentos(txtPrecioVenta2.Text)
         precioVenta2ConIVA.Text = CDec(ObtenerPrecioConImpuestos(precioVenta2ConIVA.Text)).ToString("N2")
@@ -178,7 +178,7 @@ Partial Public Class frmVerProductosESlocal
 
     Private Sub txtPrecioVenta3_KeyUp(sender As Object, e As KeyEventArgs) Handles txtPrecioVenta3.KeyUp
 
-        If txtPrecioVenta3.Text = "" Then txtPrecioVenta3.Text = 0
+        If txtPrecioVenta3.Text = "" Then txtPrecioVenta3.Text = 0 : txtPrecioVenta3.SelectionStart = txtPrecioVenta3.Text.Length
         flag = False
         precioVenta3ConIVA.Text = ObtenerPrecioConDescuentos(txtPrecioVenta3.Text)
         precioVenta3ConIVA.Text = CDec(ObtenerPrecioConImpuestos(precioVenta3ConIVA.Text)).ToString("N2")
