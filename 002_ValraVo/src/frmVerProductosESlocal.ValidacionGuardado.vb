@@ -503,6 +503,8 @@ Partial Public Class frmVerProductosESlocal
                     Catch exWeb As System.Net.WebException
                         Me.imagenProductoTiendaVirtual.Image = Nothing
                     End Try
+                Else
+                    Me.imagenProductoTiendaVirtual.Image = Nothing
                 End If
 
                 ' The label reflects whether a URL is stored, not whether the download produced an
