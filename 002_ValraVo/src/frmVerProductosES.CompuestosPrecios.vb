@@ -51,17 +51,19 @@ Partial Public Class frmVerProductosES
             'PRODUCTO COMPUESTO - cantidad posible de producto compuesto
 
             Dim cantidad_producto_compuesto As Decimal = 0
+            Dim primerComponente As Boolean = True
             txtProductoCompuestoCantidadPosible.Text = cantidad_producto_compuesto
 
             ' The buildable quantity is the smallest ratio of column 6 to quantity across the
-            ' rows. For example, 10/2 = 5 and 9/3 = 3 give 3. The first row seeds the box while it
-            ' reads "0", and later rows replace it only when smaller.
+            ' rows. For example, 10/2 = 5 and 9/3 = 3 give 3. The first row seeds the box, and later
+            ' rows replace it only when smaller.
             For Each dgvrow In rows
 
                 If Decimal.Parse(dgvrow.Cells(3).Value) >= 0 Then
                     cantidad_producto_compuesto = dgvrow.Cells(6).Value / Decimal.Parse(dgvrow.Cells(3).Value)
 
-                    If txtProductoCompuestoCantidadPosible.Text = "0" Then
+                    If primerComponente Then
+                        primerComponente = False
                         txtProductoCompuestoCantidadPosible.Text = cantidad_producto_compuesto
                         txtexistenciaActual.Text = cantidad_producto_compuesto
                     ElseIf Convert.ToDouble(cantidad_producto_compuesto) _
@@ -554,6 +556,7 @@ Partial Public Class frmVerProductosES
 
     Private Sub DGVProductosHomologados_CellClick(sender As Object, e As DataGridViewCellEventArgs) _
         Handles DGVProductosHomologados.CellClick
+        If DGVProductosHomologados.CurrentCell Is Nothing Then Exit Sub
         Dim row = DGVProductosHomologados.CurrentCell.RowIndex
         Dim dgr As DataGridViewRow = DGVProductosHomologados.Rows(row)
 
@@ -579,6 +582,7 @@ Partial Public Class frmVerProductosES
             form.ShowDialog()
             ' Whatever valuePro holds after the dialog closes replaces the code.
             Dim nombrePro As String = form.valuePro
+            form.Dispose()
             tbxCodProducto.Text = nombrePro
         End If
     End Sub
