@@ -156,9 +156,13 @@ Public Class CajaTests
         Assert.Contains("Efectivo  10,000.00        4,000.00", resumen)
         Assert.Contains("Balance: $6,000.00", resumen)
 
+        ' The closing ticket goes to a 58 mm printer.
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("TamanoPapel").SetValue(Nothing, "58")
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Mensajes(Sub() Invocar(cierre, "ProcesarToolStripMenuItem_Click", cierre, EventArgs.Empty)))
         Dim ticket = Impreso().Substring(resumen.Length)
         Assert.Contains("*** Cierre de Caja General ***", ticket)
+        ' Its two rows (Efectivo: Gastos, Ingresos) print count, entry and exit once each.
+        Assert.Equal(2, ticket.Split(CChar(vbLf)).Count(Function(l) l.StartsWith("Cant: ")))
         Assert.Contains("CIERRE DE CAJA", ticket)
         Assert.Contains("56,000.00", ticket)
         Assert.Equal(1L, Consultar("SELECT COUNT(*) FROM cajas_diarias WHERE usuario = @p0 AND fecha_cierre IS NOT NULL AND monto_cierre = 56000 AND monto_contabilizado = 56000 AND monto_diferencia = 0 AND total_gastos = 4000", UsuarioPrueba))
