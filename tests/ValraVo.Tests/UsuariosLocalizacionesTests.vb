@@ -159,6 +159,8 @@ Public Class UsuariosLocalizacionesTests
         ' Each got the next terminal of branch 001 (the location PRINCIPAL has 00001).
         Assert.Equal({"00002", "00003", "00004", "00005", "00006"},
                      roles.Select(Function(r) CStr(Consultar("SELECT nro_terminal FROM usuarios WHERE id_cliente_ws = @p0 AND usuario = @p1", Empresa, "u104" & r))).ToArray())
+        ' The supervisor's scale is on COM3 at 19200, even parity, 2 stop bits.
+        Consultar("UPDATE usuarios SET portname = '3', baudrate = '19200', parity = 'Even', stopbits = '2' WHERE id_cliente_ws = @p0 AND usuario = 'u10402'", Empresa)
 
         lista = DesdeElMenu(Of frmVerUsuarios)("ExpedienteUsuarios")
         Dim grid = Elemento(Of DataGridView)(lista, "DGVCate")
@@ -182,6 +184,8 @@ Public Class UsuariosLocalizacionesTests
         Assert.Equal("PRINCIPAL", Consultar("SELECT nom_localizacion FROM usuarios WHERE id_cliente_ws = @p0 AND usuario = 'u10402'", Empresa))
         ' An empty password on an edit keeps the stored one.
         Assert.Equal("clave02", Consultar("SELECT password FROM usuarios WHERE id_cliente_ws = @p0 AND usuario = 'u10402'", Empresa))
+        ' So does its scale, untouched on the screen.
+        Assert.Equal("3 19200 Even 2", Consultar("SELECT CONCAT_WS(' ', portname, baudrate, parity, stopbits) FROM usuarios WHERE id_cliente_ws = @p0 AND usuario = 'u10402'", Empresa))
 
         ' The cashier signs in with its role, at its location, terminal and printer.
         Dim login As New Login()
