@@ -159,9 +159,10 @@ Public Class ClientesProveedoresTests
     End Sub
 
     ''' <summary>
-    ''' A new supplier screen with its lists loaded, filled and saved.
+    ''' A new supplier screen with its lists loaded, filled and saved; with contacto, the contact is
+    ''' then typed and saved again on the same screen.
     ''' </summary>
-    Private Function CrearProveedor(codigo As String, nombre As String, cedula As String) As List(Of String)
+    Private Function CrearProveedor(codigo As String, nombre As String, cedula As String, Optional contacto As String = Nothing) As List(Of String)
         Dim frm As New frmVerProveedoresES()
         Mensajes(Sub() Invocar(frm, "frmCategoriasES_Load", frm, EventArgs.Empty))
         Elemento(Of TextBox)(frm, "txtCodigo").Text = codigo
@@ -177,6 +178,10 @@ Public Class ClientesProveedoresTests
         Elemento(Of ComboBox)(frm, "txtdistrito").SelectedValue = "04"
         Elemento(Of TextBox)(frm, "tbxSenia").Text = "Avenida central"
         Dim textos = Mensajes(Sub() Invocar(frm, "ProcesarToolStripMenuItem_Click", frm, EventArgs.Empty))
+        If contacto IsNot Nothing Then
+            Elemento(Of TextBox)(frm, "txtcontacto").Text = contacto
+            textos.AddRange(Mensajes(Sub() Invocar(frm, "ProcesarToolStripMenuItem_Click", frm, EventArgs.Empty)))
+        End If
         frm.Dispose()
         Return textos
     End Function
@@ -185,7 +190,9 @@ Public Class ClientesProveedoresTests
     Public Sub ProveedoresSeCreanEncuentranYEditan()
         Dim cedula1 = "31" & sufijo
         Dim cedula2 = "32" & sufijo
-        Assert.Equal({"MENSAJE: Procesado Exitosamente"}, CrearProveedor("A" & sufijo, "Distribuidora " & sufijo, cedula1))
+        ' Saved, then edited and saved again on the same screen: the second save is an update.
+        Assert.Equal({"MENSAJE: Procesado Exitosamente", "MENSAJE: Procesado Exitosamente"}, CrearProveedor("A" & sufijo, "Distribuidora " & sufijo, cedula1, "Luis Soto"))
+        Assert.Equal("Luis Soto", Consultar("SELECT contacto FROM proveedores WHERE id_cliente_ws = @p0 AND cod_proveedor = @p1", Empresa, "A" & sufijo))
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, CrearProveedor("B" & sufijo, "Importadora " & sufijo, cedula2))
         ' The same identification again is refused.
         Assert.Equal({"Este N° de Cédula ya se encuentra registrado. Verifíquelo por favor."}, CrearProveedor("C" & sufijo, "Otra " & sufijo, cedula1))
