@@ -49,7 +49,7 @@ Public Class VentasLocalesTests
 
         Dim variables = GetType(Login).Assembly.GetType("ValraVo.VariablesLocales")
         Dim tarifas As New DataTable("table")
-        tarifas.Columns.Add("codigo") : tarifas.Columns.Add("tarifa") : tarifas.Rows.Add("CRC", "1")
+        tarifas.Columns.Add("codigo") : tarifas.Columns.Add("tarifa") : tarifas.Rows.Add("CRC", "1") : tarifas.Rows.Add("USD", "512.35")
         Dim tiposPago As New DataTable("table")
         tiposPago.Columns.Add("Codigo") : tiposPago.Columns.Add("Descripcion") : tiposPago.Rows.Add("UNICO", "Pago único")
         For Each par In {({"id_cliente_ws", Empresa}), ({"Usuario", "vendedorlocal"}), ({"NombreUsuario", "Vera Vendedora"}), ({"UsuarioRol", "01"}),
@@ -166,6 +166,14 @@ Public Class VentasLocalesTests
 
     <Fact>
     Public Sub VentaLocalConClientePagoEnEfectivoEImpresion()
+        ' With the register closed the screen refuses the sale and offers to open the register.
+        Consultar("UPDATE cajas_diarias SET fecha_cierre = NOW() WHERE id_cliente_ws = 22 AND usuario = 'vendedorlocal'")
+        Dim cerrada As New frmFacturaVentalLocal()
+        Assert.Equal({"ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'"},
+                     Mensajes(Sub() cerrada.Show(), alAbrir:=Sub(d) If TypeOf d Is frmAperturaCaja Then d.BeginInvoke(New Action(AddressOf d.Close))))
+        Assert.True(cerrada.IsDisposed)
+        Consultar("CALL ProcesoAperturaCaja(22, '001', '00001', 'PRINCIPAL', 0, 'vendedorlocal', '')")
+
         Dim frm As New frmFacturaVentalLocal()
         Assert.Empty(Mensajes(Sub() frm.Show()))
         Dim documento = Elemento(Of TextBox)(frm, "txtDocu").Text
@@ -177,6 +185,12 @@ Public Class VentasLocalesTests
         Assert.Empty(Agregar(frm, "AZUCAR", "3"))
         ' 2 x 3,000 + 13% and 3 x 1,000 + 1%: 6,780 + 3,030.
         Assert.Equal(9810D, CDec(Elemento(Of Label)(frm, "lbltotaltotal").Text))
+        ' In dollars the screen takes the dollar's rate, not the colón's it looked up on opening.
+        Dim moneda = Elemento(Of ComboBox)(frm, "txtmondeda")
+        moneda.SelectedValue = "USD" : Invocar(frm, "txtmondeda_SelectionChangeCommitted", frm, EventArgs.Empty)
+        Assert.Equal("512.35", Elemento(Of TextBox)(frm, "txttipocambio").Text)
+        Assert.Equal("19.15", Elemento(Of Label)(frm, "lbltotaltotalOM").Text)
+        moneda.SelectedValue = "CRC" : Invocar(frm, "txtmondeda_SelectionChangeCommitted", frm, EventArgs.Empty)
         Assert.Equal(18D, Existencia("CAFE"))
 
         EmitirYPagar(frm, "10000")
