@@ -167,6 +167,11 @@ Public Class ProductosTests
         Dim codigo = "P" & sufijo
         Dim frm = NuevoProducto()
         Llenar(frm, codigo, "Martillo " & sufijo, "12", "2", "1000", "1300", "1250", "1200")
+        ' Price 3 emptied with backspace and typed again: the typed digits follow the 0 it puts back.
+        Dim precio3 = Elemento(Of TextBox)(frm, "txtPrecioVenta3")
+        precio3.Text = ""
+        Invocar(frm, "txtPrecioVenta3_KeyUp", precio3, New KeyEventArgs(Keys.Back))
+        precio3.SelectedText = "1200"
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Procesar(frm))
 
         ' Tax: VAT, which takes the general rate.
@@ -252,8 +257,18 @@ Public Class ProductosTests
         ' 9 of A (1 each) and 9 of B (3 each) make 3 kits; the purchase price is the parts' cost.
         Assert.Equal(3D, CDec(Elemento(Of TextBox)(kit, "txtProductoCompuestoCantidadPosible").Text))
         Assert.Equal(400D, CDec(Elemento(Of TextBox)(kit, "txtPrecioSugerido").Text))
-        kit.Dispose()
         Assert.Equal(3D, CDec(Consultar("SELECT a03_existencia(id_cliente_ws, codigo_producto, nom_localizacion, compuesto, existencia_actual) FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, "K" & sufijo)))
+        ' A part without stock, listed first by its name, leaves no kit to make.
+        Dim vacia = NuevoProducto()
+        Llenar(vacia, "0" & sufijo, "Parte 0" & sufijo, "0", "0", "100", "150")
+        Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Procesar(vacia))
+        vacia.Dispose()
+        Elemento(Of TextBox)(kit, "txtcodpro").Text = "0" & sufijo
+        Elemento(Of TextBox)(kit, "txtCantidad").Text = "1"
+        Assert.Empty(Mensajes(Sub() Invocar(kit, "btn_prodCompuesto_agregar_Click", kit, EventArgs.Empty)))
+        Assert.Equal("Parte 0" & sufijo, Filas(Elemento(Of DataGridView)(kit, "DGVProductoCompuestoDetalle")).First().Cells(2).Value)
+        Assert.Equal(0D, CDec(Elemento(Of TextBox)(kit, "txtProductoCompuestoCantidadPosible").Text))
+        kit.Dispose()
     End Sub
 
     <Fact>
