@@ -166,6 +166,9 @@ Public Class ParametrosTests
         Elemento(Of TextBox)(frm, "txtnombreComercial").Text = "Súper Parámetros"
         Elemento(Of ComboBox)(frm, "drpTipoCliente").SelectedValue = "2"
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Clic(frm, "btnprocesarGeneral_Click"))
+        ' An e-mail is asked for before it is added (the name is filled in now).
+        Elemento(Of TextBox)(frm, "txtCorreo").Text = ""
+        Assert.Contains("Debe digitar un correo para el cliente", Clic(frm, "btnProcesarCorreo_Click")(0))
         frm.Dispose()
         Assert.Equal("Distribuidora Parámetros S.A.", Consultar("SELECT nombre FROM clientes_ws WHERE id_cliente_ws = 5"))
         ' The regime the next sign-in answers follows the taxpayer type.
@@ -383,8 +386,13 @@ Public Class ParametrosTests
     <Fact>
     Public Sub MesasSeCreanHastaElMaximoYSeEditan()
         Dim frm = Abrir(Of frmParametrosProductos)()
+        Elemento(Of TextBox)(frm, "tbxMaximoMesasPermitidos").Text = ""
+        Assert.Equal({"Debe configurar el número máximo de opciones permitidas"}, Clic(frm, "btnProcesarConfiguracionMesas_Click"))
+        ' Saving the limit leaves the service-tax box as the user left it (empty).
+        Elemento(Of TextBox)(frm, "txt_valor_imp_Ser").Text = ""
         Elemento(Of TextBox)(frm, "tbxMaximoMesasPermitidos").Text = "1"
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Clic(frm, "btnProcesarConfiguracionMesas_Click"))
+        Assert.Equal("", Elemento(Of TextBox)(frm, "txt_valor_imp_Ser").Text)
 
         Dim nuevaMesa = Sub(d As Form)
                             If TypeOf d Is frmMesasES Then
@@ -460,6 +468,8 @@ Public Class ParametrosTests
 
     <Fact>
     Public Sub ParametrosDePedidosDeRestauranteSeGuardanYSinDiasSeRechazan()
+        ' A browser for the web version, stored before and not shown on this screen.
+        Consultar("INSERT INTO configuracion_cliente_ws (id_cliente_ws, atributo, valor) VALUES (5, 'PedidosNavegadorParaVersionWeb', 'Chrome')")
         Dim frm = Abrir(Of frmParametrosPedidosRestaurante)()
         Assert.Equal("2", Elemento(Of TextBox)(frm, "tbxDiasPedidos").Text)
         Elemento(Of TextBox)(frm, "tbxDiasPedidos").Text = ""
@@ -470,6 +480,7 @@ Public Class ParametrosTests
         Elemento(Of CheckBox)(frm, "chkPermitirGuardarSinMesa").Checked = True
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Clic(frm, "ProcesarToolStripMenuItem_Click"))
         frm.Dispose()
+        Assert.Equal("Chrome", Atributo("PedidosNavegadorParaVersionWeb"))
 
         Dim otra = Abrir(Of frmParametrosPedidosRestaurante)()
         Assert.Equal("5", Elemento(Of TextBox)(otra, "tbxDiasPedidos").Text)
