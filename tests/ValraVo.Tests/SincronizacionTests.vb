@@ -181,6 +181,11 @@ Public Class SincronizacionTests
         Assert.Contains("Productos sincronizados: 2", textos.Single())
         Assert.Equal("Queso fresco", EnLocal("SELECT nom_producto FROM PRODUCTOSPV WHERE id_cliente_ws = 23 AND codigo_producto = 'QUESO'"))
         Assert.Equal(8D, CDec(EnLocal("SELECT existencia_actual FROM PRODUCTOSPV WHERE id_cliente_ws = 23 AND codigo_producto = 'YOGURT'")))
+        ' The server's exchange rates reach the offline sale screens, one row per currency.
+        Consultar("CALL GuardarTipoCambio(23, 'USD', 512.35, CURDATE(), 'sincronizador', '')")
+        helper.CargarTarifasTipoCambio()
+        Dim tarifas = CType(GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("TarifasTipoCambioClienteAux").GetValue(Nothing), DataTable)
+        Assert.Equal("512.35", tarifas.Select("codigo = 'USD'").Single()("tarifa").ToString())
     End Sub
 
     <Fact>

@@ -423,10 +423,17 @@ END $$
 
 -- The rate of a currency: the selling rate last stored for it up to today, with 2 decimals (the
 -- screens compare it with '1.00'). The local currency, or a currency with no rate stored, converts
--- at 1.
+-- at 1. An empty code asks for every currency with a stored rate, one row each, as the
+-- offline screens preload them at sign-in.
 DROP PROCEDURE IF EXISTS SelecttarifasTipoCambio $$
 CREATE PROCEDURE SelecttarifasTipoCambio(IN p_id_cliente_ws INT, IN p_codigo VARCHAR(5))
 BEGIN
+    IF p_codigo = '' THEN
+        SELECT t.codigo, CAST(t.venta AS DECIMAL(18,2)) AS tarifa, t.fecha FROM tipos_cambio t
+         WHERE t.id_cliente_ws = p_id_cliente_ws
+           AND t.fecha = (SELECT MAX(x.fecha) FROM tipos_cambio x
+                           WHERE x.id_cliente_ws = t.id_cliente_ws AND x.codigo = t.codigo AND x.fecha <= CURDATE());
+    ELSE
     SELECT p_codigo AS codigo,
            CAST(IFNULL((SELECT t.venta FROM tipos_cambio t
                     WHERE t.id_cliente_ws = p_id_cliente_ws AND t.codigo = p_codigo AND t.fecha <= CURDATE()
@@ -434,6 +441,7 @@ BEGIN
            IFNULL((SELECT t.fecha FROM tipos_cambio t
                     WHERE t.id_cliente_ws = p_id_cliente_ws AND t.codigo = p_codigo AND t.fecha <= CURDATE()
                     ORDER BY t.fecha DESC LIMIT 1), CURDATE()) AS fecha;
+    END IF;
 END $$
 
 
