@@ -128,12 +128,12 @@ Public Class frmHistCierresCaja
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Dates go to the service as day-first text with two-digit day and month, so the service
         ' must parse that same format.
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Every keystroke queries the service again.
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), txtCodProd.Text)
     End Sub
 
     Private Sub VerFacturaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerFacturaToolStripMenuItem.Click

@@ -177,7 +177,7 @@ Public Class frmHistGastos
     ''' filters are sent as the selected combo values.
     ''' </summary>
     Private Sub btn_mirar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_mirar.Click
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), If(CBCondicionVenta.SelectedValue, "-").ToString, If(CbMoneda.SelectedValue, "-").ToString, txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), If(CBCondicionVenta.SelectedValue, "-").ToString, If(CbMoneda.SelectedValue, "-").ToString, txtCodProd.Text)
     End Sub
 
     ''' <summary>
@@ -185,7 +185,7 @@ Public Class frmHistGastos
     ''' typing a word makes one call per keystroke.
     ''' </summary>
     Private Sub txtCodProd_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtCodProd.TextChanged
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), If(CBCondicionVenta.SelectedValue, "-").ToString, If(CbMoneda.SelectedValue, "-").ToString, txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), If(CBCondicionVenta.SelectedValue, "-").ToString, If(CbMoneda.SelectedValue, "-").ToString, txtCodProd.Text)
     End Sub
 
     Private Sub AgregarGastoSalidaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AgregarGastoSalidaToolStripMenuItem.Click

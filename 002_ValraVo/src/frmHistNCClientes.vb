@@ -158,16 +158,16 @@ Public Class frmHistNCClientes
     End Sub
 
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
-        ' In a custom format "/" is the given culture's date separator; with the invariant culture
-        ' day 5 of month 3 always gives "05/03/...".
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
+        ' In a custom format "/" is the current culture's date separator, so day 5 of month 3
+        ' gives "05/03/..." only where that separator is "/".
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
     ''' <summary>
     ''' Every keystroke in the search box sends a new query to the service.
     ''' </summary>
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString(), CbMoneda.SelectedValue.ToString(), txtCodProd.Text)
     End Sub
 
     Private Sub VerFacturaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerFacturaToolStripMenuItem.Click

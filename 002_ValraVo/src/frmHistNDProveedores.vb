@@ -1,5 +1,4 @@
 Imports System.ServiceModel
-Imports System.Globalization
 
 ''' <summary>
 ''' Lists supplier debit notes for the current client and user, with filters and a details view.
@@ -190,13 +189,13 @@ Public Class frmHistNDProveedores
     Private Sub btn_mirar_Click(sender As Object, e As EventArgs) Handles btn_mirar.Click
         ' Both combos need a selection, because SelectedValue is Nothing when their load failed.
         If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Exit Sub
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
     End Sub
 
     Private Sub txtCodProd_TextChanged(sender As Object, e As EventArgs) Handles txtCodProd.TextChanged
         ' Each keystroke sends a full filtered service call.
         If CBCondicionVenta.SelectedValue Is Nothing OrElse CbMoneda.SelectedValue Is Nothing Then Exit Sub
-        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), DTPFechaFin.Value.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
+        CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString, CbMoneda.SelectedValue.ToString, txtCodProd.Text)
     End Sub
 
     Private Sub VerFacturaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerFacturaToolStripMenuItem.Click
