@@ -107,14 +107,7 @@ Partial Public Class frmBoleteriaEventos
                 If url_Imagen <> "" Then
                     ' The preview is downloaded back from the returned URL, so it shows the stored
                     ' copy, not the local file.
-                    Try
-                        Dim downloadedImage = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
-                        pick_imagen_evento.Image = downloadedImage
-                    Catch ex As WebException
-                        pick_imagen_evento.Image = Nothing
-                    Catch ex As ArgumentException
-                        pick_imagen_evento.Image = Nothing
-                    End Try
+                    pick_imagen_evento.Image = DescargarImagen(client_webImagen, url_Imagen)
                 End If
 
 
@@ -170,14 +163,7 @@ Partial Public Class frmBoleteriaEventos
 
         ' An empty URL leaves the previous picture in the box.
         If url_Imagen <> "" Then
-            Try
-                Dim downloadedImage As Bitmap = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
-                pick_imagen_evento.Image = downloadedImage
-            Catch ex As WebException
-                pick_imagen_evento.Image = Nothing
-            Catch ex As ArgumentException
-                pick_imagen_evento.Image = Nothing
-            End Try
+            pick_imagen_evento.Image = DescargarImagen(client_webImagen, url_Imagen)
         End If
 
 
@@ -227,14 +213,7 @@ Partial Public Class frmBoleteriaEventos
 
             ' An empty URL leaves the previous place picture in the box.
             If url_Imagen <> "" Then
-                Try
-                    Dim downloadedImage As Bitmap = Bitmap.FromStream(New MemoryStream(client_webImagen.DownloadData(url_Imagen)))
-                    Picture_url_imagen_lugar.Image = downloadedImage
-                Catch ex As WebException
-                    Picture_url_imagen_lugar.Image = Nothing
-                Catch ex As ArgumentException
-                    Picture_url_imagen_lugar.Image = Nothing
-                End Try
+                Picture_url_imagen_lugar.Image = DescargarImagen(client_webImagen, url_Imagen)
             End If
 
             ' Same integer-to-CheckState mapping as the event's activo flag.
@@ -258,5 +237,16 @@ Partial Public Class frmBoleteriaEventos
 
     End Sub
 
-
+    ''' <summary>
+    ''' Downloads the image at url, or gives Nothing when the download fails or the data is not an
+    ''' image.
+    ''' </summary>
+    Private Function DescargarImagen(cliente As WebClient, url As String) As Image
+        Try
+            Return Bitmap.FromStream(New MemoryStream(cliente.DownloadData(url)))
+        Catch ex As WebException
+        Catch ex As ArgumentException
+        End Try
+        Return Nothing
+    End Function
 End Class
