@@ -16,7 +16,7 @@ namespace AccesoLocalDB
         /// text, not as an exception. Callers tell success from failure only by the returned
         /// string: "Transacción Exitosa DB" or a string starting with "Error DB:".
         /// </summary>
-        public String CargarClientesFiltro(int id_cliente_ws,string Usuario, string cliente,string ZonaHoraria)
+        public String InsertarPrueba(int id_cliente_ws,string Usuario, string Prueba,string ZonaHoraria)
         {
             // Create the Command and Parameter objects.
             SqlCommand InsertCommand = new SqlCommand();
@@ -40,8 +40,6 @@ namespace AccesoLocalDB
                 InsertCommand.Transaction = myTrans;
 
                 InsertCommand.CommandType = System.Data.CommandType.StoredProcedure;
-                // Despite the method name, this calls an insert procedure, not a query. The client
-                // text is sent as @Prueba.
                 InsertCommand.CommandText = "localdb.INSERT_PRUEBA";
 
                 InsertCommand.Parameters.Add("@id_cliente_ws", SqlDbType.Int);
@@ -57,7 +55,7 @@ namespace AccesoLocalDB
                 InsertCommand.Parameters["@Usuario"].Value = Usuario;
 
                 InsertCommand.Parameters.Add("@Prueba", SqlDbType.VarChar);
-                InsertCommand.Parameters["@Prueba"].Value = cliente;
+                InsertCommand.Parameters["@Prueba"].Value = Prueba;
 
                 InsertCommand.Parameters.Add("@ZonaHoraria", SqlDbType.VarChar);
                 InsertCommand.Parameters["@ZonaHoraria"].Value = ZonaHoraria;

@@ -10,7 +10,7 @@ namespace AccesoLocalDB
     public class FentabexToolsServiceLocal
     {
         /// <summary>
-        /// Despite its name, this forwards to CargarClientesFiltro. It returns true only when the
+        /// Forwards to AccesoDB.InsertarPrueba. It returns true only when the
         /// reply text is exactly "Transacción Exitosa DB", so any other wording, even a change in
         /// accent or case, counts as failure.
         /// </summary>
@@ -21,7 +21,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 // ToString() is called on the reply, so a null reply throws here and ends in the
                 // catch, which returns false.
-                string respuesta = dataLayer.CargarClientesFiltro(id_cliente_ws, Usuario, Prueba, ZonaHoraria).ToString();
+                string respuesta = dataLayer.InsertarPrueba(id_cliente_ws, Usuario, Prueba, ZonaHoraria).ToString();
 
                 // The comparison is ordinal and exact. "Transacción exitosa DB" or a trailing
                 // space would return false.
