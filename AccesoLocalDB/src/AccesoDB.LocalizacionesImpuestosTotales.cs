@@ -257,10 +257,9 @@ namespace AccesoLocalDB
             return objds;
         }
         /// <summary>
-        /// Despite the method name, this calls SELECT_TERMINAL_DISPONIBLE and returns available
-        /// terminals for the given code.
+        /// Calls SELECT_TERMINAL_DISPONIBLE and returns available terminals for the given code.
         /// </summary>
-        public DataSet traerSucursaldisponible(int id_cliente_ws, String codigo)
+        public DataSet traerTerminaldisponible(int id_cliente_ws, String codigo)
         {
             SqlCommand cmd = new SqlCommand();
             SqlDataAdapter adp = new SqlDataAdapter();

@@ -926,7 +926,7 @@ namespace AccesoLocalDB
         public DataSet traerSucursaldisponible(int id_cliente_ws, string codigo)
         {
             AccesoDB dataLayer = new AccesoDB();
-            return dataLayer.traerSucursaldisponible(id_cliente_ws, codigo);
+            return dataLayer.traerTerminaldisponible(id_cliente_ws, codigo);
         }
 
         public DataSet SelecttraerDatosVerFactura(int id_cliente_ws, int vConsultaFacturaPV, string vConsultaSucursal, string vConsultaTerminal, string vConsultaLocalizacion)

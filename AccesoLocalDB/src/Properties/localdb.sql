@@ -388,7 +388,7 @@ BEGIN
 END
 GO
 
--- AccesoDB.traerSucursaldisponible: the next terminal number free in branch codigo.
+-- AccesoDB.traerTerminaldisponible: the next terminal number free in branch codigo.
 DROP PROCEDURE IF EXISTS localdb.SELECT_TERMINAL_DISPONIBLE
 GO
 CREATE PROCEDURE localdb.SELECT_TERMINAL_DISPONIBLE(
