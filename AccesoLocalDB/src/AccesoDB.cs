@@ -291,10 +291,9 @@ namespace AccesoLocalDB
             return ds;
         }
         /// <summary>
-        /// Despite the "Clientes" in its name, this searches users through
-        /// localdb.SELECT_USUARIOS_FILTRO for one tenant.
+        /// Searches users through localdb.SELECT_USUARIOS_FILTRO for one tenant.
         /// </summary>
-        public DataSet SelectClientesdeUSUARIOSWSFiltro(int id_cliente_ws, string busqueda)
+        public DataSet SelectUsuariosFiltro(int id_cliente_ws, string busqueda)
         {
             // Create the Command and Parameter objects.
             SqlCommand SelectCommand = new SqlCommand();

@@ -120,7 +120,7 @@ namespace AccesoLocalDB
         public DataSet SelectClientesdeUSUARIOSWSFiltro(int id_cliente_ws, string busqueda)
         {
             AccesoDB dataLayer = new AccesoDB();
-            return dataLayer.SelectClientesdeUSUARIOSWSFiltro(id_cliente_ws, busqueda);
+            return dataLayer.SelectUsuariosFiltro(id_cliente_ws, busqueda);
         }
 
         public DataSet SelectClientesdeUSUARIOSActivos(int id_cliente_ws)

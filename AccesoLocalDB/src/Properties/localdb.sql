@@ -343,7 +343,7 @@ BEGIN
 END
 GO
 
--- AccesoDB.SelectClientesdeUSUARIOSWSFiltro. The users screen reads the columns by position
+-- AccesoDB.SelectUsuariosFiltro. The users screen reads the columns by position
 -- (0, 2 to 10 and 15 to 22) and "modo conexión" by name; a busqueda equal to a login name puts
 -- that user first (Utils.obtnerConfiguracionDispositivosUsuariosFentabex reads row 0).
 DROP PROCEDURE IF EXISTS localdb.SELECT_USUARIOS_FILTRO
