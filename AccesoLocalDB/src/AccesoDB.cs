@@ -335,7 +335,7 @@ namespace AccesoLocalDB
         /// Lists the tenant's users through localdb.SELECT_USUARIOS_FILTRO_ACTIVOS. It takes no
         /// search text.
         /// </summary>
-        public DataSet SelectClientesdeUSUARIOSActivos(int id_cliente_ws)
+        public DataSet SelectUsuariosActivos(int id_cliente_ws)
         {
             // Create the Command and Parameter objects.
             SqlCommand SelectCommand = new SqlCommand();

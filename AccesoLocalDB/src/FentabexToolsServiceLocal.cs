@@ -126,7 +126,7 @@ namespace AccesoLocalDB
         public DataSet SelectClientesdeUSUARIOSActivos(int id_cliente_ws)
         {
             AccesoDB dataLayer = new AccesoDB();
-            return dataLayer.SelectClientesdeUSUARIOSActivos(id_cliente_ws);
+            return dataLayer.SelectUsuariosActivos(id_cliente_ws);
         }
 
         public DataSet SelectProveedoresWSFiltro(int id_cliente_ws, string busqueda)
