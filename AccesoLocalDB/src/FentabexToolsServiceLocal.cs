@@ -19,9 +19,9 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                // ToString() is called on the reply, so a null reply throws here and ends in the
-                // catch, which returns false.
-                string respuesta = dataLayer.InsertarPrueba(id_cliente_ws, Usuario, Prueba, ZonaHoraria).ToString();
+                // A null reply would throw at the Equals below and end in the catch, which
+                // returns false.
+                string respuesta = dataLayer.InsertarPrueba(id_cliente_ws, Usuario, Prueba, ZonaHoraria);
 
                 // The comparison is ordinal and exact. "Transacción exitosa DB" or a trailing
                 // space would return false.
@@ -53,7 +53,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                string respuesta = dataLayer.ProcesoCategoriasPV(id_cliente_ws, codigo, Categoria, Padre, Observaciones, Activo, Usuario, ZonaHoraria).ToString();
+                string respuesta = dataLayer.ProcesoCategoriasPV(id_cliente_ws, codigo, Categoria, Padre, Observaciones, Activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -169,7 +169,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                string respuesta = dataLayer.ProcesoUnidadMedidasPV(id_cliente_ws, nom_unidadmedida, unidad, Observaciones, Activo, Usuario, ZonaHoraria).ToString();
+                string respuesta = dataLayer.ProcesoUnidadMedidasPV(id_cliente_ws, nom_unidadmedida, unidad, Observaciones, Activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -225,7 +225,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoProveedoresPV(id_cliente_ws, proveedor, cod_proveedor, contacto, cedula, id_pais, id_provincia, id_canton, email, siteweb, tel1, tel1_id_pais,
-            tel2, tel2_id_pais, celular, fax, fechacomiezorelacion, ind_excento_impuesto, Activo, codigo_actividad, senias, ind_pyme, id_tipocedula, tipodocumentosrecepcion, Usuario, ZonaHoraria).ToString();
+            tel2, tel2_id_pais, celular, fax, fechacomiezorelacion, ind_excento_impuesto, Activo, codigo_actividad, senias, ind_pyme, id_tipocedula, tipodocumentosrecepcion, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -248,7 +248,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                string respuesta = dataLayer.ProcesoCambioPassWord(id_cliente_ws, cedula, Password, Usuario, ZonaHoraria).ToString();
+                string respuesta = dataLayer.ProcesoCambioPassWord(id_cliente_ws, cedula, Password, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -282,7 +282,7 @@ namespace AccesoLocalDB
                 string respuesta = dataLayer.ProcesoUsuariosSis(id_cliente_ws, CodRol, cedula, nombre, apellidos, email, tel1,
                     Password, sucursal, nro_terminal
                     , nom_localizacion, pNombreImpresora, pTipoPapel, pCortaPapel, protocolo
-                    , portname, baudrate, parity, stopbits, Activo, Usuario, ZonaHoraria).ToString();
+                    , portname, baudrate, parity, stopbits, Activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -313,7 +313,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoGastos(
                     id_cliente_ws, id_gastos, sucursal, nro_terminal, nom_localizacion, motivo, monto_gasto, nom_formaPago,
-                id_moneda, tipo_cambio, observaciones, Activo, Usuario, ZonaHoraria).ToString();
+                id_moneda, tipo_cambio, observaciones, Activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -339,7 +339,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoIngresosEntradas(
                     id_cliente_ws, id_ingreso, sucursal, nro_terminal, nom_localizacion, motivo, monto_ingreso, nom_formaPago,
-                    id_moneda, tipo_cambio, observaciones, Activo, Usuario, ZonaHoraria).ToString();
+                    id_moneda, tipo_cambio, observaciones, Activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -367,7 +367,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoAperturaCaja(id_cliente_ws, sucursal, nro_terminal, nom_localizacion, monto_apertura,
-                    Usuario, ZonaHoraria).ToString();
+                    Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -421,7 +421,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoClientesCPV(id_cliente_ws, nombre, apellidos, nombre_empresa, id_tipo_identificacion, identificacion_cliente,
-            Activo, Desc_cliente, Usuario, ZonaHoraria, correos_copia, limite_credito, credito_activo, precio_venta_default).ToString();
+            Activo, Desc_cliente, Usuario, ZonaHoraria, correos_copia, limite_credito, credito_activo, precio_venta_default);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -454,7 +454,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoClientesProductos(id_cliente_ws, id_tipo_codigo, codigo_producto, cod_proveedor, unidad_medida, unidad_medida_comercial, descripcion,
-            precio_unitario, estado_producto, tipo_producto, cantidad, cantidad_minima, Activo, Usuario, ZonaHoraria).ToString();
+            precio_unitario, estado_producto, tipo_producto, cantidad, cantidad_minima, Activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -602,7 +602,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                string respuesta = dataLayer.ProcesoCuentasFormasdePago(id_cliente_ws, nom_formaPago, Observaciones, Activo, MedioPagoAsociado, Usuario, ZonaHoraria).ToString();
+                string respuesta = dataLayer.ProcesoCuentasFormasdePago(id_cliente_ws, nom_formaPago, Observaciones, Activo, MedioPagoAsociado, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -705,7 +705,7 @@ namespace AccesoLocalDB
             {
                 string respuesta = dataLayer.ProcesoMesasFacturasPV(id_cliente_ws, id_mesa, nom_localizacion,
                     id_facturaPV, Usuario,
-                    ZonaHoraria).ToString();
+                    ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -735,7 +735,7 @@ namespace AccesoLocalDB
             {
                 string respuesta = dataLayer.EliminarMesasFacturasPV(id_cliente_ws, id_mesa, nom_localizacion,
                     id_facturaPV, Usuario,
-                    ZonaHoraria).ToString();
+                    ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -760,7 +760,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoMesaPV(id_cliente_ws, nom_localizacion, id_mesa,
-                    nom_mesa, observaciones, activo, Usuario, ZonaHoraria).ToString();
+                    nom_mesa, observaciones, activo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -797,7 +797,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoImpresorasCliente(id_cliente_ws, id_cliente_ws_impresora,
                     nom_localizacion, nombre,
-                    tamano_papel, cortar_papel, tipo, Usuario, ZonaHoraria).ToString();
+                    tamano_papel, cortar_papel, tipo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -821,7 +821,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoRelacionVentaVendedor(id_cliente_ws, id_facturaPV, usuarioVenta,
-                    nom_localizacion, Usuario, ZonaHoraria).ToString();
+                    nom_localizacion, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -845,7 +845,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoLocalizacionPV(id_cliente_ws, nom_localizacion, Observaciones,
-                    Activo, NombreComercial, Logo, Usuario, ZonaHoraria).ToString();
+                    Activo, NombreComercial, Logo, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -958,7 +958,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                string respuesta = dataLayer.ProcesoImpuestoPV(id_cliente_ws, codigo_producto, id_impuesto, codigo_TarifaIVA, Activo, nom_localizacion, Usuario, ZonaHoraria).ToString();
+                string respuesta = dataLayer.ProcesoImpuestoPV(id_cliente_ws, codigo_producto, id_impuesto, codigo_TarifaIVA, Activo, nom_localizacion, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -994,7 +994,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                string respuesta = dataLayer.ProcesoDescuentoPV(id_cliente_ws, codigo_producto, id_descuento, tarifadescuento, Activo, nom_localizacion, Usuario, ZonaHoraria).ToString();
+                string respuesta = dataLayer.ProcesoDescuentoPV(id_cliente_ws, codigo_producto, id_descuento, tarifadescuento, Activo, nom_localizacion, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -1019,7 +1019,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.ProcesoCorreos(id_cliente_ws, id_tipo_identificacion, identificacion_cliente, correo, ind_principal
-                    , EsClienteFentabex, Usuario, ZonaHoraria).ToString();
+                    , EsClienteFentabex, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -1044,7 +1044,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.Procesotelefonos(id_cliente_ws, id_tipo_identificacion, identificacion_cliente, id_tipo_telefono,
-                    id_pais, telefono, ind_principal, EsClienteFentabex, Usuario, ZonaHoraria).ToString();
+                    id_pais, telefono, ind_principal, EsClienteFentabex, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -1075,7 +1075,7 @@ namespace AccesoLocalDB
                 // layer, not this method's parameter list.
                 string respuesta = dataLayer.ProcesoClienteActividades(id_cliente_ws, id_tipo_identificacion, identificacion_cliente, codigo,
                     id_cliente_actividad, nom_localizacion,
-                    ind_principal, EsClienteFentabex, Usuario, ZonaHoraria).ToString();
+                    ind_principal, EsClienteFentabex, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -1101,7 +1101,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 string respuesta = dataLayer.Procesodirecciones(id_cliente_ws, id_tipo_identificacion, identificacion_cliente, 
                     id_provincia, id_canton, id_distrito, id_barrio, sennas, ind_principal,
-                    EsClienteFentabex, Usuario, ZonaHoraria).ToString();
+                    EsClienteFentabex, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -1202,7 +1202,7 @@ namespace AccesoLocalDB
                     cod_tipo_producto, CodigoCategoria, nom_localizacion, id_unidadmedida, id_unidadmedidapv, tamano, existencia_actual,
                     existencia_min, unidades_reponer,
                     precio_compra, utilidad_porcentual, precio_venta, precio_venta2, precio_venta3, actualizar_precioconcompra, Observaciones,
-                    Activo, Compuesto, numDocumentoOrdenES, Usuario, ZonaHoraria).ToString();
+                    Activo, Compuesto, numDocumentoOrdenES, Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
@@ -1401,7 +1401,7 @@ namespace AccesoLocalDB
             try
             {
                 AccesoDB dataLayer = new AccesoDB();
-                return dataLayer.EliminarLineaFacturaPV(id_cliente_ws, id_facturaPV, codigo_producto, nom_localizacion, cant, Usuario, ZonaHoraria).ToString();
+                return dataLayer.EliminarLineaFacturaPV(id_cliente_ws, id_facturaPV, codigo_producto, nom_localizacion, cant, Usuario, ZonaHoraria);
             }
             catch (Exception e1)
             {
@@ -1419,7 +1419,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 return dataLayer.ProcesoDetalleFacturasPV(id_cliente_ws, id_facturaPV, codigo_producto, nom_localizacion, cant, descuentonew, precio, isexonerado,
-                    Usuario, ZonaHoraria).ToString();
+                    Usuario, ZonaHoraria);
             }
             catch (Exception e1)
             {
@@ -1438,7 +1438,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 return dataLayer.ProcesoDetalleFacturasPVConExoneracion(id_cliente_ws, id_facturaPV, codigo_producto, nom_localizacion, cant, descuentonew, precio, isexonerado,
                     exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion,
-                    Usuario, ZonaHoraria).ToString();
+                    Usuario, ZonaHoraria);
             }
             catch (Exception e1)
             {
@@ -1459,7 +1459,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 return dataLayer.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, id_facturaPV, codigo_producto, nom_localizacion, cant, descuentonew, precio, isexonerado,
                     exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion,
-                    precioExtra, clienteConfigPrecioSinImpuesto, Usuario, ZonaHoraria, precio_venta).ToString();
+                    precioExtra, clienteConfigPrecioSinImpuesto, Usuario, ZonaHoraria, precio_venta);
             }
             catch (Exception e1)
             {
@@ -1478,7 +1478,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 return dataLayer.ProcesoCambioDescripcionDetalleFactura(id_cliente_ws, id_facturaPV, codigo_producto,
-                    descripcion_producto, nom_localizacion, Usuario, ZonaHoraria).ToString();
+                    descripcion_producto, nom_localizacion, Usuario, ZonaHoraria);
             }
             catch (Exception e1)
             {
@@ -1495,7 +1495,7 @@ namespace AccesoLocalDB
             {
                 AccesoDB dataLayer = new AccesoDB();
                 return dataLayer.ProcesoCambioDescripcionDetalleProforma(id_cliente_ws, id_proformaPV, codigo_producto,
-                    descripcion_producto, nom_localizacion, Usuario, ZonaHoraria).ToString();
+                    descripcion_producto, nom_localizacion, Usuario, ZonaHoraria);
             }
             catch (Exception e1)
             {
@@ -1574,7 +1574,7 @@ namespace AccesoLocalDB
                 AccesoDB dataLayer = new AccesoDB();
                 return dataLayer.ProcesoEntradaSalidaInventarioProductosPV(id_cliente_ws, num_documento, codigo_producto, nom_localizacion, 
                     cant, tipo_movimiento, Usuario_acepta, Usuario_origen,
-                Usuario_destino, nom_localizacion_origen, nom_localizacion_destino, Activo, Usuario, ZonaHoraria).ToString();
+                Usuario_destino, nom_localizacion_origen, nom_localizacion_destino, Activo, Usuario, ZonaHoraria);
             }
             catch (Exception e1)
             {
@@ -2059,7 +2059,7 @@ namespace AccesoLocalDB
                 string respuesta = dataLayer.UpdateDatosParaSincronizarFactura(
                     id_cliente_ws, id_facturaPV, sucursal, nro_terminal, nom_localizacion, 
                     tipo_documento_envio_hacienda, notificar_email_regimen_simplificado, correos_enviar_documento, nombre_cliente_enviar_documento,
-                    Usuario, ZonaHoraria).ToString();
+                    Usuario, ZonaHoraria);
 
                 if (!respuesta.Equals("Transacción Exitosa DB"))
                 {
