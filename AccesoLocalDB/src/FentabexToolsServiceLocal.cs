@@ -1406,8 +1406,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
 
             }
         }
@@ -1424,8 +1423,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
 
             }
         }
@@ -1443,8 +1441,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
 
             }
         }
@@ -1464,8 +1461,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
 
             }
         }
@@ -1483,8 +1479,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
             }
         }
 
@@ -1500,8 +1495,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
             }
         }
 
@@ -1579,8 +1573,7 @@ namespace AccesoLocalDB
             catch (Exception e1)
             {
                 AccesoDB dataLayer = new AccesoDB();
-                String mensajes = "Error en Proceso : " + e1.ToString();
-                return (mensajes);
+                return "Error en Proceso : " + e1.ToString();
 
             }
         }
