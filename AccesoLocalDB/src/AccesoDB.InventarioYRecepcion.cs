@@ -605,7 +605,7 @@ namespace AccesoLocalDB
         /// Runs the credit-note totals procedure and returns its result sets through Fill. Despite
         /// the Select name, the procedure named here is a calculation process.
         /// </summary>
-        public DataSet SelectNCTemporalTotales(int id_cliente_ws, string UsuarioUbicacion, int id_documento, int txtDocu) {
+        public DataSet SelectNCTemporalTotales(int id_cliente_ws, string UsuarioUbicacion, int id_documento, int id_factura) {
             SqlCommand sqlcomando = new SqlCommand();
             SqlDataAdapter sqlAdaptador;
             DataSet sqlds = new DataSet();
@@ -620,8 +620,7 @@ namespace AccesoLocalDB
             sqlcomando.Parameters.Add("@id_cliente_ws", SqlDbType.Int).Value = id_cliente_ws;
             sqlcomando.Parameters.Add("@UsuarioUbicacion", SqlDbType.NVarChar).Value = UsuarioUbicacion;
             sqlcomando.Parameters.Add("@id_documento", SqlDbType.Int).Value = id_documento;
-            // txtDocu is sent as @id_factura, so it must hold the invoice identifier as an int.
-            sqlcomando.Parameters.Add("@id_factura", SqlDbType.Int).Value = txtDocu;
+            sqlcomando.Parameters.Add("@id_factura", SqlDbType.Int).Value = id_factura;
             sqlAdaptador = new SqlDataAdapter(sqlcomando);
             trans.Commit();
             sqlAdaptador.Fill(sqlds);

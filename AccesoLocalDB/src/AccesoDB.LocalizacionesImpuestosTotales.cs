@@ -435,7 +435,7 @@ namespace AccesoLocalDB
             return objds;
         }
 
-        public DataSet Selectfacturatotales(int id_cliente_ws, string UsuarioUbicacion, int txtDocu)
+        public DataSet Selectfacturatotales(int id_cliente_ws, string UsuarioUbicacion, int id_factura)
         {
             SqlCommand cmd = new SqlCommand();
             SqlDataAdapter adp = new SqlDataAdapter();
@@ -452,7 +452,7 @@ namespace AccesoLocalDB
             cmd.Parameters.Add("@UsuarioUbicacion", SqlDbType.NVarChar);
             cmd.Parameters["@UsuarioUbicacion"].Value = UsuarioUbicacion;
             cmd.Parameters.Add("@id_factura", SqlDbType.Int);
-            cmd.Parameters["@id_factura"].Value = txtDocu;
+            cmd.Parameters["@id_factura"].Value = id_factura;
 
             SqlDataAdapter da = new SqlDataAdapter(cmd);
             transaction.Commit();
@@ -526,7 +526,7 @@ namespace AccesoLocalDB
         /// Same parameter shape as Selectfacturatotales, but it runs the purchase-invoice totals
         /// procedure. Both use connectionString.
         /// </summary>
-        public DataSet SelectfacturaCompratotales(int id_cliente_ws, string UsuarioUbicacion, int txtDocu)
+        public DataSet SelectfacturaCompratotales(int id_cliente_ws, string UsuarioUbicacion, int id_factura)
         {
             SqlCommand cmd = new SqlCommand();
             SqlDataAdapter adp = new SqlDataAdapter();
@@ -543,7 +543,7 @@ namespace AccesoLocalDB
             cmd.Parameters.Add("@UsuarioUbicacion", SqlDbType.NVarChar);
             cmd.Parameters["@UsuarioUbicacion"].Value = UsuarioUbicacion;
             cmd.Parameters.Add("@id_factura", SqlDbType.Int);
-            cmd.Parameters["@id_factura"].Value = txtDocu;
+            cmd.Parameters["@id_factura"].Value = id_factura;
 
             SqlDataAdapter da = new SqlDataAdapter(cmd);
             transaction.Commit();
@@ -552,7 +552,7 @@ namespace AccesoLocalDB
             return objds;
         }
 
-         public DataSet SelectFacturaTempRecepcionCorreototales(int id_cliente_ws, string UsuarioUbicacion, int txtDocu)
+         public DataSet SelectFacturaTempRecepcionCorreototales(int id_cliente_ws, string UsuarioUbicacion, int id_factura)
         {
             SqlCommand cmd = new SqlCommand();
             SqlDataAdapter adp = new SqlDataAdapter();
@@ -572,7 +572,7 @@ namespace AccesoLocalDB
             cmd.Parameters.Add("@localizacion", SqlDbType.NVarChar);
             cmd.Parameters["@localizacion"].Value = UsuarioUbicacion;
             cmd.Parameters.Add("@id_factura", SqlDbType.Int);
-            cmd.Parameters["@id_factura"].Value = txtDocu;
+            cmd.Parameters["@id_factura"].Value = id_factura;
 
             SqlDataAdapter da = new SqlDataAdapter(cmd);
             transaction.Commit();

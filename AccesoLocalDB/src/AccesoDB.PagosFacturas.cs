@@ -57,7 +57,7 @@ namespace AccesoLocalDB
         /// Asks the procedure to compute debit note totals for one document. It uses
         /// connectionString, unlike the credit note listings.
         /// </summary>
-        public DataSet SelectNDTemporalTotales(Int32 id_cliente_ws,String UsuarioUbicacion, Int32 id_documento, Int32 txtDocu)
+        public DataSet SelectNDTemporalTotales(Int32 id_cliente_ws,String UsuarioUbicacion, Int32 id_documento, Int32 id_factura)
         {
             SqlCommand command = new SqlCommand();
             SqlDataAdapter da = new SqlDataAdapter();
@@ -78,10 +78,8 @@ namespace AccesoLocalDB
             command.Parameters["@UsuarioUbicacion"].Value = UsuarioUbicacion;
             command.Parameters.Add("@id_documento", SqlDbType.Int);
             command.Parameters["@id_documento"].Value = id_documento;
-            // The txtDocu argument is bound to @id_factura, so callers pass the invoice id under
-            // that name.
             command.Parameters.Add("@id_factura", SqlDbType.Int);
-            command.Parameters["@id_factura"].Value = txtDocu;
+            command.Parameters["@id_factura"].Value = id_factura;
 
             SqlDataAdapter adapter = new SqlDataAdapter(command);
             transaction.Commit();
