@@ -241,8 +241,8 @@ Public Class ClientesProveedoresTests
 
         Dim lista As New frmVerProveedores()
         Mensajes(Sub() Elemento(Of TextBox)(lista, "txtCategorias").Text = cedula)
-        Dim fila = Elemento(Of DataGridView)(lista, "DGVCate")
-        fila.CurrentCell = fila.Rows(0).Cells(0)
+        Dim grilla = Elemento(Of DataGridView)(lista, "DGVCate")
+        grilla.CurrentCell = grilla.Rows(0).Cells(0)
         Mensajes(Sub() Invocar(lista, "EditarToolStripMenuItem_Click", lista, EventArgs.Empty))
         Dim frm = Application.OpenForms.OfType(Of frmVerProveedoresES)().Last()
         lista.Dispose()
