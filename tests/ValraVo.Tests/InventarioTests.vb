@@ -217,7 +217,7 @@ Public Class InventarioTests
         For Each venta In {"180", "160"}
             Dim frm = ProductosTests.NuevoProducto()
             Invocar(frm, "CargarEditarPRO", codigo, "Producto " & codigo, "Mercancía", "PRV1", "Código del producto del vendedor", "Ferretería",
-                    "PRINCIPAL", "Unid - Unidad", "UND", "", "5.000", "0", "0", "100", "0", CStr(venta), "0", "0", "0", "", "1", "0", "")
+                    "PRINCIPAL", "Unid - Unidad", "UND", "", "5.000", "0", "0", "100", "0", venta, "0", "0", "0", "", "1", "0", "")
             Elemento(Of TextBox)(frm, "txtprecioVenta").Text = venta
             Assert.Contains("MENSAJE: Procesado Exitosamente", ProductosTests.Procesar(frm))
             frm.Dispose()
