@@ -53,7 +53,7 @@ Public Class ComprasTests
                      If TypeOf f Is frmBusquedaProveedores Then
                          Dim buscar = Elemento(Of TextBox)(f, "txtbuscar")
                          buscar.Text = "Proveedora " & sufijo
-                         Invocar(f, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+                         Invocar(f, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(Keys.Enter)))
                          Dim grilla = Elemento(Of DataGridView)(f, "DGVCate")
                          grilla.CurrentCell = grilla.Rows(0).Cells(2)
                          Invocar(f, "btn_elegir_abajo_Click", f, EventArgs.Empty)

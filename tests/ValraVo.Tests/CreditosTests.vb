@@ -380,7 +380,7 @@ Public Class EmpresaH12
         Elemento(Of ComboBox)(pago, "txtFormaPago").SelectedValue = "Efectivo"
         Dim montoCliente = Elemento(Of TextBox)(pago, "txtmontocliente")
         montoCliente.Text = monto
-        Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(13)))
+        Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(Keys.Enter)))
         Invocar(pago, "btn_pago_ClickAsync", pago, EventArgs.Empty)
     End Sub
 

@@ -191,7 +191,7 @@ Public Class InicioTests
         Assert.Equal(4, planes.Items.Count)
         ' Enter in the identification box fills the names from the tax authority's registry.
         Elemento(Of TextBox)(frm, "txtcedula").Text = Cedula
-        Invocar(frm, "txtcedula_KeyPress", frm, New KeyPressEventArgs(ChrW(13)))
+        Invocar(frm, "txtcedula_KeyPress", frm, New KeyPressEventArgs(ChrW(Keys.Enter)))
         Assert.Equal("JOSE PABLO", Elemento(Of TextBox)(frm, "txtNomProve").Text)
         Assert.Equal("VARGAS MORA", Elemento(Of TextBox)(frm, "txtAPELLIDO").Text)
         Elemento(Of TextBox)(frm, "txtemail").Text = "jose@example.test"

@@ -135,7 +135,7 @@ Public Class OtrasVentasTests
         Assert.Empty(Mensajes(Sub() frm.CargarUsuarios(Empresa, "")))
         Dim buscar = Elemento(Of TextBox)(frm, "txtbuscar")
         buscar.Text = "Queso tierno " & sufijo
-        Invocar(frm, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+        Invocar(frm, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(Keys.Enter)))
         Dim grilla = Elemento(Of DataGridView)(frm, "DGVCate")
         Assert.Equal(2, grilla.Rows.Count)
         Dim existencias = grilla.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(f) f.Cells("Localización").Value.ToString(), Function(f) CDec(f.Cells("Existencia").Value))

@@ -190,7 +190,7 @@ Public Class ProductosTests
         ' The CABYS code, looked up by its description; an unknown code is refused.
         Dim buscador As New frmCodigosCabysBusqueda()
         Elemento(Of TextBox)(buscador, "txtbuscar").Text = "martillo"
-        Invocar(buscador, "txtbuscar_KeyPress", buscador, New KeyPressEventArgs(ChrW(13)))
+        Invocar(buscador, "txtbuscar_KeyPress", buscador, New KeyPressEventArgs(ChrW(Keys.Enter)))
         Dim cabys = CStr(Filas(Elemento(Of DataGridView)(buscador, "dgvCodigosCabys")).Single().Cells(0).Value)
         buscador.Dispose()
         Elemento(Of TextBox)(frm, "tbxCodigoCabys").Text = "1234"
@@ -282,7 +282,7 @@ Public Class ProductosTests
         For Each codigo In {"S1" & sufijo, "S2" & sufijo}
             Dim busqueda As New frmBusquedaProdu()
             Elemento(Of TextBox)(busqueda, "txtbuscar").Text = codigo
-            Invocar(busqueda, "txtbuscar_KeyPress", busqueda, New KeyPressEventArgs(ChrW(13)))
+            Invocar(busqueda, "txtbuscar_KeyPress", busqueda, New KeyPressEventArgs(ChrW(Keys.Enter)))
             Dim fila = Filas(Elemento(Of DataGridView)(busqueda, "DGVCate")).Single()
             Assert.Equal(codigo, fila.Cells(1).Value)
             Assert.Equal("Tornillo " & codigo, fila.Cells(2).Value)

@@ -108,7 +108,7 @@ Public Class ProformasTests
                                   dialogo.BeginInvoke(New Action(Sub()
                                                                      Dim buscar = Elemento(Of TextBox)(dialogo, "txtbuscar")
                                                                      buscar.Text = identificacion
-                                                                     Invocar(dialogo, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+                                                                     Invocar(dialogo, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(Keys.Enter)))
                                                                      Dim grilla = Elemento(Of DataGridView)(dialogo, "DGVCate")
                                                                      grilla.CurrentCell = grilla.Rows(0).Cells(0)
                                                                      Invocar(dialogo, "btn_elegir_abajo_Click", dialogo, EventArgs.Empty)
@@ -289,7 +289,7 @@ Public Class ProformasTests
                                                                      Elemento(Of ComboBox)(pago, "txtFormaPago").SelectedValue = "Efectivo"
                                                                      Dim montoCliente = Elemento(Of TextBox)(pago, "txtmontocliente")
                                                                      montoCliente.Text = "80000"
-                                                                     Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(13)))
+                                                                     Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(Keys.Enter)))
                                                                      Invocar(pago, "btn_pago_ClickAsync", pago, EventArgs.Empty)
                                                                      Invocar(pago, "btn_volver_Click", pago, EventArgs.Empty)
                                                                  End Sub))

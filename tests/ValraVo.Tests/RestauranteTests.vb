@@ -271,7 +271,7 @@ Public Class RestauranteTests
             ' The free table is green; a tap opens a touch-screen sale for it.
             Dim buscar = Elemento(Of TextBox)(panel, "tbxBusquedaMesas")
             buscar.Text = sufijo
-            Invocar(panel, "tbxBusquedaMesas_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+            Invocar(panel, "tbxBusquedaMesas_KeyPress", buscar, New KeyPressEventArgs(ChrW(Keys.Enter)))
             Assert.EndsWith("FACTURAS: 0", Celda(panel, mesa).Value.ToString())
             Assert.Equal(Drawing.Color.ForestGreen, Celda(panel, mesa).Style.BackColor)
             avisos.AddRange(Mensajes(Sub() Tocar(panel, "GVMesas", mesa & " ", "GVMesas_CellContentClick")))

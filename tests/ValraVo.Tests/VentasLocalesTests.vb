@@ -121,7 +121,7 @@ Public Class VentasLocalesTests
                                   dialogo.BeginInvoke(New Action(Sub()
                                                                      Dim buscar = Elemento(Of TextBox)(dialogo, "txtbuscar")
                                                                      buscar.Text = identificacion
-                                                                     Invocar(dialogo, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+                                                                     Invocar(dialogo, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(Keys.Enter)))
                                                                      Dim grilla = Elemento(Of DataGridView)(dialogo, "DGVCate")
                                                                      grilla.CurrentCell = grilla.Rows(0).Cells(0)
                                                                      Invocar(dialogo, "btn_elegir_abajo_Click", dialogo, EventArgs.Empty)
@@ -144,7 +144,7 @@ Public Class VentasLocalesTests
                                                                                     Elemento(Of ComboBox)(dialogo, "txtFormaPago").SelectedValue = "Efectivo"
                                                                                     Dim montoCliente = Elemento(Of TextBox)(dialogo, "txtmontocliente")
                                                                                     montoCliente.Text = monto
-                                                                                    Invocar(dialogo, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(13)))
+                                                                                    Invocar(dialogo, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(Keys.Enter)))
                                                                                     Invocar(dialogo, "btn_pago_ClickAsync", dialogo, EventArgs.Empty)
                                                                                     Invocar(dialogo, "btnImprimir_Click", dialogo, EventArgs.Empty)
                                                                                 End If

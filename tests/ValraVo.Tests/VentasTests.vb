@@ -106,7 +106,7 @@ Public Class VentasTests
                                   dialogo.BeginInvoke(New Action(Sub()
                                                                      Dim buscar = Elemento(Of TextBox)(dialogo, "txtbuscar")
                                                                      buscar.Text = identificacion
-                                                                     Invocar(dialogo, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(13)))
+                                                                     Invocar(dialogo, "txtbuscar_KeyPress", buscar, New KeyPressEventArgs(ChrW(Keys.Enter)))
                                                                      Dim grilla = Elemento(Of DataGridView)(dialogo, "DGVCate")
                                                                      grilla.CurrentCell = grilla.Rows(0).Cells(0)
                                                                      Invocar(dialogo, "btn_elegir_abajo_Click", dialogo, EventArgs.Empty)
@@ -144,7 +144,7 @@ Public Class VentasTests
         Elemento(Of ComboBox)(pago, "txtFormaPago").SelectedValue = "Efectivo"
         Dim montoCliente = Elemento(Of TextBox)(pago, "txtmontocliente")
         montoCliente.Text = monto
-        Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(13)))
+        Invocar(pago, "txtmontocliente_KeyPress", montoCliente, New KeyPressEventArgs(ChrW(Keys.Enter)))
         Dim vuelto = Elemento(Of Label)(pago, "lblviuelto").Text
         Invocar(pago, "btn_pago_ClickAsync", pago, EventArgs.Empty)
         Return vuelto
