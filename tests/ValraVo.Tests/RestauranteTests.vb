@@ -149,7 +149,7 @@ Public Class RestauranteTests
         Assert.Empty(Mensajes(Sub() frm.Show()))
         Dim grilla = Elemento(Of DataGridView)(frm, "GVProductos")
         Dim celdas = CeldasConValor(grilla)
-        Assert.Equal({"CAS" & sufijo, "OLL" & sufijo}, celdas.Select(Function(c) c.Value.ToString().Split(ChrW(13))(0)).OrderBy(Function(c) c))
+        Assert.Equal({"CAS" & sufijo, "OLL" & sufijo}, celdas.Select(Function(c) c.Value.ToString().Split(ControlChars.Cr)(0)).OrderBy(Function(c) c))
         Dim olla = celdas.Single(Function(c) c.Value.ToString().StartsWith("OLL" & sufijo))
         grilla.CurrentCell = olla
         Invocar(frm, "GVProductos_CellContentClick", grilla, New DataGridViewCellEventArgs(olla.ColumnIndex, olla.RowIndex))
