@@ -93,7 +93,7 @@ Public Class Servicio
     ''' <summary>
     ''' CALL Op(@p0, @p1, ...) with each value as the procedure takes it.
     ''' </summary>
-    Private Function Ejecutar(operacion As String, valores As Object()) As DataSet
+    Private Function Ejecutar(procedimiento As String, valores As Object()) As DataSet
         Using cn As New MySqlConnection(conexion)
             cn.Open()
             Dim marcas As New List(Of String)
@@ -103,7 +103,7 @@ Public Class Servicio
                     marcas.Add("@p" & i)
                     cmd.Parameters.AddWithValue("@p" & i, ValorSql(valores(i)))
                 Next
-                cmd.CommandText = "CALL `" & operacion & "`(" & String.Join(", ", marcas) & ")"
+                cmd.CommandText = "CALL `" & procedimiento & "`(" & String.Join(", ", marcas) & ")"
                 Dim ds As New DataSet()
                 Using adaptador As New MySqlDataAdapter(cmd)
                     adaptador.Fill(ds)
