@@ -316,7 +316,7 @@ Public Class RestauranteTests
 
             ' The orders screens show the kitchen's pages (blank under Mono): they are driven by HTTP
             ' at the address the screens open, and the two dishes and the drink are marked served.
-            Dim web = FentabexToolsServiceClientInstance.Instancia.SelectUsuario(9, "admin").Tables(1).Rows(0)("url_web").ToString()
+            Dim web = FentabexToolsServiceClientInstance.Instancia.SelectUsuario(Empresa, "admin").Tables(1).Rows(0)("url_web").ToString()
             Dim consulta = "?id_cliente_ws=9&usuario=admin&nom_localizacion=PRINCIPAL&zonaHoraria=" & Net.WebUtility.UrlEncode(GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetProperty("ZonaHoraria").GetValue(Nothing).ToString())
             avisos.AddRange(Mensajes(Sub() Invocar(panel, "Button1_Click", panel, EventArgs.Empty)))
             Application.OpenForms.OfType(Of frmPedidosRestaurante)().Single().Close()
