@@ -336,16 +336,16 @@ Partial Public Class frmNCClienteVer
         Dim client = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim client2 = FentabexToolsServiceClientInstance.Instancia
-            Dim Licencias As New DataSet
+            Dim dsTipoCambio As New DataSet
             ' With an empty currency list the exchange rate textbox keeps its previous text.
             If txtmondeda.Items.Count <> 0 Then
 
                 Dim vIdmoneda As String = CStr(txtmondeda.SelectedValue)
-                Licencias = client2.SelecttarifasTipoCambio(id_cliente_ws, vIdmoneda.ToString)
+                dsTipoCambio = client2.SelecttarifasTipoCambio(id_cliente_ws, vIdmoneda.ToString)
 
                 ' This assumes the service returns at least one row. An empty table throws, and
                 ' that exception is not one of the three caught below.
-                txttipocambio.Text = Licencias.Tables(0).Rows(0).Item("tarifa").ToString
+                txttipocambio.Text = dsTipoCambio.Tables(0).Rows(0).Item("tarifa").ToString
 
             End If
         Catch ex As TimeoutException
