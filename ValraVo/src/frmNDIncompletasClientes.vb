@@ -16,11 +16,11 @@ Public Class frmNDIncompletasClientes
         Dim tmp = FentabexToolsServiceClientInstance.Instancia()
         Try
             Dim ws = FentabexToolsServiceClientInstance.Instancia()
-            Dim UssdrResult As New DataSet
-            UssdrResult = ws.SelectNDIncompletasClientes(id_cliente_ws)
+            Dim dsNDIncompletas As New DataSet
+            dsNDIncompletas = ws.SelectNDIncompletasClientes(id_cliente_ws)
             ' Only the first table of the returned set is bound, and it replaces any earlier
             ' binding.
-            DGVFacturasIncompletas.DataSource = UssdrResult.Tables(0)
+            DGVFacturasIncompletas.DataSource = dsNDIncompletas.Tables(0)
 
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
@@ -115,7 +115,7 @@ Public Class frmNDIncompletasClientes
         Try
             ' Llamada al servicio web para reversar las facturas seleccionadas
             Dim ws = FentabexToolsServiceClientInstance.Instancia()
-            Dim UssdrResult As New DataSet
+            Dim dsNDIncompletas As New DataSet
             ' The grid is reloaded only after a successful reversal, so reversed documents drop
             ' off the list. On failure the list is left as it was.
             ws.ReversarNDIncompletasClientes(VariablesLocales.id_cliente_ws, facturas, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
