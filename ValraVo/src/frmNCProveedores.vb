@@ -110,9 +110,9 @@ Public Class frmNCProveedores
         Dim wt As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim MDA As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim ConsultaDoles As New DataSet
-            ConsultaDoles = MDA.SelectDocumentosSinNotaCreditoAnulFiltronProve(id_cliente_ws, Fecha_ini, Fecha_fin, CondicionVenta, Moneda, FiltroCodiPro)
-            DGVEntradaSalida.DataSource = ConsultaDoles.Tables(0)
+            Dim dsDocumentos As New DataSet
+            dsDocumentos = MDA.SelectDocumentosSinNotaCreditoAnulFiltronProve(id_cliente_ws, Fecha_ini, Fecha_fin, CondicionVenta, Moneda, FiltroCodiPro)
+            DGVEntradaSalida.DataSource = dsDocumentos.Tables(0)
             DGVEntradaSalida.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVEntradaSalida.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVEntradaSalida.RowsDefaultCellStyle.BackColor = colorDGPRI
