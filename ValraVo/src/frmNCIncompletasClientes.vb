@@ -10,9 +10,9 @@ Public Class frmNCIncompletasClientes
     Private Sub CargarGrid(ByVal id_cliente_ws As Integer)
         Dim conexionWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim novelas_clientes As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+            Dim servicioWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Dim lNCIncompletas As New DataSet
-            lNCIncompletas = novelas_clientes.SelectNCIncompletasClientes(id_cliente_ws)
+            lNCIncompletas = servicioWS.SelectNCIncompletasClientes(id_cliente_ws)
             ' Binds the first table of the DataSet; a reply with no tables would throw here.
             DGVFacturasIncompletas.DataSource = lNCIncompletas.Tables(0)
         Catch ex As TimeoutException
@@ -106,12 +106,12 @@ Public Class frmNCIncompletasClientes
         Dim conexionWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
 
-            Dim novelas_clientes As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
+            Dim servicioWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Dim ncIncompletasReversada As New DataSet
 
             ' The grid is reloaded only after the service call returns without one of the caught
             ' exceptions.
-            novelas_clientes.ReversarNCIncompletasClientes(id_cliente_ws, facturas, Usuario, ZonaHoraria)
+            servicioWS.ReversarNCIncompletasClientes(id_cliente_ws, facturas, Usuario, ZonaHoraria)
 
             CargarGrid(id_cliente_ws)
 
