@@ -6,7 +6,7 @@ Public Class frmGestionPassword
     Private validacionPro As Boolean = True
     Private RspuestaValidacionPro As String = ""
 
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCamposPassword()
 
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -42,7 +42,7 @@ Public Class frmGestionPassword
             Dim svclocal As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
 
-            ValidarCamposProducto()
+            ValidarCamposPassword()
             If validacionPro = False Then
                 MsgBox(RspuestaValidacionPro)
                 Exit Sub
