@@ -61,7 +61,7 @@ Public Class frmGestionPassword
             MsgBox(resp)
 
 
-            limpiarCliente()
+            limpiarCampos()
 
 
         Catch ex As TimeoutException
@@ -79,7 +79,7 @@ Public Class frmGestionPassword
         End Try
     End Sub
 
-    Private Sub limpiarCliente()
+    Private Sub limpiarCampos()
 
         txtpass.Text = ""
         txtnuevapass.Text = ""
