@@ -1,5 +1,5 @@
 Public Class frmNCIncompletasClientes
-    Private Sub frmFacturasIncompletas_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub frmFacturasIncompletas_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         CargarGrid(id_cliente_ws)
     End Sub
 

@@ -8,7 +8,7 @@ Imports System.Net.Http
 
 Public Class frmNDIncompletasClientes
 
-    Private Sub frmFacturasIncompletas_Load(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmFacturasIncompletas_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         CargarGrid(VariablesLocales.id_cliente_ws)
 
     End Sub
