@@ -57,8 +57,7 @@ Public Class frmGestionPassword
             End If
 
             VariablesLocales.Password = txtpass.Text
-            Dim resp As String = "MENSAJE: Usuario Procesado Exitosamente"
-            MsgBox(resp)
+            MsgBox("MENSAJE: Usuario Procesado Exitosamente")
 
 
             limpiarCampos()
