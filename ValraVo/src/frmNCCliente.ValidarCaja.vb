@@ -15,7 +15,6 @@ Partial Public Class frmNCCliente
     Private Function validarCajaUsuario() As String
         Dim ws = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim resp As String
             Dim ws2 = FentabexToolsServiceClientInstance.Instancia
 
             Dim res As New DataSet
@@ -24,9 +23,7 @@ Partial Public Class frmNCCliente
             ' Reads only the first row of the first table. An empty result or a missing column
             ' throws an exception that none of the handlers below catches, so it reaches the
             ' caller.
-            resp = res.Tables(0).Rows(0)("respuestacaja").ToString()
-
-            Return resp
+            Return res.Tables(0).Rows(0)("respuestacaja").ToString()
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
