@@ -142,7 +142,7 @@ Partial Public Class frmNCCliente
 
                                     Dim vconsultaDatosEmisor As DataTable = port2.ObtenerDatosEmisor(id_cliente_ws)
                                     ''Envio simplificado
-                                    port2.NotificationMailSimplificado("03", correodelCliente, vIdNotaCredito, vIdNotaCredito, DateTime.Now.ToString("o"), vconsultaDatosEmisor, txtnombreCliente.Text, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
+                                    port2.NotificationMailSimplificado(ConstNotaCredito, correodelCliente, vIdNotaCredito, vIdNotaCredito, DateTime.Now.ToString("o"), vconsultaDatosEmisor, txtnombreCliente.Text, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
                                 End If
                             End If
                             btnenviaremail.Enabled = True

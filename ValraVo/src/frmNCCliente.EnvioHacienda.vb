@@ -67,11 +67,11 @@ Partial Public Class frmNCCliente
 
                     ' Branch is padded to 3 digits and terminal to 5, e.g. "1" becomes "001" and
                     ' "00001". The same padding must be used in the processing call below.
-                    DictRespuestaHacienda = servicioFentabex.ObtenerClaveFacturaYEstado(id_cliente_ws, vIdNotaCredito, "03", UsuarioSucursal.PadLeft(3, "0"),
+                    DictRespuestaHacienda = servicioFentabex.ObtenerClaveFacturaYEstado(id_cliente_ws, vIdNotaCredito, ConstNotaCredito, UsuarioSucursal.PadLeft(3, "0"),
                                                                                     UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, vCorreosDespachar, dt, String.Empty, ZonaHoraria, Usuario)
                     ' This uses the key just returned. The state shown afterwards comes from the
                     ' dictionary above, not from this call.
-                    servicioFentabex.ProcesarDocHaciendaSFAsync(id_cliente_ws, vIdNotaCredito, "03", UsuarioSucursal.PadLeft(3, "0"), UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, vCorreosDespachar, vNombreReceptor, DictRespuestaHacienda("Clave"), ZonaHoraria, Usuario, True)
+                    servicioFentabex.ProcesarDocHaciendaSFAsync(id_cliente_ws, vIdNotaCredito, ConstNotaCredito, UsuarioSucursal.PadLeft(3, "0"), UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, vCorreosDespachar, vNombreReceptor, DictRespuestaHacienda("Clave"), ZonaHoraria, Usuario, True)
 
                     ' The dictionary must contain "Estado" and "Clave". A missing key throws and
                     ' ends in the general Catch.
@@ -202,7 +202,7 @@ Partial Public Class frmNCCliente
                 ' when it reports but this note has no tax record yet. In that case the note id is
                 ' passed for both id parameters.
                 If UsuarioRegimen = "SimplificadoSinHacienda" Or (UsuarioRegimen = "SimplificadoConHacienda" And dtDocHacienda.Rows.Count = 0) Then
-                    estadoEnvio = (servicio.NotificationMailSimplificado("03", vCorreoDespachar, vIdNotaCredito, vIdNotaCredito, DateTime.Now.ToString(), dtDatosEmisor, vNombreReceptor,
+                    estadoEnvio = (servicio.NotificationMailSimplificado(ConstNotaCredito, vCorreoDespachar, vIdNotaCredito, vIdNotaCredito, DateTime.Now.ToString(), dtDatosEmisor, vNombreReceptor,
                                                                          "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria))
                 Else
                     If dtDocHacienda.Rows.Count = 0 Then
@@ -214,7 +214,7 @@ Partial Public Class frmNCCliente
                             MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         Else
-                            estadoEnvio = (servicio.NotificationMail("03", vCorreoDespachar, vIdNotaCredito, dtDocHacienda.Rows(0)("xml_documento"), dtDocHacienda.Rows(0)("xml_respuesta_hacienda"),
+                            estadoEnvio = (servicio.NotificationMail(ConstNotaCredito, vCorreoDespachar, vIdNotaCredito, dtDocHacienda.Rows(0)("xml_documento"), dtDocHacienda.Rows(0)("xml_respuesta_hacienda"),
                                                        dtDocHacienda.Rows(0)("num_consecutivo"), dtDocHacienda.Rows(0)("fecha_envio"), dtDocHacienda.Rows(0)("estado"), dtDocHacienda.Rows(0)("clave"),
                                                        dtDatosEmisor, vNombreReceptor, "RPTNotaCredito", id_cliente_ws, Usuario, ZonaHoraria))
                         End If

@@ -65,7 +65,7 @@ Partial Public Class frmNCCliente
                             Dim DatosEmisor = xService.ObtenerDatosEmisor(VariablesLocales.id_cliente_ws)
                             ' The note number is passed as both document identifiers. The date is
                             ' sent in ISO 8601 round-trip format.
-                            xService.NotificationMailSimplificado("03", correoFacturaA, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString("o"), DatosEmisor, txtnombreCliente.Text, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                            xService.NotificationMailSimplificado(ConstNotaCredito, correoFacturaA, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString("o"), DatosEmisor, txtnombreCliente.Text, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                         End If
                     End If
                     btnenviaremail.Enabled = True
