@@ -102,7 +102,7 @@ Partial Public Class frmNCClienteVer
                 ' This call runs synchronously and returns the key and state. The key must be
                 ' known before the asynchronous processing below can be started. Branch and
                 ' terminal are zero-padded, so "1" becomes "001" and "00001".
-                respuestaEnvioHacienda = serviceFentabexTools.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, vIdNotaCredito, "03",
+                respuestaEnvioHacienda = serviceFentabexTools.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, vIdNotaCredito, ConstNotaCredito,
                                                                                 VariablesLocales.UsuarioSucursal.PadLeft(3, "0"),
                                                                                 VariablesLocales.UsuarioTerminal.PadLeft(5, "0"),
                                                                                 String.Empty,
@@ -115,7 +115,7 @@ Partial Public Class frmNCClienteVer
 
                 ' This call is not awaited. The state shown on screen comes from the result above,
                 ' not from this processing.
-                serviceFentabexTools.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, vIdNotaCredito, "03",
+                serviceFentabexTools.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, vIdNotaCredito, ConstNotaCredito,
                                                             VariablesLocales.UsuarioSucursal.PadLeft(3, "0"),
                                                             VariablesLocales.UsuarioTerminal.PadLeft(5, "0"),
                                                             String.Empty,
@@ -266,7 +266,7 @@ Partial Public Class frmNCClienteVer
             ' authority record must exist and must not be RECHAZADO.
             If VariablesLocales.UsuarioRegimen = "SimplificadoSinHacienda" Or (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda" And dtDocumentoHacienda.Rows.Count = 0) Then
 
-                respuestaEmail = serviceFentabexTools.NotificationMailSimplificado("03", strCorreos, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString(), dtEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                respuestaEmail = serviceFentabexTools.NotificationMailSimplificado(ConstNotaCredito, strCorreos, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString(), dtEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
             ElseIf dtDocumentoHacienda.Rows.Count = 0 Then
                 MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.",
@@ -285,7 +285,7 @@ Partial Public Class frmNCClienteVer
             Else
                 ' The authority mail attaches the signed XML and the authority's reply taken from
                 ' the first record.
-                respuestaEmail = serviceFentabexTools.NotificationMail("03", strCorreos, vIdNotaCredito, dtDocumentoHacienda.Rows(0)("xml_documento"), dtDocumentoHacienda.Rows(0)("xml_respuesta_hacienda"), dtDocumentoHacienda.Rows(0)("num_consecutivo"), dtDocumentoHacienda.Rows(0)("fecha_envio"), dtDocumentoHacienda.Rows(0)("estado"), dtDocumentoHacienda.Rows(0)("clave"), dtEmisor, nombreCliente, "RPTNotaCredito", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                respuestaEmail = serviceFentabexTools.NotificationMail(ConstNotaCredito, strCorreos, vIdNotaCredito, dtDocumentoHacienda.Rows(0)("xml_documento"), dtDocumentoHacienda.Rows(0)("xml_respuesta_hacienda"), dtDocumentoHacienda.Rows(0)("num_consecutivo"), dtDocumentoHacienda.Rows(0)("fecha_envio"), dtDocumentoHacienda.Rows(0)("estado"), dtDocumentoHacienda.Rows(0)("clave"), dtEmisor, nombreCliente, "RPTNotaCredito", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             End If
             If respuestaEmail Then
                 MessageBox.Show("Correo enviado satisfactoriamente.",
