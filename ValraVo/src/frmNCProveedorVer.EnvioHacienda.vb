@@ -83,14 +83,14 @@ Partial Public Class frmNCProveedorVer
                 ' dtDocNC("Clave"). The branch is padded to 3 digits and the terminal to 5, so "1"
                 ' becomes "001" and "00001".
                 Dim dtDocNC As Dictionary(Of String, String) = wsDatos.ObtenerClaveFacturaYEstado _
-                                (VariablesLocales.id_cliente_ws, vIdNotaCredito, "03", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c),
+                                (VariablesLocales.id_cliente_ws, vIdNotaCredito, ConstNotaCredito, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c),
                                  String.Empty, String.Empty, txtcorreos, dsEmisor, String.Empty, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
 
 
                 ' This call is asynchronous and is not awaited. The state and key used below come
                 ' from ObtenerClaveFacturaYEstado, never from this call.
                 wsDatos.ProcesarDocHaciendaSFAsync _
-                                      (VariablesLocales.id_cliente_ws, vIdNotaCredito, "03", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c),
+                                      (VariablesLocales.id_cliente_ws, vIdNotaCredito, ConstNotaCredito, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c),
                                        String.Empty, String.Empty, txtcorreos, strNombreCliente, dtDocNC("Clave"),
                                         VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
 
@@ -239,7 +239,7 @@ Partial Public Class frmNCProveedorVer
             ' The "SimplificadoSinHacienda" regime mails without checking any tax authority
             ' record, and it passes the note id twice.
             If VariablesLocales.UsuarioRegimen = "SimplificadoSinHacienda" Then
-                rspcorreonf = wsDatos.NotificationMailSimplificado("03", vCorreos, vIdNotaCredito, vIdNotaCredito,
+                rspcorreonf = wsDatos.NotificationMailSimplificado(ConstNotaCredito, vCorreos, vIdNotaCredito, vIdNotaCredito,
                                                               Date.Now.ToString, dsEmisor, strNombreCliente, "RPTDocumento",
                                                               VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             Else
@@ -259,7 +259,7 @@ Partial Public Class frmNCProveedorVer
 
                 ' Only the first record's XML, response, consecutive number, state and key are
                 ' sent.
-                rspcorreonf = wsDatos.NotificationMail("03", vCorreos, vIdNotaCredito,
+                rspcorreonf = wsDatos.NotificationMail(ConstNotaCredito, vCorreos, vIdNotaCredito,
                                                       dtDocHacienda.Rows(0)("xml_documento"),
                                                   dtDocHacienda.Rows(0)("xml_respuesta_hacienda"),
                                                   dtDocHacienda.Rows(0)("num_consecutivo"),
