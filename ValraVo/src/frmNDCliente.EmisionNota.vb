@@ -156,7 +156,7 @@ Partial Public Class frmNDCliente
                             dtDatosEmisorND = client.ObtenerDatosEmisor(VariablesLocales.id_cliente_ws)
                             ' The "o" format gives a round-trip ISO 8601 timestamp with the local
                             ' offset. The new note id is passed for both document arguments.
-                            client.NotificationMailSimplificado("02", vCorreoEnvioEnviar, CStr(vIdNotaCredito), CStr(vIdNotaCredito), DateTime.Now.ToString("o"), dtDatosEmisorND,
+                            client.NotificationMailSimplificado(ConstNotaDebito, vCorreoEnvioEnviar, CStr(vIdNotaCredito), CStr(vIdNotaCredito), DateTime.Now.ToString("o"), dtDatosEmisorND,
                                                                 txtnombreCliente.Text, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                         End If
                     End If

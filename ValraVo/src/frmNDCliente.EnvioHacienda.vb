@@ -103,17 +103,17 @@ Partial Public Class frmNDCliente
                     ' The recipient list is stored on the document only when at least one address
                     ' exists.
                     If Not (ieSC_Correo = String.Empty) Then
-                        CanalWSPV.ActualizaCorreoDocumento(id_cliente_ws, CInt(txtDocu.Text), ieSC_Correo, "02", Usuario, ZonaHoraria)
+                        CanalWSPV.ActualizaCorreoDocumento(id_cliente_ws, CInt(txtDocu.Text), ieSC_Correo, ConstNotaDebito, Usuario, ZonaHoraria)
                     End If
 
                     ' Branch is padded to three digits and terminal to five, so branch "1" becomes
                     ' "001" and terminal "1" becomes "00001"; longer values pass unchanged.
-                    Dim dsDatosHacienda = CanalWSPV.ObtenerClaveFacturaYEstado(id_cliente_ws, CStr(vIdNotaCredito), "02", UsuarioSucursal.PadLeft(3, "0"c),
+                    Dim dsDatosHacienda = CanalWSPV.ObtenerClaveFacturaYEstado(id_cliente_ws, CStr(vIdNotaCredito), ConstNotaDebito, UsuarioSucursal.PadLeft(3, "0"c),
                                                                              UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, ieSC_Correo,
                                                                              dtDatosEmpresaEmisor, String.Empty, ZonaHoraria, Usuario)
                     ' The return value of this call is discarded, so the key and status shown
                     ' below come from the lookup just above, not from this processing call.
-                    CanalWSPV.ProcesarDocHaciendaSFAsync(id_cliente_ws, CStr(vIdNotaCredito), "02", UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c),
+                    CanalWSPV.ProcesarDocHaciendaSFAsync(id_cliente_ws, CStr(vIdNotaCredito), ConstNotaDebito, UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c),
                                                                                               String.Empty, String.Empty, ieSC_Correo, vvCorreoCliente, dsDatosHacienda("Clave"), ZonaHoraria, Usuario, True)
 
                     vverEstadoHacienda = dsDatosHacienda("Estado")
@@ -275,7 +275,7 @@ Partial Public Class frmNDCliente
                 'Enviar email al Cliente con la factura adjunta
                 If UsuarioRegimen = "SimplificadoSinHacienda" Or (UsuarioRegimen = "SimplificadoConHacienda" And tbDocuHacienda.Rows.Count = 0) Then
                     'Permite pre-facturar para el regimen simplificado con o sin Hacienda
-                    Rep_Envio = CanalWSPV.NotificationMailSimplificado("02", ieSC_Correo, CStr(vIdNotaCredito), CStr(vIdNotaCredito), Date.Now.ToString, dtDatosEmpresaEmisor, vvCorreoCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
+                    Rep_Envio = CanalWSPV.NotificationMailSimplificado(ConstNotaDebito, ieSC_Correo, CStr(vIdNotaCredito), CStr(vIdNotaCredito), Date.Now.ToString, dtDatosEmpresaEmisor, vvCorreoCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
                 Else
                     ' Under the simplified regime with tax authority, an empty row set already
                     ' went to the branch above, so this message shows only for other regimes.
@@ -289,7 +289,7 @@ Partial Public Class frmNDCliente
                             MessageBox.Show("Este documento fue rechazado por Tributación, por lo tanto, no debe ser enviado al cliente.", "Información",
                                             MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Else
-                            Rep_Envio = CanalWSPV.NotificationMail("02", ieSC_Correo, CStr(vIdNotaCredito), CStr(tbDocuHacienda.Rows(0)("xml_documento")),
+                            Rep_Envio = CanalWSPV.NotificationMail(ConstNotaDebito, ieSC_Correo, CStr(vIdNotaCredito), CStr(tbDocuHacienda.Rows(0)("xml_documento")),
                                                                 CStr(tbDocuHacienda.Rows(0)("xml_respuesta_hacienda")),
                                                                 CStr(tbDocuHacienda.Rows(0)("num_consecutivo")), CStr(tbDocuHacienda.Rows(0)("fecha_envio")),
                                                                 CStr(tbDocuHacienda.Rows(0)("estado")), CStr(tbDocuHacienda.Rows(0)("clave")),

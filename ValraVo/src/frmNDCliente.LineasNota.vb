@@ -130,7 +130,7 @@ Partial Public Class frmNDCliente
                             Dim dtosEm As DataTable = pcs.ObtenerDatosEmisor(id_cliente_ws)
                             ' The timestamp uses the round-trip "o" format, which includes the
                             ' local offset.
-                            pcs.NotificationMailSimplificado("02", vCorreos, vIdNotaCredito,
+                            pcs.NotificationMailSimplificado(ConstNotaDebito, vCorreos, vIdNotaCredito,
                                 vIdNotaCredito, DateTime.Now.ToString("o"), dtosEm,
                                 txtnombreCliente.Text, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
 
