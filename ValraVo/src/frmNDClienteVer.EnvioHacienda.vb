@@ -72,11 +72,11 @@ Partial Public Class frmNDClienteVer
                             ' below needs respuesta("Clave"). If the dictionary has no "Clave" or
                             ' "Estado" entry, a KeyNotFoundException goes to the Catch, which
                             ' hides the form.
-                            respuesta = Valravo2.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, vIdNotaCredito, "02", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c),
+                            respuesta = Valravo2.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, vIdNotaCredito, ConstNotaDebito, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c),
                                                                                    VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c), "", "", correos_copia, dsEmisor, "", VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
                             ' PadLeft zero-fills branch and terminal to fixed widths, for example
                             ' branch "2" becomes "002" and terminal "1" becomes "00001".
-                            Valravo2.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, vIdNotaCredito, "02", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c),
+                            Valravo2.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, vIdNotaCredito, ConstNotaDebito, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c),
                                                                    VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c), "", "", correos_copia, usuario_receptor, respuesta("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
 
                             vverEstadoHacienda = respuesta("Estado")
@@ -216,7 +216,7 @@ Partial Public Class frmNDClienteVer
                 ' Simplified-regime documents are mailed with the generic document report and the
                 ' document id in place of a consecutive number.
                 If VariablesLocales.UsuarioRegimen = "SimplificadoSinHacienda" Or VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda" And Tabla.Rows.Count = 0 Then
-                    Resultado = Valravo2.NotificationMailSimplificado("02", correos_copia, vIdNotaCredito, vIdNotaCredito,
+                    Resultado = Valravo2.NotificationMailSimplificado(ConstNotaDebito, correos_copia, vIdNotaCredito, vIdNotaCredito,
                                                         DateTime.Now.ToString, dsEmisor, usuario_receptor, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 Else
                     ' Under the other regimes, mail goes out only after the document has a tax
@@ -233,7 +233,7 @@ Partial Public Class frmNDClienteVer
                         Else
                             ' Every field sent comes from the first row of the tax authority
                             ' record for this note.
-                            Resultado = Valravo2.NotificationMail("02", correos_copia, vIdNotaCredito,
+                            Resultado = Valravo2.NotificationMail(ConstNotaDebito, correos_copia, vIdNotaCredito,
                                                                          Tabla.Rows(0).Item("xml_documento"), Tabla.Rows(0).Item("xml_respuesta_hacienda"),
                                                                          Tabla.Rows(0).Item("num_consecutivo"), Tabla.Rows(0).Item("fecha_envio"),
                                                                          Tabla.Rows(0).Item("estado"), Tabla.Rows(0).Item("clave"),
