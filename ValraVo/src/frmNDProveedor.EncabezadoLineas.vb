@@ -74,7 +74,7 @@ Partial Public Class frmNDProveedor
             ' The simplified regime sends without a tax authority reply. Every other regime needs
             ' a stored reply row that is not marked RECHAZADO.
             If UsuarioRegimen = "SimplificadoSinHacienda" Then
-                estadoEvioCorreo = objetoWS.NotificationMailSimplificado("02", copiaCorreo, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString, datosEmisor, nombreCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
+                estadoEvioCorreo = objetoWS.NotificationMailSimplificado(ConstNotaDebito, copiaCorreo, vIdNotaCredito, vIdNotaCredito, Date.Now.ToString, datosEmisor, nombreCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
             ElseIf docHacienda.Rows.Count = 0 Then
                 MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -84,7 +84,7 @@ Partial Public Class frmNDProveedor
             Else
                 ' vIdNotaCredito is only set after a successful save, so the lookup and the send
                 ' use that saved note number.
-                estadoEvioCorreo = objetoWS.NotificationMail("02", copiaCorreo, vIdNotaCredito, docHacienda.Rows(0)("xml_documento"), docHacienda.Rows(0)("xml_respuesta_hacienda"), docHacienda.Rows(0)("num_consecutivo"), docHacienda.Rows(0)("fecha_envio"), docHacienda.Rows(0)("estado"), docHacienda.Rows(0)("clave"), datosEmisor, nombreCliente, "RPTNotaDebito", id_cliente_ws, Usuario, ZonaHoraria)
+                estadoEvioCorreo = objetoWS.NotificationMail(ConstNotaDebito, copiaCorreo, vIdNotaCredito, docHacienda.Rows(0)("xml_documento"), docHacienda.Rows(0)("xml_respuesta_hacienda"), docHacienda.Rows(0)("num_consecutivo"), docHacienda.Rows(0)("fecha_envio"), docHacienda.Rows(0)("estado"), docHacienda.Rows(0)("clave"), datosEmisor, nombreCliente, "RPTNotaDebito", id_cliente_ws, Usuario, ZonaHoraria)
             End If
 
 
