@@ -105,13 +105,13 @@ Partial Public Class frmNDProveedoresVer
                 ' Branch and terminal are zero-padded to 3 and 5 digits, so branch "1" becomes
                 ' "001" and terminal "2" becomes "00002". A reply without the "Clave" or "Estado"
                 ' key throws on lookup and lands in the catch below.
-                datosEstado = cliente.ObtenerClaveFacturaYEstado(id_cliente_ws, vIdNotaCredito, "02", UsuarioSucursal.PadLeft(3, "0"), UsuarioTerminal.PadLeft(5, "0"),
+                datosEstado = cliente.ObtenerClaveFacturaYEstado(id_cliente_ws, vIdNotaCredito, ConstNotaDebito, UsuarioSucursal.PadLeft(3, "0"), UsuarioTerminal.PadLeft(5, "0"),
                                                         "", "", correosCopia,
                                                         dtEmisor, "", ZonaHoraria, Usuario)
                 ' The returned task is not awaited. The key passed in is the one
                 ' ObtenerClaveFacturaYEstado just returned, so that call must come first. The
                 ' state shown below is that call's state, not the result of this processing.
-                cliente.ProcesarDocHaciendaSFAsync(id_cliente_ws, vIdNotaCredito, "02", UsuarioSucursal.PadLeft(3, "0"), UsuarioTerminal.PadLeft(5, "0"),
+                cliente.ProcesarDocHaciendaSFAsync(id_cliente_ws, vIdNotaCredito, ConstNotaDebito, UsuarioSucursal.PadLeft(3, "0"), UsuarioTerminal.PadLeft(5, "0"),
                                                         "", "", correosCopia, nombreCliente,
                                                         datosEstado("Clave"), ZonaHoraria, Usuario, True)
 
@@ -250,7 +250,7 @@ Partial Public Class frmNDProveedoresVer
             'ENVIAR NOTIFICACIÓN
             If UsuarioRegimen = "SimplificadoSinHacienda" Then
 
-                resultenvia = cliente.NotificationMailSimplificado("02", correosCopia,
+                resultenvia = cliente.NotificationMailSimplificado(ConstNotaDebito, correosCopia,
                                                                    vIdNotaCredito, vIdNotaCredito,
                                                                    Date.Now.ToString, dtEmisor,
                                                                    nombreCliente, "RPTDocumento", id_cliente_ws, Usuario, ZonaHoraria)
@@ -266,7 +266,7 @@ Partial Public Class frmNDProveedoresVer
 
                 Else
 
-                    resultenvia = cliente.NotificationMail("02", correosCopia, vIdNotaCredito,
+                    resultenvia = cliente.NotificationMail(ConstNotaDebito, correosCopia, vIdNotaCredito,
                                                                dtDocRechazado.Rows(0).Item("xml_documento"),
                                                                dtDocRechazado.Rows(0).Item("xml_respuesta_hacienda"),
                                                                dtDocRechazado.Rows(0).Item("num_consecutivo"),
