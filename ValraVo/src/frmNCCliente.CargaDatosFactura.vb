@@ -13,7 +13,7 @@ Partial Public Class frmNCCliente
             If txt_n_nc.Text = "" Then
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : Problema Factura NO asignada Correctamente")
             Else
-                client.EliminarNCCLIENTESTemporal(id_cliente_ws, txtDocu.Text, txt_n_nc.Text, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, Usuario, ZonaHoraria)
+                client.EliminarNCCLIENTESTemporal(id_cliente_ws, txtDocu.Text, txt_n_nc.Text, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, Usuario, ZonaHoraria)
             End If
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 2000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")

@@ -76,7 +76,7 @@ Partial Public Class frmNCCliente
                     ' and closes the form. Zero means the invoice already has a cancellation note,
                     ' and the form stays open. A positive value is the id of the new credit note.
                     ' txtDocu must hold an integer, because ValidarCampos does not check it.
-                    VconsultaNC = port2.ProcesoNCClientes(id_cliente_ws, CType(txtDocu.Text, Integer), UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, txtFormaPago.Text, CBMotivosNC.SelectedValue, txtobservacionNC.Text, ZonaHoraria, Usuario)
+                    VconsultaNC = port2.ProcesoNCClientes(id_cliente_ws, CType(txtDocu.Text, Integer), UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtFormaPago.Text, CBMotivosNC.SelectedValue, txtobservacionNC.Text, ZonaHoraria, Usuario)
 
                     If VconsultaNC < 0 Then
                         MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
@@ -159,7 +159,7 @@ Partial Public Class frmNCCliente
                 vindFactNueva = "S"
                 ' The exchange rate text must convert to Decimal and the document number to
                 ' Integer, or the conversion throws before saving.
-                GuardarFacturaCompleta(CInt(txtDocu.Text), vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
+                GuardarFacturaCompleta(CInt(txtDocu.Text), vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
             End If
 
         End If

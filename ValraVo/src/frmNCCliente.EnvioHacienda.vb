@@ -302,8 +302,8 @@ Partial Public Class frmNCCliente
             ' The return value drives the flow. 0 on a note that is not yet new means an annulment
             ' note already exists, and a negative value is an error that closes the form. Any
             ' other 0 is reported as success, and a positive value is the new note number.
-            newNumNotaCredito = FentabexToolsServiceClientInstance.Instancia.ProcesoNCParciales(VariablesLocales.id_cliente_ws, Me.txtDocu.Text, 0, "0", "", "", VariablesLocales.UsuarioSucursal.ToString(), VariablesLocales.UsuarioTerminal.ToString,
-                                                                VariablesLocales.UsuarioUbicacion.ToString(), "", Me.txtFormaPago.SelectedValue, Me.CBMotivosNC.SelectedValue, "", 0,
+            newNumNotaCredito = FentabexToolsServiceClientInstance.Instancia.ProcesoNCParciales(VariablesLocales.id_cliente_ws, Me.txtDocu.Text, 0, "0", "", "", VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal,
+                                                                VariablesLocales.UsuarioUbicacion, "", Me.txtFormaPago.SelectedValue, Me.CBMotivosNC.SelectedValue, "", 0,
                                                                 "", "", 0, txtobservacionNC.Text, vindFactNueva, Nothing, ZonaHoraria, Usuario)
             If newNumNotaCredito = 0 And Not vISNCNueva Then
                 MsgBox("MENSAJE: Factura ya tiene NC de anulación")
@@ -322,9 +322,9 @@ Partial Public Class frmNCCliente
             ' The note number must be in txt_n_nc before products and totals are loaded, since
             ' both read it.
             txt_n_nc.Text = newNumNotaCredito.ToString
-            txtsucursal.Text = UsuarioSucursal.ToString()
-            txtterminal.Text = UsuarioTerminal.ToString
-            txtubicacion.Text = UsuarioUbicacion.ToString()
+            txtsucursal.Text = UsuarioSucursal
+            txtterminal.Text = UsuarioTerminal
+            txtubicacion.Text = UsuarioUbicacion
 
             txtplazocredito.Enabled = False
             btnImprimir.Enabled = False
