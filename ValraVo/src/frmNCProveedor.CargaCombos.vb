@@ -140,7 +140,7 @@ Partial Public Class frmNCProveedor
             Else
                 ' txtDocu and txt_n_nc must both hold whole numbers. CInt throws otherwise, and
                 ' that exception is not one of the caught types.
-                proxy.EliminarNCPROVEEDORESTemporal(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), CInt(txt_n_nc.Text), VariablesLocales.UsuarioSucursal.ToString(), VariablesLocales.UsuarioTerminal.ToString(), VariablesLocales.UsuarioUbicacion.ToString(), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                proxy.EliminarNCPROVEEDORESTemporal(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), CInt(txt_n_nc.Text), VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             End If
         Catch EX As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")

@@ -289,7 +289,7 @@ Partial Public Class frmNCProveedor
 
         Try
             Dim MyNC As Integer
-            MyNC = FentabexToolsServiceClientInstance.Instancia.ProcesoNCParcialesProveedores(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), 0, "0", "", "", VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString, "", txtFormaPago.SelectedValue, CBMotivosNC.SelectedValue, "", 0, "", "", 0, txtobservacionNC.Text, vindFactNueva, Nothing, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
+            MyNC = FentabexToolsServiceClientInstance.Instancia.ProcesoNCParcialesProveedores(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), 0, "0", "", "", VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, "", txtFormaPago.SelectedValue, CBMotivosNC.SelectedValue, "", 0, "", "", 0, txtobservacionNC.Text, vindFactNueva, Nothing, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
 
             ' The result codes are: below 0 is an error and closes the form, and above 0 is the
             ' new note's number. A 0 means an annulment note already exists while no note is open.
@@ -305,9 +305,9 @@ Partial Public Class frmNCProveedor
                 Else
                     grbdatoslinea.Enabled = True
                     txt_n_nc.Text = MyNC.ToString
-                    txtsucursal.Text = VariablesLocales.UsuarioSucursal.ToString
-                    txtterminal.Text = VariablesLocales.UsuarioTerminal.ToString
-                    txtubicacion.Text = VariablesLocales.UsuarioUbicacion.ToString
+                    txtsucursal.Text = VariablesLocales.UsuarioSucursal
+                    txtterminal.Text = VariablesLocales.UsuarioTerminal
+                    txtubicacion.Text = VariablesLocales.UsuarioUbicacion
                     txtplazocredito.Enabled = False
                     btnImprimir.Enabled = False
                     btnenviaremail.Enabled = False

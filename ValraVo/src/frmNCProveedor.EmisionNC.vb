@@ -86,9 +86,9 @@ Partial Public Class frmNCProveedor
 
             n_NC = FentabexToolsServiceClientInstance.Instancia.ProcesoNCProveedores(id_cliente_ws,
                                                                   txtDocu.Text,
-                                                                                 UsuarioSucursal.ToString,
-                                                                                 UsuarioTerminal.ToString,
-                                                                                 UsuarioUbicacion.ToString,
+                                                                                 UsuarioSucursal,
+                                                                                 UsuarioTerminal,
+                                                                                 UsuarioUbicacion,
                                                                                  txtFormaPago.Text,
                                                                                  CBMotivosNC.SelectedValue,
                                                                                  txtobservacionNC.Text,
@@ -128,7 +128,7 @@ Partial Public Class frmNCProveedor
             ' txtDocu.Text is converted to Integer and txttipocambio.Text to Decimal when this
             ' call is made, before GuardarFacturaCompleta's Try. Non-numeric text throws here.
             ' vindFactNueva "S" is passed as isguardado.
-            GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, txttipocambio.Text, txtobservacionNC.Text, vindFactNueva)
+            GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, txttipocambio.Text, txtobservacionNC.Text, vindFactNueva)
 
         End If
 
