@@ -24,7 +24,7 @@ Partial Public Class frmNDCliente
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema Factura NO asignada Correctamente")
             Else
 
-                Clie.EliminarNDCLIENTESTemporal(id_cliente_ws, CInt(txtDocu.Text), CInt(txt_n_nc.Text), UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, Usuario, ZonaHoraria)
+                Clie.EliminarNDCLIENTESTemporal(id_cliente_ws, CInt(txtDocu.Text), CInt(txt_n_nc.Text), UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, Usuario, ZonaHoraria)
 
             End If
         Catch ex As TimeoutException

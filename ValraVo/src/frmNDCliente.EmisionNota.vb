@@ -80,7 +80,7 @@ Partial Public Class frmNDCliente
                 ' A result below zero is a service error and closes the form. Zero means the
                 ' credit note already has a cancelling debit note, and nothing else runs. Above
                 ' zero is the id of the new note.
-                Dim resultadoND As Integer = client.ProcesoNDClientes(VariablesLocales.id_cliente_ws, vConsultaNCPV, VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString, txtFormaPago.Text, CStr(CBMotivosNC.SelectedValue), txtobservacionNC.Text, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
+                Dim resultadoND As Integer = client.ProcesoNDClientes(VariablesLocales.id_cliente_ws, vConsultaNCPV, VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, txtFormaPago.Text, CStr(CBMotivosNC.SelectedValue), txtobservacionNC.Text, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
                 If resultadoND < 0 Then
                     MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
                     Me.Close()
@@ -197,7 +197,7 @@ Partial Public Class frmNDCliente
             ' txtDocu must hold an integer and txttipocambio a decimal, and the combos must have a
             ' selected value. CInt, CDec and the casts throw otherwise, and no Try surrounds this
             ' call.
-            GuardarFacturaCompleta(CInt(txtDocu.Text), vverClaveHacienda, vcedulaTipo, vcedulaCliente, VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString, txtnombreCliente.Text, CStr(txtCondicionVenta.SelectedValue), CInt(txtplazocredito.SelectedValue), CStr(txtmedioPago.SelectedValue), CStr(txtmondeda.SelectedValue), CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
+            GuardarFacturaCompleta(CInt(txtDocu.Text), vverClaveHacienda, vcedulaTipo, vcedulaCliente, VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, txtnombreCliente.Text, CStr(txtCondicionVenta.SelectedValue), CInt(txtplazocredito.SelectedValue), CStr(txtmedioPago.SelectedValue), CStr(txtmondeda.SelectedValue), CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
         End If
     End Sub
     ''' <summary>

@@ -366,8 +366,8 @@ Partial Public Class frmNDCliente
             'declaramos la variable
             Dim idFactClientes As Integer
 
-            idFactClientes = FentabexToolsServiceClientInstance.Instancia.ProcesoNDParciales(id_cliente_ws, CInt(txtDocu.Text), 0, "0", "", "", UsuarioSucursal.ToString,
-                                                                                    UsuarioTerminal.ToString, UsuarioUbicacion.ToString, "", CStr(txtFormaPago.SelectedValue),
+            idFactClientes = FentabexToolsServiceClientInstance.Instancia.ProcesoNDParciales(id_cliente_ws, CInt(txtDocu.Text), 0, "0", "", "", UsuarioSucursal,
+                                                                                    UsuarioTerminal, UsuarioUbicacion, "", CStr(txtFormaPago.SelectedValue),
                                                                                       CStr(CBMotivosNC.SelectedValue), "", 0, "", "", 0D, txtobservacionNC.Text,
                                                                                       vindFactNueva, Nothing, ZonaHoraria, Usuario)
 
@@ -386,9 +386,9 @@ Partial Public Class frmNDCliente
                 txt_n_nc.Text = idFactClientes.ToString
 
                 ' These fields are what the same-user checks compare against before sending.
-                txtsucursal.Text = UsuarioSucursal.ToString()
-                txtterminal.Text = UsuarioTerminal.ToString()
-                txtubicacion.Text = UsuarioUbicacion.ToString()
+                txtsucursal.Text = UsuarioSucursal
+                txtterminal.Text = UsuarioTerminal
+                txtubicacion.Text = UsuarioUbicacion
 
                 ' Printing, email and sending stay off until the note is saved and emitted.
                 txtplazocredito.Enabled = False
