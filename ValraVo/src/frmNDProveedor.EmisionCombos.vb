@@ -78,7 +78,7 @@ Partial Public Class frmNDProveedor
 
                         ' The payment form is sent as the displayed text of txtFormaPago, not its
                         ' "Codigo" value. The reason is sent as the SelectedValue of CBMotivosNC.
-                        Dim verrorBDintNDP As Integer = FentabexToolsServiceClientInstance.Instancia.ProcesoNDProveedores(id_cliente_ws, vConsultaNCPV, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, txtFormaPago.Text, CBMotivosNC.SelectedValue, txtobservacionNC.Text, ZonaHoraria, Usuario)
+                        Dim verrorBDintNDP As Integer = FentabexToolsServiceClientInstance.Instancia.ProcesoNDProveedores(id_cliente_ws, vConsultaNCPV, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtFormaPago.Text, CBMotivosNC.SelectedValue, txtobservacionNC.Text, ZonaHoraria, Usuario)
 
                         ' The service result has three meanings. A negative value is a database
                         ' error, zero means the credit note already has a cancelling debit note,
@@ -143,7 +143,7 @@ Partial Public Class frmNDProveedor
 
                     ' "S" is passed so GuardarFacturaCompleta handles this as a new document.
                     vindFactNueva = "S"
-                    GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, txttipocambio.Text, txtobservacionNC.Text, vindFactNueva)
+                    GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, txttipocambio.Text, txtobservacionNC.Text, vindFactNueva)
 
                 End If
 
@@ -428,7 +428,7 @@ Partial Public Class frmNDProveedor
                 Else
 
 
-                    .EliminarNDPROVEEDORESTemporal(id_cliente_ws, txtDocu.Text, txt_n_nc.Text, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, Usuario, ZonaHoraria)
+                    .EliminarNDPROVEEDORESTemporal(id_cliente_ws, txtDocu.Text, txt_n_nc.Text, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, Usuario, ZonaHoraria)
                 End If
 
             End With

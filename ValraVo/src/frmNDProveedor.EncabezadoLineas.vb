@@ -158,7 +158,7 @@ Partial Public Class frmNDProveedor
         Try
 
             Dim id_facturaPV As Integer = objetoWS.ProcesoNDParcialesProveedores(id_cliente_ws, txtDocu.Text, 0, "0", "", "",
-                                                                 UsuarioSucursal.ToString(), UsuarioTerminal.ToString(), UsuarioUbicacion.ToString(), "",
+                                                                 UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, "",
                                        txtFormaPago.SelectedValue, CBMotivosNC.SelectedValue, "", 0, "", "", 0, txtobservacionNC.Text,
                                        vindFactNueva, Nothing, ZonaHoraria, Usuario)
             ' Order matters. Zero while the note is not yet new means the invoice already has a
@@ -177,9 +177,9 @@ Partial Public Class frmNDProveedor
 
                 grbdatoslinea.Enabled = True
                 txt_n_nc.Text = id_facturaPV.ToString()
-                txtsucursal.Text = UsuarioSucursal.ToString()
-                txtterminal.Text = UsuarioTerminal.ToString()
-                txtubicacion.Text = UsuarioUbicacion.ToString()
+                txtsucursal.Text = UsuarioSucursal
+                txtterminal.Text = UsuarioTerminal
+                txtubicacion.Text = UsuarioUbicacion
                 txtplazocredito.Enabled = False
                 btnImprimir.Enabled = False
                 btnenviaremail.Enabled = False
