@@ -685,7 +685,7 @@ Public Class frmNotaDebitoRecepcionCorreoVer
 
         ' The received note's number, kept for linking after the internal note exists.
         Dim consulNCRealPV = txt_n_nc.Text
-        Dim codigoNCRealPV As Integer = GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal.ToString(), UsuarioTerminal.ToString(), UsuarioUbicacion.ToString(), txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
+        Dim codigoNCRealPV As Integer = GuardarFacturaCompleta(txtDocu.Text, vverClaveHacienda, vcedulaTipo, vcedulaCliente, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtnombreCliente.Text, txtCondicionVenta.SelectedValue, txtplazocredito.SelectedValue, txtmedioPago.SelectedValue, txtmondeda.SelectedValue, CDec(txttipocambio.Text), txtobservacionNC.Text, vindFactNueva)
         If codigoNCRealPV = 0 Then
             Return
         End If
