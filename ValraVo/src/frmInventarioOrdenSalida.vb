@@ -93,7 +93,7 @@ Public Class frmInventarioOrdenSalida
         ' SelectedValue.ToString is called on each.
         validacion = True
         RspuestaValidacion = ""
-        If Trim(txtObservaciones.Text.ToString = "") Then
+        If Trim(txtObservaciones.Text = "") Then
             validacion = False
             RspuestaValidacion = "Indica el motivo del movimiento del producto"
         End If
@@ -127,12 +127,12 @@ Public Class frmInventarioOrdenSalida
     Private Sub ValidarCamposProductos()
         validacion = True
         RspuestaValidacion = ""
-        If Trim(txtcantidad.Text.ToString = "") Then
+        If Trim(txtcantidad.Text = "") Then
             validacion = False
             RspuestaValidacion = "Indica la cantidad de productos"
         End If
 
-        If Trim(txtcodigoPro.Text.ToString = "") Then
+        If Trim(txtcodigoPro.Text = "") Then
             validacion = False
             RspuestaValidacion = "Seleccionar un Codigo Para el Producto "
         End If
