@@ -77,7 +77,7 @@ Partial Public Class frmNDCliente
                 MsgBox("MENSAJE: Procesado Exitosamente")
                 ' This is set before the history refresh and before the email, because the email
                 ' passes it as the note identifier.
-                vIdNotaCredito = Me.txt_n_nc.Text.ToString
+                vIdNotaCredito = Me.txt_n_nc.Text
                 ' HistoricoPagosFactura sets vCorreoCliente from the invoice data, so it has to
                 ' run before the address list below is built. It also re-enables btnEmitir
                 ' whenever an amount is still pending, which is why btnEmitir is disabled again
