@@ -105,7 +105,7 @@ Partial Public Class frmNDClienteVer
                     CargarProductosNC(VariablesLocales.id_cliente_ws, CInt(txt_n_nc.Text))
                     txtcodpro.Focus()
                 Else
-                    MsgBox("MENSAJE:" + rspta.ToString, vbOKOnly)
+                    MsgBox("MENSAJE:" + rspta, vbOKOnly)
                 End If
 
             End If
@@ -232,7 +232,7 @@ Partial Public Class frmNDClienteVer
                     txtCantidad.Enabled = True
                     MsgBox("MENSAJE: Procesado Exitosamente", vbOKOnly)
                 Else
-                    MsgBox("MENSAJE:" + rspta.ToString, vbOKOnly)
+                    MsgBox("MENSAJE:" + rspta, vbOKOnly)
 
                 End If
 
