@@ -265,7 +265,7 @@ Partial Public Class frmNCCliente
         ' A key of "0" means there is no reference key, and the label stays hidden.
         If (vClaveReferencia <> "0") Then
             lblclavereferencia.Visible = True
-            lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferencia.ToString
+            lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferencia
         End If
         txtplazocredito.Enabled = False
         btnEmitir.Enabled = True
