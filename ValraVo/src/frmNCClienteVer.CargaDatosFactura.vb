@@ -303,7 +303,7 @@ Partial Public Class frmNCClienteVer
                     lblHacienda.Visible = True
                     lblHacienda.Text = "Clave: " + vClaveReferencia
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura
 
                 End If
 
@@ -327,7 +327,7 @@ Partial Public Class frmNCClienteVer
                     btEnviarHacienda.Enabled = True
 
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura
 
 
                 End If
