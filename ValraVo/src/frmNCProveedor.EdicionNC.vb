@@ -38,7 +38,7 @@ Partial Public Class frmNCProveedor
         ' A "0" key means there is no reference key, so the label stays hidden.
         If Not vClaveReferencia = "0" Then
             lblclavereferencia.Visible = True
-            lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferencia.ToString
+            lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferencia
         End If
 
         txtplazocredito.Enabled = False
