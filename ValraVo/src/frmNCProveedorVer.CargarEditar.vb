@@ -180,7 +180,7 @@ Partial Public Class frmNCProveedorVer
                     lblHacienda.Visible = True
                     lblHacienda.Text = "Clave: " + vClaveReferencia
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura
                 End If
             Else
                 If vClaveReferFactura = "0" Then
@@ -195,7 +195,7 @@ Partial Public Class frmNCProveedorVer
                     txtcopiaCorreo.ReadOnly = False
                     btEnviarHacienda.Enabled = True
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura
                 End If
 
             End If
