@@ -309,7 +309,7 @@ Partial Public Class frmNDCliente
         ' The text "0" means no reference key, so the label stays hidden.
         If vClaveReferencia <> "0" Then
             lblclavereferencia.Visible = True
-            lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferencia.ToString
+            lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferencia
         End If
 
         'preaparar pantalla
