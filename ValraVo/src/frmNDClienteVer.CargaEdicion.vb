@@ -359,7 +359,7 @@ Partial Public Class frmNDClienteVer
                     lblHacienda.Text = "Clave: " + vClaveReferencia
 
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura
 
                 End If
 
@@ -379,7 +379,7 @@ Partial Public Class frmNDClienteVer
                     txtcopiaCorreo.ReadOnly = False
                     btEnviarHacienda.Enabled = True
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" + vClaveReferFactura
 
                 End If
 
