@@ -250,7 +250,7 @@ Partial Public Class frmNDProveedor
             ' "0" means there is no referenced invoice key to show.
             If vClaveReferencia <> "0" Then
                 lblclavereferencia.Visible = True
-                lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferencia.ToString
+                lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferencia
             End If
             txtplazocredito.Enabled = False
             btnEmitir.Enabled = True
