@@ -306,7 +306,7 @@ Partial Public Class frmNDProveedoresVer
                     lblHacienda.Visible = True
                     lblHacienda.Text = "Clave: " & vClaveReferencia
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferFactura
 
                 End If
             Else
@@ -321,7 +321,7 @@ Partial Public Class frmNDProveedoresVer
                     txtcopiaCorreo.ReadOnly = False
                     btEnviarHacienda.Enabled = True
                     lblclavereferencia.Visible = True
-                    lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferFactura.ToString
+                    lblclavereferencia.Text = "Clave Ref Factura:" & vClaveReferFactura
 
                 End If
             End If
