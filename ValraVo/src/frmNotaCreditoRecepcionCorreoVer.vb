@@ -116,7 +116,7 @@ Public Class frmNotaCreditoRecepcionCorreoVer
         ' A key of "0" means there is no reference document, and the label stays hidden.
         If vClaveReferencia <> "0" Then
             lblclavereferencia.Visible = True
-            lblclavereferencia.Text = "Clave Ref Documento:" + vClaveReferencia.ToString
+            lblclavereferencia.Text = "Clave Ref Documento:" + vClaveReferencia
         End If
 
         txtplazocredito.Enabled = False
