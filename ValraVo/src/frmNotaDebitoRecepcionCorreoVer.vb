@@ -125,7 +125,7 @@ Public Class frmNotaDebitoRecepcionCorreoVer
         ' "0" means no reference key, and the label stays hidden.
         If vClaveReferencia <> "0" Then
             lblclavereferencia.Visible = True
-            lblclavereferencia.Text = "Clave Ref Documento:" + vClaveReferencia.ToString
+            lblclavereferencia.Text = "Clave Ref Documento:" + vClaveReferencia
         End If
         txtplazocredito.Enabled = False
         gruDatoscliente.Enabled = True
