@@ -14,11 +14,11 @@ Public Class frmLocalizaciones
     End Sub
 
     Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Call CargarCategorias(id_cliente_ws)
+        Call CargarLocalizaciones(id_cliente_ws)
     End Sub
 
 
-    Sub CargarCategorias(id_cliente_ws As Integer)
+    Sub CargarLocalizaciones(id_cliente_ws As Integer)
         ' Abrir las conexiones
         Dim disposableProxy = FentabexToolsServiceClientInstance.Instancia()
         ' Only timeouts, service faults and communication errors are handled; any other exception
