@@ -12,7 +12,7 @@ Public Class frmInventarioBode
     End Sub
 
     Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CargarCategorias(id_cliente_ws)
+        CargarProductos(id_cliente_ws)
         CargarUbicaciones()
 
         ' Only role "01" sees the totals. For other roles they are still loaded but hidden.
@@ -56,7 +56,7 @@ Public Class frmInventarioBode
             DGVCate.AlternatingRowsDefaultCellStyle.BackColor = colorDGSEG
         End If
     End Sub
-    Sub CargarCategorias(id_cliente_ws As Integer)
+    Sub CargarProductos(id_cliente_ws As Integer)
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim obj As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
