@@ -13,7 +13,7 @@ Public Class frmLocalizaciones
         Me.Hide()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmLocalizaciones_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call CargarLocalizaciones(id_cliente_ws)
     End Sub
 
@@ -24,10 +24,10 @@ Public Class frmLocalizaciones
         ' Only timeouts, service faults and communication errors are handled; any other exception
         ' leaves this method.
         Try
-            Dim wsImage = FentabexToolsServiceClientInstance.Instancia()
-            Dim TablaCat As New DataSet
-            TablaCat = wsImage.SelectLocalizacionPV(id_cliente_ws)
-            DGVCate.DataSource = TablaCat.Tables(0)
+            Dim wsLocalizaciones = FentabexToolsServiceClientInstance.Instancia()
+            Dim TablaLocalizaciones As New DataSet
+            TablaLocalizaciones = wsLocalizaciones.SelectLocalizacionPV(id_cliente_ws)
+            DGVCate.DataSource = TablaLocalizaciones.Tables(0)
 
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -84,11 +84,11 @@ Public Class frmLocalizaciones
         Try
 
 
-            Dim TablaCat As New DataSet
+            Dim TablaLocalizaciones As New DataSet
 
-            TablaCat = FentabexToolsServiceClientInstance.Instancia.SelectLocalizacionPVFiltro(id_cliente_ws, txtCategorias.Text)
+            TablaLocalizaciones = FentabexToolsServiceClientInstance.Instancia.SelectLocalizacionPVFiltro(id_cliente_ws, txtCategorias.Text)
 
-            DGVCate.DataSource = TablaCat.Tables(0)
+            DGVCate.DataSource = TablaLocalizaciones.Tables(0)
 
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
