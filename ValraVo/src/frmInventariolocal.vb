@@ -14,7 +14,7 @@ Public Class frmInventariolocal
         Me.Close()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmInventariolocal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarListado(id_cliente_ws)
         ' CargarListado runs for every role, so the totals are filled in even when the group is
         ' hidden.
