@@ -130,7 +130,7 @@ Public Class frmLocalizacionesES
     ''' <summary>
     ''' Every close, including after a failed save, returns to a new list form.
     ''' </summary>
-    Private Sub frmCategoriasES_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmLocalizacionesES_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Dim frmnuevo As New frmLocalizaciones
         frmnuevo.Show()
         Me.Hide()
