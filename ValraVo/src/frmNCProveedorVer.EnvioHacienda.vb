@@ -304,8 +304,7 @@ Partial Public Class frmNCProveedorVer
                     ' the company data check.
                     resu = validarCajaUsuario()
                     If resu = "CIERRE DIARIO" Then
-                        ' 4 is MsgBoxStyle.YesNo and 6 is MsgBoxResult.Yes.
-                        If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", 4) = 6 Then
+                        If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             Dim dfond As New frmCierreCajaUsuario
                             dfond.ShowDialog()
                             dfond.Dispose()
