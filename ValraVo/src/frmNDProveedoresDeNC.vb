@@ -185,13 +185,13 @@ Public Class frmNDProveedoresDeNC
             ' Uses the row of the current cell, which can differ from the highlighted selection.
             index_row = DGVEntradaSalida.CurrentCell.RowIndex
             Dim row_grid As DataGridViewRow = DGVEntradaSalida.Rows(index_row)
-            Dim AddEditVentas = New frmNDProveedor
+            Dim NotaDebito = New frmNDProveedor
             ' Cells are read by column index, not display order, so a user dragging columns does
             ' not change what is passed. The arguments go in the order 0, 2, 3, 4, 5, then 1 after
             ' the "NotaCredito" literal.
-            If AddEditVentas.CargarEditar(row_grid.Cells(0).Value, row_grid.Cells(2).Value, row_grid.Cells(3).Value, row_grid.Cells(4).Value, row_grid.Cells(5).Value, "NotaCredito", row_grid.Cells(1).Value) Then
-                AddEditVentas.Text = "Factura Compra - " & AddEditVentas.Text
-                AddEditVentas.ShowDialog()
+            If NotaDebito.CargarEditar(row_grid.Cells(0).Value, row_grid.Cells(2).Value, row_grid.Cells(3).Value, row_grid.Cells(4).Value, row_grid.Cells(5).Value, "NotaCredito", row_grid.Cells(1).Value) Then
+                NotaDebito.Text = "Factura Compra - " & NotaDebito.Text
+                NotaDebito.ShowDialog()
                 ' Reloads the unfiltered list, dropping any filters, only when CargarEditar
                 ' returned True and the dialog has closed.
                 CargarGrid(id_cliente_ws)
