@@ -139,40 +139,40 @@ Partial Public Class frmDividirCuentaFactura
         End If
 
         Dim codigoProducto = filasSeleccionadas(0).Cells(1).Value.ToString
-        ' Despite its name, filaProductoPadre here is the source row in DTFacturaNueva.
-        ' filaProductoNuevo is the matching destination row in DTFacturaPadre.
-        Dim filaProductoPadre = (From detalle In DTFacturaNueva Where detalle.Item("Código Producto") = codigoProducto Select detalle).ElementAt(0)
-        Dim filaProductoNuevo = (From detalle In DTFacturaPadre Where detalle.Item("Código Producto") = codigoProducto Select detalle)
+        ' filaProductoNuevo is the source row in DTFacturaNueva; filaProductoPadre is the matching
+        ' destination row in DTFacturaPadre.
+        Dim filaProductoNuevo = (From detalle In DTFacturaNueva Where detalle.Item("Código Producto") = codigoProducto Select detalle).ElementAt(0)
+        Dim filaProductoPadre = (From detalle In DTFacturaPadre Where detalle.Item("Código Producto") = codigoProducto Select detalle)
 
-        If filaProductoNuevo.Any Then
-            filaProductoNuevo.ElementAt(0).Item("Cantidad") = CDec(filaProductoNuevo.ElementAt(0).Item("Cantidad")) + CDec(filaProductoPadre.Item("Cantidad"))
+        If filaProductoPadre.Any Then
+            filaProductoPadre.ElementAt(0).Item("Cantidad") = CDec(filaProductoPadre.ElementAt(0).Item("Cantidad")) + CDec(filaProductoNuevo.Item("Cantidad"))
         Else
             Dim nuevaFila = DTFacturaPadre.NewRow()
-            nuevaFila.Item("TP") = filaProductoPadre.Item("TP")
-            nuevaFila.Item("Código Producto") = filaProductoPadre.Item("Código Producto")
-            nuevaFila.Item("Nombre Producto") = filaProductoPadre.Item("Nombre Producto")
-            nuevaFila.Item("Cantidad") = filaProductoPadre.Item("Cantidad")
-            nuevaFila.Item("Precio Unitario") = filaProductoPadre.Item("Precio Unitario")
-            nuevaFila.Item("Sub Total") = filaProductoPadre.Item("Sub Total")
-            nuevaFila.Item("Descuento") = filaProductoPadre.Item("Descuento")
-            nuevaFila.Item("Sub Total descuento") = filaProductoPadre.Item("Sub Total descuento")
-            nuevaFila.Item("Impuestos") = filaProductoPadre.Item("Impuestos")
-            nuevaFila.Item("Total Linea") = filaProductoPadre.Item("Total Linea")
-            nuevaFila.Item("IsExonerado") = filaProductoPadre.Item("IsExonerado")
-            nuevaFila.Item("Enoneracion Impuesto Activo") = filaProductoPadre.Item("Enoneracion Impuesto Activo")
-            nuevaFila.Item("Codigo Tipo Exoneracion") = filaProductoPadre.Item("Codigo Tipo Exoneracion")
-            nuevaFila.Item("Codigo Autorizacion Exoneracion") = filaProductoPadre.Item("Codigo Autorizacion Exoneracion")
-            nuevaFila.Item("Institucion Exoneracion") = filaProductoPadre.Item("Institucion Exoneracion")
-            nuevaFila.Item("Porcentaje Exoneracion") = filaProductoPadre.Item("Porcentaje Exoneracion")
-            nuevaFila.Item("Descuento Producto") = filaProductoPadre.Item("Descuento Producto")
-            nuevaFila.Item("Descuento Factura") = filaProductoPadre.Item("Descuento Factura")
-            nuevaFila.Item("Precio Ingresado") = filaProductoPadre.Item("Precio Ingresado")
+            nuevaFila.Item("TP") = filaProductoNuevo.Item("TP")
+            nuevaFila.Item("Código Producto") = filaProductoNuevo.Item("Código Producto")
+            nuevaFila.Item("Nombre Producto") = filaProductoNuevo.Item("Nombre Producto")
+            nuevaFila.Item("Cantidad") = filaProductoNuevo.Item("Cantidad")
+            nuevaFila.Item("Precio Unitario") = filaProductoNuevo.Item("Precio Unitario")
+            nuevaFila.Item("Sub Total") = filaProductoNuevo.Item("Sub Total")
+            nuevaFila.Item("Descuento") = filaProductoNuevo.Item("Descuento")
+            nuevaFila.Item("Sub Total descuento") = filaProductoNuevo.Item("Sub Total descuento")
+            nuevaFila.Item("Impuestos") = filaProductoNuevo.Item("Impuestos")
+            nuevaFila.Item("Total Linea") = filaProductoNuevo.Item("Total Linea")
+            nuevaFila.Item("IsExonerado") = filaProductoNuevo.Item("IsExonerado")
+            nuevaFila.Item("Enoneracion Impuesto Activo") = filaProductoNuevo.Item("Enoneracion Impuesto Activo")
+            nuevaFila.Item("Codigo Tipo Exoneracion") = filaProductoNuevo.Item("Codigo Tipo Exoneracion")
+            nuevaFila.Item("Codigo Autorizacion Exoneracion") = filaProductoNuevo.Item("Codigo Autorizacion Exoneracion")
+            nuevaFila.Item("Institucion Exoneracion") = filaProductoNuevo.Item("Institucion Exoneracion")
+            nuevaFila.Item("Porcentaje Exoneracion") = filaProductoNuevo.Item("Porcentaje Exoneracion")
+            nuevaFila.Item("Descuento Producto") = filaProductoNuevo.Item("Descuento Producto")
+            nuevaFila.Item("Descuento Factura") = filaProductoNuevo.Item("Descuento Factura")
+            nuevaFila.Item("Precio Ingresado") = filaProductoNuevo.Item("Precio Ingresado")
             DTFacturaPadre.Rows.Add(nuevaFila)
         End If
 
         ' The source row leaves DTFacturaNueva whatever its quantity, after that quantity has been
         ' merged into DTFacturaPadre.
-        DTFacturaNueva.Rows.Remove(filaProductoPadre)
+        DTFacturaNueva.Rows.Remove(filaProductoNuevo)
         DGVFacturaPadre.DataSource = DTFacturaPadre
         DGVFacturaNueva.DataSource = DTFacturaNueva
         tbxCantidadManual.Text = ""
@@ -206,43 +206,42 @@ Partial Public Class frmDividirCuentaFactura
         End If
 
         Dim codigoProducto = filasSeleccionadas(0).Cells(1).Value.ToString
-        ' Names are reversed as in the whole-line return: filaProductoPadre is the source row in
-        ' DTFacturaNueva.
-        Dim filaProductoPadre = (From detalle In DTFacturaNueva Where detalle.Item("Código Producto") = codigoProducto Select detalle).ElementAt(0)
-        Dim filaProductoNuevo = (From detalle In DTFacturaPadre Where detalle.Item("Código Producto") = codigoProducto Select detalle)
+        ' As in the whole-line return, filaProductoNuevo is the source row in DTFacturaNueva.
+        Dim filaProductoNuevo = (From detalle In DTFacturaNueva Where detalle.Item("Código Producto") = codigoProducto Select detalle).ElementAt(0)
+        Dim filaProductoPadre = (From detalle In DTFacturaPadre Where detalle.Item("Código Producto") = codigoProducto Select detalle)
 
-        If filaProductoNuevo.Any Then
-            filaProductoNuevo.ElementAt(0).Item("Cantidad") = CDec(filaProductoNuevo.ElementAt(0).Item("Cantidad")) + 1
+        If filaProductoPadre.Any Then
+            filaProductoPadre.ElementAt(0).Item("Cantidad") = CDec(filaProductoPadre.ElementAt(0).Item("Cantidad")) + 1
         Else
             Dim nuevaFila = DTFacturaPadre.NewRow()
-            nuevaFila.Item("TP") = filaProductoPadre.Item("TP")
-            nuevaFila.Item("Código Producto") = filaProductoPadre.Item("Código Producto")
-            nuevaFila.Item("Nombre Producto") = filaProductoPadre.Item("Nombre Producto")
+            nuevaFila.Item("TP") = filaProductoNuevo.Item("TP")
+            nuevaFila.Item("Código Producto") = filaProductoNuevo.Item("Código Producto")
+            nuevaFila.Item("Nombre Producto") = filaProductoNuevo.Item("Nombre Producto")
             nuevaFila.Item("Cantidad") = 1
-            nuevaFila.Item("Precio Unitario") = filaProductoPadre.Item("Precio Unitario")
-            nuevaFila.Item("Sub Total") = filaProductoPadre.Item("Sub Total")
-            nuevaFila.Item("Descuento") = filaProductoPadre.Item("Descuento")
-            nuevaFila.Item("Sub Total descuento") = filaProductoPadre.Item("Sub Total descuento")
-            nuevaFila.Item("Impuestos") = filaProductoPadre.Item("Impuestos")
-            nuevaFila.Item("Total Linea") = filaProductoPadre.Item("Total Linea")
-            nuevaFila.Item("IsExonerado") = filaProductoPadre.Item("IsExonerado")
-            nuevaFila.Item("Enoneracion Impuesto Activo") = filaProductoPadre.Item("Enoneracion Impuesto Activo")
-            nuevaFila.Item("Codigo Tipo Exoneracion") = filaProductoPadre.Item("Codigo Tipo Exoneracion")
-            nuevaFila.Item("Codigo Autorizacion Exoneracion") = filaProductoPadre.Item("Codigo Autorizacion Exoneracion")
-            nuevaFila.Item("Institucion Exoneracion") = filaProductoPadre.Item("Institucion Exoneracion")
-            nuevaFila.Item("Porcentaje Exoneracion") = filaProductoPadre.Item("Porcentaje Exoneracion")
-            nuevaFila.Item("Descuento Producto") = filaProductoPadre.Item("Descuento Producto")
-            nuevaFila.Item("Descuento Factura") = filaProductoPadre.Item("Descuento Factura")
-            nuevaFila.Item("Precio Ingresado") = filaProductoPadre.Item("Precio Ingresado")
+            nuevaFila.Item("Precio Unitario") = filaProductoNuevo.Item("Precio Unitario")
+            nuevaFila.Item("Sub Total") = filaProductoNuevo.Item("Sub Total")
+            nuevaFila.Item("Descuento") = filaProductoNuevo.Item("Descuento")
+            nuevaFila.Item("Sub Total descuento") = filaProductoNuevo.Item("Sub Total descuento")
+            nuevaFila.Item("Impuestos") = filaProductoNuevo.Item("Impuestos")
+            nuevaFila.Item("Total Linea") = filaProductoNuevo.Item("Total Linea")
+            nuevaFila.Item("IsExonerado") = filaProductoNuevo.Item("IsExonerado")
+            nuevaFila.Item("Enoneracion Impuesto Activo") = filaProductoNuevo.Item("Enoneracion Impuesto Activo")
+            nuevaFila.Item("Codigo Tipo Exoneracion") = filaProductoNuevo.Item("Codigo Tipo Exoneracion")
+            nuevaFila.Item("Codigo Autorizacion Exoneracion") = filaProductoNuevo.Item("Codigo Autorizacion Exoneracion")
+            nuevaFila.Item("Institucion Exoneracion") = filaProductoNuevo.Item("Institucion Exoneracion")
+            nuevaFila.Item("Porcentaje Exoneracion") = filaProductoNuevo.Item("Porcentaje Exoneracion")
+            nuevaFila.Item("Descuento Producto") = filaProductoNuevo.Item("Descuento Producto")
+            nuevaFila.Item("Descuento Factura") = filaProductoNuevo.Item("Descuento Factura")
+            nuevaFila.Item("Precio Ingresado") = filaProductoNuevo.Item("Precio Ingresado")
 
             DTFacturaPadre.Rows.Add(nuevaFila)
         End If
 
         ' A row whose quantity reaches exactly 0 is dropped from DTFacturaNueva. A fractional
         ' remainder stays.
-        filaProductoPadre.Item("Cantidad") = CDec(filaProductoPadre.Item("Cantidad")) - 1
-        If CDec(filaProductoPadre.Item("Cantidad")) = 0 Then
-            DTFacturaNueva.Rows.Remove(filaProductoPadre)
+        filaProductoNuevo.Item("Cantidad") = CDec(filaProductoNuevo.Item("Cantidad")) - 1
+        If CDec(filaProductoNuevo.Item("Cantidad")) = 0 Then
+            DTFacturaNueva.Rows.Remove(filaProductoNuevo)
         End If
         DGVFacturaPadre.DataSource = DTFacturaPadre
         DGVFacturaNueva.DataSource = DTFacturaNueva
