@@ -162,7 +162,7 @@ Public Class frmDocumentosRecibidosCorreo
     End Try
   End Sub
 
-  Private Sub btnEnviarCorreoFactura_Click(sender As Object, e As EventArgs) Handles btnVerConvertirFactura.Click
+  Private Sub btnVerConvertirFactura_Click(sender As Object, e As EventArgs) Handles btnVerConvertirFactura.Click
     ' With no rows there is no current cell, so nothing is opened.
     If dgvFacturasTiquetes.RowCount <> 0 Then
       Dim fila_seleccionada As Integer = dgvFacturasTiquetes.CurrentCell.RowIndex
