@@ -267,7 +267,7 @@ Public Class frmConfiguracionRecepcionDocumentosCorreo
         End If
     End Function
 
-    Private Sub GVCorreos_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVCorreos.CellClick
+    Private Sub DGVCorreos_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVCorreos.CellClick
         If DGVCorreos.CurrentCell Is Nothing Then Return
         Dim currentRowCorreos As Integer
         Dim selectedRowCorreos As DataGridViewRow
@@ -327,7 +327,7 @@ Public Class frmConfiguracionRecepcionDocumentosCorreo
 
     End Sub
 
-    Private Sub DGVProductosHomologacion_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVProductosNoHomologados.CellDoubleClick
+    Private Sub DGVProductosNoHomologados_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVProductosNoHomologados.CellDoubleClick
         If DGVProductosNoHomologados.RowCount <> 0 Then
             Dim currentRow As Integer
             Dim selectedRow As DataGridViewRow
