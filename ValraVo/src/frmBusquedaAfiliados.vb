@@ -187,7 +187,7 @@ Public Class frmBusquedaAfiliados
 
     End Sub
 
-    Private Sub DGVCate_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVAfiliados.CellDoubleClick
+    Private Sub DGVAfiliados_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVAfiliados.CellDoubleClick
         btn_elegir_abajo_Click(sender, e)
     End Sub
 

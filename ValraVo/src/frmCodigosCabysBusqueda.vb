@@ -46,7 +46,7 @@ Public Class frmCodigosCabysBusqueda
 
     End Sub
 
-    Private Sub DGVCate_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCodigosCabys.CellDoubleClick
+    Private Sub dgvCodigosCabys_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCodigosCabys.CellDoubleClick
         btn_elegir_abajo_Click(sender, e)
     End Sub
 
