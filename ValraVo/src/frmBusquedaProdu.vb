@@ -51,7 +51,7 @@ Public Class frmBusquedaProdu
         End Try
     End Sub
 
-    Private Sub btn_buscar_Click(sender As Object, e As EventArgs) Handles btn_elegir_arriba.Click
+    Private Sub btn_elegir_arriba_Click(sender As Object, e As EventArgs) Handles btn_elegir_arriba.Click
         btn_elegir_abajo_Click(sender, e)
     End Sub
 
