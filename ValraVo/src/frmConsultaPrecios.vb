@@ -180,8 +180,8 @@ Public Class frmConsultaPrecios
             ' When the currency list is empty, no rate is requested and txttipocambio keeps its
             ' previous text.
             If (Not txtmondeda.Items.Count = 0) Then
-                Dim jkl As String = CStr(txtmondeda.SelectedValue)
-                Ds_forma = ws.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, jkl.ToString)
+                Dim codigoMoneda As String = CStr(txtmondeda.SelectedValue)
+                Ds_forma = ws.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, codigoMoneda.ToString)
                 ' Only the first row's "tarifa" is used. Writing it triggers
                 ' txttipocambio_TextChanged.
                 If Ds_forma.Tables(0).Rows.Count > 0 Then
