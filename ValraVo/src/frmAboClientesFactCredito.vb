@@ -191,14 +191,14 @@ Public Class frmAboClientesFactCredito
         If DGVEntradaSalida.RowCount <> 0 Then
 
             Dim indexRow As Integer
-            Dim Galleta As DataGridViewRow
+            Dim filaSeleccionada As DataGridViewRow
 
             indexRow = DGVEntradaSalida.CurrentCell.RowIndex
-            Galleta = DGVEntradaSalida.Rows(indexRow)
+            filaSeleccionada = DGVEntradaSalida.Rows(indexRow)
 
             Dim frm As New frmFacturaVentaVer
 
-            frm.CargarEditar(Galleta.Cells(0).Value, Galleta.Cells(2).Value, Galleta.Cells(3).Value, Galleta.Cells(4).Value)
+            frm.CargarEditar(filaSeleccionada.Cells(0).Value, filaSeleccionada.Cells(2).Value, filaSeleccionada.Cells(3).Value, filaSeleccionada.Cells(4).Value)
 
             frm.ShowDialog()
 
