@@ -3,9 +3,9 @@ Public Class frmCategorias
     Private Sub AñadirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AñadirToolStripMenuItem.Click
 
 
-        Dim jj As frmCategoriasES = New frmCategoriasES()
+        Dim frmNuevo As frmCategoriasES = New frmCategoriasES()
         Me.Hide()
-        jj.Show()
+        frmNuevo.Show()
     End Sub
 
     Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
@@ -65,13 +65,13 @@ Public Class frmCategorias
             Dim record As DataGridViewRow = DGVCate.Rows(fila)
 
 
-            Dim lk As New frmCategoriasES
+            Dim frmEditar As New frmCategoriasES
             ' Cells are read by column index, so the first five columns returned by the service
             ' must be in the order CargarEditar expects. A user dragging columns changes only
             ' their display order.
-            lk.CargarEditar(record.Cells(0).Value, record.Cells(1).Value, record.Cells(2).Value, record.Cells(3).Value, record.Cells(4).Value)
+            frmEditar.CargarEditar(record.Cells(0).Value, record.Cells(1).Value, record.Cells(2).Value, record.Cells(3).Value, record.Cells(4).Value)
             Me.Hide()
-            lk.Show()
+            frmEditar.Show()
 
         End If
     End Sub
