@@ -26,10 +26,10 @@ Public Class frmBusquedaActividadEconomica
         Dim AbortConnection As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ClienteFentabex As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim Categs As New DataSet
+            Dim dsActividades As New DataSet
 
-            Categs = ClienteFentabex.SelectTiposActividades()
-            DGVActividades.DataSource = Categs.Tables(0)
+            dsActividades = ClienteFentabex.SelectTiposActividades()
+            DGVActividades.DataSource = dsActividades.Tables(0)
             DGVActividades.RowsDefaultCellStyle.BackColor = colorDGPRI
             DGVActividades.AlternatingRowsDefaultCellStyle.BackColor = colorDGPRI
         Catch et As System.TimeoutException
@@ -83,10 +83,10 @@ Public Class frmBusquedaActividadEconomica
         If Asc(e.KeyChar) = 13 Then
             Dim AbortConnection As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Try
-                Dim Categs As New DataSet
-                Categs = FentabexToolsServiceClientInstance.Instancia.SelectTiposActividadesFiltros(tbxBusqueda.Text)
+                Dim dsActividades As New DataSet
+                dsActividades = FentabexToolsServiceClientInstance.Instancia.SelectTiposActividadesFiltros(tbxBusqueda.Text)
 
-                DGVActividades.DataSource = Categs.Tables(0)
+                DGVActividades.DataSource = dsActividades.Tables(0)
                 DGVActividades.RowsDefaultCellStyle.BackColor = colorDGPRI
                 DGVActividades.AlternatingRowsDefaultCellStyle.BackColor = colorDGPRI
 
