@@ -189,11 +189,11 @@ Partial Public Class frmConfiguracionesVarias
             ' The localization text becomes a path segment of the product URL, for example base +
             ' "TiendaVirtual/Productos/" + localization + "/" + store location. Only the first
             ' space-separated word of the currency text is sent.
-            Dim inslaprovList = FentabexToolsServiceClientInstance.Instancia.SincronizarPrductosTiendasEnRedes(VariablesLocales.id_cliente_ws, txt_localizacion_virtual.Text, txtcatalogoID.Text, txttokenFacebook.Text, txtidentificadorApp.Text, txtclaveSecretaApp.Text, fechavencetoken, "AGREGAR", urlBaseWebTiendaVirtual + "TiendaVirtual/Productos/" + txt_localizacion_virtual.Text + "/" + cblocalizacionTienda.Text, cblocalizacionTienda.Text, Split(txtmondeda.Text, " ")(0), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+            Dim resultadoSincronizacion = FentabexToolsServiceClientInstance.Instancia.SincronizarPrductosTiendasEnRedes(VariablesLocales.id_cliente_ws, txt_localizacion_virtual.Text, txtcatalogoID.Text, txttokenFacebook.Text, txtidentificadorApp.Text, txtclaveSecretaApp.Text, fechavencetoken, "AGREGAR", urlBaseWebTiendaVirtual + "TiendaVirtual/Productos/" + txt_localizacion_virtual.Text + "/" + cblocalizacionTienda.Text, cblocalizacionTienda.Text, Split(txtmondeda.Text, " ")(0), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             ' Success means the reply equals this exact string. Any other text, including an empty
             ' one, is shown as an error.
-            If inslaprovList <> "Transacción Exitosa DB" Then
-                MsgBox("ERROR: " + inslaprovList)
+            If resultadoSincronizacion <> "Transacción Exitosa DB" Then
+                MsgBox("ERROR: " + resultadoSincronizacion)
             Else
                 MsgBox("MENSAJE: Procesado Exitosamente")
                 txt_localizacion_virtual.Text = ""
@@ -263,9 +263,9 @@ Partial Public Class frmConfiguracionesVarias
 
             ' Removal sends the store URL box, an empty store location and the full currency text,
             ' unlike the add call.
-            Dim inslaprovList = FentabexToolsServiceClientInstance.Instancia.SincronizarPrductosTiendasEnRedes(VariablesLocales.id_cliente_ws, txt_localizacion_virtual.Text, txtcatalogoID.Text, txttokenFacebook.Text, txtidentificadorApp.Text, txtclaveSecretaApp.Text, fechavencetoken, "ELIMINAR", txt_url_tienda.Text, "", txtmondeda.Text, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
-            If inslaprovList <> "Transacción Exitosa DB" Then
-                MsgBox("ERROR: " + inslaprovList)
+            Dim resultadoSincronizacion = FentabexToolsServiceClientInstance.Instancia.SincronizarPrductosTiendasEnRedes(VariablesLocales.id_cliente_ws, txt_localizacion_virtual.Text, txtcatalogoID.Text, txttokenFacebook.Text, txtidentificadorApp.Text, txtclaveSecretaApp.Text, fechavencetoken, "ELIMINAR", txt_url_tienda.Text, "", txtmondeda.Text, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+            If resultadoSincronizacion <> "Transacción Exitosa DB" Then
+                MsgBox("ERROR: " + resultadoSincronizacion)
             Else
                 MsgBox("MENSAJE: Procesado Exitosamente")
                 txt_localizacion_virtual.Text = ""
