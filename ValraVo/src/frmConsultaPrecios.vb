@@ -12,18 +12,18 @@ Public Class frmConsultaPrecios
     Dim vcedulaTipo As String = ""
     Dim vLocalizacion As String = ""
     Dim vindFactNueva As String = "N"
-    Dim validacion As Boolean = Boolean.Parse("True")
+    Dim validacion As Boolean = True
     Dim RspuestaValidacion As String = ""
 
-    Dim validacionPro As Boolean = Boolean.Parse("True")
+    Dim validacionPro As Boolean = True
     Dim RspuestaValidacionPro As String = ""
-    Dim PagoguardadoP As Boolean = Boolean.Parse("False")
-    Dim montoPendienteNuevo As Decimal = Decimal.Parse("0")
+    Dim PagoguardadoP As Boolean = False
+    Dim montoPendienteNuevo As Decimal = 0
 
     Dim TextToPrint As String
-    Dim vLimiteAfiliado As Decimal = Decimal.Parse("0")
-    Dim vSaldoAfiliado As Decimal = Decimal.Parse("0")
-    Dim vDiasAfiliado As Short = Short.Parse("0")
+    Dim vLimiteAfiliado As Decimal = 0
+    Dim vSaldoAfiliado As Decimal = 0
+    Dim vDiasAfiliado As Short = 0
     Dim vAfiliado As Boolean = False
     Dim vCodigoAfiliado As String = String.Empty
     Dim vCorreoCliente As String = String.Empty
