@@ -354,27 +354,27 @@ Public Class frmDGTAceptados
                 ' An unbound checkbox cell that was never clicked has Value Nothing, and
                 ' CBool(Nothing) is False, so untouched rows are skipped.
                 If CBool(DirectCast(row.Cells("chkBxSelect"), DataGridViewCheckBoxCell).Value) Then
-                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPV").Value, "04", row.Cells("clave").Value, row.Cells("num_consecutivo").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPV").Value, ConstTiquete, row.Cells("clave").Value, row.Cells("num_consecutivo").Value, id_cliente_ws, Usuario, ZonaHoraria)
                 End If
             Next
             For Each row As DataGridViewRow In dgvFacturas.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectFacturas"), DataGridViewCheckBoxCell).Value) Then
-                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVFacturas").Value, "01", row.Cells("claveFacturas").Value, row.Cells("num_consecutivoFacturas").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVFacturas").Value, ConstFactura, row.Cells("claveFacturas").Value, row.Cells("num_consecutivoFacturas").Value, id_cliente_ws, Usuario, ZonaHoraria)
                 End If
             Next
             For Each row As DataGridViewRow In dtgNotas.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectNotas"), DataGridViewCheckBoxCell).Value) Then
-                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVNotas").Value, "03", row.Cells("claveNotas").Value, row.Cells("num_consecutivoNotas").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVNotas").Value, ConstNotaCredito, row.Cells("claveNotas").Value, row.Cells("num_consecutivoNotas").Value, id_cliente_ws, Usuario, ZonaHoraria)
                 End If
             Next
             For Each row As DataGridViewRow In dtgFacturasCompra.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectFacturasCompra"), DataGridViewCheckBoxCell).Value) Then
-                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVFacturasCompra").Value, "08", row.Cells("claveFacturasCompra").Value, row.Cells("num_consecutivoFacturasCompra").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVFacturasCompra").Value, ConstFacturaCompra, row.Cells("claveFacturasCompra").Value, row.Cells("num_consecutivoFacturasCompra").Value, id_cliente_ws, Usuario, ZonaHoraria)
                 End If
             Next
             For Each row As DataGridViewRow In dtgNotasDebito.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectNotasDebito"), DataGridViewCheckBoxCell).Value) Then
-                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVNotasDebito").Value, "02", row.Cells("claveNotasDebito").Value, row.Cells("num_consecutivoNotasDebito").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    wcfwolk.ConsultarEstadoDocumentoHacienda(row.Cells("id_documentoPVNotasDebito").Value, ConstNotaDebito, row.Cells("claveNotasDebito").Value, row.Cells("num_consecutivoNotasDebito").Value, id_cliente_ws, Usuario, ZonaHoraria)
                 End If
             Next
             ' The reload runs only after every selected row has been queried, so the grids show
@@ -1017,7 +1017,7 @@ Public Class frmDGTAceptados
                         ' Sends with status "ACEPTADO", since this screen lists only accepted
                         ' documents. The row's stored XML, the authority's response XML, sequence
                         ' number, UTC date and key go with it.
-                        enviado = wcfwolk.EnviarCorreo("01", correoReceptor, row.Cells("id_documentoPVFacturas").Value, row.Cells("xml_documentoFacturas").Value, row.Cells("xml_respuesta_haciendaFacturas").Value, row.Cells("num_consecutivoFacturas").Value, row.Cells("fecha_utc_facturas").Value, "ACEPTADO", row.Cells("claveFacturas").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
+                        enviado = wcfwolk.EnviarCorreo(ConstFactura, correoReceptor, row.Cells("id_documentoPVFacturas").Value, row.Cells("xml_documentoFacturas").Value, row.Cells("xml_respuesta_haciendaFacturas").Value, row.Cells("num_consecutivoFacturas").Value, row.Cells("fecha_utc_facturas").Value, "ACEPTADO", row.Cells("claveFacturas").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
                         If enviado = False Then
                             mostrarMensajeError = True
                             mensajeError = mensajeError & row.Cells("num_consecutivoFacturas").Value & Environment.NewLine
@@ -1060,7 +1060,7 @@ Public Class frmDGTAceptados
                     If IsDBNull(drEmisorReceptor.Rows(0)("correos_factura")) = False Then
                         correoReceptor = drEmisorReceptor.Rows(0)("correos_factura")
                         Dim enviado As Boolean
-                        enviado = wcfwolk.EnviarCorreo("03", correoReceptor, row.Cells("id_documentoPVNotas").Value, row.Cells("xml_documentoNotas").Value, row.Cells("xml_respuesta_haciendaNotas").Value, row.Cells("num_consecutivoNotas").Value, row.Cells("fecha_utc_nc").Value, "ACEPTADO", row.Cells("claveNotas").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
+                        enviado = wcfwolk.EnviarCorreo(ConstNotaCredito, correoReceptor, row.Cells("id_documentoPVNotas").Value, row.Cells("xml_documentoNotas").Value, row.Cells("xml_respuesta_haciendaNotas").Value, row.Cells("num_consecutivoNotas").Value, row.Cells("fecha_utc_nc").Value, "ACEPTADO", row.Cells("claveNotas").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
                         If enviado = False Then
                             mostrarMensajeError = True
                             mensajeError = mensajeError & row.Cells("num_consecutivoNotas").Value & Environment.NewLine
@@ -1098,7 +1098,7 @@ Public Class frmDGTAceptados
                     If IsDBNull(drEmisorReceptor.Rows(0)("correos_factura")) = False Then
                         correoReceptor = drEmisorReceptor.Rows(0)("correos_factura")
                         Dim enviado As Boolean
-                        enviado = wcfwolk.EnviarCorreo("02", correoReceptor, row.Cells("id_documentoPVNotasDebito").Value, row.Cells("xml_documentoNotasDebito").Value, row.Cells("xml_respuesta_haciendaNotasDebito").Value, row.Cells("num_consecutivoNotasDebito").Value, row.Cells("fecha_utc_nd").Value, "ACEPTADO", row.Cells("claveNotasDebito").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
+                        enviado = wcfwolk.EnviarCorreo(ConstNotaDebito, correoReceptor, row.Cells("id_documentoPVNotasDebito").Value, row.Cells("xml_documentoNotasDebito").Value, row.Cells("xml_respuesta_haciendaNotasDebito").Value, row.Cells("num_consecutivoNotasDebito").Value, row.Cells("fecha_utc_nd").Value, "ACEPTADO", row.Cells("claveNotasDebito").Value, dtDatosCliente, drEmisorReceptor.Rows(0)("nombre_receptor"), id_cliente_ws, Usuario, ZonaHoraria)
                         If enviado = False Then
                             mostrarMensajeError = True
                             mensajeError = mensajeError & row.Cells("num_consecutivoNotasDebito").Value & Environment.NewLine

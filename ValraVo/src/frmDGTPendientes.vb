@@ -466,32 +466,32 @@ Public Class frmDGTPendientes
                 ' A checkbox cell with no value holds Nothing, and CBool(Nothing) is False, so
                 ' unset rows are skipped.
                 If CBool(DirectCast(row.Cells("chkBxSelect"), DataGridViewCheckBoxCell).Value) Then
-                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPV").Value), "04", CStr(row.Cells("clave").Value), CStr(row.Cells("num_consecutivo").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPV").Value), ConstTiquete, CStr(row.Cells("clave").Value), CStr(row.Cells("num_consecutivo").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 End If
             Next
 
             ' Each grid uses its own suffixed column names, matching the Name set in the designer.
             For Each row As DataGridViewRow In dgvFacturas.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectFacturas"), DataGridViewCheckBoxCell).Value) Then
-                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVFacturas").Value), "01", CStr(row.Cells("claveFacturas").Value), CStr(row.Cells("num_consecutivoFacturas").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVFacturas").Value), ConstFactura, CStr(row.Cells("claveFacturas").Value), CStr(row.Cells("num_consecutivoFacturas").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 End If
             Next
 
             For Each row As DataGridViewRow In dtgNotas.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectNotas"), DataGridViewCheckBoxCell).Value) Then
-                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVNotas").Value), "03", CStr(row.Cells("claveNotas").Value), CStr(row.Cells("num_consecutivoNotas").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVNotas").Value), ConstNotaCredito, CStr(row.Cells("claveNotas").Value), CStr(row.Cells("num_consecutivoNotas").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 End If
             Next
 
             For Each row As DataGridViewRow In dtgFacturasCompra.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectFacturasCompra"), DataGridViewCheckBoxCell).Value) Then
-                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVFacturasCompra").Value), "08", CStr(row.Cells("claveFacturasCompra").Value), CStr(row.Cells("num_consecutivoFacturasCompra").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVFacturasCompra").Value), ConstFacturaCompra, CStr(row.Cells("claveFacturasCompra").Value), CStr(row.Cells("num_consecutivoFacturasCompra").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 End If
             Next
 
             For Each row As DataGridViewRow In dtgNotasDebito.Rows
                 If CBool(DirectCast(row.Cells("chkBxSelectNotasDebito"), DataGridViewCheckBoxCell).Value) Then
-                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVNotasDebito").Value), "02", CStr(row.Cells("claveNotasDebito").Value), CStr(row.Cells("num_consecutivoNotasDebito").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                    cliente_ws.ConsultarEstadoDocumentoHacienda(CStr(row.Cells("id_documentoPVNotasDebito").Value), ConstNotaDebito, CStr(row.Cells("claveNotasDebito").Value), CStr(row.Cells("num_consecutivoNotasDebito").Value), VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 End If
             Next
 

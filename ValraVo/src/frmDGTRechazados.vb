@@ -442,7 +442,7 @@ Public Class frmDGTRechazados
                     ' Each checked row is sent with the type code tied to its grid: "04" tickets,
                     ' "01" invoices, "03" credit notes, "02" debit notes, "08" purchase invoices.
                     ' Cells are looked up by the designer column Names.
-                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPV").Value, "04", dtgRow.Cells("clave").Value, dtgRow.Cells("num_consecutivo").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPV").Value, ConstTiquete, dtgRow.Cells("clave").Value, dtgRow.Cells("num_consecutivo").Value, id_cliente_ws, Usuario, ZonaHoraria)
 
                 End If
 
@@ -452,7 +452,7 @@ Public Class frmDGTRechazados
 
                 If DirectCast(dtgRow.Cells("chkBxSelectFacturas"), DataGridViewCheckBoxCell).Value Then
 
-                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVFacturas").Value, "01", dtgRow.Cells("claveFacturas").Value, dtgRow.Cells("num_consecutivoFacturas").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVFacturas").Value, ConstFactura, dtgRow.Cells("claveFacturas").Value, dtgRow.Cells("num_consecutivoFacturas").Value, id_cliente_ws, Usuario, ZonaHoraria)
 
                 End If
 
@@ -462,7 +462,7 @@ Public Class frmDGTRechazados
 
                 If DirectCast(dtgRow.Cells("chkBxSelectNotas"), DataGridViewCheckBoxCell).Value Then
 
-                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVNotas").Value, "03", dtgRow.Cells("claveNotas").Value, dtgRow.Cells("num_consecutivoNotas").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVNotas").Value, ConstNotaCredito, dtgRow.Cells("claveNotas").Value, dtgRow.Cells("num_consecutivoNotas").Value, id_cliente_ws, Usuario, ZonaHoraria)
 
                 End If
 
@@ -472,7 +472,7 @@ Public Class frmDGTRechazados
 
                 If DirectCast(dtgRow.Cells("chkBxSelectNotasDebito"), DataGridViewCheckBoxCell).Value Then
 
-                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVNotasDebito").Value, "02", dtgRow.Cells("claveNotasDebito").Value, dtgRow.Cells("num_consecutivoNotasDebito").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVNotasDebito").Value, ConstNotaDebito, dtgRow.Cells("claveNotasDebito").Value, dtgRow.Cells("num_consecutivoNotasDebito").Value, id_cliente_ws, Usuario, ZonaHoraria)
 
                 End If
 
@@ -482,7 +482,7 @@ Public Class frmDGTRechazados
 
                 If DirectCast(dtgRow.Cells("chkBxSelectFacturasCompra"), DataGridViewCheckBoxCell).Value Then
 
-                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVFacturasCompra").Value, "08", dtgRow.Cells("claveFacturasCompra").Value, dtgRow.Cells("num_consecutivoFacturasCompra").Value, id_cliente_ws, Usuario, ZonaHoraria)
+                    client.ConsultarEstadoDocumentoHacienda(dtgRow.Cells("id_documentoPVFacturasCompra").Value, ConstFacturaCompra, dtgRow.Cells("claveFacturasCompra").Value, dtgRow.Cells("num_consecutivoFacturasCompra").Value, id_cliente_ws, Usuario, ZonaHoraria)
 
                 End If
 
