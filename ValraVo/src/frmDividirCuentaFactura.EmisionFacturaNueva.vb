@@ -368,7 +368,7 @@ Partial Public Class frmDividirCuentaFactura
         ' With automatic sending, only document types "01" and "04" with a saved payment change
         ' the tax-authority buttons. Other types leave them as they were.
         If FormaEnvio = "Auto" Then
-            If TipoDocumentoEnviado = "01" And PagoguardadoP = True Then
+            If TipoDocumentoEnviado = ConstFactura And PagoguardadoP = True Then
                 btnenviaremail.Enabled = True
 
                 ' Once the document reaches any of these states, either in the payment window or
@@ -389,7 +389,7 @@ Partial Public Class frmDividirCuentaFactura
                         End Select
 
                 End Select
-            ElseIf TipoDocumentoEnviado = "04" And PagoguardadoP = True Then
+            ElseIf TipoDocumentoEnviado = ConstTiquete And PagoguardadoP = True Then
                 btnenviaremail.Enabled = True
                 Select Case frm.vGlobalEstado
                     Case "RECIBIDO", "PROCESANDO", "ACEPTADO", "RECHAZADO", "ERROR", "CONSULTANDO"

@@ -76,12 +76,12 @@ Partial Public Class frmDividirCuentaFactura
                     ' Branch and terminal are zero-padded to 3 and 5 digits, for example "1"
                     ' becomes "001" and "12" becomes "00012". PadLeft never shortens longer
                     ' values.
-                    Dim dtcodigo_retorno As Dictionary(Of String, String) = cliente.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, id_facturaPVNueva, "04", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, String.Empty, dtDatosEmisor, String.Empty, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
+                    Dim dtcodigo_retorno As Dictionary(Of String, String) = cliente.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, id_facturaPVNueva, ConstTiquete, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, String.Empty, dtDatosEmisor, String.Empty, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
 
                     ' The result of this call is neither awaited nor read. The label and buttons
                     ' below reflect the status returned by the earlier call, not the outcome of
                     ' this send.
-                    cliente.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, id_facturaPVNueva, "04", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, String.Empty, String.Empty, dtcodigo_retorno("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
+                    cliente.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, id_facturaPVNueva, ConstTiquete, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, String.Empty, String.Empty, dtcodigo_retorno("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
 
                     ' The dictionary must hold both "Clave" and "Estado". A missing key throws
                     ' KeyNotFoundException, and none of the catches below handle it.
@@ -207,9 +207,9 @@ Partial Public Class frmDividirCuentaFactura
                     ' This handler passes document code "01" with the recipient list and customer
                     ' name, while btnTicketHacienda_Click passes "04" with empty values. Keep each
                     ' code matched to its button.
-                    Dim dtcodigo_retorno As Dictionary(Of String, String) = cliente.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, id_facturaPVNueva, "01", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, correoJson, dtDatosEmisor, nombreCliente, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
+                    Dim dtcodigo_retorno As Dictionary(Of String, String) = cliente.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws, id_facturaPVNueva, ConstFactura, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, correoJson, dtDatosEmisor, nombreCliente, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
 
-                    cliente.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, id_facturaPVNueva, "01", VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, correoJson, nombreCliente, dtcodigo_retorno("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
+                    cliente.ProcesarDocHaciendaSFAsync(VariablesLocales.id_cliente_ws, id_facturaPVNueva, ConstFactura, VariablesLocales.UsuarioSucursal.PadLeft(3, "0"), VariablesLocales.UsuarioTerminal.PadLeft(5, "0"), String.Empty, String.Empty, correoJson, nombreCliente, dtcodigo_retorno("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
                     vverEstadoHacienda = dtcodigo_retorno("Estado")
                     vverClaveHacienda = dtcodigo_retorno("Clave")
 
@@ -364,13 +364,13 @@ Partial Public Class frmDividirCuentaFactura
                     ' row whose status is not RECHAZADO.
                     If VariablesLocales.UsuarioRegimen = "SimplificadoSinHacienda" Then
 
-                        resul = cliente.NotificationMailSimplificado("01", correoJson, id_facturaPVNueva, id_facturaPVNueva, DateTime.Now.ToString, dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                        resul = cliente.NotificationMailSimplificado(ConstFactura, correoJson, id_facturaPVNueva, id_facturaPVNueva, DateTime.Now.ToString, dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
                     Else
                         If dtFactura.Rows.Count = 0 Then
 
                             If VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda" Then
-                                resul = cliente.NotificationMailSimplificado("01", correoJson, id_facturaPVNueva, id_facturaPVNueva, DateTime.Now.ToString, dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                                resul = cliente.NotificationMailSimplificado(ConstFactura, correoJson, id_facturaPVNueva, id_facturaPVNueva, DateTime.Now.ToString, dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                             Else
                                 MessageBox.Show("Este documento aún no ha sido enviado a Tributación, por lo tanto, no puede ser enviada.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
@@ -381,7 +381,7 @@ Partial Public Class frmDividirCuentaFactura
                             Exit Sub
                         Else
                             ' All document data is taken from the first returned row only.
-                            resul = cliente.NotificationMail("01", correoJson, id_facturaPVNueva, dtFactura.Rows(0)("xml_documento"), dtFactura.Rows(0)("xml_respuesta_hacienda"), dtFactura.Rows(0)("num_consecutivo"), dtFactura.Rows(0)("fecha_envio"), dtFactura.Rows(0)("estado"), dtFactura.Rows(0)("clave"), dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                            resul = cliente.NotificationMail(ConstFactura, correoJson, id_facturaPVNueva, dtFactura.Rows(0)("xml_documento"), dtFactura.Rows(0)("xml_respuesta_hacienda"), dtFactura.Rows(0)("num_consecutivo"), dtFactura.Rows(0)("fecha_envio"), dtFactura.Rows(0)("estado"), dtFactura.Rows(0)("clave"), dtDatosEmisor, nombreCliente, "RPTDocumento", VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                         End If
                     End If
                     If resul = True Then
