@@ -168,7 +168,7 @@ Partial Public Class frmDividirCuentaFactura
             Dim procesarRelacionVentaVendedor As Boolean
             procesarRelacionVentaVendedor = WSToolsSvcProxy.ProcesoRelacionVentaVendedor(VariablesLocales.id_cliente_ws,
                                                                                         id_facturaPVNueva, VariablesLocales.UsuarioVenta,
-                                                                                        VariablesLocales.UsuarioUbicacion.ToString(),
+                                                                                        VariablesLocales.UsuarioUbicacion,
                                                                                         VariablesLocales.Usuario,
                                                                                         VariablesLocales.ZonaHoraria)
             ' A False result from the service becomes 0, which shows the error and closes the
@@ -187,9 +187,9 @@ Partial Public Class frmDividirCuentaFactura
 
         Try
             'Guardamos el encabezado de la factura
-            Dim numerofactura As Integer = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasPV(VariablesLocales.id_cliente_ws, 0, "0", "", "", VariablesLocales.UsuarioSucursal.ToString,
-                                                                                                      VariablesLocales.UsuarioTerminal.ToString,
-                                                                                                      VariablesLocales.UsuarioUbicacion.ToString(), "", id_condicion_venta, plazo_credito, id_medio_pago, id_moneda, tipo_cambio, "", vIndFacturaDividida,
+            Dim numerofactura As Integer = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasPV(VariablesLocales.id_cliente_ws, 0, "0", "", "", VariablesLocales.UsuarioSucursal,
+                                                                                                      VariablesLocales.UsuarioTerminal,
+                                                                                                      VariablesLocales.UsuarioUbicacion, "", id_condicion_venta, plazo_credito, id_medio_pago, id_moneda, tipo_cambio, "", vIndFacturaDividida,
                                                                                                       vCodigoAfiliado, ActividadEconomica, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
             If numerofactura < 0 Then
 

@@ -36,7 +36,7 @@ Partial Public Class frmDividirCuentaFactura
 
         'Crear la nueva factura con esos datos iniciales.
 
-        Dim proceso = proxy.ProcesoFacturasPV(id_cliente_ws, id_facturaPVNueva, vverClaveHacienda, id_tipoidentificacion_nueva, identificacion_cliente_nueva, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, txtnombreCliente.Text, id_condicion_venta_nueva, plazo_credito_nueva, id_medio_pago_nueva, id_moneda_nueva, tipo_cambio_nueva, tbxObservaciones.Text, vIndFacturaDividida, vCodigoAfiliado, ActividadEconomica_nueva, ZonaHoraria, Usuario)
+        Dim proceso = proxy.ProcesoFacturasPV(id_cliente_ws, id_facturaPVNueva, vverClaveHacienda, id_tipoidentificacion_nueva, identificacion_cliente_nueva, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion, txtnombreCliente.Text, id_condicion_venta_nueva, plazo_credito_nueva, id_medio_pago_nueva, id_moneda_nueva, tipo_cambio_nueva, tbxObservaciones.Text, vIndFacturaDividida, vCodigoAfiliado, ActividadEconomica_nueva, ZonaHoraria, Usuario)
 
         ' A negative result means the new invoice was not created. Stopping here leaves the
         ' parent's lines untouched, because every line move comes after this check.
@@ -129,7 +129,7 @@ Partial Public Class frmDividirCuentaFactura
         btnNuevaDivision.Enabled = True
 
         ' This reads back the payment method that the payment window stored for the new invoice.
-        Dim dsDatosFactura As DataSet = proxy.SelecttraerDatosVerFactura(id_cliente_ws, id_facturaPVNueva, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString)
+        Dim dsDatosFactura As DataSet = proxy.SelecttraerDatosVerFactura(id_cliente_ws, id_facturaPVNueva, UsuarioSucursal, UsuarioTerminal, UsuarioUbicacion)
         If dsDatosFactura.Tables.Count > 0 AndAlso dsDatosFactura.Tables(0).Rows.Count > 0 Then
             id_medio_pago_nueva = dsDatosFactura.Tables(0).Rows(0).Item("id_medio_pago").ToString
         End If

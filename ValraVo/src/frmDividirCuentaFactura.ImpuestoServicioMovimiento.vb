@@ -279,8 +279,8 @@ Partial Public Class frmDividirCuentaFactura
         ' A negative result from the header call stops the process before any line of either
         ' invoice is touched.
         If proxy.ProcesoFacturasPV(id_cliente_ws, id_facturaPVNueva, "0", id_tipoidentificacion_nueva, identificacion_cliente_nueva,
-                            UsuarioSucursal.ToString, UsuarioTerminal.ToString,
-                            UsuarioUbicacion.ToString, txtnombreCliente.Text, id_condicion_venta_nueva,
+                            UsuarioSucursal, UsuarioTerminal,
+                            UsuarioUbicacion, txtnombreCliente.Text, id_condicion_venta_nueva,
                             plazo_credito_nueva, id_medio_pago_nueva, id_moneda_nueva, tipo_cambio_nueva,
                             tbxObservaciones.Text, vIndFacturaDividida, vCodigoAfiliado, ActividadEconomica_nueva, ZonaHoraria, Usuario) < 0 Then
             MsgBox("ERROR: Favor comunicarse con el area de Tecnología")

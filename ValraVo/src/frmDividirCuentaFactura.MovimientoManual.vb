@@ -16,7 +16,7 @@ Partial Public Class frmDividirCuentaFactura
             If id_facturaPVNueva = 0 Then
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema Factura NO asignada Correctamente")
             Else
-                vFentabexTools.EliminarRelacionVentaVendedor(VariablesLocales.id_cliente_ws, id_facturaPVNueva, VariablesLocales.UsuarioVenta, VariablesLocales.UsuarioUbicacion.ToString(), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                vFentabexTools.EliminarRelacionVentaVendedor(VariablesLocales.id_cliente_ws, id_facturaPVNueva, VariablesLocales.UsuarioVenta, VariablesLocales.UsuarioUbicacion, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             End If
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
@@ -106,7 +106,7 @@ Partial Public Class frmDividirCuentaFactura
                 ' The quantities go back to the parent table before the remote delete, so the
                 ' local bill is restored even if the delete then times out or faults.
                 DeshacerDivisionOrigen()
-                vFentabexTools.EliminarFacturaTemporalPV(VariablesLocales.id_cliente_ws, id_facturaPVNueva, VariablesLocales.UsuarioSucursal.ToString(), VariablesLocales.UsuarioTerminal.ToString(), VariablesLocales.UsuarioUbicacion.ToString(), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                vFentabexTools.EliminarFacturaTemporalPV(VariablesLocales.id_cliente_ws, id_facturaPVNueva, VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             End If
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
