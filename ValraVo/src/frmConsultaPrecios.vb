@@ -149,7 +149,7 @@ Public Class frmConsultaPrecios
             Dim vind_resul As Integer
             ' A negative result is treated as a failure and closes the form. vindFactNueva is
             ' passed as its initial "N".
-            vind_resul = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasPV(VariablesLocales.id_cliente_ws, 0, CStr(0), "", "", VariablesLocales.UsuarioSucursal.ToString, VariablesLocales.UsuarioTerminal.ToString, VariablesLocales.UsuarioUbicacion.ToString, "", "", 0, "", "", 0D, "", vindFactNueva, Nothing, Nothing, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
+            vind_resul = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasPV(VariablesLocales.id_cliente_ws, 0, CStr(0), "", "", VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, "", "", 0, "", "", 0D, "", vindFactNueva, Nothing, Nothing, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
             If vind_resul < 0 Then
                 MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
                 Me.Close()
@@ -238,7 +238,7 @@ Public Class frmConsultaPrecios
             Logopasar = CType(Image.FromStream(New MemoryStream(byteimagen)), Bitmap)
             logoempresaclientes.Image = Logopasar
         End If
-        txtubicacion.Text = VariablesLocales.UsuarioUbicacion.ToString
+        txtubicacion.Text = VariablesLocales.UsuarioUbicacion
         CargarMonedas()
         ' "USD" must match an id_moneda value in the loaded table for this selection to take
         ' effect.
