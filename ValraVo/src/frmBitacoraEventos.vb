@@ -7,7 +7,7 @@ Public Class frmBitacoraEventos
         Me.Hide()
     End Sub
 
-    Public Sub CargarCondicionVenta()
+    Public Sub CargarUsuarios()
         Dim cliente = FentabexToolsServiceClientInstance.Instancia
         Try
 
@@ -104,7 +104,7 @@ Public Class frmBitacoraEventos
         ' Runs only on first show, because Salir hides the form instead of closing it; the grid
         ' loads unfiltered before the user list.
         CargarGrid(id_cliente_ws)
-        CargarCondicionVenta()
+        CargarUsuarios()
 
     End Sub
 
