@@ -10,7 +10,7 @@ Public Class frmBusquedaProveedores
     Public valuecodigoactividad As String
     Public valueidTipoIdentificacion As String
 
-    Public Sub CargarProductos(id_cliente_ws As Integer)
+    Public Sub CargarProveedores(id_cliente_ws As Integer)
         Dim proxy As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         ' FaultException derives from CommunicationException, so its Catch must stay ahead of the
         ' CommunicationException one.
@@ -49,7 +49,7 @@ Public Class frmBusquedaProveedores
     End Sub
 
     Private Sub frmBusquedaProdu_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CargarProductos(VariablesLocales.id_cliente_ws)
+        CargarProveedores(VariablesLocales.id_cliente_ws)
     End Sub
 
     Private Sub btn_elegir_abajo_Click(sender As Object, e As EventArgs)
