@@ -20,10 +20,10 @@ Public Class frmCuentasFormasPago
     End Sub
 
     Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CargarCategorias(id_cliente_ws)
+        CargarCuentasFormasPago(id_cliente_ws)
     End Sub
 
-    Sub CargarCategorias(ByVal id_cliente_ws As Integer)
+    Sub CargarCuentasFormasPago(ByVal id_cliente_ws As Integer)
         Dim ws As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim WSC = FentabexToolsServiceClientInstance.Instancia
@@ -79,7 +79,7 @@ Public Class frmCuentasFormasPago
 
     ''' <summary>
     ''' Each keystroke makes one service call. Clearing the box sends an empty filter instead of
-    ''' reusing CargarCategorias.
+    ''' reusing CargarCuentasFormasPago.
     ''' </summary>
     Public Sub txtCategorias_TextChanged(sender As Object, e As EventArgs) Handles txtCategorias.TextChanged
         Dim ws As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
