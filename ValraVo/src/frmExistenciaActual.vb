@@ -14,9 +14,9 @@ Public Class frmExistenciaActual
     End Sub
 
     Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles Me.Load
-        CargarCategorias(id_cliente_ws)
+        CargarExistencias(id_cliente_ws)
     End Sub
-    Sub CargarCategorias(ByVal id_cliente_ws As Integer)
+    Sub CargarExistencias(ByVal id_cliente_ws As Integer)
         'Indico el WebService que voy a utilizar 
         Dim WOLKWS As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
@@ -81,7 +81,7 @@ Public Class frmExistenciaActual
             WOLKWS.Abort()
         Catch nfa As System.ServiceModel.FaultException
             ' Must stay before the CommunicationException catch, for the same reason as in
-            ' CargarCategorias.
+            ' CargarExistencias.
             MsgBox("Comunícate con el soporte técnico Fentabex 555-0100 : Problema con el Servidor Dase de Datos : StackTrace", MsgBoxStyle.OkOnly)
             Me.Hide()
             WOLKWS.Abort()
