@@ -23,7 +23,7 @@ Public Class frmDGTAceptados
     ''' from RowCount, which equals the data rows only because the grid has AllowUserToAddRows set
     ''' to False, so no blank new-row is counted.
     ''' </summary>
-    Public Sub CargarTiquetesPendientes()
+    Public Sub CargarTiquetesAceptados()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             ' This is the one network call in the unfiltered refresh. If it fails, dsGlobal keeps
@@ -59,10 +59,10 @@ Public Class frmDGTAceptados
     End Sub
 
     ''' <summary>
-    ''' Binds table 1 of the DataSet already loaded by CargarTiquetesPendientes. No service call
+    ''' Binds table 1 of the DataSet already loaded by CargarTiquetesAceptados. No service call
     ''' happens here, so calling this on its own shows data from the last ticket load.
     ''' </summary>
-    Public Sub CargarFacturasPendientes()
+    Public Sub CargarFacturasAceptadas()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dgvFacturas.DataSource = dsGlobal.Tables(1)
@@ -88,7 +88,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarNotasCreditoPendientes()
+    Public Sub CargarNotasCreditoAceptadas()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dtgNotas.DataSource = dsGlobal.Tables(2)
@@ -114,7 +114,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarFacturasCompraPendientes()
+    Public Sub CargarFacturasCompraAceptadas()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
@@ -140,7 +140,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarNotasDebitoPendientes()
+    Public Sub CargarNotasDebitoAceptadas()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
@@ -172,7 +172,7 @@ Public Class frmDGTAceptados
     ''' document number and key filters, and the other *filtros loaders then bind tables 1 to 4 of
     ''' that result.
     ''' </summary>
-    Public Sub CargarTiquetesPendientesfiltros()
+    Public Sub CargarTiquetesAceptadosfiltros()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             ' ToShortDateString uses the current culture and drops the time part. The server
@@ -203,7 +203,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarFacturasPendientesfiltros()
+    Public Sub CargarFacturasAceptadasfiltros()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dgvFacturas.DataSource = dsGlobal.Tables(1)
@@ -229,7 +229,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarNotasCreditoPendientesfiltros()
+    Public Sub CargarNotasCreditoAceptadasfiltros()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dtgNotas.DataSource = dsGlobal.Tables(2)
@@ -255,7 +255,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarFacturasCompraPendientesfiltros()
+    Public Sub CargarFacturasCompraAceptadasfiltros()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dtgFacturasCompra.DataSource = dsGlobal.Tables(3)
@@ -281,7 +281,7 @@ Public Class frmDGTAceptados
         End Try
     End Sub
 
-    Public Sub CargarNotasDebitoPendientesfiltros()
+    Public Sub CargarNotasDebitoAceptadasfiltros()
         Dim wcfwolk = FentabexToolsServiceClientInstance.Instancia
         Try
             dtgNotasDebito.DataSource = dsGlobal.Tables(4)
@@ -308,15 +308,15 @@ Public Class frmDGTAceptados
     End Sub
 
     ''' <summary>
-    ''' Same order rule as ActualizarGrids. CargarTiquetesPendientesfiltros runs the filtered query,
+    ''' Same order rule as ActualizarGrids. CargarTiquetesAceptadosfiltros runs the filtered query,
     ''' and the other four bind its tables 1 to 4.
     ''' </summary>
     Public Sub ActualizarGridsfiltros()
-        Me.CargarTiquetesPendientesfiltros()
-        Me.CargarFacturasPendientesfiltros()
-        Me.CargarNotasCreditoPendientesfiltros()
-        Me.CargarFacturasCompraPendientesfiltros()
-        Me.CargarNotasDebitoPendientesfiltros()
+        Me.CargarTiquetesAceptadosfiltros()
+        Me.CargarFacturasAceptadasfiltros()
+        Me.CargarNotasCreditoAceptadasfiltros()
+        Me.CargarFacturasCompraAceptadasfiltros()
+        Me.CargarNotasDebitoAceptadasfiltros()
     End Sub
 
     ''' <summary>
@@ -327,17 +327,17 @@ Public Class frmDGTAceptados
     Private dsGlobal As Object = New DataSet
 
     ''' <summary>
-    ''' Order matters here. CargarTiquetesPendientes must run first because it is the only one that
+    ''' Order matters here. CargarTiquetesAceptados must run first because it is the only one that
     ''' queries the service. The four calls after it only bind tables of the DataSet that call
     ''' stored.
     ''' </summary>
     Public Sub ActualizarGrids()
-        Me.CargarTiquetesPendientes()
+        Me.CargarTiquetesAceptados()
         If dsGlobal.Tables.Count = 0 Then Exit Sub
-        Me.CargarFacturasPendientes()
-        Me.CargarNotasCreditoPendientes()
-        Me.CargarFacturasCompraPendientes()
-        Me.CargarNotasDebitoPendientes()
+        Me.CargarFacturasAceptadas()
+        Me.CargarNotasCreditoAceptadas()
+        Me.CargarFacturasCompraAceptadas()
+        Me.CargarNotasDebitoAceptadas()
     End Sub
 
     ''' <summary>
