@@ -59,7 +59,7 @@ Public Class frmDGTRechazados
 #End Region
 
 #Region "Procesos"
-    Sub CargarTiquetesPendientes()
+    Sub CargarTiquetesRechazados()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -106,7 +106,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarFacturasPendientes()
+    Sub CargarFacturasRechazadas()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -140,7 +140,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarNotasCreditoPendientes()
+    Sub CargarNotasCreditoRechazadas()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -173,7 +173,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarFacturasCompraPendientes()
+    Sub CargarFacturasCompraRechazadas()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -206,7 +206,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarNotasDebitoPendientes()
+    Sub CargarNotasDebitoRechazadas()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -239,7 +239,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarTiquetesPendientesfiltros()
+    Sub CargarTiquetesRechazadosfiltros()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -277,7 +277,7 @@ Public Class frmDGTRechazados
     End Sub
 
 
-    Sub CargarFacturasPendientesfiltros()
+    Sub CargarFacturasRechazadasfiltros()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -310,7 +310,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarNotasCreditoPendientesfiltros()
+    Sub CargarNotasCreditoRechazadasfiltros()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -341,7 +341,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarFacturasCompraPendientesfiltros()
+    Sub CargarFacturasCompraRechazadasfiltros()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -372,7 +372,7 @@ Public Class frmDGTRechazados
 
     End Sub
 
-    Sub CargarNotasDebitoPendientesfiltros()
+    Sub CargarNotasDebitoRechazadasfiltros()
         Dim client As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
@@ -406,24 +406,24 @@ Public Class frmDGTRechazados
     Sub ActualizarGridsfiltros()
         ' Tickets first for the same reason as in ActualizarGrids: the filtered tickets loader is
         ' the only one that fetches.
-        CargarTiquetesPendientesfiltros()
+        CargarTiquetesRechazadosfiltros()
         If dsGlobal.Tables.Count = 0 Then Exit Sub
-        CargarFacturasPendientesfiltros()
-        CargarNotasCreditoPendientesfiltros()
-        CargarNotasDebitoPendientesfiltros()
-        CargarFacturasCompraPendientesfiltros()
+        CargarFacturasRechazadasfiltros()
+        CargarNotasCreditoRechazadasfiltros()
+        CargarNotasDebitoRechazadasfiltros()
+        CargarFacturasCompraRechazadasfiltros()
     End Sub
 
     Sub ActualizarGrids()
         ' Tickets must load first because only that loader refills dsGlobal; the other four just
         ' rebind its tables. Debit notes (table 4) load before purchase invoices (table 3), and
         ' that order does not matter because both read the same set.
-        CargarTiquetesPendientes()
+        CargarTiquetesRechazados()
         If dsGlobal.Tables.Count = 0 Then Exit Sub
-        CargarFacturasPendientes()
-        CargarNotasCreditoPendientes()
-        CargarNotasDebitoPendientes()
-        CargarFacturasCompraPendientes()
+        CargarFacturasRechazadas()
+        CargarNotasCreditoRechazadas()
+        CargarNotasDebitoRechazadas()
+        CargarFacturasCompraRechazadas()
     End Sub
 
 
