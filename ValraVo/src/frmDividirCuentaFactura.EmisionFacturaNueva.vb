@@ -47,7 +47,7 @@ Partial Public Class frmDividirCuentaFactura
 
         'Mueve los productos
 
-        cargarProductosConfigurados(id_cliente_ws, UsuarioUbicacion)
+        CargarPorcentajeImpuestoServicio(id_cliente_ws, UsuarioUbicacion)
 
         ' This reads the lines the server currently holds for the parent invoice. Each is deleted,
         ' and then only the rows left in DTFacturaPadre are added back. Deleting must come first

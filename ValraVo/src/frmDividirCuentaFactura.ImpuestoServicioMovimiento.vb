@@ -146,7 +146,7 @@ Partial Public Class frmDividirCuentaFactura
         DTFacturaNueva.Rows.Add(dr)
     End Sub
 
-    Public Sub cargarProductosConfigurados(ByVal id_cliente_w As Integer, ByVal UsuarioUbicacion As String)
+    Public Sub CargarPorcentajeImpuestoServicio(ByVal id_cliente_w As Integer, ByVal UsuarioUbicacion As String)
         Dim Proxy As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim proxy_instancia As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -288,7 +288,7 @@ Partial Public Class frmDividirCuentaFactura
         End If
         ' This reloads the ISW percentage and enables the service-tax button when one is
         ' configured.
-        Call cargarProductosConfigurados(id_cliente_ws, UsuarioUbicacion)
+        Call CargarPorcentajeImpuestoServicio(id_cliente_ws, UsuarioUbicacion)
 
         Dim DTFacturaPadrePV As DataTable = proxy.SelectProductosFacturaParaDividir(id_cliente_ws, UsuarioUbicacion, id_facturaPVPadre).Tables(0)
         Dim DTFacturaNuevaPV As DataTable = proxy.SelectProductosFacturaParaDividir(id_cliente_ws, UsuarioUbicacion, id_facturaPVNueva).Tables(0)
