@@ -7,7 +7,7 @@ Public Class frmAperturaCaja
     Dim validacionPro As Boolean = True
     Dim RspuestaValidacionPro As String = ""
 
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCamposApertura()
 
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -72,7 +72,7 @@ Public Class frmAperturaCaja
 
             Dim respuesta As Boolean
 
-            ValidarCamposProducto()
+            ValidarCamposApertura()
             If validacionPro = False Then
                 MsgBox(RspuestaValidacionPro)
                 Exit Sub
