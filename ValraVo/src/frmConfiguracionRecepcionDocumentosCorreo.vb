@@ -342,11 +342,11 @@ Public Class frmConfiguracionRecepcionDocumentosCorreo
             Dim nombreProveedor As String = selectedRow.Cells("Nombre Proveedor").Value.ToString
             Dim codigoCabysProveedor As String = selectedRow.Cells("Cod Cabys Proveedor").Value.ToString
 
-            Dim frmBusquedaProdu As New frmBusquedaProduFactUbica()
-            frmBusquedaProdu.ubicacionseleccionada = localizacion
-            frmBusquedaProdu.ShowDialog()
-            Dim id_productoOriginal As String = frmBusquedaProdu.valuePro
-            Dim nombreProductoOriginal As String = frmBusquedaProdu.valueNombre
+            Dim busquedaProducto As New frmBusquedaProduFactUbica()
+            busquedaProducto.ubicacionseleccionada = localizacion
+            busquedaProducto.ShowDialog()
+            Dim id_productoOriginal As String = busquedaProducto.valuePro
+            Dim nombreProductoOriginal As String = busquedaProducto.valueNombre
             If MsgBox("¿Desea realizar la homologación con este Código de producto?",
                       MsgBoxStyle.YesNo,
                       "Homologación de productos") = MsgBoxResult.Yes Then
