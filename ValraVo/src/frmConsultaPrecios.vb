@@ -305,15 +305,15 @@ Public Class frmConsultaPrecios
                 btn_buscar_Click(sender, e)
 
             Case Keys.F9
-                eventoCerrarFacctura()
+                CerrarConsultaPrecios()
 
             Case Keys.Escape
-                eventoCerrarFacctura()
+                CerrarConsultaPrecios()
 
         End Select
     End Sub
 
-    Private Sub eventoCerrarFacctura()
+    Private Sub CerrarConsultaPrecios()
         If MessageBox.Show("Desea Cerrar la Pantalla de Consulta de Precios?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             ' Both close paths set the same role value before disposing. Keep them in step with
             ' btncerrarfac_Click.
@@ -458,7 +458,7 @@ Public Class frmConsultaPrecios
 
     Private Sub btncerrarfac_Click(sender As Object, e As EventArgs) Handles btn_cerrarf.Click
         If MessageBox.Show("Desea Cerrar la Pantalla de Consulta de Precios?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
-            ' This must match the value set in eventoCerrarFacctura.
+            ' This must match the value set in CerrarConsultaPrecios.
             VariablesLocales.UsuarioRolAutorizador = "03"
             Me.Dispose()
         End If
