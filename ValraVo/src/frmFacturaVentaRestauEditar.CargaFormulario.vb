@@ -19,8 +19,8 @@ Partial Public Class frmFacturaVentaRestauEditar
             ' textbox keeps its current text.
             If txtmondeda.Items.Count <> 0 Then
 
-                Dim usuario As String = txtmondeda.SelectedValue
-                dtDatos = cliente.SelecttarifasTipoCambio(id_cliente_ws, usuario.ToString)
+                Dim codigoMoneda As String = txtmondeda.SelectedValue
+                dtDatos = cliente.SelecttarifasTipoCambio(id_cliente_ws, codigoMoneda.ToString)
                 ' At least one row must come back. Only the first row's "tarifa" is used.
                 txttipocambio.Text = dtDatos.Tables(0).Rows(0).Item("tarifa").ToString
 
