@@ -63,8 +63,7 @@ Partial Public Class frmFacturaVentaRestauEditar
 
                 If txtmondeda.Items.Count <> 0 Then
 
-                    Dim usuario As String = moneda
-                    dtDatos = cliente.SelecttarifasTipoCambio(id_cliente_ws, usuario.ToString)
+                    dtDatos = cliente.SelecttarifasTipoCambio(id_cliente_ws, moneda.ToString)
                     tarifaCambio = dtDatos.Tables(0).Rows(0).Item("tarifa").ToString
 
                     TarifaTipoCambioMonedaGlobal = tarifaCambio
