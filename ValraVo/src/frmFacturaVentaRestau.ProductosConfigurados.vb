@@ -416,7 +416,7 @@ Partial Public Class frmFacturaVentaRestau
                 txtdesccompra.Text = "0"
 
             Else
-                Dim filasAfectadas As String
+                Dim respuesta As String
 
                 Dim vexoneracion As String
 
@@ -462,9 +462,9 @@ Partial Public Class frmFacturaVentaRestau
 
                 ' The service returns the text "EXITO" on success. Any other text is its error
                 ' message, shown as is.
-                filasAfectadas = FentabexInstanciaDatos.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(VariablesLocales.id_cliente_ws, txtDocu.Text, txtcodpro.Text, VariablesLocales.UsuarioUbicacion, txtCantidad.Text, txtdesccompra.Text, txtprecio.Text, vexoneracion, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                respuesta = FentabexInstanciaDatos.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(VariablesLocales.id_cliente_ws, txtDocu.Text, txtcodpro.Text, VariablesLocales.UsuarioUbicacion, txtCantidad.Text, txtdesccompra.Text, txtprecio.Text, vexoneracion, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
-                If filasAfectadas.ToString = "EXITO" Then
+                If respuesta.ToString = "EXITO" Then
 
                     'Se agrego logica de manejo de productos en cache
                     SaveDetallesFacturaCache()
@@ -487,7 +487,7 @@ Partial Public Class frmFacturaVentaRestau
                     CargarProductos(VariablesLocales.id_cliente_ws, txtDocu.Text)
                     txtcodpro.Focus()
                 Else
-                    MsgBox("MENSAJE:" + filasAfectadas.ToString)
+                    MsgBox("MENSAJE:" + respuesta.ToString)
                 End If
             End If
 
