@@ -220,7 +220,7 @@ Partial Public Class frmFacturaVentalLocal
                 txtdesccompra.Text = "0"
             Else
 
-                Dim xcantidad As String
+                Dim respuesta As String
                 Dim xexo As String
                 ' CheckState 0 is Unchecked. Checked or Indeterminate both send "1".
                 If cbk_exonerarimp.CheckState = 0 Then
@@ -258,11 +258,11 @@ Partial Public Class frmFacturaVentalLocal
 
                 End If
 
-                xcantidad = wsSQLite.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, txtDocu.Text, txtcodpro.Text, UsuarioUbicacion, txtCantidad.Text, txtdesccompra.Text, txtprecio.Text, xexo, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, CambioPrecioSinImpuesto, Usuario, ZonaHoraria, txtprecio.Text)
+                respuesta = wsSQLite.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, txtDocu.Text, txtcodpro.Text, UsuarioUbicacion, txtCantidad.Text, txtdesccompra.Text, txtprecio.Text, xexo, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, CambioPrecioSinImpuesto, Usuario, ZonaHoraria, txtprecio.Text)
 
                 ' "EXITO" is the only success reply. Any other text is shown to the cashier and
                 ' the inputs are kept.
-                If xcantidad.ToString = "EXITO" Then
+                If respuesta.ToString = "EXITO" Then
 
                     txtCantidad.Text = ""
                     txtcodpro.Text = ""
@@ -280,7 +280,7 @@ Partial Public Class frmFacturaVentalLocal
                     txtcodpro.Focus()
 
                 Else
-                    MsgBox("MENSAJE:" & xcantidad.ToString)
+                    MsgBox("MENSAJE:" & respuesta.ToString)
                 End If
             End If
 
