@@ -363,7 +363,7 @@ Partial Public Class frmFacturaVentalLocal
 
         Try
 
-            Dim estadoFactura As String
+            Dim respuesta As String
             Dim infoEmpresa As DataTable = New DataTable
             Dim modSolAutorELFact As Boolean = False
 
@@ -395,8 +395,8 @@ Partial Public Class frmFacturaVentalLocal
                     Else
                         ' Removes by the code and quantity now in the inputs, which a grid click
                         ' fills.
-                        estadoFactura = wsSQLite.EliminarLineaFacturaPV(id_cliente_ws, txtDocu.Text, txtcodpro.Text, UsuarioUbicacion, txtCantidad.Text, Usuario, ZonaHoraria)
-                        If estadoFactura.ToString = "EXITO" Then
+                        respuesta = wsSQLite.EliminarLineaFacturaPV(id_cliente_ws, txtDocu.Text, txtcodpro.Text, UsuarioUbicacion, txtCantidad.Text, Usuario, ZonaHoraria)
+                        If respuesta.ToString = "EXITO" Then
                             txtCantidad.Text = ""
                             txtcodpro.Text = ""
                             txtdesccompra.Text = ""
@@ -411,7 +411,7 @@ Partial Public Class frmFacturaVentalLocal
                             MsgBox("MENSAJE: Procesado Exitosamente", MsgBoxStyle.OkOnly)
 
                         Else
-                            MsgBox("MENSAJE:" & estadoFactura.ToString)
+                            MsgBox("MENSAJE:" & respuesta.ToString)
                         End If
                     End If
 
@@ -422,8 +422,8 @@ Partial Public Class frmFacturaVentalLocal
                     MsgBox(RspuestaValidacionPro)
                 Else
 
-                    estadoFactura = wsSQLite.EliminarLineaFacturaPV(id_cliente_ws, txtDocu.Text, txtcodpro.Text, UsuarioUbicacion, txtCantidad.Text, Usuario, ZonaHoraria)
-                    If estadoFactura.ToString = "EXITO" Then
+                    respuesta = wsSQLite.EliminarLineaFacturaPV(id_cliente_ws, txtDocu.Text, txtcodpro.Text, UsuarioUbicacion, txtCantidad.Text, Usuario, ZonaHoraria)
+                    If respuesta.ToString = "EXITO" Then
                         txtCantidad.Text = ""
                         txtcodpro.Text = ""
                         txtdesccompra.Text = ""
@@ -438,7 +438,7 @@ Partial Public Class frmFacturaVentalLocal
                         MsgBox("MENSAJE: Procesado Exitosamente", MsgBoxStyle.OkOnly)
 
                     Else
-                        MsgBox("MENSAJE:" & estadoFactura.ToString)
+                        MsgBox("MENSAJE:" & respuesta.ToString)
                     End If
                 End If
 
