@@ -295,7 +295,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                 txtdesccompra.Text = "0"
             Else
 
-                Dim ValorCliente As String
+                Dim respuesta As String
 
                 Dim cbkExonerar As String
                 If cbk_exonerarimp.CheckState = CheckState.Unchecked Then
@@ -335,7 +335,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
 
                 ' Every value except the invoice number is passed as the form holds it. Quantity,
                 ' discount and price go as text, so the service does its own parsing.
-                ValorCliente = serviceCommit.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(
+                respuesta = serviceCommit.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(
                     VariablesLocales.id_cliente_ws,
                     CInt(txtDocu.Text), txtcodpro.Text,
                     VariablesLocales.UsuarioUbicacion,
@@ -355,7 +355,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
 
                 ' Only the exact reply "EXITO" counts as success. Any other reply is shown to the
                 ' user, and the input fields are kept so the line can be corrected.
-                If ValorCliente.ToString = "EXITO" Then
+                If respuesta.ToString = "EXITO" Then
                     txtCantidad.Text = ""
                     txtcodpro.Text = ""
                     txtdesccompra.Text = ""
@@ -370,7 +370,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                     CargarProductos(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text))
                     txtcodpro.Focus()
                 Else
-                    MsgBox("MENSAJE:" & ValorCliente.ToString)
+                    MsgBox("MENSAJE:" & respuesta.ToString)
                 End If
             End If
         Catch ex As TimeoutException
