@@ -18,8 +18,8 @@ Partial Public Class frmFacturaVentaGrandeEditar
             ' from the first row's "tarifa" column.
             If txtmondeda.Items.Count = 0 Then
             Else
-                Dim icbm As String = txtmondeda.SelectedValue
-                ds1b = serviceCommit.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, icbm.ToString)
+                Dim codigoMoneda As String = txtmondeda.SelectedValue
+                ds1b = serviceCommit.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, codigoMoneda.ToString)
                 txttipocambio.Text = ds1b.Tables(0).Rows(0).Item("tarifa").ToString
 
             End If
