@@ -59,8 +59,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                 ' fetches again.
                 If txtmondeda.Items.Count = 0 Then
                 Else
-                    Dim icbm As String = moneda
-                    tarifas = serviceCommit.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, icbm.ToString).Tables(0).Rows(0).Item("tarifa").ToString
+                    tarifas = serviceCommit.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString).Tables(0).Rows(0).Item("tarifa").ToString
                     VariablesLocales.TarifaTipoCambioMonedaGlobal = tarifas
                 End If
                 tarifaMoneda = tarifas
