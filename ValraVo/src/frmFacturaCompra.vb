@@ -650,12 +650,12 @@ Public Class frmFacturaCompra
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
             Dim ds As New DataSet
-            Dim causaExoneracionaux As String
+            Dim codigoMoneda As String
             ' Guards against an empty currency list. Writing the rate into txttipocambio raises
             ' TextChanged, which recalculates the other-currency totals.
             If txtmondeda.Items.Count <> 0 Then
-                causaExoneracionaux = txtmondeda.SelectedValue
-                ds = ws.SelecttarifasTipoCambio(id_cliente_ws, causaExoneracionaux.ToString)
+                codigoMoneda = txtmondeda.SelectedValue
+                ds = ws.SelecttarifasTipoCambio(id_cliente_ws, codigoMoneda.ToString)
                 txttipocambio.Text = ds.Tables(0).Rows(0).Item("tarifa").ToString
             End If
         Catch ex As TimeoutException
