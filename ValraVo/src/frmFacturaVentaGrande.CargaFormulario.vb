@@ -53,8 +53,7 @@ Partial Public Class frmFacturaVentaGrande
                 ' With no currencies loaded, "1" is returned and nothing is cached, so a later
                 ' call queries again.
                 If txtmondeda.Items.Count <> 0 Then
-                    Dim cadena As String = moneda
-                    ds = proxy.SelecttarifasTipoCambio(id_cliente_ws, cadena.ToString)
+                    ds = proxy.SelecttarifasTipoCambio(id_cliente_ws, moneda.ToString)
                     tarifa = ds.Tables(0).Rows(0).Item("tarifa").ToString
                     TarifaTipoCambioMonedaGlobal = tarifa
                 End If
