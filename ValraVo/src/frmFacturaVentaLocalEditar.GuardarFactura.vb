@@ -393,8 +393,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                 Dim Clienteserv As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
                 Dim dt As New DataSet
                 If txtmondeda.Items.Count <> 0 Then
-                    Dim tmoneda As String = moneda
-                    dt = Clienteserv.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, tmoneda.ToString)
+                    dt = Clienteserv.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString)
                     respuesta = dt.Tables(0).Rows(0).Item("tarifa").ToString
                     VariablesLocales.TarifaTipoCambioMonedaGlobal = respuesta
                 End If
