@@ -138,8 +138,7 @@ Partial Public Class frmFacturaVentaRestau
                 Dim vwsClient As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia 'con esto se crea una instancia del servicio con los datos del sitio 
                 Dim dsDatos As New DataSet
                 If txtmondeda.Items.Count <> 0 Then
-                    Dim CodMoneda As String = moneda
-                    dsDatos = vwsClient.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, CodMoneda.ToString)
+                    dsDatos = vwsClient.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString)
                     ' Only the first row is read. An empty result table raises an exception that
                     ' none of these Catch blocks handle.
                     TarifaTConvert = dsDatos.Tables(0).Rows(0).Item("tarifa").ToString
