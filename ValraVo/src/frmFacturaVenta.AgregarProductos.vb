@@ -45,14 +45,12 @@ Partial Public Class frmFacturaVenta
 
             Try
                 Dim serv2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-                Dim m As String
                 Dim dss As DataSet = New DataSet
                 ' The check is on the currency combo, not on the moneda argument, so CargarMonedas
                 ' must run before this call. When the combo is empty, "1" is returned but not
                 ' stored, and the next call queries again.
                 If txtmondeda.Items.Count <> 0 Then
-                    m = moneda
-                    traertarifasTipoCambioGlobal = serv2.SelecttarifasTipoCambio(id_cliente_ws, m.ToString).Tables(0).Rows(0)("tarifa").ToString()
+                    traertarifasTipoCambioGlobal = serv2.SelecttarifasTipoCambio(id_cliente_ws, moneda.ToString).Tables(0).Rows(0)("tarifa").ToString()
                     TarifaTipoCambioMonedaGlobal = traertarifasTipoCambioGlobal
                 Else
                     traertarifasTipoCambioGlobal = "1"
