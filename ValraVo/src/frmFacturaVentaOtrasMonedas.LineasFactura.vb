@@ -17,9 +17,9 @@ Partial Public Class frmFacturaVentaOtrasMonedas
             ' Skipped when no currencies are loaded. Otherwise the service must return at least
             ' one row with a "tarifa" column.
             If txtmondeda.Items.Count <> 0 Then
-                Dim lm As String
-                lm = txtmondeda.SelectedValue
-                tablatarifaTipoCambio = client2.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, lm.ToString)
+                Dim codigoMoneda As String
+                codigoMoneda = txtmondeda.SelectedValue
+                tablatarifaTipoCambio = client2.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, codigoMoneda.ToString)
                 txttipocambio.Text = tablatarifaTipoCambio.Tables(0).Rows(0).Item("tarifa").ToString
 
             End If
