@@ -1437,7 +1437,7 @@ Public Class frmFacturaFinalizarPago
 
         ' This reapplies the payment-form rules (the Paypal panel and the button states) for the
         ' new mode.
-        txtFormaPago_SelectedIndexChanged(sender, e)
+        txtFormaPago_SelectionChangeCommitted(sender, e)
 
     End Sub
 
@@ -1450,7 +1450,7 @@ Public Class frmFacturaFinalizarPago
     ''' This handles SelectionChangeCommitted, which fires only on a user choice. Setting
     ''' SelectedIndex from code does not run it.
     ''' </summary>
-    Private Sub txtFormaPago_SelectedIndexChanged(sender As Object, e As EventArgs) Handles txtFormaPago.SelectionChangeCommitted
+    Private Sub txtFormaPago_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles txtFormaPago.SelectionChangeCommitted
 
         ' Paypal is offered only in single mode. Choosing it turns off the normal payment, full
         ' payment and credit buttons, so the payment goes through a link instead.
