@@ -52,7 +52,7 @@ Public Class frmFacturaFinalizarPagoConfirmacionPaypal
         AsignarValores()
     End Sub
 
-    Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnVerificarPagoPaypal.Click
+    Private Sub btnVerificarPagoPaypal_Click(sender As Object, e As EventArgs) Handles btnVerificarPagoPaypal.Click
         Dim respuesta As String = FentabexToolsServiceClientInstance.Instancia.ConsultarEstadoPago(VariablesLocales.id_cliente_ws, idFacturaPV, monto, "Paypal", ultimoIdPago)
         ' AndAlso keeps an empty reply away from Convert.ToDecimal. A non-numeric reply still
         ' throws. A reply of "0" counts as registered.
