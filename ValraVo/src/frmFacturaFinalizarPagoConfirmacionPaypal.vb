@@ -48,7 +48,7 @@ Public Class frmFacturaFinalizarPagoConfirmacionPaypal
         montoPendienteNuevo = ""
     End Sub
 
-    Private Sub frmTiendaVirtualCategoriasOtrosDatos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaFinalizarPagoConfirmacionPaypal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         AsignarValores()
     End Sub
 
