@@ -7,7 +7,7 @@ Public Class frmFacturaFinalizarPagoConfirmacionWhatsapp
     Private Sub AsignarValores()
         txtNumeroWhatsApp.Text = "+" & numero_whatsapp
     End Sub
-    Private Sub frmTiendaVirtualCategoriasOtrosDatos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaFinalizarPagoConfirmacionWhatsapp_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         AsignarValores()
     End Sub
