@@ -127,7 +127,7 @@ Public Class frmFacturaCreditoClientes
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaCreditoClientes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The grid loads before the currencies, with no filter applied.
         CargarGrid(VariablesLocales.id_cliente_ws)
         CargarMonedas()
