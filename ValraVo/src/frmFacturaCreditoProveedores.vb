@@ -129,7 +129,7 @@ Public Class frmFacturaCreditoProveedores
     ''' The unfiltered list loads before the currencies, so the filter handlers need the currency
     ''' combo bound before they run.
     ''' </summary>
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaCreditoProveedores_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarGrid(VariablesLocales.id_cliente_ws)
         CargarMonedas()
     End Sub
