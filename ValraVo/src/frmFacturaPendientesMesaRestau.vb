@@ -103,7 +103,7 @@ Public Class frmFacturaPendientesMesaRestau
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaPendientesMesaRestau_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Application.AddMessageFilter(_ButtonLogger)
         ' The table number goes into the button text after the public id_mesa field has been set
         ' by the caller.
