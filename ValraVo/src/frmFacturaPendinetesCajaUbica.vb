@@ -111,7 +111,7 @@ Public Class frmFacturaPendinetesCajaUbica
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmFacturaPendinetesCajaUbica_Load(sender As Object, e As EventArgs) Handles Me.Load
         CargarGrid(id_cliente_ws)
     End Sub
 
