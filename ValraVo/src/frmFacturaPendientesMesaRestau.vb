@@ -111,7 +111,7 @@ Public Class frmFacturaPendientesMesaRestau
         CargarGrid()
     End Sub
 
-    Private Sub frmFacturaPendinetesCajaUbica_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmFacturaPendientesMesaRestau_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
 
         Select Case e.KeyCode
             ' F1 reaches the form even when the grid has focus because KeyPreview is on.
