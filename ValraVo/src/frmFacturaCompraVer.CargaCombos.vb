@@ -327,7 +327,7 @@ Partial Public Class frmFacturaCompraVer
         End If
     End Sub
 
-    Private Sub frmFacturaVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFacturaCompraVer_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
             Case Keys.F1
