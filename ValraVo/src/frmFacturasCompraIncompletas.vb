@@ -1,6 +1,6 @@
 Public Class frmFacturasCompraIncompletas
 
-    Private Sub frmFacturasIncompletas_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmFacturasCompraIncompletas_Load(sender As Object, e As EventArgs) Handles Me.Load
         CargarGrid(id_cliente_ws)
     End Sub
 
@@ -40,11 +40,11 @@ Public Class frmFacturasCompraIncompletas
         CargarGrid(id_cliente_ws)
     End Sub
 
-    Private Sub frmFacturasIncompletas_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmFacturasCompraIncompletas_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
 
     End Sub
 
-    Private Sub frmFacturasIncompletas_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFacturasCompraIncompletas_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.F1
                 ' This works only because the form's KeyPreview is True, so F1 reaches the form
