@@ -149,7 +149,7 @@ Public Class frmFacturaFinalizarPagoCompra
 
     End Sub
 
-    Private Sub frmFacturaFinalizarPago_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmFacturaFinalizarPagoCompra_Load(sender As Object, e As EventArgs) Handles Me.Load
         'cargamos COMBOBOXSS
         CargarComboCuentasFormasPago()
         ' Preselects the second row when the list holds at least two rows.
