@@ -211,7 +211,7 @@ Public Class frmFacturaFinalizarPagoLocal
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub frmFacturaFinalizarPago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaFinalizarPagoLocal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         CargarComboCuentasFormasPago()
         CargarComboTipoPago()
@@ -1005,7 +1005,7 @@ Public Class frmFacturaFinalizarPagoLocal
 
     End Sub
 
-    Private Sub frmFacturaFinalizarPago_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFacturaFinalizarPagoLocal_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
         Select Case e.KeyCode
             Case Keys.F1
