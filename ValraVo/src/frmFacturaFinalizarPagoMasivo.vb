@@ -106,7 +106,7 @@ Public Class frmFacturaFinalizarPagoMasivo
         End Try
 
     End Sub
-    Private Sub frmFacturaFinalizarPago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaFinalizarPagoMasivo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         CargarComboCuentasFormasPago()
 
