@@ -402,7 +402,7 @@ Partial Public Class frmFacturaVentaGrande
                     txtcodpro.Focus()
 
                 Else
-                    MsgBox("MENSAJE:" + CStr(consulta.ToString))
+                    MsgBox("MENSAJE:" + consulta.ToString)
                 End If
             End If
         Catch ex1 As System.TimeoutException
