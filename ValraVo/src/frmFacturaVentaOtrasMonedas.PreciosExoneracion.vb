@@ -150,7 +150,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                         '-------------------------
                         Dim result As String
                         'Elimine la fila del datagridview   
-                        result = oServicio.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(Me.txtDocu.Text), CStr(Me.txtcodpro.Text), VariablesLocales.UsuarioUbicacion, CDec(Me.txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                        result = oServicio.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(Me.txtDocu.Text), Me.txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(Me.txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
                         ' Only the exact text "EXITO" counts as success. Any other reply is shown
                         ' and the grid is not reloaded.
@@ -193,7 +193,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                         '-------------------------
                         Dim result As String
                         'Elimine la fila del datagridview   
-                        result = oServicio.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(Me.txtDocu.Text), CStr(Me.txtcodpro.Text), VariablesLocales.UsuarioUbicacion, CDec(Me.txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                        result = oServicio.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(Me.txtDocu.Text), Me.txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(Me.txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
                         If result.ToString() = "EXITO" Then
                             'Para limpiar las cajas de texto
