@@ -21,7 +21,7 @@ Partial Public Class frmFacturaVentaRestau
         If Trim(txtdesccompra.Text) = "" And desc_fijo_cliente = "" Then
             txtdesccompra.Text = "0"
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then
-            txtdesccompra.Text = desc_fijo_cliente.ToString
+            txtdesccompra.Text = desc_fijo_cliente
         Else
             txtdesccompra.Text = "0"
         End If
