@@ -266,7 +266,7 @@ Partial Public Class frmFacturaVentaRestauEditar
         ElseIf desc_fijo_cliente <> "" And desc_fijo_cliente <> "0.000" Then ''DESCUENTO FIJO DEL CLIENTE
             ' Unlike ValidarCamposProducto, the fixed discount replaces the typed discount.
             ' Without a fixed discount, the discount is always reset to 0.
-            txtdesccompra.Text = desc_fijo_cliente.ToString
+            txtdesccompra.Text = desc_fijo_cliente
         Else
             txtdesccompra.Text = "0"
         End If
