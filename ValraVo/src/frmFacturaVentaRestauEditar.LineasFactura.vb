@@ -50,7 +50,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                     MsgBox(RspuestaValidacionProBOTO)
                     txtdesccompra.Text = ""
                 Else
-                    Dim respuestatraerImpuesto As String
+                    Dim respuesta As String
                     Dim respuestamensajeproducto As String
                     Dim existeproducto As String
                     Dim cbk_exonerarimp2 As String
@@ -96,11 +96,11 @@ Partial Public Class frmFacturaVentaRestauEditar
                     ' This sends txtcodpro.Text, so the article code split off a weighed barcode
                     ' is what reaches the service. The quantity comes from the rewritten
                     ' txtCantidad.
-                    respuestatraerImpuesto = service.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), cbk_exonerarimp2, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, Usuario, ZonaHoraria)
+                    respuesta = service.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), cbk_exonerarimp2, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, Usuario, ZonaHoraria)
 
                     ' Only the exact reply "EXITO" counts as success; any other text is shown to
                     ' the user as the service's message.
-                    If respuestatraerImpuesto.ToString = "EXITO" Then
+                    If respuesta.ToString = "EXITO" Then
                         SaveDetallesFacturaCache()
                         txtCantidad.Text = "" : txtcodpro.Text = "" : txtdesccompra.Text = ""
                         tbxObservacionesPedido.Text = "" : txtprecio.Text = ""
@@ -118,7 +118,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                         txtcodpro.Focus()
 
                     Else
-                        MsgBox("MENSAJE:" + respuestatraerImpuesto.ToString)
+                        MsgBox("MENSAJE:" + respuesta.ToString)
                     End If
                 End If
 
@@ -261,7 +261,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                 txtdesccompra.Text = "0"
             Else
 
-                Dim respuestatraerImpuesto As String
+                Dim respuesta As String
                 Dim respuestamensajeproducto As String
                 Dim existeproducto As String
                 Dim cbk_exonerarimp2 As String
@@ -303,9 +303,9 @@ Partial Public Class frmFacturaVentaRestauEditar
                     End If
                 End If
 
-                respuestatraerImpuesto = service1.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), cbk_exonerarimp2, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, Usuario, ZonaHoraria)
+                respuesta = service1.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), cbk_exonerarimp2, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion, fechaEmisionExoneracion, precioVentaDefault, Usuario, ZonaHoraria)
 
-                If respuestatraerImpuesto.ToString = "EXITO" Then
+                If respuesta.ToString = "EXITO" Then
                     ' This runs before the input fields are cleared.
                     SaveDetallesFacturaCache()
                     txtCantidad.Text = "" : txtcodpro.Text = "" : txtdesccompra.Text = ""
@@ -324,7 +324,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                     SaveDetallesFacturaCache()
 
                 Else
-                    MsgBox("MENSAJE:" + respuestatraerImpuesto.ToString)
+                    MsgBox("MENSAJE:" + respuesta.ToString)
                 End If
             End If
 
