@@ -91,14 +91,14 @@ Partial Public Class frmFacturaVentaRestauEditar
             ' quantity 1, so its amount follows the current subtotal.
             Dim CONSULTAR = FentabexToolsServiceClientInstance.Instancia
             Try
-                Dim resultadoInsert As String
-                resultadoInsert = FentabexToolsServiceClientInstance.Instancia.EliminarLineaFacturaPV(id_cliente_ws, CInt(txtDocu.Text), "ISW", UsuarioUbicacion, "0", Usuario, ZonaHoraria)
-                If resultadoInsert.ToString = "EXITO" Then
+                Dim resultadoEliminar As String
+                resultadoEliminar = FentabexToolsServiceClientInstance.Instancia.EliminarLineaFacturaPV(id_cliente_ws, CInt(txtDocu.Text), "ISW", UsuarioUbicacion, "0", Usuario, ZonaHoraria)
+                If resultadoEliminar.ToString = "EXITO" Then
                     traertarifastotales()
                     CargarProductos(id_cliente_ws, txtDocu.Text)
 
                 Else
-                    MsgBox("MENSAJE:" & resultadoInsert.ToString())
+                    MsgBox("MENSAJE:" & resultadoEliminar.ToString())
                 End If
             Catch tex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
