@@ -392,7 +392,7 @@ Partial Public Class frmFacturaRomana
         Dim wsDatos As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             'AGREGANDO TITULO TEMPORAL
-            Dim dsDatos As Integer = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasPV(id_cliente_ws, 0, "0", "", "", UsuarioSucursal.ToString, UsuarioTerminal.ToString,
+            Dim resultadoFactura As Integer = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasPV(id_cliente_ws, 0, "0", "", "", UsuarioSucursal.ToString, UsuarioTerminal.ToString,
                                                                             UsuarioUbicacion.ToString,
                                                                             String.Empty, String.Empty, 0,
                                                                             String.Empty, String.Empty, 0,
@@ -400,14 +400,14 @@ Partial Public Class frmFacturaRomana
 
             ' A negative result closes the form. Zero shows a message and leaves txtDocu
             ' unchanged.
-            If dsDatos < 0 Then
+            If resultadoFactura < 0 Then
                 MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
                 Me.Close()
-            ElseIf dsDatos = 0 Then
+            ElseIf resultadoFactura = 0 Then
                 MsgBox("MENSAJE: Procesado Exitosamente")
 
             Else
-                txtDocu.Text = dsDatos.ToString
+                txtDocu.Text = resultadoFactura.ToString
 
             End If
 
