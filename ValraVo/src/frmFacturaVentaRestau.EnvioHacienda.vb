@@ -33,8 +33,8 @@ Partial Public Class frmFacturaVentaRestau
 
             End If
 
-            Dim VariablePrueba As String
-            VariablePrueba = Servicio.ValidarDatosHacienda(id_cliente_ws)
+            Dim mensajeValidacion As String
+            mensajeValidacion = Servicio.ValidarDatosHacienda(id_cliente_ws)
 
             Dim DatosHacienda As DataTable
             Dim CorreosEnvio As String = String.Empty
@@ -45,7 +45,7 @@ Partial Public Class frmFacturaVentaRestau
 
             ' An empty result means the issuer data is complete. Any other text lists what is
             ' missing and blocks the send.
-            If VariablePrueba = String.Empty Then
+            If mensajeValidacion = String.Empty Then
                 If SubjectC = True Then
                     Dim blCorreo As Boolean
                     If txtcopiaCorreo.Text <> String.Empty Then
@@ -151,7 +151,7 @@ Partial Public Class frmFacturaVentaRestau
 
             Else
                 MsgBox("No se puede enviar la factura a Hacienda, se presentaron las siguientes inconsistencias:" & Environment.NewLine & Environment.NewLine _
-                    & VariablePrueba & Environment.NewLine & Environment.NewLine _
+                    & mensajeValidacion & Environment.NewLine & Environment.NewLine _
                    & "Acceder a la opción del Menú: Utilidades/Configuraciones/Parámetros Sistema/Parámetros Empresa  para ingresar los datos requeridos." & Environment.NewLine _
                    & "Estos cambios solo los puede realizar el administrador del sistema.")
 
