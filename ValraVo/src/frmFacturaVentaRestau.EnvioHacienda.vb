@@ -13,7 +13,7 @@ Partial Public Class frmFacturaVentaRestau
         Dim Servicio As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
 
-        Dim SubjectC As Boolean
+        Dim puedeEnviar As Boolean
         Try
             ' The handler can be invoked directly as well as by a click, so the enabled state is
             ' checked here.
@@ -25,11 +25,11 @@ Partial Public Class frmFacturaVentaRestau
             '*******************************************************************
             ' Verifica si es necesario realizar el Primer pago si selecciono Afiliado
             '*******************************************************************
-            SubjectC = True
+            puedeEnviar = True
             ' The send is replaced by a payment prompt only when no payment is saved and the
             ' credit validations are active.
             If PagoguardadoP = False Then
-                If Utils.ValidacionesCreditoFacturaActivas() = True Then SubjectC = False
+                If Utils.ValidacionesCreditoFacturaActivas() = True Then puedeEnviar = False
 
             End If
 
@@ -46,7 +46,7 @@ Partial Public Class frmFacturaVentaRestau
             ' An empty result means the issuer data is complete. Any other text lists what is
             ' missing and blocks the send.
             If mensajeValidacion = String.Empty Then
-                If SubjectC = True Then
+                If puedeEnviar = True Then
                     Dim blCorreo As Boolean
                     If txtcopiaCorreo.Text <> String.Empty Then
                         CorreosEnvio = txtcopiaCorreo.Text
@@ -263,18 +263,18 @@ Partial Public Class frmFacturaVentaRestau
     Private Sub btnenviaremail_Click(sender As Object, e As EventArgs) Handles btnenviaremail.Click
         Dim Servicio As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-        Dim SubjectC As Boolean
+        Dim puedeEnviar As Boolean
         Try
-            SubjectC = True
+            puedeEnviar = True
             '*******************************************************************
             ' Verifica si es necesario realizar el Primer pago si selecciono Afiliado
             '*******************************************************************
             If PagoguardadoP = False Then
-                If Utils.ValidacionesCreditoFacturaActivas() = True Then SubjectC = False
+                If Utils.ValidacionesCreditoFacturaActivas() = True Then puedeEnviar = False
 
             End If
 
-            If SubjectC = True Then
+            If puedeEnviar = True Then
                 Dim CorreosEnvio As String = String.Empty
                 Dim nombreCliente As String
                 Dim Estado As Boolean
@@ -357,7 +357,7 @@ Partial Public Class frmFacturaVentaRestau
     Private Sub btnTicketHacienda_Click(sender As Object, e As EventArgs) Handles btnTicketHacienda.Click
         Dim Servicio As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-        Dim SubjectC As Boolean
+        Dim puedeEnviar As Boolean
 
         Try
             ' The handler can be invoked directly as well as by a click, so the enabled state is
@@ -370,9 +370,9 @@ Partial Public Class frmFacturaVentaRestau
             '*******************************************************************
             ' Verifica si es necesario realizar el Primer pago si selecciono Afiliado
             '*******************************************************************
-            SubjectC = True
+            puedeEnviar = True
             If PagoguardadoP = False Then
-                If Utils.ValidacionesCreditoFacturaActivas() = True Then SubjectC = False
+                If Utils.ValidacionesCreditoFacturaActivas() = True Then puedeEnviar = False
             End If
 
 
@@ -385,7 +385,7 @@ Partial Public Class frmFacturaVentaRestau
             Dim Dic As Dictionary(Of String, String)
 
             If mensaje = String.Empty Then
-                If SubjectC = True Then
+                If puedeEnviar = True Then
                     Dic = Servicio.ObtenerClaveFacturaYEstado(id_cliente_ws, txtDocu.Text, tipoDocumento, UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, String.Empty, DatosHacienda, String.Empty, ZonaHoraria, Usuario)
                     Servicio.ProcesarDocHaciendaSFAsync(id_cliente_ws, txtDocu.Text, tipoDocumento, UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, String.Empty, String.Empty, Dic.Item("Clave"), ZonaHoraria, Usuario, True)
 
