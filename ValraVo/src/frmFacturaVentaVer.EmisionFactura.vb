@@ -49,17 +49,17 @@ Partial Public Class frmFacturaVentaVer
 
     Private Sub btnEmitir_Click(sender As Object, e As EventArgs) Handles btnEmitir.Click
         '1--validar la caja de usuario si permite hacer facturas
-        Dim SubmitNeeded = ""
-        SubmitNeeded = validarCajaUsuario()
+        Dim estadoCaja = ""
+        estadoCaja = validarCajaUsuario()
 
         ' Without an answer from the service the state of the register is unknown, so the sale stops.
-        If SubmitNeeded Is Nothing Then
+        If estadoCaja Is Nothing Then
             Exit Sub
         End If
 
         ' Of the answers, only "CIERRE DIARIO" and "CERRADA" stop the sale here. Any other
         ' answer goes on to field validation.
-        If SubmitNeeded = "CIERRE DIARIO" Then
+        If estadoCaja = "CIERRE DIARIO" Then
             Dim dialogoarqueo As MsgBoxResult
             dialogoarqueo = MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo)
             If dialogoarqueo = MsgBoxResult.Yes Then
@@ -71,7 +71,7 @@ Partial Public Class frmFacturaVentaVer
             Me.Dispose()
             Exit Sub
 
-        ElseIf SubmitNeeded = "CERRADA" Then
+        ElseIf estadoCaja = "CERRADA" Then
             MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
             Dim PantallaAbrirCaja As New frmAperturaCaja
             PantallaAbrirCaja.ShowDialog()
