@@ -63,8 +63,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                     Dim estado_pedido As String = ""
                     Dim observaciones As String = ""
                     Dim para_llevar = IIf(chkParaLlevar.Checked, "1", "0")
-                    Dim macro As Char
-                    macro = Nothing
+                    Dim indicadorParaLlevar As Char
+                    indicadorParaLlevar = Nothing
                     ' Example: an invoice quantity of 5 and a stored cantidad_para_no_llevar of 2
                     ' give 3. A DBNull in either stored column makes CDec throw
                     ' InvalidCastException.
@@ -92,12 +92,12 @@ Partial Public Class frmFacturaVentaRestauEditar
                             observaciones = delete_detalles_query(0)("observaciones")
                         End If
 
-                        macro = Char.Parse(delete_detalles_query(0)("para_llevar").ToString.Trim)
+                        indicadorParaLlevar = Char.Parse(delete_detalles_query(0)("para_llevar").ToString.Trim)
                         ' Assigning the "1"/"0" string to a Char keeps its first character.
-                        macro = para_llevar
+                        indicadorParaLlevar = para_llevar
                     Else
                         observaciones = delete_detalles_query(0)("observaciones")
-                        macro = CChar(delete_detalles_query(0)("para_llevar"))
+                        indicadorParaLlevar = CChar(delete_detalles_query(0)("para_llevar"))
                     End If
 
                     ' A changed quantity is split again against what was already printed and
@@ -113,7 +113,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                         ' The record is marked unprinted, so it is sent with impreso "0".
                         delete_detalles_query(0)("impreso") = False
                         'Hay que actualizar el registro ya que el detalle que se edito, en el front, tiene menor cantidad que el de en el bloque.
-                        wolktools.ProcesoPedidoFactura(id_cliente_ws, txtDocu.Text, delete_detalles_query(0)("codigo_producto"), UsuarioUbicacion, detalle_factura("descripcion_producto"), id_mesa, delete_detalles_query(0)("cantidad"), delete_detalles_query(0)("cantidad_no_impresa"), delete_detalles_query(0)("cantidad_preparada"), delete_detalles_query(0)("cantidad_no_preparada"), IIf(chkParaLlevar.Checked, cantidad_no_impresa, delete_detalles_query(0)("cantidad_para_llevar")), IIf(chkParaLlevar.Checked = False, cantidad_no_preparada, delete_detalles_query(0)("cantidad_para_no_llevar")), observaciones, estado_pedido, "0", macro, delete_detalles_query(0)("monto_total_linea"), delete_detalles_query(0)("monto_total_linea_no_impreso"), delete_detalles_query(0)("nombre_cliente"), Usuario, ZonaHoraria)
+                        wolktools.ProcesoPedidoFactura(id_cliente_ws, txtDocu.Text, delete_detalles_query(0)("codigo_producto"), UsuarioUbicacion, detalle_factura("descripcion_producto"), id_mesa, delete_detalles_query(0)("cantidad"), delete_detalles_query(0)("cantidad_no_impresa"), delete_detalles_query(0)("cantidad_preparada"), delete_detalles_query(0)("cantidad_no_preparada"), IIf(chkParaLlevar.Checked, cantidad_no_impresa, delete_detalles_query(0)("cantidad_para_llevar")), IIf(chkParaLlevar.Checked = False, cantidad_no_preparada, delete_detalles_query(0)("cantidad_para_no_llevar")), observaciones, estado_pedido, "0", indicadorParaLlevar, delete_detalles_query(0)("monto_total_linea"), delete_detalles_query(0)("monto_total_linea_no_impreso"), delete_detalles_query(0)("nombre_cliente"), Usuario, ZonaHoraria)
                     Else
                         ' A stored state of P or E is kept as is. Any other state except EE is
                         ' replaced by the NP/T value worked out above.
@@ -122,7 +122,7 @@ Partial Public Class frmFacturaVentaRestauEditar
                         End If
 
                         'Hay que actualizar con la lista que se obtuvo a nivel de bloque.
-                        wolktools.ProcesoPedidoFactura(id_cliente_ws, txtDocu.Text, delete_detalles_query(0)("codigo_producto"), UsuarioUbicacion, detalle_factura("descripcion_producto"), id_mesa, delete_detalles_query(0)("cantidad"), delete_detalles_query(0)("cantidad_no_impresa"), delete_detalles_query(0)("cantidad_preparada"), delete_detalles_query(0)("cantidad_no_preparada"), delete_detalles_query(0)("cantidad_para_llevar"), delete_detalles_query(0)("cantidad_para_no_llevar"), observaciones, estado_pedido, delete_detalles_query(0)("impreso"), macro, delete_detalles_query(0)("monto_total_linea"), delete_detalles_query(0)("monto_total_linea_no_impreso"), delete_detalles_query(0)("nombre_cliente"), Usuario, ZonaHoraria)
+                        wolktools.ProcesoPedidoFactura(id_cliente_ws, txtDocu.Text, delete_detalles_query(0)("codigo_producto"), UsuarioUbicacion, detalle_factura("descripcion_producto"), id_mesa, delete_detalles_query(0)("cantidad"), delete_detalles_query(0)("cantidad_no_impresa"), delete_detalles_query(0)("cantidad_preparada"), delete_detalles_query(0)("cantidad_no_preparada"), delete_detalles_query(0)("cantidad_para_llevar"), delete_detalles_query(0)("cantidad_para_no_llevar"), observaciones, estado_pedido, delete_detalles_query(0)("impreso"), indicadorParaLlevar, delete_detalles_query(0)("monto_total_linea"), delete_detalles_query(0)("monto_total_linea_no_impreso"), delete_detalles_query(0)("nombre_cliente"), Usuario, ZonaHoraria)
                     End If
                 End If
             End If
