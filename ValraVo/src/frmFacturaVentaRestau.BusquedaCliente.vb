@@ -414,9 +414,9 @@ Partial Public Class frmFacturaVentaRestau
 
         End If
 
-        ' pasome holds the key code as text. The numeric comparisons below convert it back.
-        Dim pasome As String = Convert.ToInt16(e.KeyChar).ToString
-        If pasome = 8 Then            ' permitir presionar la tecla borrar
+        ' codigoTecla holds the key code as text. The numeric comparisons below convert it back.
+        Dim codigoTecla As String = Convert.ToInt16(e.KeyChar).ToString
+        If codigoTecla = 8 Then            ' permitir presionar la tecla borrar
             e.Handled = False
         Else
 
@@ -441,9 +441,9 @@ Partial Public Class frmFacturaVentaRestau
                 End If
             Next
 
-            If pasome >= 48 AndAlso pasome <= 57 Then
+            If codigoTecla >= 48 AndAlso codigoTecla <= 57 Then
                 e.Handled = False
-            ElseIf pasome = 46 Then
+            ElseIf codigoTecla = 46 Then
                 ' A dot is accepted only if the text has none yet. Letters, minus signs and other
                 ' symbols are always refused.
                 e.Handled = tienepunto
