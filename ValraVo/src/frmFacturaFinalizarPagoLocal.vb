@@ -562,8 +562,7 @@ Public Class frmFacturaFinalizarPagoLocal
                             End If
                             If Not vGlobalEsExpress Then
                                 'Elimina la tabla #7 del TicketFACILEXPRESS para que no se imprima y muestre las OP 
-                                Dim binariaPost = dSet.Tables("Table6")
-                                dSet.Tables.Remove(binariaPost)
+                                dSet.Tables.Remove(dSet.Tables("Table6"))
                             End If
                             Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                         End If
@@ -770,8 +769,7 @@ Public Class frmFacturaFinalizarPagoLocal
         'Verifica si la factura es normal o INICIO FACIL sin factura electrónica.
         If vGlobalEsExpress = False Then
             'Elimina la tabla #7 del TicketFACILEXPRESS para que no se imprima y muestre las OP 
-            Dim binariaPost = dSet.Tables("Table6")
-            dSet.Tables.Remove(binariaPost)
+            dSet.Tables.Remove(dSet.Tables("Table6"))
         End If
 
         'Mejora Ticket II Etapa
@@ -960,8 +958,7 @@ Public Class frmFacturaFinalizarPagoLocal
                             End If
                             If Not vGlobalEsExpress Then
                                 'Elimina la tabla #7 del TicketFACILEXPRESS para que no se imprima y muestre las OP 
-                                Dim binariaPost = dSet.Tables("Table6")
-                                dSet.Tables.Remove(binariaPost)
+                                dSet.Tables.Remove(dSet.Tables("Table6"))
 
                             End If
                             Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
@@ -1156,8 +1153,7 @@ Public Class frmFacturaFinalizarPagoLocal
                         vGlobalTipoDocumentoEnviado = "04"
                         If Not vGlobalEsExpress Then
                             'Elimina la tabla #7 del TicketFACILEXPRESS para que no se imprima y muestre las OP 
-                            Dim binariaPost = dSet.Tables("Table6")
-                            dSet.Tables.Remove(binariaPost)
+                            dSet.Tables.Remove(dSet.Tables("Table6"))
 
                         End If
                         Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
@@ -1441,8 +1437,7 @@ Public Class frmFacturaFinalizarPagoLocal
 
                     If Not vGlobalEsExpress Then
                         'Elimina la tabla #7 del TicketFACILEXPRESS para que no se imprima y muestre las OP 
-                        Dim binariaPost = dSet.Tables("Table6")
-                        dSet.Tables.Remove(binariaPost)
+                        dSet.Tables.Remove(dSet.Tables("Table6"))
                     End If
 
                     Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
