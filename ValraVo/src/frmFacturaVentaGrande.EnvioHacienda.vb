@@ -160,8 +160,7 @@ Partial Public Class frmFacturaVentaGrande
             'obtiene los datos de la factura y luego imprime
             Dim DatosFactura = vWSPV.ObtenerInformacionFactura(VariablesLocales.id_cliente_ws, txtDocu.Text)
             ' Table6 is removed from the set before it is passed to the print routines.
-            Dim mimporistlinea As DataTable = DatosFactura.Tables("Table6")
-            DatosFactura.Tables.Remove(mimporistlinea)
+            DatosFactura.Tables.Remove(DatosFactura.Tables("Table6"))
             ' The label still holding its designer text "lblHacienda" means no tax-authority key
             ' was shown in this session, so the plain ticket is printed; otherwise the ticket
             ' carries the key in vverClaveHacienda.
