@@ -26,7 +26,7 @@ Partial Public Class frmFacturaCompraVer
 
 
             Dim datoshacux As Dictionary(Of String, String)
-            Dim caclhack = clienteWSPV.ValidarDatosHacienda(VariablesLocales.id_cliente_ws)
+            Dim mensajeValidacion = clienteWSPV.ValidarDatosHacienda(VariablesLocales.id_cliente_ws)
             Dim tablaDatosEmisor As DataTable
             Dim listacorreos As String = String.Empty
 
@@ -34,7 +34,7 @@ Partial Public Class frmFacturaCompraVer
 
             ' An empty result means the issuer data passed validation. Any other text lists the
             ' inconsistencies shown to the user below.
-            If caclhack = String.Empty Then
+            If mensajeValidacion = String.Empty Then
 
                 If txtcopiaCorreo.Text <> String.Empty Then
                     listacorreos = txtcopiaCorreo.Text
@@ -135,7 +135,7 @@ Partial Public Class frmFacturaCompraVer
 
             Else
                 MsgBox("No se puede enviar la factura a Hacienda, se presentaron las siguientes inconsistencias:" & Environment.NewLine & Environment.NewLine &
-                caclhack & Environment.NewLine & Environment.NewLine & "Acceder a la opción del Menú: Utilidades/Configuraciones/Parámetros Sistema/Parámetros Empresa  para ingresar los datos requeridos." & Environment.NewLine & "Estos cambios solo los puede realizar el administrador del sistema.")
+                mensajeValidacion & Environment.NewLine & Environment.NewLine & "Acceder a la opción del Menú: Utilidades/Configuraciones/Parámetros Sistema/Parámetros Empresa  para ingresar los datos requeridos." & Environment.NewLine & "Estos cambios solo los puede realizar el administrador del sistema.")
             End If
 
         Catch ex As TimeoutException
