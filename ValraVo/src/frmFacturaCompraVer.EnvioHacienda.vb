@@ -25,7 +25,7 @@ Partial Public Class frmFacturaCompraVer
             End If
 
 
-            Dim datoshacux As Dictionary(Of String, String)
+            Dim claveYEstado As Dictionary(Of String, String)
             Dim mensajeValidacion = clienteWSPV.ValidarDatosHacienda(VariablesLocales.id_cliente_ws)
             Dim tablaDatosEmisor As DataTable
             Dim listacorreos As String = String.Empty
@@ -63,7 +63,7 @@ Partial Public Class frmFacturaCompraVer
                 Dim vnombreCliente As String = txtnombreCliente.Text
                 ' Branch and terminal are zero-padded before sending, so branch "1" becomes "001"
                 ' and terminal "2" becomes "00002".
-                datoshacux = clienteWSPV.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws,
+                claveYEstado = clienteWSPV.ObtenerClaveFacturaYEstado(VariablesLocales.id_cliente_ws,
                                                                     txtDocu.Text,
                                                                     "08",
                                                                     VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c),
@@ -85,10 +85,10 @@ Partial Public Class frmFacturaCompraVer
                                                   VariablesLocales.UsuarioSucursal.PadLeft(3, "0"c),
                                                   VariablesLocales.UsuarioTerminal.PadLeft(5, "0"c),
                                                   String.Empty, String.Empty, listacorreos,
-                                                  vnombreCliente, datoshacux("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
+                                                  vnombreCliente, claveYEstado("Clave"), VariablesLocales.ZonaHoraria, VariablesLocales.Usuario, True)
 
-                vverEstadoHacienda = datoshacux("Estado")
-                vverClaveHacienda = datoshacux("Clave")
+                vverEstadoHacienda = claveYEstado("Estado")
+                vverClaveHacienda = claveYEstado("Clave")
 
                 ' The key and state label appears only when a key came back and the state is one
                 ' of the listed values.
@@ -107,7 +107,7 @@ Partial Public Class frmFacturaCompraVer
                 ' Only ACEPTADO enables email. ENVIANDO, FIRMANDO and any unlisted state leave
                 ' sending enabled so the user can retry, and an unlisted state also shows an
                 ' error.
-                Select Case datoshacux("Estado")
+                Select Case claveYEstado("Estado")
                     Case "RECIBIDO", "PROCESANDO"
                         btEnviarHacienda.Enabled = False
                         btnenviaremail.Enabled = False
