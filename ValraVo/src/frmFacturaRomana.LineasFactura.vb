@@ -10,7 +10,7 @@ Partial Public Class frmFacturaRomana
         Try
             Dim wsFentabexPuntoVenta As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
             Dim dts As New DataSet
-            If txtmondeda.Items.Count <> CInt(0) Then
+            If txtmondeda.Items.Count <> 0 Then
 
                 '//Variable moneda
                 Dim codigoMoneda As String
@@ -51,7 +51,7 @@ Partial Public Class frmFacturaRomana
                 Dim tarifaTipoCambio As String = "1"
                 Dim wsFentabexPuntoVenta As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
                 Dim dts As New DataSet
-                If txtmondeda.Items.Count <> CInt(0) Then
+                If txtmondeda.Items.Count <> 0 Then
 
                     '//Variable moneda
                     Dim codigoMoneda As String
@@ -213,7 +213,7 @@ Partial Public Class frmFacturaRomana
 
         ' Backspace is always allowed, even when three decimals are already present, so the user
         ' can still delete.
-        If Convert.ToInt16(e.KeyChar).ToString = CInt(8) Then
+        If Convert.ToInt16(e.KeyChar).ToString = 8 Then
             e.Handled = False
             Return
         End If
@@ -232,12 +232,12 @@ Partial Public Class frmFacturaRomana
                 Return
             End If
         Next index
-        If Convert.ToInt16(e.KeyChar).ToString >= CInt(48) AndAlso Convert.ToInt16(e.KeyChar).ToString <= CInt(57) Then
+        If Convert.ToInt16(e.KeyChar).ToString >= 48 AndAlso Convert.ToInt16(e.KeyChar).ToString <= 57 Then
             e.Handled = False
             Return
         End If
         ' A dot is accepted only if the text has none yet.
-        If Convert.ToInt16(e.KeyChar).ToString = CInt(46) Then
+        If Convert.ToInt16(e.KeyChar).ToString = 46 Then
             e.Handled = (If(hasDot, True, False))
             Return
         End If
