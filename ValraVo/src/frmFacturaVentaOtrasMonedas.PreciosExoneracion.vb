@@ -83,7 +83,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
         If Convert.ToInt16(e.KeyChar).ToString() >= 48 AndAlso Convert.ToInt16(e.KeyChar).ToString() <= 57 Then
             e.Handled = False
             'Permtir un solo punto
-        ElseIf Convert.ToInt16(e.KeyChar).ToString() = CInt(46) Then
+        ElseIf Convert.ToInt16(e.KeyChar).ToString() = 46 Then
             e.Handled = punto
         Else
             e.Handled = True
