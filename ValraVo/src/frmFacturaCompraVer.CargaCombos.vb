@@ -53,7 +53,7 @@ Partial Public Class frmFacturaCompraVer
         ' The client is fetched before Try so the Catch blocks can abort it. Aborting is how WCF
         ' releases a faulted channel that cannot be closed. This local e hides the form's label
         ' field e inside this method.
-        Dim e = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wst = FentabexToolsServiceClientInstance.Instancia
             Dim ds As DataSet = New DataSet
@@ -70,15 +70,15 @@ Partial Public Class frmFacturaCompraVer
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         End Try
 
     End Sub
@@ -86,7 +86,7 @@ Partial Public Class frmFacturaCompraVer
         ' The list is fetched from the service only once and then kept in VariablesLocales. If a
         ' fetch fails, the cache stays empty and the next call tries again.
         If VariablesLocales.CondicionVentas.Tables.Count = 0 Then
-            Dim e = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim wst = FentabexToolsServiceClientInstance.Instancia
                 Dim ds As DataSet = New DataSet
@@ -100,15 +100,15 @@ Partial Public Class frmFacturaCompraVer
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             Catch ex As System.ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             Catch ex As System.ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             End Try
         Else
             txtCondicionVenta.DataSource = VariablesLocales.CondicionVentas.Tables(0)
@@ -118,7 +118,7 @@ Partial Public Class frmFacturaCompraVer
     End Sub
     Public Sub CargarMediosPagos()
         If VariablesLocales.MediosPagos.Tables.Count = 0 Then
-            Dim e = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim wst = FentabexToolsServiceClientInstance.Instancia
                 Dim ds As DataSet = New DataSet
@@ -131,15 +131,15 @@ Partial Public Class frmFacturaCompraVer
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             Catch ex As System.ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             Catch ex As System.ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             End Try
         Else
             txtmedioPago.DataSource = VariablesLocales.MediosPagos.Tables(0)
@@ -149,7 +149,7 @@ Partial Public Class frmFacturaCompraVer
     End Sub
     Public Sub CargarMonedas()
         If VariablesLocales.Monedas.Tables.Count = 0 Then
-            Dim e = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
 
                 Dim wst = FentabexToolsServiceClientInstance.Instancia
@@ -162,15 +162,15 @@ Partial Public Class frmFacturaCompraVer
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             Catch ex As System.ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             Catch ex As System.ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
                 Me.Hide()
-                e.Abort()
+                wcfClient.Abort()
             End Try
         Else
             txtmondeda.DataSource = VariablesLocales.Monedas.Tables(0)
@@ -196,7 +196,7 @@ Partial Public Class frmFacturaCompraVer
 
     End Sub
     Public Sub EliminarFacturaSinTerminar()
-        Dim e = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wst = FentabexToolsServiceClientInstance.Instancia()
             ' With no document number, only the message is shown and the service is never called.
@@ -208,15 +208,15 @@ Partial Public Class frmFacturaCompraVer
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class frmFacturaCompraVer
 
     Private Sub traertarifasTipoCambio()
 
-        Dim e = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wst = FentabexToolsServiceClientInstance.Instancia
             Dim ds As DataSet = New DataSet
@@ -242,22 +242,22 @@ Partial Public Class frmFacturaCompraVer
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         End Try
 
     End Sub
 
     Private Sub traertarifasTipoCambioActual()
 
-        Dim e = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wst = FentabexToolsServiceClientInstance.Instancia
             Dim ds As DataSet = New DataSet
@@ -274,15 +274,15 @@ Partial Public Class frmFacturaCompraVer
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         End Try
 
     End Sub
@@ -291,7 +291,7 @@ Partial Public Class frmFacturaCompraVer
     ''' by the other methods.
     ''' </summary>
     Public Sub CargarProductos(id_cliente_ws As Integer, Ubicacion As String, txtnunfac As Integer)
-        Dim e = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wst = FentabexToolsServiceClientInstance.Instancia()
             Dim ds As DataSet = New DataSet
@@ -302,15 +302,15 @@ Partial Public Class frmFacturaCompraVer
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el TIEMPO de espera de la conexión. : " + "timeProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema con el Servidor Dase de Datos : " + "StackTrace")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         Catch ex As System.ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex " + "+506 5550 0100" + " : " + "Problema comunicación : " + "commProblem")
             Me.Hide()
-            e.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
