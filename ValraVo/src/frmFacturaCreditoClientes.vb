@@ -54,9 +54,9 @@ Public Class frmFacturaCreditoClientes
         Me.lblVVTotaldesc.Text = 0
         Me.lblVVTotalVentaNeta.Text = 0
 
-        Dim totalArtii As Decimal
-        Dim totalCasi As Decimal
-        Dim DescuentosI As Decimal
+        Dim cantidadVentas As Decimal
+        Dim totalPendiente As Decimal
+        Dim totalAbonado As Decimal
         Dim TotalVentas As Decimal
 
         ' AllowUserToAddRows is off, so RowCount holds only invoice rows and the loop counts no
@@ -68,18 +68,18 @@ Public Class frmFacturaCreditoClientes
             dtrwV = Me.DGVEntradaSalida.Rows(i)
 
             For Each dtrw As DataGridViewRow In Me.DGVEntradaSalida.Rows
-                totalArtii = totalArtii + 1                                 'cant Ventas
+                cantidadVentas = cantidadVentas + 1                                 'cant Ventas
                 ' Totals read columns 13, 14 and 15 by position, so the service must keep sale,
                 ' paid and pending in those slots. CDec throws on a DBNull cell.
                 TotalVentas += CDec(dtrw.Cells(13).Value)
-                DescuentosI = DescuentosI + CDec(dtrw.Cells(14).Value)         ''cells= total abonado
-                totalCasi = totalCasi + CDec(dtrw.Cells(15).Value)             'Total Pendiente
+                totalAbonado = totalAbonado + CDec(dtrw.Cells(14).Value)         ''cells= total abonado
+                totalPendiente = totalPendiente + CDec(dtrw.Cells(15).Value)             'Total Pendiente
             Next
             ' The count shares the N2 format of the totals, so 3 sales shows as "3.00".
-            Me.lblcantArticulos.Text = totalArtii.ToString("N2")
+            Me.lblcantArticulos.Text = cantidadVentas.ToString("N2")
             Me.lblVVTotalventa.Text = TotalVentas.ToString("N2")
-            Me.lblVVTotaldesc.Text = DescuentosI.ToString("N2")
-            Me.lblVVTotalVentaNeta.Text = totalCasi.ToString("N2")
+            Me.lblVVTotaldesc.Text = totalAbonado.ToString("N2")
+            Me.lblVVTotalVentaNeta.Text = totalPendiente.ToString("N2")
         End If
     End Sub
     Sub CargarGrid(ByVal id_cliente_ws As Integer)
