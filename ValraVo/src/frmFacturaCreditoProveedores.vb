@@ -58,25 +58,25 @@ Public Class frmFacturaCreditoProveedores
         If Me.DGVEntradaSalida.RowCount <> Nothing Then
             Dim indiceF As Integer = If(Me.DGVEntradaSalida.CurrentCell Is Nothing, 0, Me.DGVEntradaSalida.CurrentCell.RowIndex)
             Dim indiceFila As DataGridViewRow = DGVEntradaSalida.Rows.Item(indiceF)
-            Dim contadorRegistros, totalCAJA, totalDESCUENTO, totalNETO As Decimal
+            Dim contadorRegistros, totalCompras, totalAbonado, totalPendiente As Decimal
             contadorRegistros = Nothing
-            totalCAJA = Nothing
-            totalDESCUENTO = Nothing
-            totalNETO = Nothing
+            totalCompras = Nothing
+            totalAbonado = Nothing
+            totalPendiente = Nothing
             For Each fila As DataGridViewRow In Me.DGVEntradaSalida.Rows
                 contadorRegistros = contadorRegistros + 1
                 ' Cells are indexed by column position in the bound table, not by display order.
                 ' Users may reorder columns without changing these sums. Columns 12, 13 and 14
                 ' feed bought, paid and pending.
-                totalCAJA = totalCAJA + CDec(fila.Cells(12).Value)
-                totalDESCUENTO = totalDESCUENTO + CDec(fila.Cells(13).Value)
-                totalNETO = totalNETO + CDec(fila.Cells(14).Value)
+                totalCompras = totalCompras + CDec(fila.Cells(12).Value)
+                totalAbonado = totalAbonado + CDec(fila.Cells(13).Value)
+                totalPendiente = totalPendiente + CDec(fila.Cells(14).Value)
             Next
             ' With "N2" the count is shown with two decimals, so 3 rows show as 3.00.
             lblcantArticulos.Text = contadorRegistros.ToString("N2")
-            Me.lblVVTotalventa.Text = totalCAJA.ToString("N2")
-            Me.lblVVTotaldesc.Text = totalDESCUENTO.ToString("N2")
-            Me.lblVVTotalVentaNeta.Text = totalNETO.ToString("N2")
+            Me.lblVVTotalventa.Text = totalCompras.ToString("N2")
+            Me.lblVVTotaldesc.Text = totalAbonado.ToString("N2")
+            Me.lblVVTotalVentaNeta.Text = totalPendiente.ToString("N2")
         End If
     End Sub
     Public Sub CargarGrid(ByVal id_cliente_ws As Integer)
