@@ -32,26 +32,26 @@ Public Class frmFacturaPendinetesCajaUbica
             Dim row As DataGridViewRow = DGVEntradaSalida.Rows(indice)
 
             Dim totalcantidad As Decimal = 0
-            Dim precioventa As Decimal = 0
-            Dim totaldesc As Decimal = 0
+            Dim totalVenta As Decimal = 0
+            Dim totalAbonado As Decimal = 0
 
 
-            Dim totaltotal As Decimal = 0
+            Dim totalPendiente As Decimal = 0
 
             For Each fila As DataGridViewRow In DGVEntradaSalida.Rows
                 totalcantidad += 1
                 ' Columns 13, 14 and 15 feed the sold, paid and pending labels in that order.
-                precioventa += CDec(fila.Cells(13).Value)
-                totaldesc += CDec(fila.Cells(14).Value)
-                totaltotal += CDec(fila.Cells(15).Value)
+                totalVenta += CDec(fila.Cells(13).Value)
+                totalAbonado += CDec(fila.Cells(14).Value)
+                totalPendiente += CDec(fila.Cells(15).Value)
 
             Next
 
             ' The count uses N2 too, so three rows show as 3.00.
             lblcantArticulos.Text = totalcantidad.ToString("N2")
-            lblVVTotalventa.Text = precioventa.ToString("N2")
-            lblVVTotaldesc.Text = totaldesc.ToString("N2")
-            lblVVTotalVentaNeta.Text = totaltotal.ToString("N2")
+            lblVVTotalventa.Text = totalVenta.ToString("N2")
+            lblVVTotaldesc.Text = totalAbonado.ToString("N2")
+            lblVVTotalVentaNeta.Text = totalPendiente.ToString("N2")
 
         End If
     End Sub
