@@ -476,8 +476,7 @@ Partial Public Class frmFacturaRomanaLocal
             Dim dsInfoFactura As DataSet = service.ObtenerInformacionFactura(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text))
 
             ' Table6 is taken out of the data set, so neither ticket routine receives it.
-            Dim tablaIva As DataTable = dsInfoFactura.Tables("Table6")
-            dsInfoFactura.Tables.Remove(tablaIva)
+            dsInfoFactura.Tables.Remove(dsInfoFactura.Tables("Table6"))
 
             ' A label still showing its default text "lblHacienda" selects the plain ticket. Any
             ' other text selects PrintTicketRapido with the Hacienda key.
