@@ -155,8 +155,7 @@ Partial Public Class frmFacturaRomana
         ' txtDocu must hold a whole number, or CInt throws before the service is called.
         Dim TicketSet As DataSet = FentabexServices.ObtenerInformacionFactura(id_cliente_ws, CInt(txtDocu.Text))
         ' Printing receives the set without Table6, so the returned set must contain that table.
-        Dim vtablaQuitar As DataTable = TicketSet.Tables("Table6")
-        TicketSet.Tables.Remove(vtablaQuitar)
+        TicketSet.Tables.Remove(TicketSet.Tables("Table6"))
         ' While the label still reads "lblHacienda", no key has been written to it and the plain
         ' ticket is printed. Otherwise the ticket includes the tax key.
         If lblHacienda.Text = "lblHacienda" Then
