@@ -389,8 +389,7 @@ Partial Public Class frmFacturaVentalLocal
             dset = servicio.ObtenerInformacionFactura(id_cliente_ws, txtDocu.Text)
             ' The service result must contain a table named Table6, because Remove throws when
             ' given Nothing. The ticket routines receive the dataset without it.
-            Dim dt As DataTable = dset.Tables("Table6")
-            dset.Tables.Remove(dt)
+            dset.Tables.Remove(dset.Tables("Table6"))
             ' A label still showing its own name as text marks a pre-invoice, which is printed
             ' without the Hacienda key.
             If lblHacienda.Text = "lblHacienda" Then 'si es pre factura
