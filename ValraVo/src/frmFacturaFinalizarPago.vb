@@ -871,8 +871,7 @@ Public Class frmFacturaFinalizarPago
 
         ' Table6 is kept only for express sales.
         If Not vGlobalEsExpress Then
-            Dim dt = YTD.Tables("Table6")
-            YTD.Tables.Remove(dt)
+            YTD.Tables.Remove(YTD.Tables("Table6"))
         End If
 
 
@@ -1109,8 +1108,7 @@ Public Class frmFacturaFinalizarPago
                     ' Table6 is removed before the data set goes to PrintTicketRapido unless the
                     ' sale is express, the same as in btnImprimir.
                     If Not vGlobalEsExpress Then
-                        Dim dt = DTInform.Tables("Table6")
-                        DTInform.Tables.Remove(dt)
+                        DTInform.Tables.Remove(DTInform.Tables("Table6"))
                     End If
 
                     'cambio ticketRapido
@@ -1333,8 +1331,7 @@ Public Class frmFacturaFinalizarPago
                     vGlobalTipoDocumentoEnviado = "04"
 
                     If Not vGlobalEsExpress Then
-                        Dim dt = DTInform.Tables("Table6")
-                        DTInform.Tables.Remove(dt)
+                        DTInform.Tables.Remove(DTInform.Tables("Table6"))
                     End If
 
                     'Cambio Ticket Rapido
@@ -1708,8 +1705,7 @@ Public Class frmFacturaFinalizarPago
                     End If
 
                     If Not vGlobalEsExpress Then
-                        Dim dt = DTInform.Tables("Table6")
-                        DTInform.Tables.Remove(dt)
+                        DTInform.Tables.Remove(DTInform.Tables("Table6"))
                     End If
 
                     'Cambio Ticket Rapido
