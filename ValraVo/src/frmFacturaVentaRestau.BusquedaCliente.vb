@@ -484,8 +484,7 @@ Partial Public Class frmFacturaVentaRestau
                         ' For a non-express invoice, the "Table6" totals table is removed before
                         ' printing. The dataset must contain it, because removing a missing table
                         ' throws.
-                        Dim DtTotales As DataTable = Manda_Grilla.Tables("Table6")
-                        Manda_Grilla.Tables.Remove(DtTotales)
+                        Manda_Grilla.Tables.Remove(Manda_Grilla.Tables("Table6"))
                     End If
 
                     ' When the label still reads its own name, the ticket prints without
