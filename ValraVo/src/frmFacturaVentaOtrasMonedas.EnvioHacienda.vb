@@ -19,8 +19,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
         ' throws when given Nothing or a table that is not in the collection. The table is dropped
         ' before printing, so the print routines never see it.
         Dim DsFactura As DataSet = FentabexWebService.ObtenerInformacionFactura(id_cliente_ws, txtDocu.Text)
-        Dim Tabla6 = DsFactura.Tables("Table6")
-        DsFactura.Tables.Remove(Tabla6)
+        DsFactura.Tables.Remove(DsFactura.Tables("Table6"))
 
         ' The label still holds its designer text "lblHacienda" until a send returns a key.
         ' Matching that text picks the plain ticket; any other text picks the quick ticket that
