@@ -16,8 +16,7 @@ Partial Public Class frmFacturaVentaLocalEditar
 
         ' Table6 is taken out of the set before printing, so both ticket printers receive the
         ' invoice tables without it.
-        Dim tablaMovimiento As DataTable = resultadoImprimir.Tables("Table6")
-        resultadoImprimir.Tables.Remove(tablaMovimiento)
+        resultadoImprimir.Tables.Remove(resultadoImprimir.Tables("Table6"))
 
         ' The label still holding its designer text means no key has been shown yet, so the plain
         ' ticket is printed; once a key is on screen, the quick ticket carries that key.
