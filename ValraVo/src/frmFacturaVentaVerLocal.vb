@@ -727,8 +727,7 @@ Public Class frmFacturaVentaVerLocal
                 idTipoDocumento = info.Tables(3).Rows(0).Item("id_tipo_documento")
             End If
             ' The table named "Table6" is taken out of the DataSet before it goes to PrintTicket.
-            Dim table As DataTable = info.Tables("Table6")
-            info.Tables.Remove(table)
+            info.Tables.Remove(info.Tables("Table6"))
             Utils.PrintTicket(info, -1D, -1D, True)
         Else
             If (MessageBox.Show("Debe realizar algún pago antes de Imprimir. ¿Desea hacerlo ahora?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes) Then
