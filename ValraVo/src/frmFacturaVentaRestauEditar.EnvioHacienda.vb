@@ -28,8 +28,7 @@ Partial Public Class frmFacturaVentaRestauEditar
             ' Non-express invoices drop "Table6" so the ticket omits express data; the dataset
             ' must contain that table for Remove to succeed.
             If cbkEsExpress.Checked = False Then
-                Dim infoExpressDt As DataTable = facturaVentaDS.Tables("Table6")
-                facturaVentaDS.Tables.Remove(infoExpressDt)
+                facturaVentaDS.Tables.Remove(facturaVentaDS.Tables("Table6"))
             End If
             ' The label still holding its designer text means no key has been shown, so the plain
             ' ticket is printed; otherwise the fast ticket carries the tax key.
