@@ -867,11 +867,11 @@ Public Class frmFacturaFinalizarPago
     ''' after the invoice is fully paid.
     ''' </summary>
     Private Sub btnImprimir_Click(sender As Object, e As EventArgs) Handles btnImprimir.Click
-        Dim YTD As DataSet = FentabexToolsServiceClientInstance.Instancia.ObtenerInformacionFactura(id_cliente_ws, vid_facturaPV)
+        Dim datosFactura As DataSet = FentabexToolsServiceClientInstance.Instancia.ObtenerInformacionFactura(id_cliente_ws, vid_facturaPV)
 
         ' Table6 is kept only for express sales.
         If Not vGlobalEsExpress Then
-            YTD.Tables.Remove(YTD.Tables("Table6"))
+            datosFactura.Tables.Remove(datosFactura.Tables("Table6"))
         End If
 
 
@@ -879,17 +879,17 @@ Public Class frmFacturaFinalizarPago
 
             ' "00" means no tiquete key was obtained, so the plain ticket layout is used.
             If VGTicketRapido = "00" Then
-                PrintTicket(YTD, vPagaConLocal, vVueltoLocal, False)
+                PrintTicket(datosFactura, vPagaConLocal, vVueltoLocal, False)
             Else
-                PrintTicketRapido(YTD, vPagaConLocal, vVueltoLocal, VGTicketRapido, False)
+                PrintTicketRapido(datosFactura, vPagaConLocal, vVueltoLocal, VGTicketRapido, False)
             End If
 
         Else
 
             If VGTicketRapido = "00" Then
-                PrintTicket(YTD, vPagaConLocal, vVueltoLocal, False)
+                PrintTicket(datosFactura, vPagaConLocal, vVueltoLocal, False)
             Else
-                PrintTicketRapido(YTD, vPagaConLocal, vVueltoLocal, VGTicketRapido, False)
+                PrintTicketRapido(datosFactura, vPagaConLocal, vVueltoLocal, VGTicketRapido, False)
             End If
 
         End If
