@@ -478,22 +478,22 @@ Partial Public Class frmFacturaVentaRestau
 
                     ' txtDocu.Text must hold an integer document number, or CInt throws before the
                     ' service is called.
-                    Dim Manda_Grilla As DataSet = servicio.ObtenerInformacionFactura(
+                    Dim datosFactura As DataSet = servicio.ObtenerInformacionFactura(
                         VariablesLocales.id_cliente_ws, CInt(txtDocu.Text))
                     If cbkEsExpress.Checked = False Then
                         ' For a non-express invoice, the "Table6" totals table is removed before
                         ' printing. The dataset must contain it, because removing a missing table
                         ' throws.
-                        Manda_Grilla.Tables.Remove(Manda_Grilla.Tables("Table6"))
+                        datosFactura.Tables.Remove(datosFactura.Tables("Table6"))
                     End If
 
                     ' When the label still reads its own name, the ticket prints without
                     ' vverClaveHacienda. Any other text selects PrintTicketRapido, which receives
                     ' it.
                     If lblHacienda.Text = "lblHacienda" Then
-                        Utils.PrintTicket(Manda_Grilla, vPagaConLocal, vVueltoLocal, False)
+                        Utils.PrintTicket(datosFactura, vPagaConLocal, vVueltoLocal, False)
                     Else
-                        Utils.PrintTicketRapido(Manda_Grilla, vPagaConLocal, vVueltoLocal, vverClaveHacienda, False)
+                        Utils.PrintTicketRapido(datosFactura, vPagaConLocal, vVueltoLocal, vverClaveHacienda, False)
                     End If
 
                 Else
