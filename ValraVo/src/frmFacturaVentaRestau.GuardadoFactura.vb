@@ -87,13 +87,11 @@ Partial Public Class frmFacturaVentaRestau
     Private Sub traertarifastotales()
         Dim dt As DataSet
         Dim servicio As WSwolkPV.FentabexToolsServiceClient
-        Dim Fabrica As FentabexToolsServiceClientInstance
-        servicio = Fabrica.Instancia
+        servicio = FentabexToolsServiceClientInstance.Instancia
 
         Try
             Dim servicioSel As WSwolkPV.FentabexToolsServiceClient
-            Dim Fabricasel As FentabexToolsServiceClientInstance
-            servicioSel = Fabricasel.Instancia
+            servicioSel = FentabexToolsServiceClientInstance.Instancia
 
             dt = New DataSet
             dt = servicioSel.Selectfacturatotales(id_cliente_ws, UsuarioUbicacion, txtDocu.Text)
@@ -136,16 +134,14 @@ Partial Public Class frmFacturaVentaRestau
     ''' </summary>
     Public Sub GuardarFacturaCompleta(ByVal id_facturaPV As Integer, ByVal consecutivoMH As String, ByVal id_tipo_identificacion As String, ByVal identificacion_cliente As String, ByVal sucursal As String, ByVal nro_terminal As String, ByVal nom_localizacion As String, ByVal cliente As String, ByVal id_condicion_venta As String, ByVal plazo_credito As Integer, ByVal id_medio_pago As String, ByVal id_moneda As String, ByVal tipo_cambio As Decimal, ByVal codigo_actividad As String, ByVal observaciones As String, ByVal isguardado As String)
         Dim servicio As WSwolkPV.FentabexToolsServiceClient
-        Dim fabrica As FentabexToolsServiceClientInstance
-        servicio = fabrica.Instancia
+        servicio = FentabexToolsServiceClientInstance.Instancia
         Dim resp As Integer
         Dim rest As String
         rest = String.Empty
 
         Try
             Dim servicioSel As WSwolkPV.FentabexToolsServiceClient
-            Dim fabricaSel As FentabexToolsServiceClientInstance
-            servicioSel = fabricaSel.Instancia
+            servicioSel = FentabexToolsServiceClientInstance.Instancia
 
             'Se guarda factura
             If vAfiliado = True Then
@@ -405,14 +401,12 @@ Partial Public Class frmFacturaVentaRestau
         ' service must return at least one table or Tables(0) throws.
         If CondicionVentas.Tables.Count = 0 Then
             Dim servicio As WSwolkPV.FentabexToolsServiceClient
-            Dim fabrica As FentabexToolsServiceClientInstance
-            servicio = fabrica.Instancia
+            servicio = FentabexToolsServiceClientInstance.Instancia
             Dim dt As DataSet
 
             Try
                 Dim servicioSel As WSwolkPV.FentabexToolsServiceClient
-                Dim fabricaSel As FentabexToolsServiceClientInstance
-                servicioSel = fabricaSel.Instancia
+                servicioSel = FentabexToolsServiceClientInstance.Instancia
                 dt = New DataSet
                 dt = servicioSel.SelectCondicionVentas()
 
@@ -452,14 +446,12 @@ Partial Public Class frmFacturaVentaRestau
         ' failed.
         If MediosPagos.Tables.Count = 0 Then
             Dim servicio As WSwolkPV.FentabexToolsServiceClient
-            Dim fabrica As FentabexToolsServiceClientInstance
-            servicio = fabrica.Instancia
+            servicio = FentabexToolsServiceClientInstance.Instancia
             Dim dt As DataSet
 
             Try
                 Dim servicioSel As WSwolkPV.FentabexToolsServiceClient
-                Dim fabricaSel As FentabexToolsServiceClientInstance
-                servicioSel = fabricaSel.Instancia
+                servicioSel = FentabexToolsServiceClientInstance.Instancia
                 dt = New DataSet
                 dt = servicioSel.SelectMediosPagos()
 
@@ -497,14 +489,12 @@ Partial Public Class frmFacturaVentaRestau
         ' from SelectMonedas.
         If Monedas.Tables.Count = 0 Then
             Dim servicio As WSwolkPV.FentabexToolsServiceClient
-            Dim fabrica As FentabexToolsServiceClientInstance
-            servicio = fabrica.Instancia
+            servicio = FentabexToolsServiceClientInstance.Instancia
             Dim dt As DataSet
 
             Try
                 Dim servicioSel As WSwolkPV.FentabexToolsServiceClient
-                Dim fabricaSel As FentabexToolsServiceClientInstance
-                servicioSel = fabricaSel.Instancia
+                servicioSel = FentabexToolsServiceClientInstance.Instancia
                 dt = New DataSet
                 dt = servicioSel.SelectMonedas()
 
