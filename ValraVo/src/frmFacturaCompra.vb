@@ -45,10 +45,10 @@ Public Class frmFacturaCompra
     ''' </summary>
     Private Function validarCajaUsuario() As String
         Dim respuestacaja As String
-        Dim KNA As FentabexToolsServiceClient
-        ' KNA and ws both come from Instancia, so Abort is called on the instance returned at that
+        Dim wcfClient As FentabexToolsServiceClient
+        ' wcfClient and ws both come from Instancia, so Abort is called on the instance returned at that
         ' point.
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -57,15 +57,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
         Return respuestacaja
     End Function
@@ -204,8 +204,8 @@ Public Class frmFacturaCompra
     End Sub
 
     Private Sub traertarifastotales()
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -220,15 +220,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -239,8 +239,8 @@ Public Class frmFacturaCompra
     ''' </summary>
     Public Sub GuardarFacturaCompleta(ByVal id_facturaPV As Integer, ByVal consecutivoMH As String, ByVal id_tipo_identificacion As String, ByVal identificacion_cliente As String, ByVal sucursal As String, ByVal nro_terminal As String, ByVal nom_localizacion As String, ByVal cliente As String, ByVal id_condicion_venta As String, ByVal plazo_credito As Integer, ByVal id_medio_pago As String, ByVal id_moneda As String, ByVal tipo_cambio As Decimal, ByVal observaciones As String, ByVal isguardado As String, ByVal codigo_actividad As String)
 
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -377,15 +377,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
 
     End Sub
@@ -443,8 +443,8 @@ Public Class frmFacturaCompra
     ''' </summary>
     Public Sub CargarCondicionVenta()
         If CondicionVentas.Tables.Count = 0 Then
-            Dim kna As FentabexToolsServiceClient
-            kna = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient As FentabexToolsServiceClient
+            wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim ws As FentabexToolsServiceClient
                 ws = FentabexToolsServiceClientInstance.Instancia
@@ -458,15 +458,15 @@ Public Class frmFacturaCompra
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             End Try
         Else
             txtCondicionVenta.DataSource = CondicionVentas.Tables(0)
@@ -483,8 +483,8 @@ Public Class frmFacturaCompra
     Public Sub CargarMediosPagos()
 
         If MediosPagos.Tables.Count = 0 Then
-            Dim kna As FentabexToolsServiceClient
-            kna = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient As FentabexToolsServiceClient
+            wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim ws As FentabexToolsServiceClient
                 ws = FentabexToolsServiceClientInstance.Instancia
@@ -498,15 +498,15 @@ Public Class frmFacturaCompra
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             End Try
         Else
             txtmedioPago.DataSource = MediosPagos.Tables(0)
@@ -524,8 +524,8 @@ Public Class frmFacturaCompra
     Public Sub CargarMonedas()
 
         If Monedas.Tables.Count = 0 Then
-            Dim kna As FentabexToolsServiceClient
-            kna = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient As FentabexToolsServiceClient
+            wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim ws As FentabexToolsServiceClient
                 ws = FentabexToolsServiceClientInstance.Instancia
@@ -539,15 +539,15 @@ Public Class frmFacturaCompra
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
                 Me.Hide()
-                kna.Abort()
+                wcfClient.Abort()
             End Try
         Else
 
@@ -564,8 +564,8 @@ Public Class frmFacturaCompra
     ''' txtDocu, and every later call uses it.
     ''' </summary>
     Public Sub CargarEncabezadoFactura()
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim vsaberid As Integer = 0
             vsaberid = FentabexToolsServiceClientInstance.Instancia.ProcesoFacturasCompra(id_cliente_ws, 0, 0, "", "", UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString, "", "", 0, "", "", 0, "", vindFactNueva, "", ZonaHoraria, Usuario)
@@ -584,15 +584,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -617,8 +617,8 @@ Public Class frmFacturaCompra
     ''' message.
     ''' </summary>
     Public Sub EliminarFacturaSinTerminar()
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -630,21 +630,21 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
     Private Sub traertarifasTipoCambio()
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
 
             Dim ws As FentabexToolsServiceClient
@@ -661,15 +661,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -678,8 +678,8 @@ Public Class frmFacturaCompra
     ''' which is converted to Integer.
     ''' </summary>
     Public Sub CargarProductos(ByVal id_cliente_ws As Integer, ByVal txtnunfac As Integer)
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -696,15 +696,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -883,8 +883,8 @@ Public Class frmFacturaCompra
     End Sub
 
     Private Sub btn_agregarPro_Click(sender As Object, e As EventArgs) Handles btn_agregarPro.Click
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -918,15 +918,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -965,8 +965,8 @@ Public Class frmFacturaCompra
     End Sub
 
     Private Sub btn_quitarPro_Click(sender As Object, e As EventArgs) Handles btn_quitarPro.Click
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws As FentabexToolsServiceClient
             ws = FentabexToolsServiceClientInstance.Instancia
@@ -998,15 +998,15 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
     End Sub
 
@@ -1254,8 +1254,8 @@ Public Class frmFacturaCompra
             Dim DGV = DirectCast(sender, DataGridView)
             If DGV.CurrentRow Is Nothing Then Exit Sub
             Dim FilaActual = DGV.CurrentRow.Index
-            Dim KNA As FentabexToolsServiceClient
-            KNA = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient As FentabexToolsServiceClient
+            wcfClient = FentabexToolsServiceClientInstance.Instancia
             Try
                 Dim ws As FentabexToolsServiceClient
                 ws = FentabexToolsServiceClientInstance.Instancia
@@ -1288,15 +1288,15 @@ Public Class frmFacturaCompra
             Catch ex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                 Me.Hide()
-                KNA.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
                 Me.Hide()
-                KNA.Abort()
+                wcfClient.Abort()
             Catch ex As ServiceModel.CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
                 Me.Hide()
-                KNA.Abort()
+                wcfClient.Abort()
             End Try
         End If
     End Sub
@@ -1312,8 +1312,8 @@ Public Class frmFacturaCompra
     End Sub
 
     Private Sub btEnviarHacienda_Click(sender As Object, e As EventArgs) Handles btEnviarHacienda.Click
-        Dim KNA As FentabexToolsServiceClient
-        KNA = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient As FentabexToolsServiceClient
+        wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             If MsgBox("La factura de compra se envia a hacienda, solo cuando su proveedor es de regimen simplificado, y el mismo esta inscrito en el ministerio de hacienda como contribuyente." _
                            + vbCrLf + "¿ Desea enviar la factura de compra a hacienda?", MsgBoxStyle.YesNo, "Enviar a hacienda Factura de compra") = MsgBoxResult.No Then
@@ -1329,13 +1329,13 @@ Public Class frmFacturaCompra
 
             ' An empty string means the company data is complete. Otherwise it lists what is
             ' missing and nothing is sent.
-            Dim vResultadoValidar = KNA.ValidarDatosHacienda(id_cliente_ws)
+            Dim vResultadoValidar = wcfClient.ValidarDatosHacienda(id_cliente_ws)
 
             'Para los correos
             Dim vCorreo As String = String.Empty
             Dim vEsCopia As Boolean
             Dim dsDatos As DataTable
-            dsDatos = KNA.ObtenerDatosEmisor(id_cliente_ws)
+            dsDatos = wcfClient.ObtenerDatosEmisor(id_cliente_ws)
 
             'Copiar en el correo
             If vResultadoValidar = String.Empty Then
@@ -1363,11 +1363,11 @@ Public Class frmFacturaCompra
                 ' "08" is passed as the document type. The branch is padded to 3 digits and the
                 ' terminal to 5, so "1" becomes "001" and "00001". The clave used below comes from
                 ' this call.
-                Resultados = KNA.ObtenerClaveFacturaYEstado(id_cliente_ws, txtDocu.Text, "08", UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, vCorreo, dsDatos, vnombrecliente, ZonaHoraria, Usuario)
+                Resultados = wcfClient.ObtenerClaveFacturaYEstado(id_cliente_ws, txtDocu.Text, "08", UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, vCorreo, dsDatos, vnombrecliente, ZonaHoraria, Usuario)
 
                 ' The state checked below is the one returned by ObtenerClaveFacturaYEstado, not
                 ' the outcome of this asynchronous call.
-                KNA.ProcesarDocHaciendaSFAsync(id_cliente_ws, txtDocu.Text, "08", UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, vCorreo, vnombrecliente, Resultados("Clave"), ZonaHoraria, Usuario, True)
+                wcfClient.ProcesarDocHaciendaSFAsync(id_cliente_ws, txtDocu.Text, "08", UsuarioSucursal.PadLeft(3, "0"c), UsuarioTerminal.PadLeft(5, "0"c), String.Empty, String.Empty, vCorreo, vnombrecliente, Resultados("Clave"), ZonaHoraria, Usuario, True)
 
                 vverEstadoHacienda = Resultados("Estado")
                 vverClaveHacienda = Resultados("Clave")
@@ -1427,13 +1427,13 @@ Public Class frmFacturaCompra
         Catch ex As TimeoutException
             ' Unlike the other handlers, this one does not hide the form on WCF errors.
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
-            KNA.Abort()
+            wcfClient.Abort()
         Catch ex As ServiceModel.CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
-            KNA.Abort()
+            wcfClient.Abort()
         End Try
 
     End Sub
