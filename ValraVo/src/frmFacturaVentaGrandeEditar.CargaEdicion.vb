@@ -17,7 +17,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
     ''' </summary>
     Private Function validarCajaUsuario() As String
         Dim respuestaCaja As String = Nothing
-        Dim svccc2 = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
 
         ' FaultException derives from CommunicationException, so its handler must stay above the
         ' CommunicationException one, or server faults would show the communication message.
@@ -30,17 +30,17 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Catch eTime As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            svccc2.Abort()
+            wcfClient.Abort()
 
         Catch eFault As FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            svccc2.Abort()
+            wcfClient.Abort()
 
         Catch eComm As CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema comunicación : commProblem")
             Me.Hide()
-            svccc2.Abort()
+            wcfClient.Abort()
 
         End Try
 
@@ -111,7 +111,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
     ''' </summary>
     Private Sub traerDatosVerFactura()
 
-        Dim svccc2 = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
             With FentabexToolsServiceClientInstance.Instancia
@@ -172,17 +172,17 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Catch eTime As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
-            svccc2.Abort()
+            wcfClient.Abort()
 
         Catch eFault As FaultException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el Servidor Dase de Datos : StackTrace")
             Me.Hide()
-            svccc2.Abort()
+            wcfClient.Abort()
 
         Catch eComm As CommunicationException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema comunicación : commProblem")
             Me.Hide()
-            svccc2.Abort()
+            wcfClient.Abort()
 
         End Try
 
