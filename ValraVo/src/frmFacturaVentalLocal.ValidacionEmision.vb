@@ -75,9 +75,9 @@ Partial Public Class frmFacturaVentalLocal
 
             ' Reloads the saved invoice so the payment method shows the stored value. It is left
             ' unchanged when no row comes back.
-            Dim wol As New AccesoLocalDB.FentabexToolsServiceLocal
+            Dim accesoLocal As New AccesoLocalDB.FentabexToolsServiceLocal
             Dim ListaDatosDataSet As DataSet
-            ListaDatosDataSet = wol.SelecttraerDatosVerFactura(id_cliente_ws, txtDocu.Text, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString)
+            ListaDatosDataSet = accesoLocal.SelecttraerDatosVerFactura(id_cliente_ws, txtDocu.Text, UsuarioSucursal.ToString, UsuarioTerminal.ToString, UsuarioUbicacion.ToString)
 
 
             If ListaDatosDataSet.Tables.Count > 0 AndAlso ListaDatosDataSet.Tables(0).Rows.Count > 0 Then
