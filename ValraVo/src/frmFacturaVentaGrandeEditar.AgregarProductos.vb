@@ -11,7 +11,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
     Private Sub traertarifasTipoCambio()
         Dim serviceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim serviceCommit = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
 
             Dim ds1b As New DataSet
             ' An empty currency list leaves the rate text unchanged. Otherwise the rate is read
@@ -19,7 +19,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
             If txtmondeda.Items.Count = 0 Then
             Else
                 Dim codigoMoneda As String = txtmondeda.SelectedValue
-                ds1b = serviceCommit.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, codigoMoneda.ToString)
+                ds1b = wcfClient.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, codigoMoneda.ToString)
                 txttipocambio.Text = ds1b.Tables(0).Rows(0).Item("tarifa").ToString
 
             End If
@@ -51,7 +51,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
             Try
 
                 Dim tarifas As String = "1"
-                Dim serviceCommit = FentabexToolsServiceClientInstance.Instancia
+                Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
 
                 Dim ds1b As New DataSet
 
@@ -59,7 +59,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                 ' fetches again.
                 If txtmondeda.Items.Count = 0 Then
                 Else
-                    tarifas = serviceCommit.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString).Tables(0).Rows(0).Item("tarifa").ToString
+                    tarifas = wcfClient.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString).Tables(0).Rows(0).Item("tarifa").ToString
                     VariablesLocales.TarifaTipoCambioMonedaGlobal = tarifas
                 End If
                 tarifaMoneda = tarifas
@@ -90,9 +90,9 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Dim serviceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
-            Dim serviceCommit = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
             Dim ds1b As New DataSet
-            ds1b = serviceCommit.SelectProductosFacturaUbicaGrid(id_cliente_ws, VariablesLocales.UsuarioUbicacion, txtnunfac)
+            ds1b = wcfClient.SelectProductosFacturaUbicaGrid(id_cliente_ws, VariablesLocales.UsuarioUbicacion, txtnunfac)
             ' The grid builds its columns from the bound table, so the columns hidden below exist
             ' only after this assignment.
             DGVFACTURA.DataSource = ds1b.Tables(0)
@@ -282,7 +282,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Dim serviceClient = FentabexToolsServiceClientInstance.Instancia
 
         Try
-            Dim serviceCommit = FentabexToolsServiceClientInstance.Instancia
+            Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
 
             ' Validation sets validacionPro and RspuestaValidacionPro instead of returning a
             ' value.
@@ -334,7 +334,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
 
                 ' Every value except the invoice number is passed as the form holds it. Quantity,
                 ' discount and price go as text, so the service does its own parsing.
-                respuesta = serviceCommit.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(
+                respuesta = wcfClient.ProcesoDetalleFacturasPVConExoneracionPrecioExtra(
                     VariablesLocales.id_cliente_ws,
                     CInt(txtDocu.Text), txtcodpro.Text,
                     VariablesLocales.UsuarioUbicacion,
@@ -457,13 +457,13 @@ Partial Public Class frmFacturaVentaGrandeEditar
     Private Sub btn_quitarPro_Click(sender As System.Object, e As System.EventArgs) Handles btn_quitarPro.Click
 
         Dim serviceClient = FentabexToolsServiceClientInstance.Instancia
-        Dim serviceCommit = FentabexToolsServiceClientInstance.Instancia
+        Dim wcfClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim resp As String
             Dim DT_DatosEmpresa As New DataTable
             Dim _SolicitarAutorizacionEliminarLineaFactura As Boolean = False
 
-            DT_DatosEmpresa = serviceCommit.ObtenerDatosEmpresa(VariablesLocales.id_cliente_ws).Tables(0)
+            DT_DatosEmpresa = wcfClient.ObtenerDatosEmpresa(VariablesLocales.id_cliente_ws).Tables(0)
 
             ' Rows with a null attribute are skipped. If the flag appears more than once, the last
             ' row wins.
@@ -494,7 +494,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                         Exit Sub
                     End If
                     ' The quantity typed in the field is what is removed, converted with CDec.
-                    resp = serviceCommit.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                    resp = wcfClient.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                     If resp.ToString = "EXITO" Then
                         txtCantidad.Text = ""
                         txtcodpro.Text = ""
@@ -520,7 +520,7 @@ Partial Public Class frmFacturaVentaGrandeEditar
                     MsgBox(RspuestaValidacionPro)
                     Exit Sub
                 End If
-                resp = serviceCommit.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+                resp = wcfClient.EliminarLineaFacturaPV(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
                 If resp.ToString = "EXITO" Then
                     txtCantidad.Text = ""
                     txtcodpro.Text = ""
