@@ -190,8 +190,8 @@ Partial Public Class frmFacturaVentalLocal
 
 
             If vDescuentoFijoAplicado Is Nothing OrElse Me.txtdesccompra.Text <> vDescuentoFijoAplicado Then
-                Dim txtDescuentoClienteCompraActual As Decimal = IIf(Me.txtdesccompra.Text.Trim = "" Or Me.txtdesccompra.Text.Trim = ".", "0", Me.txtdesccompra.Text.Trim)
-                Me.txtdesccompra.Text = (CDec(desc_fijo_cliente) + txtDescuentoClienteCompraActual).ToString
+                Dim vdescuentoProducto As Decimal = IIf(Me.txtdesccompra.Text.Trim = "" Or Me.txtdesccompra.Text.Trim = ".", "0", Me.txtdesccompra.Text.Trim)
+                Me.txtdesccompra.Text = (CDec(desc_fijo_cliente) + vdescuentoProducto).ToString
                 vDescuentoFijoAplicado = Me.txtdesccompra.Text
             End If
 
