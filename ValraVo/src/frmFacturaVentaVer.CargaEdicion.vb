@@ -172,12 +172,12 @@ Partial Public Class frmFacturaVentaVer
         Try
             Dim wsFentabex = FentabexToolsServiceClientInstance.Instancia
 
-            Dim paisproducto As New DataSet
+            Dim dsProductos As New DataSet
 
-            paisproducto = wsFentabex.SelectProductosFacturaUbicaGrid(id_cliente_ws, Ubicacion, txtnunfac)
+            dsProductos = wsFentabex.SelectProductosFacturaUbicaGrid(id_cliente_ws, Ubicacion, txtnunfac)
 
             '########## Llenando la lista 
-            DGVFACTURA.DataSource = paisproducto.Tables(0)
+            DGVFACTURA.DataSource = dsProductos.Tables(0)
             DGVFACTURA.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVFACTURA.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
