@@ -567,9 +567,9 @@ Public Class frmFacturaFinalizarPagoLocal
                             Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                         End If
 
-                        Dim CadenaLlamaCorta As String
-                        CadenaLlamaCorta = Chr(27) + "p0@@"
-                        mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, CadenaLlamaCorta)
+                        Dim cadenaAbrirCajon As String
+                        cadenaAbrirCajon = Chr(27) + "p0@@"
+                        mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, cadenaAbrirCajon)
                     Else
                         vGlobalTipoDocumentoEnviado = "00"
                     End If
@@ -666,9 +666,9 @@ Public Class frmFacturaFinalizarPagoLocal
                                 Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                             End If
 
-                            Dim CadenaLlamaCorta As String
-                            CadenaLlamaCorta = Chr(27) + "p0@@"
-                            mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, CadenaLlamaCorta)
+                            Dim cadenaAbrirCajon As String
+                            cadenaAbrirCajon = Chr(27) + "p0@@"
+                            mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, cadenaAbrirCajon)
                         Else
                             vGlobalTipoDocumentoEnviado = "00"
                         End If
@@ -790,10 +790,10 @@ Public Class frmFacturaFinalizarPagoLocal
             End If
         End If
 
-        Dim CadenaLlamaCorta As String
-        CadenaLlamaCorta = Chr(27) + "p0@@"
+        Dim cadenaAbrirCajon As String
+        cadenaAbrirCajon = Chr(27) + "p0@@"
         ' Every reprint also sends the raw sequence to the configured printer.
-        mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, CadenaLlamaCorta)
+        mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, cadenaAbrirCajon)
 
     End Sub
 
@@ -965,9 +965,9 @@ Public Class frmFacturaFinalizarPagoLocal
 
                         End If
 
-                        Dim CadenaLlamaCorta As String
-                        CadenaLlamaCorta = Chr(27) + "p0@@"
-                        mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, CadenaLlamaCorta)
+                        Dim cadenaAbrirCajon As String
+                        cadenaAbrirCajon = Chr(27) + "p0@@"
+                        mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, cadenaAbrirCajon)
                     Else
                         vGlobalTipoDocumentoEnviado = "00"
                     End If
@@ -1160,9 +1160,9 @@ Public Class frmFacturaFinalizarPagoLocal
 
                     End If
 
-                    Dim CadenaLlamaCorta As String
-                    CadenaLlamaCorta = Chr(27) + "p0@@"
-                    mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, CadenaLlamaCorta)
+                    Dim cadenaAbrirCajon As String
+                    cadenaAbrirCajon = Chr(27) + "p0@@"
+                    mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, cadenaAbrirCajon)
                 Else
                     vGlobalTipoDocumentoEnviado = "00"
                 End If
@@ -1443,10 +1443,10 @@ Public Class frmFacturaFinalizarPagoLocal
                     Utils.PrintTicketRapido(dSet, vPagaConLocal, vVueltoLocal, vGlobalClave, False)
                 End If
 
-                Dim CadenaLlamaCorta As String
-                CadenaLlamaCorta = Chr(27) + "p0@@"
+                Dim cadenaAbrirCajon As String
+                cadenaAbrirCajon = Chr(27) + "p0@@"
 
-                mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, CadenaLlamaCorta)
+                mdlprint.CashDrawer.PrintRaw(VariablesLocales.NombreImpresora, cadenaAbrirCajon)
             Else
                 vGlobalTipoDocumentoEnviado = "00"
             End If
