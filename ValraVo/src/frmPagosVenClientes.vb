@@ -135,7 +135,7 @@ Public Class frmPagosVenClientes
 
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPagosVenClientes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         CargarGrid(id_cliente_ws)
         CargarMonedas()

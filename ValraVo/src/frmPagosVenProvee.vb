@@ -151,7 +151,7 @@ Public Class frmPagosVenProvee
             Servidor.Abort()
         End Try
     End Sub
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPagosVenProvee_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         ' The grid loads before the currencies, so the first view is unfiltered. CargarMonedas

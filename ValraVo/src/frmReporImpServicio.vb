@@ -105,7 +105,7 @@ Public Class frmReporImpServicio
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReporImpServicio_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         CargarCondicionVenta()
         CargarUbicaciones()

@@ -95,7 +95,7 @@ Public Class frmReporImpServicioRelacionVentaVendedor
             Servicio.Abort()
         End Try
     End Sub
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReporImpServicioRelacionVentaVendedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCondicionVenta()
         CargarUbicaciones()
     End Sub

@@ -107,7 +107,7 @@ Public Class frmReportCambiosDown
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReportCambiosDown_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The pickers are not set to this default range.
         CargarGrid(id_cliente_ws)
     End Sub

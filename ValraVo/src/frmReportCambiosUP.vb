@@ -91,7 +91,7 @@ Public Class frmReportCambiosUP
     End Sub
 
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReportCambiosUP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The first load ignores the pickers and uses the fixed ten-day range.
         CargarGrid(id_cliente_ws)
     End Sub

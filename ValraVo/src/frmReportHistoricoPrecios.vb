@@ -97,7 +97,7 @@ Public Class frmReportHistoricoPrecios
     ''' carga de la vista 
     ''' carga el grid de los productos 
     ''' </summary>
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReportHistoricoPrecios_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' The opening load ignores the pickers and always uses the ten-day range.
         CargarGrid(id_cliente_ws)

@@ -91,7 +91,7 @@ Public Class frmReporteFacturasAfiliado
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReporteFacturasAfiliado_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The grid loads before the affiliates. CargarAfiliados then sets index 0, which triggers
         ' a second, identical load.
         CargarGridFiltro(id_cliente_ws, Nothing, Nothing, Nothing, String.Empty)

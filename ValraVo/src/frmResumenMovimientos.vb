@@ -231,7 +231,7 @@ Public Class frmResumenMovimientos
 
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmResumenMovimientos_Load(sender As Object, e As EventArgs) Handles Me.Load
         CargarCondicionVenta()
         ' Must follow CargarCondicionVenta so the combo is bound before its SelectedValue is read.
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue)

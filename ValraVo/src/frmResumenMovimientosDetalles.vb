@@ -224,7 +224,7 @@ Public Class frmResumenMovimientosDetalles
         End Try
 
     End Sub
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmResumenMovimientosDetalles_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         CargarCondicionVenta()
         ' CargarCondicionVenta must run first; SelectedValue is read with ToString, so loading

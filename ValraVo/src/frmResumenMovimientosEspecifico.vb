@@ -186,7 +186,7 @@ Public Class frmResumenMovimientosEspecifico
         End Try
 
     End Sub
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmResumenMovimientosEspecifico_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCondicionVenta()
         ' This must run after CargarCondicionVenta. If the user list is empty or failed to load,
         ' SelectedValue is Nothing and Load stops here.

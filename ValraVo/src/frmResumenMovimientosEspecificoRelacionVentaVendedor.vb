@@ -203,7 +203,7 @@ Public Class frmResumenMovimientosEspecificoRelacionVentaVendedor
         End Try
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmResumenMovimientosEspecificoRelacionVentaVendedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCondicionVenta()
         If CBCondicionVenta.SelectedValue Is Nothing Then
             Exit Sub
