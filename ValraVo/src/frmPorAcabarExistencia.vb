@@ -9,7 +9,7 @@ Public Class frmPorAcabarExistencia
         Me.Hide()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmPorAcabarExistencia_Load(sender As Object, e As EventArgs) Handles Me.Load
         CargarCategorias(VariablesLocales.id_cliente_ws)
     End Sub
 

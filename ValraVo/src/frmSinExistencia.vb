@@ -14,7 +14,7 @@ Public Class frmSinExistencia
         Me.Hide()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmSinExistencia_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCategorias(id_cliente_ws)
     End Sub
     Sub CargarCategorias(id_cliente_ws As Integer)

@@ -76,7 +76,7 @@ Public Class frmUnidadMedidaES
         End If
     End Sub
 
-    Private Sub frmCategoriasES_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmUnidadMedidaES_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Dim frm As New frmUnidadMedida
         frm.Show()
         Me.Hide()

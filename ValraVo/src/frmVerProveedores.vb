@@ -15,7 +15,7 @@ Public Class frmVerProveedores
         Me.Hide()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmVerProveedores_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarGrid(id_cliente_ws)
 
 

@@ -628,7 +628,7 @@ Public Class frmVerProveedoresES
     ''' <summary>
     ''' Every Close path returns to the supplier list.
     ''' </summary>
-    Private Sub frmCategoriasES_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmVerProveedoresES_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Dim frm As New frmVerProveedores
         frm.Show()
         Me.Hide()
