@@ -205,7 +205,7 @@ Partial Public Class frmProforma
         End Try
     End Sub
 
-    Private Sub frmFacturaVenta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmProforma_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Application.AddMessageFilter(_ButtonLogger)
         ' An empty string means the company data passed validation. Any other text lists the
         ' problems, and the form is disposed without opening a quote.
@@ -317,7 +317,7 @@ Partial Public Class frmProforma
         txtcodpro.Focus()
     End Sub
 
-    Private Sub frmFacturaVenta_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmProforma_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim result = MessageBox.Show("Desea Cerrar la proforma?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If result = DialogResult.Yes Then
             ' The temporary quote is deleted on the server only when vindFactNueva is "N". In

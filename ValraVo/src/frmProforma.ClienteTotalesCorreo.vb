@@ -49,7 +49,7 @@ Partial Public Class frmProforma
     End Sub
 
     'Inicio
-    Private Sub frmFacturaVenta_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmProforma_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
             Case Keys.F1
                 Call btn_buscar_Click(sender, e)

@@ -176,7 +176,7 @@ Public Class frmRegistroGasto
         End Try
     End Sub
 
-    Private Sub frmFacturaVenta_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmRegistroGasto_Load(sender As Object, e As EventArgs) Handles Me.Load
         '========================================================================================
         '               VALIDACION DE CAJA 
         '========================================================================================

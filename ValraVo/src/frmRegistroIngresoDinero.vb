@@ -159,7 +159,7 @@ Public Class frmRegistroIngresoDinero
         End Try
     End Sub
 
-    Private Sub frmFacturaVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmRegistroIngresoDinero_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         'El usuario , Solo Puede Abrir una caja al dia.-> Si es la misma que abrio continuar, sino No Hay Acceso
         Dim respuestacaja As String = "" 'Esta variable contiene la respuesta del servidor
