@@ -8,7 +8,7 @@ Public Class frmPadronHacienda
     Private Function validarCampos() As Boolean
     End Function
 
-    Private Sub frmParametrosCorreoPersonalizado_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmPadronHacienda_Load(sender As Object, e As EventArgs) Handles Me.Load
     End Sub
 
     Private Sub btnConsultarDatos_Click(sender As Object, e As EventArgs) Handles btnConsultarDatos.Click

@@ -112,7 +112,7 @@ Public Class frmParametrosProductos
     ''' SelectedValue, and cb_tipo_print gets its index last. Each loader handles only the service
     ''' exceptions itself. Any other exception lands in this Catch and skips the loaders after it.
     ''' </summary>
-    Private Sub frmParametrosEmpresa_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmParametrosProductos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             Dim clienteWs As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 

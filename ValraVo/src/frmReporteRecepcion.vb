@@ -73,7 +73,7 @@ Public Class frmReporteRecepcion
         End Try
     End Sub
 
-    Private Sub frmDGTPendientes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmReporteRecepcion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarComboEstados()
         CargarDocumentosRecepcionados()
     End Sub

@@ -20,7 +20,7 @@ Public Class frmTiendaVirtualProductosOtrosDatos
     Public visibilidad As Boolean = True
     Public urlImagen As String = ""
 
-    Private Sub frmTiendaVirtualOtrosDatos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmTiendaVirtualProductosOtrosDatos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         AsignarValores()
     End Sub
 

@@ -114,7 +114,7 @@ Public Class frmVerClienteslocales
     ''' Load fires only on the first Show of this instance, so showing it again after Hide does not
     ''' reload the list unless CargarClientes is called.
     ''' </summary>
-    Private Sub frmVerClientes_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmVerClienteslocales_Load(sender As Object, e As EventArgs) Handles Me.Load
         Call CargarClientes(id_cliente_ws)
     End Sub
 End Class

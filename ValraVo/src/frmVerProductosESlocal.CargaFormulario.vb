@@ -261,7 +261,7 @@ Partial Public Class frmVerProductosESlocal
         ficha.Show()
     End Sub
 
-    Private Sub frmVerProductosES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmVerProductosESlocal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' In edit mode no catalogue is reloaded. Location and product code are locked, so the
         ' product being edited keeps its identity.
         If frmEditar = True Then

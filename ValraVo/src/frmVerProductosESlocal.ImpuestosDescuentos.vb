@@ -352,7 +352,7 @@ Partial Public Class frmVerProductosESlocal
     ''' Escape re-enables the component entry fields and disables removal; F1 opens the product
     ''' search.
     ''' </summary>
-    Private Sub frmVerProductosES_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmVerProductosESlocal_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
         Select Case e.KeyCode
             Case Keys.Escape

@@ -101,7 +101,7 @@ Public Class frmVerUsuarios
         End If
     End Sub
 
-    Private Sub frmVerClientes_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmVerUsuarios_Load(sender As Object, e As EventArgs) Handles Me.Load
         CargarGrid(id_cliente_ws)
     End Sub
 
