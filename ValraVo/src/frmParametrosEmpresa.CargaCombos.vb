@@ -3,7 +3,7 @@ Imports AccesoLocalDB.Utiles
 Partial Public Class frmParametrosEmpresa
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtNCredito_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txttipodedoc.KeyPress
+    Private Sub txttipodedoc_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txttipodedoc.KeyPress
         ' Backspace (code 8) is let through before the decimal count runs, so a field already
         ' holding two decimals can still be shortened.
         If Convert.ToInt16(e.KeyChar).ToString = 8 Then
@@ -48,7 +48,7 @@ Partial Public Class frmParametrosEmpresa
         e.Handled = True
     End Sub
 
-    Private Sub txtTickets_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtconsecuti.KeyPress
+    Private Sub txtconsecuti_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtconsecuti.KeyPress
         If Convert.ToInt16(e.KeyChar).ToString = 8 Then
             e.Handled = False
             Exit Sub
@@ -63,7 +63,7 @@ Partial Public Class frmParametrosEmpresa
 
             If findPoint Then
                 Dim n As Integer = System.Threading.Interlocked.Increment(counter)
-                ' This is the same two-decimal limit as in txtNCredito_KeyPress: dot plus two
+                ' This is the same two-decimal limit as in txttipodedoc_KeyPress: dot plus two
                 ' characters blocks further keys.
                 If Math.Min(n, n - 1) >= 2 Then
                     e.Handled = True

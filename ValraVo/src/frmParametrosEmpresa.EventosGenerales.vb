@@ -219,7 +219,7 @@ Partial Public Class frmParametrosEmpresa
     ''' <summary>
     ''' Handles txtsuc and applies the same digit and two-decimal rule as txtTelefono_KeyPress.
     ''' </summary>
-    Private Sub txtFacturaNro_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtsuc.KeyPress
+    Private Sub txtsuc_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtsuc.KeyPress
 
         If CDbl(Convert.ToInt16(e.KeyChar).ToString) = 8 Then
             e.Handled = False
@@ -263,7 +263,7 @@ Partial Public Class frmParametrosEmpresa
     ''' <summary>
     ''' Handles txtterm and applies the same digit and two-decimal rule as txtTelefono_KeyPress.
     ''' </summary>
-    Private Sub txtNDebito_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtterm.KeyPress
+    Private Sub txtterm_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtterm.KeyPress
 
         If CDbl(Convert.ToInt16(e.KeyChar).ToString) = 8 Then
             e.Handled = False

@@ -396,7 +396,7 @@ Partial Public Class frmParametrosEmpresa
     ''' Expected column order: 0 client-activity id, 1 activity code, 3 principal flag, 4 location.
     ''' Column 2 is not read.
     ''' </summary>
-    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVActividadesEconomicas.CellContentDoubleClick
+    Private Sub DGVActividadesEconomicas_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVActividadesEconomicas.CellContentDoubleClick
         If DGVActividadesEconomicas.RowCount = 0 Then
             'no hay filas
         Else
