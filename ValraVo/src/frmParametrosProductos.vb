@@ -26,7 +26,7 @@ Public Class frmParametrosProductos
     ''' Accepts backspace (8), digits 48 to 57 and a single point (46). The key code is turned into
     ''' a string and compared numerically.
     ''' </summary>
-    Private Sub txtFacturaNro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtcodpro.KeyPress
+    Private Sub txtcodpro_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtcodpro.KeyPress
         If Convert.ToInt16(e.KeyChar).ToString = 8 Then ' permite borrar
             e.Handled = False
             Exit Sub
@@ -69,7 +69,7 @@ Public Class frmParametrosProductos
     ''' <summary>
     ''' Same key filter as txtcodpro: digits, one point and two decimals at most.
     ''' </summary>
-    Private Sub txtTickets_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_id_boton.KeyPress
+    Private Sub txt_id_boton_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_id_boton.KeyPress
         If Convert.ToInt16(e.KeyChar).ToString = 8 Then ' permite borrar
             e.Handled = False
             Exit Sub
@@ -448,7 +448,7 @@ Public Class frmParametrosProductos
         End If
         Me.CBBodegas.SelectedValue = If(String.IsNullOrEmpty(valorLocalizacion), "-", valorLocalizacion)
     End Sub
-    Private Sub txtColor1_Click_1(sender As Object, e As EventArgs) Handles txtColor1.Click
+    Private Sub txtColor1_Click(sender As Object, e As EventArgs) Handles txtColor1.Click
         If ColorDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
             txtColor1.BackColor = Me.ColorDialog1.Color
             ' Stores the colour as "#RRGGBB", for example R=255, G=128, B=0 gives "#FF8000".
@@ -745,7 +745,7 @@ Public Class frmParametrosProductos
     ''' <summary>
     ''' Key code 13 is Enter. It reruns the filtered search.
     ''' </summary>
-    Private Sub TextBox3_KeyDown(sender As Object, e As KeyEventArgs) Handles tbxMesasBuscar.KeyDown
+    Private Sub tbxMesasBuscar_KeyDown(sender As Object, e As KeyEventArgs) Handles tbxMesasBuscar.KeyDown
         If e.KeyCode = 13 Then
             CargarMesasPV(id_cliente_ws)
         End If
