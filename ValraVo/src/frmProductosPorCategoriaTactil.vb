@@ -170,7 +170,7 @@ Public Class frmProductosPorCategoriaTactil
         End If
     End Sub
 
-    Private Sub GVMesas_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles GVProductos.DataBindingComplete
+    Private Sub GVProductos_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles GVProductos.DataBindingComplete
     End Sub
 
 End Class

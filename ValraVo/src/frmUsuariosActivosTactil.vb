@@ -167,7 +167,7 @@ Public Class frmUsuariosActivosTactil
         End If
     End Sub
 
-    Private Sub GVMesas_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles GVUsuarios.DataBindingComplete
+    Private Sub GVUsuarios_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles GVUsuarios.DataBindingComplete
 
     End Sub
 End Class
