@@ -127,13 +127,13 @@ Public Class frmRecuperarPassword
         End If
     End Sub
 
-    Private Sub txtclienteWS_KeyDown(sender As Object, e As KeyEventArgs) Handles txtUsuario.KeyDown
+    Private Sub txtUsuario_KeyDown(sender As Object, e As KeyEventArgs) Handles txtUsuario.KeyDown
         If e.KeyCode = Keys.Down Then
             txtIdClienteWs.Focus()
         End If
 
     End Sub
-    Private Sub txtuser_KeyDown(sender As Object, e As KeyEventArgs) Handles txtIdClienteWs.KeyDown
+    Private Sub txtIdClienteWs_KeyDown(sender As Object, e As KeyEventArgs) Handles txtIdClienteWs.KeyDown
 
         If e.KeyCode = Keys.Up Then
             txtUsuario.Focus()
@@ -143,7 +143,7 @@ Public Class frmRecuperarPassword
         End If
     End Sub
 
-    Private Sub txtuser_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtIdClienteWs.KeyPress
+    Private Sub txtIdClienteWs_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtIdClienteWs.KeyPress
         If Asc(e.KeyChar) = Keys.Enter Then
             BTNIncioSesion.Focus()
 
