@@ -225,7 +225,7 @@ Public Class frmRegistroNuevosClientesWS
     End Sub
 
 
-    Private Sub txtemail_Validating_1(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtemail.Validating
+    Private Sub txtemail_Validating(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles txtemail.Validating
         Dim mensaje As DialogResult
         ' Answering Yes cancels validation and keeps focus in the email box. No lets the user
         ' leave with the address unchanged.
