@@ -462,7 +462,7 @@ Public Class frmUsuariosES
     ''' starts at the point, so "12.3" still takes a digit but "12.34" blocks every key except
     ''' backspace, wherever the cursor is.
     ''' </summary>
-    Private Sub txtcelu_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtTel1.KeyPress
+    Private Sub txtTel1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtTel1.KeyPress
         If Convert.ToInt16(e.KeyChar) = 8 Then
             e.Handled = False
         Else
@@ -506,7 +506,7 @@ Public Class frmUsuariosES
         End If
     End Sub
 
-    Private Sub txtemail_Validating_1(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtemail.Validating
+    Private Sub txtemail_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtemail.Validating
         If EmailAddressCheck(txtemail.Text) = False Then
             Dim result As DialogResult = MessageBox.Show("El email no es valido. Por favor ingrese un email valido, desea corregirlo?", "Email con formato incorrecto", MessageBoxButtons.YesNo, MessageBoxIcon.Error)
 
