@@ -273,7 +273,7 @@ Partial Public Class frmTiendaVirtualProductos
     ''' <summary>
     ''' Only indexes 0 to 2 are mapped. Any other index keeps the previous value.
     ''' </summary>
-    Private Sub TabControl1_TabIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
+    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
         If TabControl1.SelectedIndex = 0 Then
             TabControlActual = "Productos"
         End If
