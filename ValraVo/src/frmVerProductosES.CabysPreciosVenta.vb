@@ -47,7 +47,7 @@ Partial Public Class frmVerProductosES
         End Try
     End Sub
     'Botones para validar si el precio lleva 5 decimales
-    Private Sub tbxPrecio2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta2.KeyPress
+    Private Sub txtPrecioVenta2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta2.KeyPress
         'codigo ascii del backspace
         If Convert.ToInt16(e.KeyChar).ToString() = 8 Then
             e.Handled = False
@@ -91,7 +91,7 @@ Partial Public Class frmVerProductosES
         e.Handled = True
 
     End Sub
-    Private Sub tbxPrecio3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta3.KeyPress
+    Private Sub txtPrecioVenta3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta3.KeyPress
         'codigo ascii del backspace
         If Convert.ToInt16(e.KeyChar).ToString() = 8 Then
             e.Handled = False

@@ -287,7 +287,7 @@ Partial Public Class frmVerProductosES
             CkbIndActivoProducto.Checked = True
             btnReplicarProductoEnOtraUbicacion.Visible = False
             txtutilidad_TextChanged(sender, e)
-            CBProductoCompuesto_CheckedChanged(sender, e)
+            ChkProductoCompuesto_CheckedChanged(sender, e)
 
             '14/02/2019
             tabHomologacion = TabControl1.TabPages("TabHomologacionProducto")

@@ -190,7 +190,7 @@ Partial Public Class frmVerProductosES
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnUtilizarPrecioSugerido.Click
+    Private Sub btnUtilizarPrecioSugerido_Click(sender As Object, e As EventArgs) Handles btnUtilizarPrecioSugerido.Click
         If ChkProductoCompuesto.Checked Then
             txtPrecioCompra.Text = txtPrecioSugerido.Text
 

@@ -49,7 +49,7 @@ Partial Public Class frmVerProductosES
             ProcesoHomologacion.Abort()
         End Try
     End Sub
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btnReplicarProductoEnOtraUbicacion.Click
+    Private Sub btnReplicarProductoEnOtraUbicacion_Click(sender As Object, e As EventArgs) Handles btnReplicarProductoEnOtraUbicacion.Click
         ' Replication to other locations is only offered when the form is editing an existing
         ' product.
         If frmEditar = True Then

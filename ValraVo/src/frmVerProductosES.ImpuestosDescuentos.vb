@@ -386,7 +386,7 @@ Partial Public Class frmVerProductosES
     ''' quantity to 0. Stock entry is disabled for composites, and tab index 4 is enabled only for
     ''' them.
     ''' </summary>
-    Private Sub CBProductoCompuesto_CheckedChanged(sender As Object, e As EventArgs) Handles ChkProductoCompuesto.CheckedChanged
+    Private Sub ChkProductoCompuesto_CheckedChanged(sender As Object, e As EventArgs) Handles ChkProductoCompuesto.CheckedChanged
         txtexistenciaActual.Text = 0
         txtCantMinima.Text = 0
         txtUnidadReponer.Text = 0
