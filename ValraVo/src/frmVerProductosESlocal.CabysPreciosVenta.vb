@@ -65,7 +65,7 @@ Partial Public Class frmVerProductosESlocal
 
     End Sub
 
-    Private Sub tbxPrecio2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta2.KeyPress
+    Private Sub txtPrecioVenta2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta2.KeyPress
 
         If Convert.ToInt16(e.KeyChar).ToString = 8 Then
             e.Handled = False
@@ -116,7 +116,7 @@ Partial Public Class frmVerProductosESlocal
         End If
 
     End Sub
-    Private Sub tbxPrecio3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta3.KeyPress
+    Private Sub txtPrecioVenta3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtPrecioVenta3.KeyPress
 
         If Convert.ToInt16(e.KeyChar).ToString = 8 Then
             e.Handled = False

@@ -329,7 +329,7 @@ Partial Public Class frmVerProductosESlocal
             Me.btnReplicarProductoEnOtraUbicacion.Visible = False
 
             txtutilidad_TextChanged(sender, e)
-            CBProductoCompuesto_CheckedChanged(sender, e)
+            ChkProductoCompuesto_CheckedChanged(sender, e)
 
             ' Keep a reference to the homologation page before CargarGridProductosHomologacion can
             ' remove it with RemoveByKey. Without it, the page could not be inserted again later.

@@ -190,7 +190,7 @@ Partial Public Class frmVerProductosESlocal
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnUtilizarPrecioSugerido.Click
+    Private Sub btnUtilizarPrecioSugerido_Click(sender As Object, e As EventArgs) Handles btnUtilizarPrecioSugerido.Click
 
         If ChkProductoCompuesto.Checked = True Then
             txtPrecioCompra.Text = txtPrecioSugerido.Text

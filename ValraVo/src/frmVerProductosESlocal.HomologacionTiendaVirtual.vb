@@ -54,7 +54,7 @@ Partial Public Class frmVerProductosESlocal
         End Try
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles btnReplicarProductoEnOtraUbicacion.Click
+    Private Sub btnReplicarProductoEnOtraUbicacion_Click(sender As Object, e As EventArgs) Handles btnReplicarProductoEnOtraUbicacion.Click
         ' Replication runs only while frmEditar is True; otherwise the click does nothing.
         If frmEditar = True Then
             CrearProductoEnOtraslocalizaciones()

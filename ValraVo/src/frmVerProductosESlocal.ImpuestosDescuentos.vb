@@ -337,7 +337,7 @@ Partial Public Class frmVerProductosESlocal
     ''' direct stock entry and shows the suggested-price controls instead of the last-purchase-price
     ''' option.
     ''' </summary>
-    Private Sub CBProductoCompuesto_CheckedChanged(sender As Object, e As EventArgs) Handles ChkProductoCompuesto.CheckedChanged
+    Private Sub ChkProductoCompuesto_CheckedChanged(sender As Object, e As EventArgs) Handles ChkProductoCompuesto.CheckedChanged
         txtexistenciaActual.Text = 0
         txtCantMinima.Text = 0
         txtUnidadReponer.Text = 0
