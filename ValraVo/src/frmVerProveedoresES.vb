@@ -635,10 +635,10 @@ Public Class frmVerProveedoresES
     End Sub
 
     ''' <summary>
-    ''' Handles SelectedIndexChanged despite its name. It therefore also runs when the DataSource is
-    ''' bound or the selection is changed in code, reloading the cantons each time.
+    ''' Handles SelectedIndexChanged, so it also runs when the DataSource is bound or the selection
+    ''' is changed in code, reloading the cantons each time.
     ''' </summary>
-    Private Sub txtprovincia_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles txtprovincia.SelectedIndexChanged
+    Private Sub txtprovincia_SelectedIndexChanged(sender As Object, e As EventArgs) Handles txtprovincia.SelectedIndexChanged
         Dim drv As DataRowView = DirectCast(txtprovincia.SelectedItem, DataRowView)
         Dim id_provincia As String
         id_provincia = drv.Row("id_provincia")
@@ -649,7 +649,7 @@ Public Class frmVerProveedoresES
     ''' Also bound to SelectedIndexChanged; reloads districts for the current province and canton
     ''' whenever the canton list or selection changes.
     ''' </summary>
-    Private Sub txtcanton_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles txtcanton.SelectedIndexChanged
+    Private Sub txtcanton_SelectedIndexChanged(sender As Object, e As EventArgs) Handles txtcanton.SelectedIndexChanged
         Dim drv1 As DataRowView = DirectCast(txtprovincia.SelectedItem, DataRowView)
         Dim drv2 As DataRowView = DirectCast(txtcanton.SelectedItem, DataRowView)
 
