@@ -1369,7 +1369,7 @@ Public Class frmVerProveedoresES
     ''' Unchecks every other item so at most one stays checked; unchecking the clicked item leaves
     ''' none.
     ''' </summary>
-    Private Sub CheckedListBox1_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chkListDocumentosRecepcion.ItemCheck
+    Private Sub chkListDocumentosRecepcion_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chkListDocumentosRecepcion.ItemCheck
         For i As Integer = 0 To chkListDocumentosRecepcion.Items.Count - 1
             If i <> e.Index Then
                 chkListDocumentosRecepcion.SetItemChecked(i, False)
