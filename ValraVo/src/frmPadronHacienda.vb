@@ -28,7 +28,7 @@ Public Class frmPadronHacienda
 
         If txtIdentificacion.Text <> String.Empty Then
 
-            If Not IsNumeric(txtIdentificacion.Text.ToString) Then
+            If Not IsNumeric(txtIdentificacion.Text) Then
                 MsgBox("La identificación del cliente debe contener solo números y sin guiones.")
                 Exit Sub
             End If

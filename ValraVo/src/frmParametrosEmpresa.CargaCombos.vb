@@ -457,7 +457,7 @@ Partial Public Class frmParametrosEmpresa
             vRespuestaValidacion.AppendLine("Debe seleccionar el tipo de contribuyente")
         End If
 
-        If Trim(txtNomCliente.Text.ToString = "") Then
+        If Trim(txtNomCliente.Text = "") Then
             vValidacion = False
             vRespuestaValidacion.AppendLine("Debe indicar el nombre del cliente")
         End If

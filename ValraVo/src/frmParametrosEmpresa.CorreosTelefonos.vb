@@ -125,7 +125,7 @@ Partial Public Class frmParametrosEmpresa
         Try
             Dim svcservicio As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-            If Trim(txtCorreo.Text.ToString = "") Then
+            If Trim(txtCorreo.Text = "") Then
                 vValidacion = False
                 vRespuestaValidacion = New StringBuilder
                 vRespuestaValidacion.AppendLine("Se identificaron los siguientes inconvenientes:")

@@ -106,8 +106,8 @@ Public Class frmParametrosPedidosRestaurante
                                                                        {"PedidosPermitirPedidosSinFacturaGuardada", chkPermitirSinFacturaGuardada.Checked.ToString},
                                                                        {"PedidosPermitirGuardarSinMesa", chkPermitirGuardarSinMesa.Checked.ToString},
                                                                        {"SolicitarAutorizacionParaCancelarPedido", chkSolicitarAutenticacionParaCancelarPedidos.Checked.ToString},
-                                                                       {"PedidosDiasAntiguedadMostrar", tbxDiasPedidos.Text.ToString},
-                                                                       {"PedidosSegundosRefrescoListado", tbxSegundosRefresco.Text.ToString}
+                                                                       {"PedidosDiasAntiguedadMostrar", tbxDiasPedidos.Text},
+                                                                       {"PedidosSegundosRefrescoListado", tbxSegundosRefresco.Text}
                                                                     }
 
             ' When the service reports failure, the form closes and nothing is kept locally.

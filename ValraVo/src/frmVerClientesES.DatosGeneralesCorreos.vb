@@ -229,7 +229,7 @@ Partial Public Class frmVerClientesES
             errores.Append("Debe indicar el apellido para el cliente." + Environment.NewLine)
         End If
 
-        If Trim(txtNomCliente.Text.ToString = "") Then
+        If Trim(txtNomCliente.Text = "") Then
             validacion = False
             errores.Append("Debe indicar el nombre para el cliente." + Environment.NewLine)
         End If
@@ -379,7 +379,7 @@ Partial Public Class frmVerClientesES
         Try
             Dim wsdtx As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-            If Trim(txtNomCliente.Text.ToString = "") Then
+            If Trim(txtNomCliente.Text = "") Then
                 validacion = False
                 RspuestaValidacion = "Digite un correo para el cliente"
             Else

@@ -417,23 +417,23 @@ Partial Public Class frmVerProductosES
     Private Sub ValidarCampos()
         validacion = True
         RspuestaValidacion = ""
-        If (Trim(txtPrecioCompra.Text.ToString = "")) = True Then
+        If (Trim(txtPrecioCompra.Text = "")) = True Then
             validacion = False
             RspuestaValidacion = "Seleccionar un precio para el producto en el TAB de Precios"
         End If
 
 
-        If (Trim(txtUnidadReponer.Text.ToString = "")) = True Then
+        If (Trim(txtUnidadReponer.Text = "")) = True Then
             validacion = False
             RspuestaValidacion = "Indica la cantidad a reponer del producto, cuando NO tengas existencia"
         End If
 
-        If (Trim(txtCantMinima.Text.ToString = "")) = True Then
+        If (Trim(txtCantMinima.Text = "")) = True Then
             validacion = False
             RspuestaValidacion = "Indica la cantidad minima del producto"
         End If
 
-        If (Trim(txtexistenciaActual.Text.ToString = "")) = True Then
+        If (Trim(txtexistenciaActual.Text = "")) = True Then
             validacion = False
             RspuestaValidacion = "Indica la existencia actual del producto"
         End If

@@ -277,22 +277,22 @@ Partial Public Class frmVerProductosESlocal
         RspuestaValidacion = ""
 
 
-        If Trim(txtPrecioCompra.Text.ToString = "") Then
+        If Trim(txtPrecioCompra.Text = "") Then
             validacion = False
             RspuestaValidacion = "Seleccionar un precio para el producto en el TAB de Precios"
         End If
 
-        If Trim(txtUnidadReponer.Text.ToString = "") Then
+        If Trim(txtUnidadReponer.Text = "") Then
             validacion = False
             RspuestaValidacion = "Indica la cantidad a reponer del producto, cuando NO tengas existencia"
         End If
 
-        If Trim(txtCantMinima.Text.ToString = "") Then
+        If Trim(txtCantMinima.Text = "") Then
             validacion = False
             RspuestaValidacion = "Indica la cantidad minima del producto"
         End If
 
-        If Trim(txtexistenciaActual.Text.ToString = "") Then
+        If Trim(txtexistenciaActual.Text = "") Then
             validacion = False
             RspuestaValidacion = "Indica la existencia actual del producto"
         End If

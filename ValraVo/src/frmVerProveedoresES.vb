@@ -1245,7 +1245,7 @@ Public Class frmVerProveedoresES
     ''' all numeric. Other type codes pass without checks.
     ''' </summary>
     Private Function ValidarCedulaYTipo() As String
-        Dim len = txtcedula.Text.ToString.Length
+        Dim len = txtcedula.Text.Length
 
         'validar que tipo de documento esté seleccionado
         Select Case drpTipoIdentifica.SelectedValue.ToString()
@@ -1263,7 +1263,7 @@ Public Class frmVerProveedoresES
                 End If
 
                 'Validar que la cedula solo vengan numeros
-                If Not IsNumeric(txtcedula.Text.ToString()) Then
+                If Not IsNumeric(txtcedula.Text) Then
                     Return "La cédula del proveedor debe contener solo números y sin guiones."
                 End If
 
@@ -1279,7 +1279,7 @@ Public Class frmVerProveedoresES
                 End If
 
                 'Validar que la cedula solo vengan numeros
-                If Not IsNumeric(txtcedula.Text.ToString()) Then
+                If Not IsNumeric(txtcedula.Text) Then
                     Return "La cédula del proveedor debe contener solo números y sin guiones."
                 End If
 
@@ -1295,7 +1295,7 @@ Public Class frmVerProveedoresES
                 End If
 
                 'Validar que la cedula solo vengan numeros
-                If Not IsNumeric(txtcedula.Text.ToString()) Then
+                If Not IsNumeric(txtcedula.Text) Then
                     Return "La cédula del proveedor debe contener solo números y sin guiones."
                 End If
 
@@ -1311,7 +1311,7 @@ Public Class frmVerProveedoresES
                 End If
 
                 'Validar que la cedula solo vengan numeros
-                If Not IsNumeric(txtcedula.Text.ToString()) Then
+                If Not IsNumeric(txtcedula.Text) Then
                     Return "La cédula del proveedor debe contener solo números y sin guiones."
                 End If
 
@@ -1327,7 +1327,7 @@ Public Class frmVerProveedoresES
     Private Sub traerDatosProveedorPadron()
         If txtcedula.Text <> String.Empty Then
             'Validar que la cedula solo vengan numeros
-            If Not IsNumeric(txtcedula.Text.ToString()) Then
+            If Not IsNumeric(txtcedula.Text) Then
                 MsgBox("La cédula del proveedor debe contener solo números y sin guiones.")
                 Exit Sub
             End If
