@@ -743,10 +743,10 @@ Public Class frmParametrosProductos
     End Sub
 
     ''' <summary>
-    ''' Key code 13 is Enter. It reruns the filtered search.
+    ''' Enter reruns the filtered search.
     ''' </summary>
     Private Sub tbxMesasBuscar_KeyDown(sender As Object, e As KeyEventArgs) Handles tbxMesasBuscar.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             CargarMesasPV(id_cliente_ws)
         End If
     End Sub
