@@ -360,7 +360,7 @@ Partial Public Class frmProforma
                 Dim Exonerado As String
                 ' The service takes the exemption flag as the string "0" or "1". Any state other
                 ' than unchecked counts as exempt.
-                If cbk_exonerarimp.CheckState = 0 Then
+                If cbk_exonerarimp.CheckState = CheckState.Unchecked Then
                     Exonerado = "0"
                 Else
                     Exonerado = "1"
