@@ -81,10 +81,10 @@ Partial Public Class frmVerProductosES
                                     ' are not attempted.
                                     Return False
                                 Else
-                                    ' CheckState 1 is Checked. The components are copied from the
+                                    ' The components are copied from the
                                     ' form's location to the target location only after the
                                     ' product exists there.
-                                    If ChkProductoCompuesto.CheckState = 1 Then
+                                    If ChkProductoCompuesto.CheckState = CheckState.Checked Then
                                         servicioP.ProcesoReplicaProductosCompuestosPV(id_cliente_ws, txtcodigoPro.Text, CBUbicacion.SelectedValue, locAReplicarProducto.localidadesSeleccionadas(i).Item("localidad"), Usuario, ZonaHoraria)
                                     End If
 
