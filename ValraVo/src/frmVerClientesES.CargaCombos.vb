@@ -106,7 +106,7 @@ Partial Public Class frmVerClientesES
 
     'Funciones para rellenar los select de ubicación (Provincias, Cantones y Distritos)-------------------------------------------------------
 
-    Sub CargarComboProvincais()
+    Sub CargarComboProvincias()
         Const ERR_TIEMPO_AGOTADO = "timeProblem" ' Ocurre cuando la conexión esta tardando demasiado.
         Const ERR_COMUNICACION = "commProblem" 'Mala comunicación
 

@@ -13,7 +13,7 @@ Partial Public Class frmVerClientesES
                 CargarComboTipoIdentificacion()
                 CargarComboCodiPaisTel()
                 CargarComboTiposTelefonos()
-                CargarComboProvincais()
+                CargarComboProvincias()
                 tabCorreos.Enabled = False
                 tabtelefono.Enabled = False
                 tbdirecciones.Enabled = False
@@ -34,7 +34,7 @@ Partial Public Class frmVerClientesES
                 txtNumIdentificacion.Enabled = False
                 CargarComboCodiPaisTel()
                 CargarComboTiposTelefonos()
-                CargarComboProvincais()
+                CargarComboProvincias()
                 tabCorreos.Enabled = True
                 tabtelefono.Enabled = True
                 tbdirecciones.Enabled = True

@@ -28,7 +28,7 @@ Partial Public Class frmVerClientesESlocal
         End If
         CargarComboCodiPaisTel()
         CargarComboTiposTelefonos()
-        CargarComboProvincais()
+        CargarComboProvincias()
         ' Until the customer is saved the e-mail, phone and address tabs have no key to hang on.
         drpTipoIdentifica.Enabled = Not frmEditar
         txtNumIdentificacion.Enabled = Not frmEditar
@@ -99,7 +99,7 @@ Partial Public Class frmVerClientesESlocal
         CargarCombo(drpTelefono, Function() New FentabexToolsServiceLocal().SelectTiposTelefono(), "descripcion_tipo_telefono", "id_tipo_telefono")
     End Sub
 
-    Sub CargarComboProvincais()
+    Sub CargarComboProvincias()
         If CargarCombo(drpProvincias, Function() New FentabexToolsServiceLocal().SelectProvincias(), "nombre_provincia", "id_provincia") AndAlso drpProvincias.Items.Count <> 0 Then
             CargarComboCantones(drpProvincias.SelectedValue.ToString)
         End If

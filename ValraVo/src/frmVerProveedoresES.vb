@@ -245,7 +245,7 @@ Public Class frmVerProveedoresES
     ''' </summary>
     Private Sub frmCategoriasES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not frmEditar Then
-            CargarComboProvincais()
+            CargarComboProvincias()
             Utils.CargarComboTipoIdentificacion(drpTipoIdentifica)
             CargarComboCodiPaisTel()
             Utils.CargarTiposActividadesEconomicas(CBActividadEconomica)
@@ -319,7 +319,7 @@ Public Class frmVerProveedoresES
         End Try
     End Sub
 
-    Public Sub CargarComboProvincais()
+    Public Sub CargarComboProvincias()
 
         Dim servicio As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
@@ -441,7 +441,7 @@ Public Class frmVerProveedoresES
 
     Sub CargarEditar(ByVal cod_proveedor As String, ByVal proveedor As String, ByVal contacto As String, ByVal cedula As String, ByVal nom_provincia As String, ByVal id_canton As String, ByVal id_provincia As String, ByVal email As String, ByVal siteweb As String, ByVal tel1 As String, ByVal tel1_id_pais As String, ByVal tel2 As String, ByVal tel2_id_pais As String, ByVal celular As String, ByVal fax As String, ByVal fechacomiezorelacion As String, ByVal ind_excento_impuesto As String, ByVal Activo As String, ByVal nom_canton As String, ByVal nom_distrito As String, ByVal codigo_actividad As String, ByVal senias As String, ByVal ind_pyme As String, ByVal id_tipocedula As String, ByVal tipodocumentosrecepcion As String, ByVal recepcionCondicionImpuesto As String, recepcionPorcentajeAcreditacion As Integer, Optional ByVal esTemporal As Boolean = False)
 
-        CargarComboProvincais()
+        CargarComboProvincias()
         CargarComboCodiPaisTel()
         Utils.CargarTiposActividadesEconomicas(CBActividadEconomica)
         Utils.CargarLocalizacionesActivas(CBUbicacion, True)
