@@ -120,7 +120,7 @@ Partial Public Class frmVerClientesES
     ''' The first checked box wins. If 2 and 3 are both checked, the result is "2". If none is
     ''' checked, the result is "1".
     ''' </summary>
-    Private Function ObternerPrecioVentaDefault() As String
+    Private Function ObtenerPrecioVentaDefault() As String
         Dim precioSeleccionado As String
 
         If chkPrecioVenta1.Checked Then
@@ -321,7 +321,7 @@ Partial Public Class frmVerClientesES
                     bAutorizarCredito = True
                 End If
 
-                Dim precioSeleccionado As String = ObternerPrecioVentaDefault()
+                Dim precioSeleccionado As String = ObtenerPrecioVentaDefault()
 
                 guardadoCorrectamente = wsdtx.ProcesoClientesC(id_cliente_ws, txtNomCliente.Text, txtapellido.Text, _
                                                                nomComercial.ToString, drpTipoIdentifica.SelectedValue.ToString, _

@@ -144,7 +144,7 @@ Partial Public Class frmVerClientesESlocal
         End Select
     End Sub
 
-    Private Function ObternerPrecioVentaDefault() As String
+    Private Function ObtenerPrecioVentaDefault() As String
         If chkPrecioVenta2.Checked Then Return "2"
         If chkPrecioVenta3.Checked Then Return "3"
         Return "1"
@@ -226,7 +226,7 @@ Partial Public Class frmVerClientesESlocal
         guardadoCorrectamente = local.ProcesoClientesC(id_cliente_ws, txtNomCliente.Text, txtapellido.Text, txtnombreComercial.Text,
                                                        drpTipoIdentifica.SelectedValue.ToString, txtNumIdentificacion.Text.Trim(),
                                                        CInt(CkbIndActivoCliente.CheckState).ToString, CDec(txt_desc.Text), Usuario, ZonaHoraria,
-                                                       tbxCorreosCopia.Text, CDec(tbxLimiteCredito.Text), chkCreditoActivo.Checked, ObternerPrecioVentaDefault())
+                                                       tbxCorreosCopia.Text, CDec(tbxLimiteCredito.Text), chkCreditoActivo.Checked, ObtenerPrecioVentaDefault())
         If guardadoCorrectamente = False Then
             MsgBox("ERROR: Favor comunicarse con el area de Tecnología")
         Else
