@@ -1096,10 +1096,7 @@ Public Class frmVerProveedoresES
 
                     'colocar los datos a enviar en el servicio para proceso de pagos
                     Dim id_facturaPV As Object = row.Cells("id_facturaPV").Value
-                    ' Inside this loop id_cliente_ws is the row's "cliente" value, which hides the
-                    ' global of the same name. The first service argument uses
-                    ' VariablesLocales.id_cliente_ws explicitly for that reason.
-                    Dim id_cliente_ws As Object = row.Cells("cliente").Value
+                    Dim cliente As Object = row.Cells("cliente").Value
                     Dim monto_pendiente As Object = row.Cells("monto_pendiente").Value
                     Dim id_condicion_venta As Object = row.Cells("id_condicion_venta").Value
                     Dim plazo_credito As Object = row.Cells("plazo_credito").Value
@@ -1129,7 +1126,7 @@ Public Class frmVerProveedoresES
                         ' The two amount arguments are the balance left (0 here) and the amount
                         ' applied, both in the invoice's currency.
                         serviciocliente.ProcesoPagoFacturaProveedores(VariablesLocales.id_cliente_ws, id_facturaPV, drpTipoIdentifica.SelectedValue.ToString(), txtcedula.Text, VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion,
-                                                formaPago, id_cliente_ws, id_condicion_venta, plazo_credito, id_moneda,
+                                                formaPago, cliente, id_condicion_venta, plazo_credito, id_moneda,
                                                 tipo_cambio, total_comprobante, 0, montoAbonarTC.ToString, nroVoucher, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
                         montoAbonarRestante = montoAbonarRestante - monto_pendiente
                     Else
@@ -1138,7 +1135,7 @@ Public Class frmVerProveedoresES
                             ' Partial payment: balance left is the converted pending amount minus
                             ' the converted remainder. Example in local currency: 8,000 pending
                             ' and 5,000 remaining sends 3,000 left and 5,000 applied.
-                            serviciocliente.ProcesoPagoFacturaProveedores(VariablesLocales.id_cliente_ws, id_facturaPV, drpTipoIdentifica.SelectedValue.ToString(), txtcedula.Text, VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, formaPago, id_cliente_ws, id_condicion_venta, plazo_credito, id_moneda, tipo_cambio, total_comprobante, montoAbonarTC - montoAbonadoActual, montoAbonadoActual, nroVoucher, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
+                            serviciocliente.ProcesoPagoFacturaProveedores(VariablesLocales.id_cliente_ws, id_facturaPV, drpTipoIdentifica.SelectedValue.ToString(), txtcedula.Text, VariablesLocales.UsuarioSucursal, VariablesLocales.UsuarioTerminal, VariablesLocales.UsuarioUbicacion, formaPago, cliente, id_condicion_venta, plazo_credito, id_moneda, tipo_cambio, total_comprobante, montoAbonarTC - montoAbonadoActual, montoAbonadoActual, nroVoucher, VariablesLocales.ZonaHoraria, VariablesLocales.Usuario)
                             ' Nothing remains after a partial payment, so every later checked row
                             ' fails both tests and gets no call.
                             montoAbonarRestante = 0
