@@ -34,7 +34,7 @@ Public Class frmReporImpServicio
         End Try
     End Sub
 
-    Sub CargarCondicionVenta()
+    Sub CargarUsuarios()
         Dim oSvcLocal = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim objWServiceLocal = FentabexToolsServiceClientInstance.Instancia
@@ -107,7 +107,7 @@ Public Class frmReporImpServicio
 
     Private Sub frmReporImpServicio_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        CargarCondicionVenta()
+        CargarUsuarios()
         CargarUbicaciones()
 
     End Sub

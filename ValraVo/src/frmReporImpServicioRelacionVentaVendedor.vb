@@ -29,7 +29,7 @@ Public Class frmReporImpServicioRelacionVentaVendedor
             Servicio.Abort()
         End Try
     End Sub
-    Sub CargarCondicionVenta()
+    Sub CargarUsuarios()
         Dim Servicio As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim Servicio1 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -96,7 +96,7 @@ Public Class frmReporImpServicioRelacionVentaVendedor
         End Try
     End Sub
     Private Sub frmReporImpServicioRelacionVentaVendedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CargarCondicionVenta()
+        CargarUsuarios()
         CargarUbicaciones()
     End Sub
 

@@ -108,7 +108,7 @@ Public Class frmResumenMovimientos
         End If
     End Sub
 
-    Public Sub CargarCondicionVenta()
+    Public Sub CargarUsuarios()
         Dim WSVentas = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim FentabexClient = FentabexToolsServiceClientInstance.Instancia
@@ -232,8 +232,8 @@ Public Class frmResumenMovimientos
     End Sub
 
     Private Sub frmResumenMovimientos_Load(sender As Object, e As EventArgs) Handles Me.Load
-        CargarCondicionVenta()
-        ' Must follow CargarCondicionVenta so the combo is bound before its SelectedValue is read.
+        CargarUsuarios()
+        ' Must follow CargarUsuarios so the combo is bound before its SelectedValue is read.
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue)
 
     End Sub

@@ -90,7 +90,7 @@ Public Class frmResumenMovimientosDetalles
     ''' <summary>
     ''' Binds the user list; the combo value is the "Usuario" column that is sent as the filter.
     ''' </summary>
-    Sub CargarCondicionVenta()
+    Sub CargarUsuarios()
         Dim cliente0 = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim cliente = FentabexToolsServiceClientInstance.Instancia
@@ -226,8 +226,8 @@ Public Class frmResumenMovimientosDetalles
     End Sub
     Private Sub frmResumenMovimientosDetalles_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        CargarCondicionVenta()
-        ' CargarCondicionVenta must run first; SelectedValue is read with ToString, so loading
+        CargarUsuarios()
+        ' CargarUsuarios must run first; SelectedValue is read with ToString, so loading
         ' stops here when the user list leaves no item selected.
         If Me.CBCondicionVenta.SelectedValue Is Nothing Then
             Exit Sub

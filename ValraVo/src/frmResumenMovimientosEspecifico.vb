@@ -62,7 +62,7 @@ Public Class frmResumenMovimientosEspecifico
     ''' Fills the user combo. The "Usuario" column becomes SelectedValue, which every later grid
     ''' query sends as the filter.
     ''' </summary>
-    Sub CargarCondicionVenta()
+    Sub CargarUsuarios()
         Dim WcfServicePV = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim wcfServicioPvmulti1 = FentabexToolsServiceClientInstance.Instancia
@@ -187,8 +187,8 @@ Public Class frmResumenMovimientosEspecifico
 
     End Sub
     Private Sub frmResumenMovimientosEspecifico_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CargarCondicionVenta()
-        ' This must run after CargarCondicionVenta. If the user list is empty or failed to load,
+        CargarUsuarios()
+        ' This must run after CargarUsuarios. If the user list is empty or failed to load,
         ' SelectedValue is Nothing and Load stops here.
         If CBCondicionVenta.SelectedValue Is Nothing Then Exit Sub
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString)

@@ -65,7 +65,7 @@ Public Class frmResumenMovimientosEspecificoRelacionVentaVendedor
         End If
     End Sub
 
-    Public Sub CargarCondicionVenta()
+    Public Sub CargarUsuarios()
         Dim ws As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
@@ -204,11 +204,11 @@ Public Class frmResumenMovimientosEspecificoRelacionVentaVendedor
     End Sub
 
     Private Sub frmResumenMovimientosEspecificoRelacionVentaVendedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        CargarCondicionVenta()
+        CargarUsuarios()
         If CBCondicionVenta.SelectedValue Is Nothing Then
             Exit Sub
         End If
-        ' This reads SelectedValue right after CargarCondicionVenta, so the combo must already be
+        ' This reads SelectedValue right after CargarUsuarios, so the combo must already be
         ' bound when this line runs.
         CargarGridFiltro(id_cliente_ws, DTPFechaIni.Value.ToString("dd/MM/yyyy"), DTPFechaFin.Value.ToString("dd/MM/yyyy"), CBCondicionVenta.SelectedValue.ToString())
 
