@@ -69,13 +69,13 @@ Public Class frmResumenMovimientosEspecificoRelacionVentaVendedor
         Dim ws As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ws2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim ObtenerFechaFiltro As New DataSet
+            Dim usuariosActivos As New DataSet
 
-            ObtenerFechaFiltro = ws2.SelectClientesdeUSUARIOSActivos(id_cliente_ws)
+            usuariosActivos = ws2.SelectClientesdeUSUARIOSActivos(id_cliente_ws)
 
             ' Tables(0) must have the columns NOMBRE and Usuario. Usuario becomes the user filter
             ' that later queries read through SelectedValue.
-            CBCondicionVenta.DataSource = ObtenerFechaFiltro.Tables(0)
+            CBCondicionVenta.DataSource = usuariosActivos.Tables(0)
             CBCondicionVenta.DisplayMember = "NOMBRE"
             CBCondicionVenta.ValueMember = "Usuario"
 
