@@ -8,7 +8,7 @@ Public Class frmRecuperarPassword
     ''' <summary>
     '''     Valida que los campos del formulario tengan un valor
     ''' </summary>
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCampos()
         ' Reset on every call so a failure from an earlier click does not block a valid retry.
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -45,7 +45,7 @@ Public Class frmRecuperarPassword
             Dim clientewolkBD As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
 
-            ValidarCamposProducto()
+            ValidarCampos()
 
             If Not validacionPro Then
                 MsgBox(RspuestaValidacionPro)

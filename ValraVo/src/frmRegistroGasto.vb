@@ -18,7 +18,7 @@ Public Class frmRegistroGasto
     ''' Every failing check overwrites the message, so only the last failure is shown. The motive
     ''' check wins over amount, which wins over payment method and currency.
     ''' </summary>
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCampos()
 
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -347,7 +347,7 @@ Public Class frmRegistroGasto
         Try
             Dim client2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-            Call ValidarCamposProducto()
+            Call ValidarCampos()
             If Not validacionPro Then
                 MsgBox(RspuestaValidacionPro)
                 Exit Sub

@@ -18,7 +18,7 @@ Public Class frmRegistroIngresoDinero
     Private montoPendienteNuevo As Decimal = 0
 
     'Valida que el ingreso tenga motivo, monto, medio de pago y moneda.
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCampos()
         ' Checks run in order and each failure overwrites the message, so the last failing check
         ' wins: a missing motivo is reported before monto, medio de pago and moneda.
         validacionPro = True
@@ -267,7 +267,7 @@ Public Class frmRegistroIngresoDinero
 
             ' Validation must come before the service call. Returning here leaves the form open
             ' for correction.
-            ValidarCamposProducto()
+            ValidarCampos()
             If validacionPro = False Then
                 MsgBox(RspuestaValidacionPro)
                 Return

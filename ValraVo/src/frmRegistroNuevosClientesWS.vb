@@ -12,7 +12,7 @@ Public Class frmRegistroNuevosClientesWS
     ''' Each failed check overwrites the message, so only the last failure in code order is shown. A
     ''' missing plan outranks a missing cedula, and that outranks a missing name.
     ''' </summary>
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCampos()
         ' Reset on every run so an earlier failure does not block a corrected form.
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -144,7 +144,7 @@ Public Class frmRegistroNuevosClientesWS
             Dim ds_crear_cliente As New DataSet
             ' Validation runs before any service call, so nothing is sent while a field is
             ' missing.
-            ValidarCamposProducto()
+            ValidarCampos()
             If validacionPro = False Then
                 MsgBox(RspuestaValidacionPro)
             Else

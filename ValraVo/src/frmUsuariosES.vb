@@ -13,7 +13,7 @@ Public Class frmUsuariosES
     ''' Every failed check overwrites the message, so the user sees only the last failing one in
     ''' this order. The printer name check, placed last, takes precedence over all others.
     ''' </summary>
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCampos()
         validacionPro = True
         RspuestaValidacionPro = ""
 
@@ -391,7 +391,7 @@ Public Class frmUsuariosES
         wbFentabex = FentabexToolsServiceClientInstance.Instancia ''crea una nueva instancia del Servicio 
         Try
 
-            ValidarCamposProducto()
+            ValidarCampos()
 
             If validacionPro = False Then MsgBox(RspuestaValidacionPro) : Exit Sub
 
