@@ -81,7 +81,7 @@ Public Class frmUsuariosES
     ''' This fills the branch list with a "-" placeholder and the fixed codes "001" to "008".
     ''' SelectedValue sends these codes, leading zeros included.
     ''' </summary>
-    Private Sub CargarPlazocredito()
+    Private Sub CargarSucursales()
 
         Dim dtCredito As New DataTable("Tabla")
         ''Crear columnas
@@ -162,7 +162,7 @@ Public Class frmUsuariosES
 
         CargarComboRoles(id_cliente_ws)
         CargarComboUbicaciones()
-        CargarPlazocredito()
+        CargarSucursales()
         CargarComboModoConexion()
         Utils.CargarComboTipoPapel(Me.cboPapel)
         Utils.CargarComboProtocolosbalanza(Me.cbl_Protocolosbalanza)
@@ -529,7 +529,7 @@ Public Class frmUsuariosES
         If frmEditar = False Then
             CargarComboRoles(id_cliente_ws)
             CargarComboUbicaciones()
-            CargarPlazocredito()
+            CargarSucursales()
             Utils.CargarComboTipoPapel(Me.cboPapel)
             CargarComboModoConexion()
             ' A new account starts on the first mode, ESTANDAR.
