@@ -83,51 +83,51 @@ Public Class frmUsuariosES
     ''' </summary>
     Private Sub CargarSucursales()
 
-        Dim dtCredito As New DataTable("Tabla")
+        Dim dtSucursales As New DataTable("Tabla")
         ''Crear columnas
-        dtCredito.Columns.Add("Codigo")
-        dtCredito.Columns.Add("Descripcion")
+        dtSucursales.Columns.Add("Codigo")
+        dtSucursales.Columns.Add("Descripcion")
         ''Crear Registros
-        Dim drCredito As DataRow
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "-"
-        drCredito("Descripcion") = "Seleccione..."
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "001"
-        drCredito("Descripcion") = "Sucursal 1"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "002"
-        drCredito("Descripcion") = "Sucursal 2"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "003"
-        drCredito("Descripcion") = "Sucursal 3"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "004"
-        drCredito("Descripcion") = "Sucursal 4"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "005"
-        drCredito("Descripcion") = "Sucursal 5"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "006"
-        drCredito("Descripcion") = "Sucursal 6"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "007"
-        drCredito("Descripcion") = "Sucursal 7"
-        dtCredito.Rows.Add(drCredito)
-        drCredito = dtCredito.NewRow
-        drCredito("Codigo") = "008"
-        drCredito("Descripcion") = "Sucursal 8"
-        dtCredito.Rows.Add(drCredito)
+        Dim drSucursal As DataRow
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "-"
+        drSucursal("Descripcion") = "Seleccione..."
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "001"
+        drSucursal("Descripcion") = "Sucursal 1"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "002"
+        drSucursal("Descripcion") = "Sucursal 2"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "003"
+        drSucursal("Descripcion") = "Sucursal 3"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "004"
+        drSucursal("Descripcion") = "Sucursal 4"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "005"
+        drSucursal("Descripcion") = "Sucursal 5"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "006"
+        drSucursal("Descripcion") = "Sucursal 6"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "007"
+        drSucursal("Descripcion") = "Sucursal 7"
+        dtSucursales.Rows.Add(drSucursal)
+        drSucursal = dtSucursales.NewRow
+        drSucursal("Codigo") = "008"
+        drSucursal("Descripcion") = "Sucursal 8"
+        dtSucursales.Rows.Add(drSucursal)
 
         ' Binding selects the first row, the "-" placeholder, until a branch is chosen.
-        txtsucursal.DataSource = dtCredito
+        txtsucursal.DataSource = dtSucursales
         txtsucursal.ValueMember = "Codigo"
         txtsucursal.DisplayMember = "Descripcion"
 
