@@ -313,31 +313,31 @@ Partial Public Class frmTiendaVirtualProductos
         Dim ClientServiceGOG = ValraVo.FentabexToolsServiceClientInstance.Instancia
         Try
             Dim ClientServicePro = ValraVo.FentabexToolsServiceClientInstance.Instancia
-            Dim CategoriasTiendaDataSet As New DataSet
-            CategoriasTiendaDataSet = ClientServicePro.SelectTiendaVirtualClientes(VariablesLocales.id_cliente_ws, cbxTiendaDestino.Text, "", Nothing, Nothing)
+            Dim ClientesTiendaDataSet As New DataSet
+            ClientesTiendaDataSet = ClientServicePro.SelectTiendaVirtualClientes(VariablesLocales.id_cliente_ws, cbxTiendaDestino.Text, "", Nothing, Nothing)
             Dim dt2 As New DataTable
             Dim dr As DataRow
-            For Each dc As DataColumn In CategoriasTiendaDataSet.Tables(0).Columns
+            For Each dc As DataColumn In ClientesTiendaDataSet.Tables(0).Columns
                 dt2.Columns.Add(dc.ColumnName, GetType(String))
             Next
-            For Each dr1 As DataRow In CategoriasTiendaDataSet.Tables(0).Rows
+            For Each dr1 As DataRow In ClientesTiendaDataSet.Tables(0).Rows
                 dr = dt2.NewRow()
                 For i As Integer = 0 To dt2.Columns.Count - 1
                     dr(i) = IIf(dr1.ItemArray(i).ToString() = "True", "1", IIf(dr1.ItemArray(i).ToString() = "False", "0", dr1.ItemArray(i).ToString()))
                 Next
                 dt2.Rows.Add(dr)
             Next
-            CategoriasTiendaDataSet.Tables(0).Dispose()
+            ClientesTiendaDataSet.Tables(0).Dispose()
             DGVClientesTienda.DataSource = dt2
-            TotalCheckBoxesClientesTienda = CategoriasTiendaDataSet.Tables(0).Rows.Count
+            TotalCheckBoxesClientesTienda = ClientesTiendaDataSet.Tables(0).Rows.Count
             TotalCheckedCheckBoxesClientesTienda = 0
             DGVClientesTienda.Columns("sincronizado").DisplayIndex = 1
             DGVClientesTienda.Columns("id_cliente_ws").Visible = False
             DGVClientesTienda.Columns(0).AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             ' Customers are coloured on the sincronizado value here, not on existe_en_pv as in the
             ' store view.
-            If CategoriasTiendaDataSet.Tables(0).Rows.Count <= 100 Then
-                For i As Integer = 0 To CategoriasTiendaDataSet.Tables(0).Rows.Count - 1
+            If ClientesTiendaDataSet.Tables(0).Rows.Count <= 100 Then
+                For i As Integer = 0 To ClientesTiendaDataSet.Tables(0).Rows.Count - 1
                     If Not IsDBNull(DGVClientesTienda.Rows(i).Cells("sincronizado").Value) Then
                         If DGVClientesTienda.Rows(i).Cells("sincronizado").Value.ToString() = "0" Then
                             DGVClientesTienda.Rows(i).DefaultCellStyle.BackColor = Color.Yellow
