@@ -222,11 +222,11 @@ Partial Public Class frmTiendaVirtualProductos
                     Dim WSW = FentabexToolsServiceClientInstance.Instancia
                     ' Only the first row of the first table is read. A store name with no match
                     ' returns no row, and Rows(0) throws.
-                    Dim clientes = WSW.SelectDatosTiendaVirtualPorNombreVirtual(VariablesLocales.id_cliente_ws, Me.cbxTiendaDestino.Text)
-                    Dim precio_final_con_impuestos As Boolean = clientes.Tables(0).Rows(0)("is_precio_final_con_impuestos").ToString()
+                    Dim datosTienda = WSW.SelectDatosTiendaVirtualPorNombreVirtual(VariablesLocales.id_cliente_ws, Me.cbxTiendaDestino.Text)
+                    Dim precio_final_con_impuestos As Boolean = datosTienda.Tables(0).Rows(0)("is_precio_final_con_impuestos").ToString()
                     ' This is stored on the form because the edit dialog later receives it as the
                     ' shop currency.
-                    Me.MonedaTiendaSeleccionada = clientes.Tables(0).Rows(0)("id_moneda").ToString
+                    Me.MonedaTiendaSeleccionada = datosTienda.Tables(0).Rows(0)("id_moneda").ToString
                     ' Rate between the shop currency and the local one; every selected row is
                     ' divided by this single value.
                     Dim TipoCambio_Local_Store = WSW.ObtenerTipoCambioPorMonedaLocalGlobalReferencia(VariablesLocales.id_cliente_ws, VariablesLocales.MonedaLocal, VariablesLocales.MonedaGlobal, MonedaTiendaSeleccionada)
