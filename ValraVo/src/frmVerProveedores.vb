@@ -25,15 +25,15 @@ Public Class frmVerProveedores
         Dim WSclient As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim WSclient2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim DS_CATEGORIAS As New DataSet
-            DS_CATEGORIAS = WSclient2.SelectProveedores(id_cliente_ws)
+            Dim DS_PROVEEDORES As New DataSet
+            DS_PROVEEDORES = WSclient2.SelectProveedores(id_cliente_ws)
 
-            DGVCate.DataSource = DS_CATEGORIAS.Tables(0)
+            DGVCate.DataSource = DS_PROVEEDORES.Tables(0)
 
             ' The service must return a second table with at least one row holding
             ' UltimoCodigoGuardado. If it does not, this line throws an indexing exception, which
             ' none of the handlers below catch.
-            UltimoCodProveedorGuardado = DS_CATEGORIAS.Tables(1).Rows(0)("UltimoCodigoGuardado")
+            UltimoCodProveedorGuardado = DS_PROVEEDORES.Tables(1).Rows(0)("UltimoCodigoGuardado")
 
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
@@ -119,13 +119,13 @@ Public Class frmVerProveedores
         'variable para el instance
         Dim WSclient As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            Dim DS_CATEGORIAS As New DataSet
+            Dim DS_PROVEEDORES As New DataSet
             ' This runs on every keystroke, so each character typed costs one service call. It
             ' does not refresh UltimoCodProveedorGuardado, which only CargarGrid sets.
-            DS_CATEGORIAS = FentabexToolsServiceClientInstance.Instancia.SelectProveedoresFiltro(id_cliente_ws, txtCategorias.Text)
+            DS_PROVEEDORES = FentabexToolsServiceClientInstance.Instancia.SelectProveedoresFiltro(id_cliente_ws, txtCategorias.Text)
             ' Rebinding the grid replaces its contents, so the alignment and row colours below are
             ' reapplied after each bind.
-            DGVCate.DataSource = DS_CATEGORIAS.Tables(0)
+            DGVCate.DataSource = DS_PROVEEDORES.Tables(0)
 
             DGVCate.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
             DGVCate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
