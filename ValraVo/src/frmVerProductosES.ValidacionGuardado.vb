@@ -17,15 +17,15 @@ Partial Public Class frmVerProductosES
 
         Try
             Dim idcliente As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim existencia As DataSet = New DataSet
+            Dim dsimpuesto As DataSet = New DataSet
 
             If drpImpuestos.Items.Count <> 0 Then
                 Dim idsimpuesto As String
                 idsimpuesto = drpImpuestos.SelectedValue
-                existencia = idcliente.SelecttarifasImpuestos(idsimpuesto.ToString)
+                dsimpuesto = idcliente.SelecttarifasImpuestos(idsimpuesto.ToString)
                 ' Expects at least one row in the first table. An empty result throws
                 ' IndexOutOfRangeException, which none of the handlers below catch.
-                txtTarifa.Text = existencia.Tables(0).Rows(0).Item("tarifa").ToString
+                txtTarifa.Text = dsimpuesto.Tables(0).Rows(0).Item("tarifa").ToString
             End If
 
         Catch ex As TimeoutException
