@@ -59,10 +59,10 @@ Public Class frmRegistroGasto
         Try
 
             Dim client2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim dtParcedxBodegaAll As New DataSet
-            dtParcedxBodegaAll = client2.SelectCuentasFormasdePagoActivas(VariablesLocales.id_cliente_ws)
+            Dim dsMediosPago As New DataSet
+            dsMediosPago = client2.SelectCuentasFormasdePagoActivas(VariablesLocales.id_cliente_ws)
 
-            txtmedioPago.DataSource = dtParcedxBodegaAll.Tables(0)
+            txtmedioPago.DataSource = dsMediosPago.Tables(0)
             txtmedioPago.DisplayMember = "Forma de pago"
             txtmedioPago.ValueMember = "Codigo"
 
@@ -100,11 +100,11 @@ Public Class frmRegistroGasto
             Try
 
                 Dim client2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-                Dim dtParcedxBodegaAll As New DataSet
-                dtParcedxBodegaAll = client2.SelectMonedas()
-                VariablesLocales.Monedas = dtParcedxBodegaAll
+                Dim dsMonedas As New DataSet
+                dsMonedas = client2.SelectMonedas()
+                VariablesLocales.Monedas = dsMonedas
 
-                txtmondeda.DataSource = dtParcedxBodegaAll.Tables(0)
+                txtmondeda.DataSource = dsMonedas.Tables(0)
                 txtmondeda.DisplayMember = "nombre_moneda"
                 txtmondeda.ValueMember = "id_moneda"
 
@@ -141,17 +141,17 @@ Public Class frmRegistroGasto
         Try
 
             Dim client2 As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim dtParcedxBodegaAll As New DataSet
+            Dim dsTipoCambio As New DataSet
 
             ' A non-zero item count counts as True, so the rate is only fetched once currencies
             ' are bound. The service must return at least one row.
             If txtmondeda.Items.Count Then
 
                 Dim monedaSeleccionada As String = CType(txtmondeda.SelectedValue, String)
-                dtParcedxBodegaAll = client2.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, monedaSeleccionada.ToString)
+                dsTipoCambio = client2.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, monedaSeleccionada.ToString)
                 ' Setting the rate text fires txttipocambio_TextChanged, which recomputes the
                 ' converted amount.
-                txttipocambio.Text = dtParcedxBodegaAll.Tables(0).Rows(0).Item("tarifa").ToString
+                txttipocambio.Text = dsTipoCambio.Tables(0).Rows(0).Item("tarifa").ToString
 
             End If
 
