@@ -56,10 +56,10 @@ Public Class frmRegistroIngresoDinero
         Try
             'Mediante el Proxy Admite la conexion.
             Dim ProxyServiceWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim vsTablasResumen As DataSet = New DataSet()
+            Dim dsMediosPago As DataSet = New DataSet()
             'llamar al metodo WCF
-            vsTablasResumen = ProxyServiceWS.SelectCuentasFormasdePagoActivas(VariablesLocales.id_cliente_ws)
-            txtmedioPago.DataSource = vsTablasResumen.Tables(0)
+            dsMediosPago = ProxyServiceWS.SelectCuentasFormasdePagoActivas(VariablesLocales.id_cliente_ws)
+            txtmedioPago.DataSource = dsMediosPago.Tables(0)
             txtmedioPago.DisplayMember = "Forma de pago"
             txtmedioPago.ValueMember = "Codigo"
         Catch ex As TimeoutException
@@ -89,12 +89,12 @@ Public Class frmRegistroIngresoDinero
             Try
                 'Mediante el Proxy Admite la conexion.
                 Dim ProxyServiceWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-                Dim vsTablasResumen As DataSet = New DataSet()
+                Dim dsMonedas As DataSet = New DataSet()
 
                 'llamar al metodo WCF
-                vsTablasResumen = ProxyServiceWS.SelectMonedas()
-                VariablesLocales.Monedas = vsTablasResumen
-                txtmondeda.DataSource = vsTablasResumen.Tables(0)
+                dsMonedas = ProxyServiceWS.SelectMonedas()
+                VariablesLocales.Monedas = dsMonedas
+                txtmondeda.DataSource = dsMonedas.Tables(0)
                 txtmondeda.DisplayMember = "nombre_moneda"
                 txtmondeda.ValueMember = "id_moneda"
             Catch ex As TimeoutException
@@ -126,7 +126,7 @@ Public Class frmRegistroIngresoDinero
         Try
             'Mediante el Proxy Admite la conexion.
             Dim ProxyServiceWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim vsTablasResumen As DataSet = New DataSet()
+            Dim dsTipoCambio As DataSet = New DataSet()
 
             ' With no currencies loaded, no lookup is made and the exchange rate keeps its
             ' previous text.
@@ -135,10 +135,10 @@ Public Class frmRegistroIngresoDinero
             Else
                 Dim moneda As String = txtmondeda.SelectedValue
                 'llamar al metodo WCF txtmondeda.SelectedValue
-                vsTablasResumen = ProxyServiceWS.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString)
+                dsTipoCambio = ProxyServiceWS.SelecttarifasTipoCambio(VariablesLocales.id_cliente_ws, moneda.ToString)
                 ' Only the first row's tarifa is used. Setting the text raises TextChanged, which
                 ' recomputes the converted amount.
-                txttipocambio.Text = vsTablasResumen.Tables(0).Rows(0).Item("tarifa").ToString
+                txttipocambio.Text = dsTipoCambio.Tables(0).Rows(0).Item("tarifa").ToString
             End If
 
         Catch ex As TimeoutException
@@ -346,10 +346,10 @@ Public Class frmRegistroIngresoDinero
         'Mediante el Proxy Admite la conexion.
         Try
             Dim ProxyServiceWS As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim vsTablasResumen As DataSet = New DataSet()
-            vsTablasResumen = ProxyServiceWS.ValidarCajaUsuario(VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
+            Dim dsCaja As DataSet = New DataSet()
+            dsCaja = ProxyServiceWS.ValidarCajaUsuario(VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
             ' Known answers are "CIERRE DIARIO" and "CERRADA". Any other text lets the form load.
-            Return vsTablasResumen.Tables(0).Rows(0).Item("respuestacaja").ToString
+            Return dsCaja.Tables(0).Rows(0).Item("respuestacaja").ToString
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
