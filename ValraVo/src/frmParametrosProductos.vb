@@ -368,9 +368,9 @@ Public Class frmParametrosProductos
             Me.DGVMesas.RowsDefaultCellStyle.BackColor = colorDGPRI
             Me.DGVMesas.AlternatingRowsDefaultCellStyle.BackColor = colorDGSEG
 
-            Dim cantidadMaximaTributacionDisponible = clienteServicio.SelectFormaEnvioHacienda(id_cliente_ws, "MaximoMesasRestaurant")
-            If cantidadMaximaTributacionDisponible <> "" Then
-                tbxMaximoMesasPermitidos.Text = cantidadMaximaTributacionDisponible
+            Dim cantidadMaximaMesas = clienteServicio.SelectFormaEnvioHacienda(id_cliente_ws, "MaximoMesasRestaurant")
+            If cantidadMaximaMesas <> "" Then
+                tbxMaximoMesasPermitidos.Text = cantidadMaximaMesas
             End If
 
         Catch ex As System.TimeoutException
@@ -662,11 +662,11 @@ Public Class frmParametrosProductos
             Else
                 Dim clienteWs As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
-                Dim cantidadMaximaTributacionDisponible = clienteWs.SelectFormaEnvioHacienda(id_cliente_ws, "MaximoMesasRestaurant")
+                Dim cantidadMaximaMesas = clienteWs.SelectFormaEnvioHacienda(id_cliente_ws, "MaximoMesasRestaurant")
                 Dim mesasActuales = clienteWs.SelectMesaPVFiltro(id_cliente_ws, "", "", Date.Now.AddDays(-15).ToString("dd/MM/yyyy"), Date.Now.AddDays(1).ToString("dd/MM/yyyy")).Tables(0).Rows.Count
                 ' If the stored limit is not a number, Convert throws and the Catch shows the
                 ' problem to the user.
-                If mesasActuales >= Convert.ToInt32(cantidadMaximaTributacionDisponible) Then
+                If mesasActuales >= Convert.ToInt32(cantidadMaximaMesas) Then
                     MsgBox("El número máximo de opciones para el panel táctil se ha alcanzado.")
                 Else
                     Dim frmM As New frmMesasES
