@@ -601,29 +601,29 @@ Partial Public Class frmVerProductosES
         Dim cliente As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim idcliente As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
-            Dim cargo As New DataSet
-            cargo = idcliente.SelectDatosTiendaVirtualFentabexParaProductoPV(id_cliente_ws, CBUbicacion.SelectedValue, nom_localizacion_virtual, tbxCodProducto.Text)
+            Dim datosTienda As New DataSet
+            datosTienda = idcliente.SelectDatosTiendaVirtualFentabexParaProductoPV(id_cliente_ws, CBUbicacion.SelectedValue, nom_localizacion_virtual, tbxCodProducto.Text)
 
             ' Bound only once, so later calls keep the first list. ValueMember and DisplayMember
             ' are set before DataSource so the binding uses them from the start.
             If cbxTiendaVirtual.Items.Count = 0 Then
                 cbxTiendaVirtual.ValueMember = "nom_localizacion_virtual"
                 cbxTiendaVirtual.DisplayMember = "descripcion"
-                cbxTiendaVirtual.DataSource = cargo.Tables(0)
+                cbxTiendaVirtual.DataSource = datosTienda.Tables(0)
             End If
 
-            If cargo.Tables(1).Rows.Count > 0 Then
-                tbxPrecioEnTienda.Text = cargo.Tables(1).Rows(0).Item("precio_tienda").ToString()
-                tbxPrecioPromocion.Text = cargo.Tables(1).Rows(0).Item("precio_tienda_descuento").ToString()
-                tbxPorcentajeDescuentoTienda.Text = cargo.Tables(1).Rows(0).Item("porcentaje_descuento").ToString()
-                lblPrecioTiendaConIVA.Text = cargo.Tables(1).Rows(0).Item("precio_tienda_IVA").ToString()
-                txtNombreProductoTienda.Text = cargo.Tables(1).Rows(0).Item("nombre_producto").ToString()
-                tbxDescripcionTiendaVirtual.Text = cargo.Tables(1).Rows(0).Item("descripcion").ToString()
+            If datosTienda.Tables(1).Rows.Count > 0 Then
+                tbxPrecioEnTienda.Text = datosTienda.Tables(1).Rows(0).Item("precio_tienda").ToString()
+                tbxPrecioPromocion.Text = datosTienda.Tables(1).Rows(0).Item("precio_tienda_descuento").ToString()
+                tbxPorcentajeDescuentoTienda.Text = datosTienda.Tables(1).Rows(0).Item("porcentaje_descuento").ToString()
+                lblPrecioTiendaConIVA.Text = datosTienda.Tables(1).Rows(0).Item("precio_tienda_IVA").ToString()
+                txtNombreProductoTienda.Text = datosTienda.Tables(1).Rows(0).Item("nombre_producto").ToString()
+                tbxDescripcionTiendaVirtual.Text = datosTienda.Tables(1).Rows(0).Item("descripcion").ToString()
                 ' Only the value "1" marks the product as shown in the store.
-                chkMostrarProductoEnTiendaVirtual.Checked = IIf(cargo.Tables(1).Rows(0).Item("activo") = "1", True, False)
-                lblRutaImagenTienda.Text = cargo.Tables(1).Rows(0).Item("url_imagen").ToString()
+                chkMostrarProductoEnTiendaVirtual.Checked = IIf(datosTienda.Tables(1).Rows(0).Item("activo") = "1", True, False)
+                lblRutaImagenTienda.Text = datosTienda.Tables(1).Rows(0).Item("url_imagen").ToString()
 
-                Dim rutaImagen As String = cargo.Tables(1).Rows(0).Item("url_imagen").ToString()
+                Dim rutaImagen As String = datosTienda.Tables(1).Rows(0).Item("url_imagen").ToString()
                 Dim wcImagen As New System.Net.WebClient()
 
                 ' DownloadData blocks the form until the image arrives. With an empty URL the
