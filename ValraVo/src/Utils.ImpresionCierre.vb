@@ -185,7 +185,7 @@ Partial Public Class Utils
     ''' <summary>
     ''' Sends AbreCajon on a new CreaTicket, separate from any ticket being built.
     ''' </summary>
-    Public Shared Sub CortaTicket()
+    Public Shared Sub AbrirCajon()
         Dim ImprimeTicket As New CreaTicket
         ImprimeTicket.AbreCajon()
     End Sub

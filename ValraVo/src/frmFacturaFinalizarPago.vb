@@ -1440,7 +1440,7 @@ Public Class frmFacturaFinalizarPago
 
     Private Sub btn_abrircaja_Click(sender As Object, e As EventArgs) Handles btn_abrircaja.Click
         '--Abrir Caja
-        Utils.CortaTicket()
+        Utils.AbrirCajon()
     End Sub
 
     ''' <summary>

@@ -1236,7 +1236,7 @@ Public Class frmFacturaFinalizarPagoLocal
     End Sub
 
     Private Sub btn_abrircaja_Click(sender As Object, e As EventArgs) Handles btn_abrircaja.Click
-        Utils.CortaTicket()
+        Utils.AbrirCajon()
     End Sub
 
     Private Sub btnPaypalPagarAhora_Click(sender As Object, e As EventArgs) Handles btnPaypalPagarAhora.Click
