@@ -4,7 +4,7 @@ Imports ValraVo.WSwolkPV
 
 Public Class Login
     ''' <summary>
-    ''' Shared between ValidarCamposProducto and the login click. True means every required field
+    ''' Shared between ValidarCampos and the login click. True means every required field
     ''' has a value.
     ''' </summary>
     Private validacionPro As Boolean = True 'boleano en true para tener como primera opcion la que se cumple sino se cumple el primer if la boleana se volvera false
@@ -14,7 +14,7 @@ Public Class Login
     ''' fields the client-number message wins over the user one, and the user one over the password
     ''' one. validacionPro is reset to True on each call.
     ''' </summary>
-    Private Sub ValidarCamposProducto()
+    Private Sub ValidarCampos()
         '= todas las validaciones que se van a necsitar en esta parte essten como perdonadas "true" sino se comple sera falsa la validacion.
         validacionPro = True
         RspuestaValidacionPro = ""
@@ -46,7 +46,7 @@ Public Class Login
         Try
             Usuario = txtuser.Text
             Dim FentabexServiceInstance = FentabexToolsServiceClientInstance.Instancia
-            ValidarCamposProducto() ' ESTA ES LA VALIDACION PARA TODOS LOS CAMPOS QUE DEBEN SER LLEANDOS
+            ValidarCampos() ' ESTA ES LA VALIDACION PARA TODOS LOS CAMPOS QUE DEBEN SER LLEANDOS
 
             If Not validacionPro Then
                 MsgBox(RspuestaValidacionPro)
