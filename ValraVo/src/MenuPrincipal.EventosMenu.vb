@@ -139,7 +139,7 @@ Partial Class MenuPrincipal
     Private Sub VerEstatusHaciendaToolStripMenuItem_Click(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub ReporteHaciendaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConsultaDocHaciendaToolStripMenuItem.Click
+    Private Sub ConsultaDocHaciendaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConsultaDocHaciendaToolStripMenuItem.Click
     End Sub
 
     Private Sub RecepciónXMLToolStripMenuItem_Click(sender As Object, e As EventArgs)
