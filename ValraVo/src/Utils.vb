@@ -314,10 +314,10 @@ Partial Public Class Utils
         Dim proxy As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
             Dim proxy2 = FentabexToolsServiceClientInstance.Instancia
-            Dim ds_TipoIdentificacion As New DataSet 'DataSet que almacena el resultado del SELECT de tipo_identificacion
-            ds_TipoIdentificacion = proxy2.SelectTipoContribuyente
+            Dim ds_TipoContribuyente As New DataSet 'DataSet que almacena el resultado del SELECT de tipos_contribuyente
+            ds_TipoContribuyente = proxy2.SelectTipoContribuyente
 
-            pCombo.DataSource = ds_TipoIdentificacion.Tables(0)
+            pCombo.DataSource = ds_TipoContribuyente.Tables(0)
             pCombo.DisplayMember = "descripcion_contribuyente"
             pCombo.ValueMember = "id_tipo_contribuyente"
             Return True
