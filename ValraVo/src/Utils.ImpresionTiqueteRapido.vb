@@ -17,7 +17,7 @@ Partial Public Class Utils
     Public Shared Sub PrintTicketRapido(pData As DataSet, pPagaCon As Decimal, pVuelto As Decimal, pClave As String, Optional pReimpresion As Boolean = False)
         Try
         Dim _dtPrinc As DataTable = pData.Tables(0)
-        Dim _dtResolucion As DataTable = pData.Tables(4)
+        Dim _dtSucursal As DataTable = pData.Tables(4)
         ' IIf evaluates both branches, so a new DataTable is built every time. When "Table6" is
         ' missing, the empty table makes the address block below print nothing.
         Dim _dtDireccion As DataTable = IIf(pData.Tables.Contains("Table6"), pData.Tables("Table6"), New DataTable())
@@ -53,7 +53,7 @@ Partial Public Class Utils
             sennas_cliente = _dtPrinc.Rows(0)("sennas")
             ' ToString turns a DBNull into "", so a null DireccionSucursal falls back to printing
             ' canton, district and señas.
-            direccionSucursal = _dtResolucion.Rows(0)("DireccionSucursal").ToString
+            direccionSucursal = _dtSucursal.Rows(0)("DireccionSucursal").ToString
         End If
 
             ' Only the exact value "58" selects the narrow *58 methods; any other value prints the
@@ -73,7 +73,7 @@ Partial Public Class Utils
                     _ticketQR.TextoCentro58(canton_cliente & "," & distrito_cliente)
                     _ticketQR.TextoCentro58(sennas_cliente)
                 Else
-                    _ticketQR.TextoCentro58(_dtResolucion.Rows(0)("DireccionSucursal"))
+                    _ticketQR.TextoCentro58(_dtSucursal.Rows(0)("DireccionSucursal"))
                 End If
                 _ticketQR.CambioLinea()
 
@@ -259,7 +259,7 @@ Partial Public Class Utils
                     _ticketQR.TextoCentro(canton_cliente & "," & distrito_cliente)
                     _ticketQR.TextoCentro(sennas_cliente)
                 Else
-                    _ticketQR.TextoCentro(_dtResolucion.Rows(0)("DireccionSucursal"))
+                    _ticketQR.TextoCentro(_dtSucursal.Rows(0)("DireccionSucursal"))
                 End If
                 _ticketQR.CambioLinea()
 
