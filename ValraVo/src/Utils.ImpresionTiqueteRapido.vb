@@ -22,7 +22,7 @@ Partial Public Class Utils
         ' missing, the empty table makes the address block below print nothing.
         Dim _dtDireccion As DataTable = IIf(pData.Tables.Contains("Table6"), pData.Tables("Table6"), New DataTable())
         Dim _dtDetalle As DataTable
-        Dim _ticketQR As New CreaTicket
+        Dim _ticket As New CreaTicket
         Dim _Clave As String = String.Empty
         Dim direccionSucursal As String = ""
         Dim tamanoPapel As String = VariablesLocales.TamanoPapel
@@ -62,26 +62,26 @@ Partial Public Class Utils
             If tamanoPapel = "58" Then
 
                 If (VariablesLocales.ModoConexion = "SINCONEXION") Then
-                    _ticketQR.TextoCentro58("Comprobante provisional")
+                    _ticket.TextoCentro58("Comprobante provisional")
                 End If
 
-                _ticketQR.TextoCentro58(nombre_comercial_cliente)
-                _ticketQR.TextoCentro58(nombre_cliente)
-                _ticketQR.TextoCentro58("Ced: " & cedula_cliente & " | Tel: " & telefono_cliente)
-                _ticketQR.TextoCentro58(correo_cliente)
+                _ticket.TextoCentro58(nombre_comercial_cliente)
+                _ticket.TextoCentro58(nombre_cliente)
+                _ticket.TextoCentro58("Ced: " & cedula_cliente & " | Tel: " & telefono_cliente)
+                _ticket.TextoCentro58(correo_cliente)
                 If direccionSucursal = "" Then
-                    _ticketQR.TextoCentro58(canton_cliente & "," & distrito_cliente)
-                    _ticketQR.TextoCentro58(sennas_cliente)
+                    _ticket.TextoCentro58(canton_cliente & "," & distrito_cliente)
+                    _ticket.TextoCentro58(sennas_cliente)
                 Else
-                    _ticketQR.TextoCentro58(_dtSucursal.Rows(0)("DireccionSucursal"))
+                    _ticket.TextoCentro58(_dtSucursal.Rows(0)("DireccionSucursal"))
                 End If
-                _ticketQR.CambioLinea()
+                _ticket.CambioLinea()
 
                 ' VB's And and Or do not short-circuit, so CheckForInternetConnection runs on
                 ' every print, whatever the mode. The same probe runs again for the footer notice,
                 ' so the two results come from separate checks.
                 If (((VariablesLocales.ModoConexion = "SINCONEXION") Or ((VariablesLocales.ModoConexion = "CONEXIONLENTA") And (Not localhelp.CheckForInternetConnection()))) And ((VariablesLocales.UsuarioRegimen = "Tradicional") Or (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda"))) Then
-                    _ticketQR.TextoCentro58("CONTINGENCIA")
+                    _ticket.TextoCentro58("CONTINGENCIA")
                 End If
 
                 ' For strings, VB treats comparison with Nothing like comparison with "". Both a
@@ -93,55 +93,55 @@ Partial Public Class Utils
                 End If
 
                 If _Clave = "0" Then
-                    _ticketQR.TextoCentro58("Tiquete N" & Chr(248) & ": " & _dtPrinc.Rows(0)("id_facturaPV").ToString)
+                    _ticket.TextoCentro58("Tiquete N" & Chr(248) & ": " & _dtPrinc.Rows(0)("id_facturaPV").ToString)
                 Else
-                    _ticketQR.TextoCentro58("Tiquete Electr" & Chr(162) & "nico:")
+                    _ticket.TextoCentro58("Tiquete Electr" & Chr(162) & "nico:")
                     ' The key must be at least 50 characters long, or Substring throws. For a
                     ' 50-character key, this line prints characters 21–40. The "Clave" lines then
                     ' print 0–20 and 21–49.
-                    _ticketQR.TextoCentro58(_Clave.Substring(21, 20))
-                    _ticketQR.TextoCentro58("Clave Num" & Chr(130) & "rica:")
-                    _ticketQR.TextoCentro58(_Clave.Substring(0, 21))
-                    _ticketQR.TextoCentro58(_Clave.Substring(21, 29))
+                    _ticket.TextoCentro58(_Clave.Substring(21, 20))
+                    _ticket.TextoCentro58("Clave Num" & Chr(130) & "rica:")
+                    _ticket.TextoCentro58(_Clave.Substring(0, 21))
+                    _ticket.TextoCentro58(_Clave.Substring(21, 29))
                 End If
-                _ticketQR.CambioLinea()
+                _ticket.CambioLinea()
                 ' Date and time come from the clock at print time, not from the sale. A reprint
                 ' shows the reprint moment. Both are formatted with the current culture.
-                _ticketQR.TextoIzquierda58("Fecha " & Date.Today)
-                _ticketQR.TextoIzquierda58("Hora:" & Now.ToLongTimeString())
-                _ticketQR.TextoIzquierda58("No CPU:" & getCPU_ID() & "-" & _dtPrinc.Rows(0)("id_facturaPV").ToString())
-                _ticketQR.TextoIzquierda58("Sucursal:" & _dtPrinc.Rows(0)("sucursal").ToString())
-                _ticketQR.TextoIzquierda58("Terminal:" & _dtPrinc.Rows(0)("nro_terminal").ToString())
-                _ticketQR.TextoIzquierda58("Atendido por: " & VariablesLocales.NombreUsuario)
-                _ticketQR.TextoIzquierda58("Cliente: " + _dtPrinc.Rows(0)("cliente"))
+                _ticket.TextoIzquierda58("Fecha " & Date.Today)
+                _ticket.TextoIzquierda58("Hora:" & Now.ToLongTimeString())
+                _ticket.TextoIzquierda58("No CPU:" & getCPU_ID() & "-" & _dtPrinc.Rows(0)("id_facturaPV").ToString())
+                _ticket.TextoIzquierda58("Sucursal:" & _dtPrinc.Rows(0)("sucursal").ToString())
+                _ticket.TextoIzquierda58("Terminal:" & _dtPrinc.Rows(0)("nro_terminal").ToString())
+                _ticket.TextoIzquierda58("Atendido por: " & VariablesLocales.NombreUsuario)
+                _ticket.TextoIzquierda58("Cliente: " + _dtPrinc.Rows(0)("cliente"))
 
-                _ticketQR.CambioLinea()
-                _ticketQR.EncabezadoVenta58()
-                _ticketQR.LineasGuion58()
+                _ticket.CambioLinea()
+                _ticket.EncabezadoVenta58()
+                _ticket.LineasGuion58()
 
                 _dtDetalle = pData.Tables(1)
 
                 If _dtDetalle.Rows.Count > 0 Then
                     For Each row As DataRow In _dtDetalle.Rows
-                        _ticketQR.AgregaArticulo58(row("descripcion_producto"), row("cantidad"), row("monto_total_linea"))
+                        _ticket.AgregaArticulo58(row("descripcion_producto"), row("cantidad"), row("monto_total_linea"))
                     Next
                 End If
 
-                _ticketQR.LineasGuion58()
+                _ticket.LineasGuion58()
                 ' Tables(2) must have at least one row. Its first row supplies every total and the
                 ' payment fields below.
-                _ticketQR.AgregaTotales58("SubTotal", pData.Tables(2).Rows(0)("total_venta"))
-                _ticketQR.AgregaTotales58("Imp.IVA", pData.Tables(2).Rows(0)("total_impuesto"))
-                _ticketQR.AgregaTotales58("Desc.", pData.Tables(2).Rows(0)("total_descuentos"))
-                _ticketQR.AgregaTotales58("TOTAL", pData.Tables(2).Rows(0)("total_comprobante"))
-                _ticketQR.LineasGuion58()
+                _ticket.AgregaTotales58("SubTotal", pData.Tables(2).Rows(0)("total_venta"))
+                _ticket.AgregaTotales58("Imp.IVA", pData.Tables(2).Rows(0)("total_impuesto"))
+                _ticket.AgregaTotales58("Desc.", pData.Tables(2).Rows(0)("total_descuentos"))
+                _ticket.AgregaTotales58("TOTAL", pData.Tables(2).Rows(0)("total_comprobante"))
+                _ticket.LineasGuion58()
                 ' With Option Strict Off, the string "-1" is converted to Double before the
                 ' comparison. A pPagaCon of -1 skips both lines, while 5000 with change 1500
                 ' prints both.
                 If Convert.ToDouble(pPagaCon) <> "-1" Then
-                    _ticketQR.AgregaTotales58("Paga con", Convert.ToDouble(pPagaCon))
-                    _ticketQR.AgregaTotales58("Su cambio", Convert.ToDouble(pVuelto))
-                    _ticketQR.LineasGuion58()
+                    _ticket.AgregaTotales58("Paga con", Convert.ToDouble(pPagaCon))
+                    _ticket.AgregaTotales58("Su cambio", Convert.ToDouble(pVuelto))
+                    _ticket.LineasGuion58()
                 End If
 
                 Dim dtRowAbono As DataTable = pData.Tables(5)
@@ -156,115 +156,115 @@ Partial Public Class Utils
                     ' The instalment lines print only while a balance remains. A fully paid sale
                     ' (pending 0) shows none of them.
                     If totalpendiente > 0 Then
-                        _ticketQR.AgregaTotales58("Monto Abonado", dtRowAbono.Rows(0)("ultimoabono"))
-                        _ticketQR.AgregaTotales58("Total Abonado", dtRowAbono.Rows(0)("totalabono").ToString())
-                        _ticketQR.AgregaTotales58("Monto Pendiente", dtRowAbono.Rows(0)("totalpendiente").ToString())
-                        _ticketQR.LineasGuion58()
+                        _ticket.AgregaTotales58("Monto Abonado", dtRowAbono.Rows(0)("ultimoabono"))
+                        _ticket.AgregaTotales58("Total Abonado", dtRowAbono.Rows(0)("totalabono").ToString())
+                        _ticket.AgregaTotales58("Monto Pendiente", dtRowAbono.Rows(0)("totalpendiente").ToString())
+                        _ticket.LineasGuion58()
                     End If
 
                 End If
-                _ticketQR.TextoIzquierda58("Factura de: " & pData.Tables(2).Rows(0)("condicion_venta"))
-                _ticketQR.TextoIzquierda58("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
+                _ticket.TextoIzquierda58("Factura de: " & pData.Tables(2).Rows(0)("condicion_venta"))
+                _ticket.TextoIzquierda58("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
                 ' The placeholder is matched after Trim and ToUpper, so " sin observaciones " is
                 ' also left off the ticket.
                 If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString()) And pData.Tables(2).Rows(0)("observaciones").ToString().Trim().ToUpper() <> "SIN OBSERVACIONES" Then
-                    _ticketQR.TextoIzquierda58("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
+                    _ticket.TextoIzquierda58("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                 End If
-                _ticketQR.LineasGuion58()
-                _ticketQR.CambioLinea()
+                _ticket.LineasGuion58()
+                _ticket.CambioLinea()
 
                 'Se validan los datos opcionales de la direccion
                 If _dtDireccion.Rows.Count > 0 Then
 
-                    _ticketQR.TextoIzquierda58($"{ _dtDireccion.Rows(0)("nombre_provincia")} - { _dtDireccion.Rows(0)("nombre_canton")}")
-                    _ticketQR.TextoIzquierda58($"{ _dtDireccion.Rows(0)("nombre_distrito")} - { _dtDireccion.Rows(0)("nombre_barrio")}")
+                    _ticket.TextoIzquierda58($"{ _dtDireccion.Rows(0)("nombre_provincia")} - { _dtDireccion.Rows(0)("nombre_canton")}")
+                    _ticket.TextoIzquierda58($"{ _dtDireccion.Rows(0)("nombre_distrito")} - { _dtDireccion.Rows(0)("nombre_barrio")}")
                     'Validamos que las señas se impriman con espaciado si superan los 40 caracteres.
                     Dim sennas = _dtDireccion.Rows(0)("sennas").ToString
-                    _ticketQR.TextoIzquierda58("Señas: ")
+                    _ticket.TextoIzquierda58("Señas: ")
                     ' Only señas longer than 40 characters are split by TrimText, and only those
                     ' pieces go through LimpiarAcentosTexto. Shorter señas print unchanged.
                     If sennas.Length > 40 Then
-                        Dim rows = _ticketQR.TrimText(sennas, 40)
+                        Dim rows = _ticket.TrimText(sennas, 40)
                         For i As Integer = 0 To rows.Count - 1
-                            _ticketQR.TextoIzquierda58(Utils.LimpiarAcentosTexto(rows(i)))
+                            _ticket.TextoIzquierda58(Utils.LimpiarAcentosTexto(rows(i)))
                         Next
                     Else
-                        _ticketQR.TextoIzquierda58(sennas)
+                        _ticket.TextoIzquierda58(sennas)
                     End If
                 End If
-                If pReimpresion Then _ticketQR.TextoCentro58("*** Reimpresi" & Chr(162) & "n de Tiquete ***")
-                _ticketQR.TextoCentro58("Gracias por su compra")
+                If pReimpresion Then _ticket.TextoCentro58("*** Reimpresi" & Chr(162) & "n de Tiquete ***")
+                _ticket.TextoCentro58("Gracias por su compra")
 
                 ' Only the first matching branch prints. In slow mode with the flag off, a ticket
                 ' with a key still gets the resolution legend through the _Clave branch. The flags
                 ' are compared to the string "1".
                 If (VariablesLocales.ModoConexion = "CONEXIONLENTA") And (VariablesLocales.LeyendaFacturaResolucionConexionLenta = "1") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
                     ' On 58 mm paper the legend takes four lines. The wide layout fits it in
                     ' three.
-                    _ticketQR.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
-                    _ticketQR.TextoCentro58("del 20 de junio ")
-                    _ticketQR.TextoCentro58("de 2019 de la DGTD v.4.3")
+                    _ticket.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
+                    _ticket.TextoCentro58("del 20 de junio ")
+                    _ticket.TextoCentro58("de 2019 de la DGTD v.4.3")
 
                 ElseIf (VariablesLocales.ModoConexion = "SINCONEXION") And (VariablesLocales.LeyendaFacturaResolucionSinConexion = "1") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
-                    _ticketQR.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
-                    _ticketQR.TextoCentro58("del 20 de junio ")
-                    _ticketQR.TextoCentro58("de 2019 de la DGTD v.4.3")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
+                    _ticket.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
+                    _ticket.TextoCentro58("del 20 de junio ")
+                    _ticket.TextoCentro58("de 2019 de la DGTD v.4.3")
                 ElseIf (_Clave <> "0") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
-                    _ticketQR.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
-                    _ticketQR.TextoCentro58("del 20 de junio ")
-                    _ticketQR.TextoCentro58("de 2019 de la DGTD v.4.3")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro58("Autorizado mediante resoluci" & Chr(162) & "n ")
+                    _ticket.TextoCentro58("N" & Chr(248) & " DGT-R-033-2019")
+                    _ticket.TextoCentro58("del 20 de junio ")
+                    _ticket.TextoCentro58("de 2019 de la DGTD v.4.3")
                 ElseIf (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro58("R" & Chr(130) & "gimen Simplificado")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro58("R" & Chr(130) & "gimen Simplificado")
                 End If
 
-                _ticketQR.CambioLinea()
-                _ticketQR.TextoCentro58("Tiquete utilizando Wolksoftware")
-                _ticketQR.TextoCentro58("www.Fentabex.example")
-                _ticketQR.CambioLinea()
+                _ticket.CambioLinea()
+                _ticket.TextoCentro58("Tiquete utilizando Wolksoftware")
+                _ticket.TextoCentro58("www.Fentabex.example")
+                _ticket.CambioLinea()
 
                 ' This uses the same condition as the CONTINGENCIA header. When the notice does
                 ' not apply, four blank lines are fed in its place.
                 If ((VariablesLocales.ModoConexion = "SINCONEXION") Or ((VariablesLocales.ModoConexion = "CONEXIONLENTA") And (Not localhelp.CheckForInternetConnection()))) And ((VariablesLocales.UsuarioRegimen = "Tradicional") Or (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda")) Then
-                    _ticketQR.TextoCentro58("Este comprobante no puede ser")
-                    _ticketQR.TextoCentro58("utilizado para fines tributarios")
-                    _ticketQR.TextoCentro58("por lo cual, no se permite su uso")
-                    _ticketQR.TextoCentro58("para respaldo de creditos o gastos")
+                    _ticket.TextoCentro58("Este comprobante no puede ser")
+                    _ticket.TextoCentro58("utilizado para fines tributarios")
+                    _ticket.TextoCentro58("por lo cual, no se permite su uso")
+                    _ticket.TextoCentro58("para respaldo de creditos o gastos")
                 Else
-                    _ticketQR.CambioLinea()
-                    _ticketQR.CambioLinea()
-                    _ticketQR.CambioLinea()
-                    _ticketQR.CambioLinea()
+                    _ticket.CambioLinea()
+                    _ticket.CambioLinea()
+                    _ticket.CambioLinea()
+                    _ticket.CambioLinea()
                 End If
-                _ticketQR.CambioLinea()
-                _ticketQR.CortaTicket()
+                _ticket.CambioLinea()
+                _ticket.CortaTicket()
             Else
                 ' The wide-paper layout mirrors the 58 mm branch, using the unsuffixed CreaTicket
                 ' methods.
                 If (VariablesLocales.ModoConexion = "SINCONEXION") Then
-                    _ticketQR.TextoCentro("Comprobante provisional")
+                    _ticket.TextoCentro("Comprobante provisional")
                 End If
 
-                _ticketQR.TextoCentro(nombre_comercial_cliente)
-                _ticketQR.TextoCentro(nombre_cliente)
-                _ticketQR.TextoCentro("Ced: " & cedula_cliente & " | Tel: " & telefono_cliente)
-                _ticketQR.TextoCentro(correo_cliente)
+                _ticket.TextoCentro(nombre_comercial_cliente)
+                _ticket.TextoCentro(nombre_cliente)
+                _ticket.TextoCentro("Ced: " & cedula_cliente & " | Tel: " & telefono_cliente)
+                _ticket.TextoCentro(correo_cliente)
                 If direccionSucursal = "" Then
-                    _ticketQR.TextoCentro(canton_cliente & "," & distrito_cliente)
-                    _ticketQR.TextoCentro(sennas_cliente)
+                    _ticket.TextoCentro(canton_cliente & "," & distrito_cliente)
+                    _ticket.TextoCentro(sennas_cliente)
                 Else
-                    _ticketQR.TextoCentro(_dtSucursal.Rows(0)("DireccionSucursal"))
+                    _ticket.TextoCentro(_dtSucursal.Rows(0)("DireccionSucursal"))
                 End If
-                _ticketQR.CambioLinea()
+                _ticket.CambioLinea()
 
                 If (((VariablesLocales.ModoConexion = "SINCONEXION") Or ((VariablesLocales.ModoConexion = "CONEXIONLENTA") And (Not localhelp.CheckForInternetConnection()))) And ((VariablesLocales.UsuarioRegimen = "Tradicional") Or (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda"))) Then
-                    _ticketQR.TextoCentro("CONTINGENCIA")
+                    _ticket.TextoCentro("CONTINGENCIA")
                 End If
 
                 If pClave <> Nothing AndAlso pClave <> "" Then
@@ -274,45 +274,45 @@ Partial Public Class Utils
                 End If
 
                 If _Clave = "0" Then
-                    _ticketQR.TextoCentro("Tiquete N" & Chr(248) & ": " & _dtPrinc.Rows(0)("id_facturaPV").ToString)
+                    _ticket.TextoCentro("Tiquete N" & Chr(248) & ": " & _dtPrinc.Rows(0)("id_facturaPV").ToString)
                 Else
-                    _ticketQR.TextoCentro("Tiquete Electr" & Chr(162) & "nico:")
-                    _ticketQR.TextoCentro(_Clave.Substring(21, 20))
-                    _ticketQR.TextoCentro("Clave Num" & Chr(130) & "rica:")
-                    _ticketQR.TextoCentro(_Clave.Substring(0, 21))
-                    _ticketQR.TextoCentro(_Clave.Substring(21, 29))
+                    _ticket.TextoCentro("Tiquete Electr" & Chr(162) & "nico:")
+                    _ticket.TextoCentro(_Clave.Substring(21, 20))
+                    _ticket.TextoCentro("Clave Num" & Chr(130) & "rica:")
+                    _ticket.TextoCentro(_Clave.Substring(0, 21))
+                    _ticket.TextoCentro(_Clave.Substring(21, 29))
                 End If
-                _ticketQR.CambioLinea()
+                _ticket.CambioLinea()
                 ' On wide paper, date and time share one line at opposite ends.
-                _ticketQR.TextoExtremos("Fecha " & Date.Today, "Hora:" & Now.ToLongTimeString())
-                _ticketQR.TextoIzquierda("No CPU:" & getCPU_ID() & "-" & _dtPrinc.Rows(0)("id_facturaPV").ToString())
-                _ticketQR.TextoIzquierda("Sucursal:" & _dtPrinc.Rows(0)("sucursal").ToString())
-                _ticketQR.TextoIzquierda("Terminal:" & _dtPrinc.Rows(0)("nro_terminal").ToString())
-                _ticketQR.TextoIzquierda("Atendido por: " & VariablesLocales.NombreUsuario)
-                _ticketQR.TextoIzquierda("Cliente: " + _dtPrinc.Rows(0)("cliente"))
+                _ticket.TextoExtremos("Fecha " & Date.Today, "Hora:" & Now.ToLongTimeString())
+                _ticket.TextoIzquierda("No CPU:" & getCPU_ID() & "-" & _dtPrinc.Rows(0)("id_facturaPV").ToString())
+                _ticket.TextoIzquierda("Sucursal:" & _dtPrinc.Rows(0)("sucursal").ToString())
+                _ticket.TextoIzquierda("Terminal:" & _dtPrinc.Rows(0)("nro_terminal").ToString())
+                _ticket.TextoIzquierda("Atendido por: " & VariablesLocales.NombreUsuario)
+                _ticket.TextoIzquierda("Cliente: " + _dtPrinc.Rows(0)("cliente"))
 
-                _ticketQR.CambioLinea()
-                _ticketQR.EncabezadoVenta()
-                _ticketQR.LineasGuion()
+                _ticket.CambioLinea()
+                _ticket.EncabezadoVenta()
+                _ticket.LineasGuion()
 
                 _dtDetalle = pData.Tables(1)
 
                 If _dtDetalle.Rows.Count > 0 Then
                     For Each row As DataRow In _dtDetalle.Rows
-                        _ticketQR.AgregaArticulo(row("descripcion_producto"), row("cantidad"), row("monto_total_linea"))
+                        _ticket.AgregaArticulo(row("descripcion_producto"), row("cantidad"), row("monto_total_linea"))
                     Next
                 End If
 
-                _ticketQR.LineasGuion()
-                _ticketQR.AgregaTotales("SubTotal", pData.Tables(2).Rows(0)("total_venta"))
-                _ticketQR.AgregaTotales("Imp.IVA", pData.Tables(2).Rows(0)("total_impuesto"))
-                _ticketQR.AgregaTotales("Desc.", pData.Tables(2).Rows(0)("total_descuentos"))
-                _ticketQR.AgregaTotales("TOTAL", pData.Tables(2).Rows(0)("total_comprobante"))
-                _ticketQR.LineasGuion()
+                _ticket.LineasGuion()
+                _ticket.AgregaTotales("SubTotal", pData.Tables(2).Rows(0)("total_venta"))
+                _ticket.AgregaTotales("Imp.IVA", pData.Tables(2).Rows(0)("total_impuesto"))
+                _ticket.AgregaTotales("Desc.", pData.Tables(2).Rows(0)("total_descuentos"))
+                _ticket.AgregaTotales("TOTAL", pData.Tables(2).Rows(0)("total_comprobante"))
+                _ticket.LineasGuion()
                 If Convert.ToDouble(pPagaCon) <> "-1" Then
-                    _ticketQR.AgregaTotales("Paga con", Convert.ToDouble(pPagaCon))
-                    _ticketQR.AgregaTotales("Su cambio", Convert.ToDouble(pVuelto))
-                    _ticketQR.LineasGuion()
+                    _ticket.AgregaTotales("Paga con", Convert.ToDouble(pPagaCon))
+                    _ticket.AgregaTotales("Su cambio", Convert.ToDouble(pVuelto))
+                    _ticket.LineasGuion()
                 End If
 
                 Dim dtRowAbono As DataTable = pData.Tables(5)
@@ -323,80 +323,80 @@ Partial Public Class Utils
                     Dim ultimoabono As Decimal = dtRowAbono.Rows(0)("ultimoabono").ToString()
 
                     If totalpendiente > 0 Then
-                        _ticketQR.AgregaTotales("Monto Abonado", dtRowAbono.Rows(0)("ultimoabono"))
-                        _ticketQR.AgregaTotales("Total Abonado", dtRowAbono.Rows(0)("totalabono").ToString())
-                        _ticketQR.AgregaTotales("Monto Pendiente", dtRowAbono.Rows(0)("totalpendiente").ToString())
-                        _ticketQR.LineasGuion()
+                        _ticket.AgregaTotales("Monto Abonado", dtRowAbono.Rows(0)("ultimoabono"))
+                        _ticket.AgregaTotales("Total Abonado", dtRowAbono.Rows(0)("totalabono").ToString())
+                        _ticket.AgregaTotales("Monto Pendiente", dtRowAbono.Rows(0)("totalpendiente").ToString())
+                        _ticket.LineasGuion()
                     End If
 
                 End If
-                _ticketQR.TextoIzquierda("Factura de: " & pData.Tables(2).Rows(0)("condicion_venta"))
-                _ticketQR.TextoIzquierda("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
+                _ticket.TextoIzquierda("Factura de: " & pData.Tables(2).Rows(0)("condicion_venta"))
+                _ticket.TextoIzquierda("Medio de Pago: " & pData.Tables(2).Rows(0)("medio_pago"))
                 If Not String.IsNullOrEmpty(pData.Tables(2).Rows(0)("observaciones").ToString()) And pData.Tables(2).Rows(0)("observaciones").ToString().Trim().ToUpper() <> "SIN OBSERVACIONES" Then
-                    _ticketQR.TextoIzquierda("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
+                    _ticket.TextoIzquierda("Observaciones: " & pData.Tables(2).Rows(0)("observaciones"))
                 End If
-                _ticketQR.LineasGuion()
-                _ticketQR.CambioLinea()
+                _ticket.LineasGuion()
+                _ticket.CambioLinea()
 
                 'Se validan los datos opcionales de la direccion
                 If _dtDireccion.Rows.Count > 0 Then
 
-                    _ticketQR.TextoIzquierda($"{ _dtDireccion.Rows(0)("nombre_provincia")} - { _dtDireccion.Rows(0)("nombre_canton")}")
-                    _ticketQR.TextoIzquierda($"{ _dtDireccion.Rows(0)("nombre_distrito")} - { _dtDireccion.Rows(0)("nombre_barrio")}")
+                    _ticket.TextoIzquierda($"{ _dtDireccion.Rows(0)("nombre_provincia")} - { _dtDireccion.Rows(0)("nombre_canton")}")
+                    _ticket.TextoIzquierda($"{ _dtDireccion.Rows(0)("nombre_distrito")} - { _dtDireccion.Rows(0)("nombre_barrio")}")
                     'Validamos que las señas se impriman con espaciado si superan los 40 caracteres.
                     Dim sennas = _dtDireccion.Rows(0)("sennas").ToString
-                    _ticketQR.TextoIzquierda("Señas: ")
+                    _ticket.TextoIzquierda("Señas: ")
                     If sennas.Length > 40 Then
-                        Dim rows = _ticketQR.TrimText(sennas, 40)
+                        Dim rows = _ticket.TrimText(sennas, 40)
                         For i As Integer = 0 To rows.Count - 1
-                            _ticketQR.TextoIzquierda(Utils.LimpiarAcentosTexto(rows(i)))
+                            _ticket.TextoIzquierda(Utils.LimpiarAcentosTexto(rows(i)))
                         Next
                     Else
-                        _ticketQR.TextoIzquierda(sennas)
+                        _ticket.TextoIzquierda(sennas)
                     End If
                 End If
-                If pReimpresion Then _ticketQR.TextoCentro("*** Reimpresi" & Chr(162) & "n de Tiquete ***")
-                _ticketQR.TextoCentro("Gracias por su compra")
+                If pReimpresion Then _ticket.TextoCentro("*** Reimpresi" & Chr(162) & "n de Tiquete ***")
+                _ticket.TextoCentro("Gracias por su compra")
 
                 If (VariablesLocales.ModoConexion = "CONEXIONLENTA") And (VariablesLocales.LeyendaFacturaResolucionConexionLenta = "1") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
-                    _ticketQR.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
-                    _ticketQR.TextoCentro("de 2019 de la DGTD v.4.3")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
+                    _ticket.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
+                    _ticket.TextoCentro("de 2019 de la DGTD v.4.3")
 
                 ElseIf (VariablesLocales.ModoConexion = "SINCONEXION") And (VariablesLocales.LeyendaFacturaResolucionSinConexion = "1") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
-                    _ticketQR.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
-                    _ticketQR.TextoCentro("de 2019 de la DGTD v.4.3")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
+                    _ticket.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
+                    _ticket.TextoCentro("de 2019 de la DGTD v.4.3")
                 ElseIf (_Clave <> "0") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
-                    _ticketQR.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
-                    _ticketQR.TextoCentro("de 2019 de la DGTD v.4.3")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro("Autorizado mediante resoluci" & Chr(162) & "n ")
+                    _ticket.TextoCentro("N" & Chr(248) & " DGT-R-033-2019 del 20 de junio ")
+                    _ticket.TextoCentro("de 2019 de la DGTD v.4.3")
                 ElseIf (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda") Then
-                    _ticketQR.CambioLinea()
-                    _ticketQR.TextoCentro("R" & Chr(130) & "gimen Simplificado")
+                    _ticket.CambioLinea()
+                    _ticket.TextoCentro("R" & Chr(130) & "gimen Simplificado")
                 End If
 
-                _ticketQR.CambioLinea()
-                _ticketQR.TextoCentro("Tiquete utilizando Wolksoftware")
-                _ticketQR.TextoCentro("www.Fentabex.example")
-                _ticketQR.CambioLinea()
+                _ticket.CambioLinea()
+                _ticket.TextoCentro("Tiquete utilizando Wolksoftware")
+                _ticket.TextoCentro("www.Fentabex.example")
+                _ticket.CambioLinea()
 
                 If ((VariablesLocales.ModoConexion = "SINCONEXION") Or ((VariablesLocales.ModoConexion = "CONEXIONLENTA") And (Not localhelp.CheckForInternetConnection()))) And ((VariablesLocales.UsuarioRegimen = "Tradicional") Or (VariablesLocales.UsuarioRegimen = "SimplificadoConHacienda")) Then
-                    _ticketQR.TextoCentro("Este comprobante no puede ser")
-                    _ticketQR.TextoCentro("utilizado para fines tributarios")
-                    _ticketQR.TextoCentro("por lo cual, no se permite su uso")
-                    _ticketQR.TextoCentro("para respaldo de creditos o gastos")
+                    _ticket.TextoCentro("Este comprobante no puede ser")
+                    _ticket.TextoCentro("utilizado para fines tributarios")
+                    _ticket.TextoCentro("por lo cual, no se permite su uso")
+                    _ticket.TextoCentro("para respaldo de creditos o gastos")
                 Else
-                    _ticketQR.CambioLinea()
-                    _ticketQR.CambioLinea()
-                    _ticketQR.CambioLinea()
-                    _ticketQR.CambioLinea()
+                    _ticket.CambioLinea()
+                    _ticket.CambioLinea()
+                    _ticket.CambioLinea()
+                    _ticket.CambioLinea()
                 End If
-                _ticketQR.CambioLinea()
-                _ticketQR.CortaTicket()
+                _ticket.CambioLinea()
+                _ticket.CortaTicket()
             End If
         Catch ex As Exception
             ' The full exception text is shown to the user and is not rethrown, so the caller
