@@ -70,7 +70,7 @@ Partial Public Class Utils
         Do While i < s.Length
             ' i is always even, so i / 2 is exact: "0A1B" fills buffer(0) = &H0A and buffer(1) =
             ' &H1B.
-            buffer(i / 2) = CType(Convert.ToByte(s.Substring(i, 2), 16), Byte)
+            buffer(i / 2) = Convert.ToByte(s.Substring(i, 2), 16)
             i += 2
         Loop
         Return buffer
