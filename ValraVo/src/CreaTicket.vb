@@ -218,7 +218,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
     ''' </summary>
     Public Sub AgregaCantyDosMontos(cant As String, monto1 As Double, monto2 As Double)
 
-        If cant.ToString.Length <= 5 AndAlso monto1.ToString("N2").Length <= 15 AndAlso monto2.ToString("N2").Length <= 15 Then
+        If cant.Length <= 5 AndAlso monto1.ToString("N2").Length <= 15 AndAlso monto2.ToString("N2").Length <= 15 Then
             Dim cuantos As Integer
             Dim lugares As Integer
             Dim temp As Integer
@@ -254,7 +254,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
     ''' </summary>
     Public Sub AgregaCantyDosMontos58(cant As String, monto1 As Double, monto2 As Double)
 
-        If cant.ToString.Length <= 5 AndAlso monto1.ToString("N2").Length <= 15 AndAlso monto2.ToString("N2").Length <= 15 Then
+        If cant.Length <= 5 AndAlso monto1.ToString("N2").Length <= 15 AndAlso monto2.ToString("N2").Length <= 15 Then
             Dim cuantos As Integer
             Dim lugares As Integer
             Dim temp As Integer
@@ -305,7 +305,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             End If
             ticket = parte1
 
-            cuantos = descrip.ToString.Length
+            cuantos = descrip.Length
             If cuantos > 20 Then
                 temp = cuantos - 20
                 parte2 = descrip.Remove(20, temp)
@@ -317,7 +317,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             For i As Integer = 0 To lugares - 1
                 ticket &= " "
             Next
-            ticket &= parte2.ToString
+            ticket &= parte2
             'alinear las cantidades a la izquierda
             lugares = 33 - ticket.Length
             For i As Integer = 0 To lugares - 1
@@ -338,7 +338,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
     ''' </summary>
     Public Sub AgregaArticuloOrdenES58(codProd As String, cant As Double, descrip As String)
 
-        If codProd.ToString.Length <= 16 Then
+        If codProd.Length <= 16 Then
             Dim cuantos As Integer
             Dim lugares As Integer
             Dim temp As Integer
@@ -352,7 +352,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             End If
             ticket = parte1
 
-            cuantos = descrip.ToString.Length
+            cuantos = descrip.Length
             If cuantos > 20 Then
                 temp = cuantos - 20
                 parte2 = descrip.Remove(20, temp)
@@ -368,7 +368,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             For i As Integer = 1 To lugares
                 ticket &= " "
             Next
-            ticket &= parte2.ToString & vbLf
+            ticket &= parte2 & vbLf
             'alinear las cantidades a la derecha
             lugares = 32 - cant.ToString.Length
             For i As Integer = 1 To lugares
