@@ -87,7 +87,7 @@ Partial Public Class Utils
                 ' For strings, VB treats comparison with Nothing like comparison with "". Both a
                 ' Nothing key and an empty key become the "0" marker used below.
                 If pClave <> Nothing AndAlso pClave <> "" Then
-                    _Clave = pClave.ToString()
+                    _Clave = pClave
                 Else
                     _Clave = "0"
                 End If
@@ -268,7 +268,7 @@ Partial Public Class Utils
                 End If
 
                 If pClave <> Nothing AndAlso pClave <> "" Then
-                    _Clave = pClave.ToString()
+                    _Clave = pClave
                 Else
                     _Clave = "0"
                 End If
