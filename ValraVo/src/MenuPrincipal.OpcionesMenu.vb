@@ -504,7 +504,7 @@ Partial Public Class MenuPrincipal
             logoempresaclientes.Image = bmp
         End If
 
-        Me.Text = "Menú Principal | Fentabex Punto de Venta Electronico V 9.0.3 |  Usuario Conectado: " & Usuario.ToString & " Cliente Fentabex ID: " & id_cliente_ws.ToString & " Ubicación: " & UsuarioUbicacion.ToString & " Sucursal: " & UsuarioSucursal.ToString & " Terminal: " & UsuarioTerminal.ToString
+        Me.Text = "Menú Principal | Fentabex Punto de Venta Electronico V 9.0.3 |  Usuario Conectado: " & Usuario & " Cliente Fentabex ID: " & id_cliente_ws.ToString & " Ubicación: " & UsuarioUbicacion & " Sucursal: " & UsuarioSucursal & " Terminal: " & UsuarioTerminal
         Utils.GestionarCreditos()
     End Sub
 
