@@ -605,7 +605,7 @@ Partial Class MenuPrincipal
                 Dim ds As DataSet = cliente.SelectNotificacionMantenimiento(VariablesLocales.ZonaHoraria)
                 ' Only priority 2 is shown in this label. Any other priority, or an empty result,
                 ' removes the panel for the rest of the session.
-                If ds.Tables(0).Rows.Count > 0 AndAlso CInt(ds.Tables(0).Rows(0)("prioridad")) = 2 Then
+                If ds.Tables(0).Rows.Count > 0 AndAlso CInt(ds.Tables(0).Rows(0)("prioridad")) = VariablesLocales.TipoPrioridadMensajesMasivos.ImportanteNoUrgente Then
                     lblMensajeMasivoImportanteNoUrgente.Text = String.Format("{0} {1} {2}", ds.Tables(0).Rows(0)("titulo"), vbCrLf, ds.Tables(0).Rows(0)("mensaje"))
                     lblMensajeMasivoImportanteNoUrgente.Visible = True
                 Else
