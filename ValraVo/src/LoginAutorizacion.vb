@@ -125,7 +125,7 @@ Public Class LoginAutorizacion
     End Sub
 
     Private Sub txtpass_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtpass.KeyPress
-        If Asc(e.KeyChar) = 13 Then
+        If Asc(e.KeyChar) = Keys.Enter Then
             BTNIncioSesion_Click(sender, e)
         End If
     End Sub

@@ -86,7 +86,7 @@ Public Class LoginAutorizacionClaveMaestra
 
     Private Sub txtpass_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtpass.KeyPress
 
-        If Asc(e.KeyChar) = 13 Then BTNIncioSesion_Click(sender, e)
+        If Asc(e.KeyChar) = Keys.Enter Then BTNIncioSesion_Click(sender, e)
 
     End Sub
 
