@@ -171,9 +171,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
     ''' </summary>
     Public Sub AbreCajon()
 
-        Dim abrecaj As String = Chr(27) & Chr(112) & Chr(0) & Chr(15) & ChrW(150)
-
-        RawPrinterHelper.SendStringToPrinter(impresora, abrecaj)
+        RawPrinterHelper.SendStringToPrinter(impresora, Chr(27) & Chr(112) & Chr(0) & Chr(15) & ChrW(150))
 
     End Sub
     ''' <summary>
@@ -190,8 +188,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             par2 = par2.Substring(0, 13)
         End If
         'ponerlos en el ticket
-        Dim str As String = "Cta:" & par1 & " * Canal:" & par2 & vbLf
-        RawPrinterHelper.SendStringToPrinter(impresora, str)
+        RawPrinterHelper.SendStringToPrinter(impresora, "Cta:" & par1 & " * Canal:" & par2 & vbLf)
 
     End Sub
     ''' <summary>
@@ -207,8 +204,7 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             par2 = par2.Substring(0, 13)
         End If
         'ponerlos en el ticket
-        Dim str As String = "Cta:" & par1 & vbLf & "Canal:" & par2 & vbLf
-        RawPrinterHelper.SendStringToPrinter(impresora, str)
+        RawPrinterHelper.SendStringToPrinter(impresora, "Cta:" & par1 & vbLf & "Canal:" & par2 & vbLf)
 
     End Sub
     ''' <summary>
