@@ -47,20 +47,17 @@ Public Class FilePrintGenerator
     Public Sub TextoEnfatizar(ByVal pMode As String)
         ' ESC E n sets emphasis from the low bit of n. pMode "1" (code 49) turns it on and "0"
         ' (code 48) turns it off.
-        Dim result As String = Chr(27) & "E" & pMode
-        RawPrinterHelper.SendStringToPrinter(impresora, result)
+        RawPrinterHelper.SendStringToPrinter(impresora, Chr(27) & "E" & pMode)
     End Sub
 
     Public Sub TextoGrande()
         ' ESC ! n sets print mode bits. 16 selects double height, and it stays on until
         ' TextoNormal sends mode 0.
-        Dim result As String = Chr(27) & Chr(33) & Chr(16)
-        RawPrinterHelper.SendStringToPrinter(impresora, result)
+        RawPrinterHelper.SendStringToPrinter(impresora, Chr(27) & Chr(33) & Chr(16))
     End Sub
 
     Public Sub TextoNormal() 'Ahy que regresarlo a la normalidad
-        Dim result As String = Chr(27) & Chr(33) & Chr(0)
-        RawPrinterHelper.SendStringToPrinter(impresora, result)
+        RawPrinterHelper.SendStringToPrinter(impresora, Chr(27) & Chr(33) & Chr(0))
     End Sub
 
     Public Sub TextoCentro(par1 As String)
