@@ -104,9 +104,7 @@ Public Class ToolsProcesoFactura
         ' Exportable is needed so Export can include the private key.
         Dim certificate As X509Certificate2 = New X509Certificate2(data, Clave, X509KeyStorageFlags.Exportable)
 
-        Dim certBytes As Byte() = certificate.Export(X509ContentType.Pfx, Clave)
-
-        Return Convert.ToBase64String(certBytes)
+        Return Convert.ToBase64String(certificate.Export(X509ContentType.Pfx, Clave))
     End Function
 
 End Class
