@@ -494,10 +494,9 @@ Partial Public Class Utils
     Public Shared Function ImprimirTexto(texto As String, impresora As String) As Boolean
 
 
-        Dim ticket As CreaTicket = New CreaTicket()
         ' Sends the text straight to the named printer. The result of ImprimirDirecto is returned
         ' as is.
-        Return ticket.ImprimirDirecto(texto, impresora)
+        Return New CreaTicket().ImprimirDirecto(texto, impresora)
 
     End Function
 
