@@ -55,16 +55,16 @@ Public Class ButtonLogger
     ''' </summary>
     Private Sub MostrarFormMensajeMasivo()
         If Application.OpenForms.OfType(Of frmNotificacionDialog)().Any Then
-            Dim frmCol As frmNotificacionDialog
-            frmCol = Application.OpenForms.OfType(Of frmNotificacionDialog).First()
+            Dim frmNotificacionAbierto As frmNotificacionDialog
+            frmNotificacionAbierto = Application.OpenForms.OfType(Of frmNotificacionDialog).First()
 
-            frmCol.lblTitulo.Text = NotificacionMantenimiento.Tables(0).Rows(0)("titulo").ToString
-            frmCol.lblMensaje.Text = NotificacionMantenimiento.Tables(0).Rows(0)("mensaje").ToString
+            frmNotificacionAbierto.lblTitulo.Text = NotificacionMantenimiento.Tables(0).Rows(0)("titulo").ToString
+            frmNotificacionAbierto.lblMensaje.Text = NotificacionMantenimiento.Tables(0).Rows(0)("mensaje").ToString
 
             If NotificacionMantenimiento.Tables(0).Rows(0)("TiempoRestante").ToString <> "" Then
-                frmCol.lblTiempoRestante.Text = "Tiempo Estimado: " & NotificacionMantenimiento.Tables(0).Rows(0)("TiempoRestante").ToString
+                frmNotificacionAbierto.lblTiempoRestante.Text = "Tiempo Estimado: " & NotificacionMantenimiento.Tables(0).Rows(0)("TiempoRestante").ToString
             Else
-                frmCol.lblTiempoRestante.Text = ""
+                frmNotificacionAbierto.lblTiempoRestante.Text = ""
             End If
         Else
             Dim FormNotificacionDialog As frmNotificacionDialog = New frmNotificacionDialog
