@@ -444,12 +444,12 @@ Public Class SincronizacionLocalHelper
         ' Tables(1) to Tables(3) of the local set feed the product upload, while Tables(0) is the
         ' one SincronizarClientes uses.
         Dim SetClientesProductos = ObtenerClientesYProductosNoSincronizados(VariablesLocales.id_cliente_ws)
-        Dim TableClientes As DataTable = SetClientesProductos.Tables(1)
-        Dim TableProductos As DataTable = SetClientesProductos.Tables(2)
-        Dim TableProductosProveedores As DataTable = SetClientesProductos.Tables(3)
+        Dim TableProductos As DataTable = SetClientesProductos.Tables(1)
+        Dim TableImpuestosProductos As DataTable = SetClientesProductos.Tables(2)
+        Dim TableDescuentosProductos As DataTable = SetClientesProductos.Tables(3)
 
         Dim TableResultados = client.SincronizarProductosRemoto(VariablesLocales.id_cliente_ws, VariablesLocales.Usuario, VariablesLocales.ZonaHoraria,
-                                                               TableClientes, TableProductos, TableProductosProveedores)
+                                                               TableProductos, TableImpuestosProductos, TableDescuentosProductos)
 
 
         ' Only rows the server returned with ERRONEA = "0" are marked as synchronised, by product
