@@ -457,10 +457,7 @@ Public Class frmMesasTactil
         Dim pr As New frmPedidosRestaurante()
         pr.Show()
     End Sub
-    ''' <summary>
-    ''' Despite its name, this handles btnPedidosAtendidos. Button2 is handled by Button2_Click_1.
-    ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnPedidosAtendidos.Click
+    Private Sub btnPedidosAtendidos_Click(sender As Object, e As EventArgs) Handles btnPedidosAtendidos.Click
         Dim pr As New frmPedidosAtendidosRestaurante()
         pr.Show()
     End Sub

@@ -327,7 +327,7 @@ Public Class RestauranteTests
                 Pagina(web & enlace)
             Next
             Assert.Equal(3L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND estadoPedido = 'A'", documento)))
-            avisos.AddRange(Mensajes(Sub() Invocar(panel, "Button2_Click", panel, EventArgs.Empty)))
+            avisos.AddRange(Mensajes(Sub() Invocar(panel, "btnPedidosAtendidos_Click", panel, EventArgs.Empty)))
             Application.OpenForms.OfType(Of frmPedidosAtendidosRestaurante)().Single().Close()
             Assert.Contains("Olla de carne", Pagina(web & "/Restaurante/Pedidos/ConsultaAtendidosDesdePV" & consulta))
 
