@@ -243,7 +243,7 @@ Public Class frmVerProveedoresES
     ''' When CargarEditar ran before the form was shown, frmEditar is already True and the loaded
     ''' values are kept.
     ''' </summary>
-    Private Sub frmCategoriasES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmVerProveedoresES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not frmEditar Then
             CargarComboProvincias()
             Utils.CargarComboTipoIdentificacion(drpTipoIdentifica)

@@ -164,7 +164,7 @@ Public Class ClientesProveedoresTests
     ''' </summary>
     Private Function CrearProveedor(codigo As String, nombre As String, cedula As String, Optional contacto As String = Nothing) As List(Of String)
         Dim frm As New frmVerProveedoresES()
-        Mensajes(Sub() Invocar(frm, "frmCategoriasES_Load", frm, EventArgs.Empty))
+        Mensajes(Sub() Invocar(frm, "frmVerProveedoresES_Load", frm, EventArgs.Empty))
         Elemento(Of TextBox)(frm, "txtCodigo").Text = codigo
         Elemento(Of TextBox)(frm, "txtNomProve").Text = nombre
         Elemento(Of ComboBox)(frm, "drpTipoIdentifica").SelectedValue = "02"
