@@ -711,7 +711,7 @@ Public Class frmFacturaCompra
 #End Region
 
 #Region "frmFacturaVentaLoad"
-    Private Sub frmFacturaVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaCompra_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         System.Windows.Forms.Application.AddMessageFilter(_ButtonLogger)
 
@@ -852,7 +852,7 @@ Public Class frmFacturaCompra
     ''' "N" means the invoice was never saved, so the server copy is deleted before disposing. A
     ''' saved invoice is kept. Answering No cancels the close.
     ''' </summary>
-    Private Sub frmFacturaVenta_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmFacturaCompra_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Dim Result As DialogResult
         Result = MessageBox.Show("Desea Cerrar la Factura?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If Result = DialogResult.Yes Then
@@ -934,7 +934,7 @@ Public Class frmFacturaCompra
     ''' KeyPreview is True, so these shortcuts reach the form while a child control has focus.
     ''' Escape undoes the lock set by clicking a grid row.
     ''' </summary>
-    Private Sub frmFacturaVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFacturaCompra_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
                 txtcodpro.Enabled = True

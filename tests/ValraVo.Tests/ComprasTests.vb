@@ -46,7 +46,7 @@ Public Class ComprasTests
     ''' </summary>
     Private Function NuevaCompra() As frmFacturaCompra
         Dim frm As New frmFacturaCompra()
-        Assert.Empty(Mensajes(Sub() Invocar(frm, "frmFacturaVenta_Load", frm, EventArgs.Empty)))
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "frmFacturaCompra_Load", frm, EventArgs.Empty)))
         Assert.NotEqual("", Elemento(Of TextBox)(frm, "txtDocu").Text)
         Mensajes(Sub() Invocar(frm, "txtbuscarClientes_Click", frm, EventArgs.Empty), DialogResult.OK,
                  Sub(f)
