@@ -139,7 +139,7 @@ Public Class frmNDClientesDeNC
     ''' The grid loads the unfiltered list before the combos are filled, so the filters are not yet
     ''' available.
     ''' </summary>
-    Private Sub frmReportES_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmNDClientesDeNC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CargarGrid(VariablesLocales.id_cliente_ws)
         CargarCondicionVenta()
         CargarMonedas()

@@ -207,7 +207,7 @@ Public Class NotasClientesTests
         Assert.Equal(2260D, e12.Pendiente(factura))
         Assert.Equal(48D, e12.Existencia(e12.Martillo))
         ' The credit note leaves its list; a second cancelling debit note is refused.
-        Invocar(lista, "frmReportES_Load", lista, EventArgs.Empty)
+        Invocar(lista, "frmNDClientesDeNC_Load", lista, EventArgs.Empty)
         Assert.False(Tiene(Elemento(Of DataGridView)(lista, "DGVEntradaSalida"), 1, nc))
         lista.Dispose()
         Assert.Equal(0, FentabexToolsServiceClientInstance.Instancia.ProcesoNDClientes(EmpresaH12.Empresa, nc, "001", "00001", "PRINCIPAL", "Efectivo", "01", "otra", "", EmpresaH12.Usuario))
