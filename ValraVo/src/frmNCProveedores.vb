@@ -136,7 +136,7 @@ Public Class frmNCProveedores
     ''' Only exceptions of the three caught types are handled in these loads; any other kind reaches
     ''' the Load event unhandled.
     ''' </summary>
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmNCProveedores_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarGrid(id_cliente_ws)
         CargarCondicionVenta()
         CargarMonedas()

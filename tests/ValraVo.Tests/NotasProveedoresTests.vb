@@ -65,7 +65,7 @@ Public Class NotasProveedoresTests
 
         ' Credit note: the purchase is picked in the list of purchases without one, motive 01.
         Dim lista As New frmNCProveedores()
-        Assert.Empty(Mensajes(Sub() Invocar(lista, "frmReportES_Load", lista, EventArgs.Empty)))
+        Assert.Empty(Mensajes(Sub() Invocar(lista, "frmNCProveedores_Load", lista, EventArgs.Empty)))
         ElegirFila(Elemento(Of DataGridView)(lista, "DGVEntradaSalida"), 0, numero)
         Dim nc As Integer = 0
         Dim internos As New List(Of String)
