@@ -152,7 +152,7 @@ Public Class frmNDProveedoresDeNC
 
     End Sub
 
-    Private Sub frmReportES_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmNDProveedoresDeNC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The grid loads before the combos. The filter handlers read both combos' SelectedValue.
         CargarGrid(id_cliente_ws)
         CargarCondicionVenta()

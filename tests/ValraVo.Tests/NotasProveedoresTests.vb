@@ -108,7 +108,7 @@ Public Class NotasProveedoresTests
 
         ' Debit note that cancels the credit note, from the list of credit notes without one.
         Dim deNC As New frmNDProveedoresDeNC()
-        Assert.Empty(Mensajes(Sub() Invocar(deNC, "frmReportES_Load", deNC, EventArgs.Empty)))
+        Assert.Empty(Mensajes(Sub() Invocar(deNC, "frmNDProveedoresDeNC_Load", deNC, EventArgs.Empty)))
         ElegirFila(Elemento(Of DataGridView)(deNC, "DGVEntradaSalida"), 1, nc)
         Dim nd As Integer = 0
         internos.Clear()
