@@ -10,7 +10,7 @@ Public Class frmUnidadMedida
         Hide()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmUnidadMedida_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarCategorias(VariablesLocales.id_cliente_ws)
     End Sub
     Public Sub CargarCategorias(id_cliente_ws As Integer)

@@ -141,7 +141,7 @@ Public Class ProductosTests
             frm.Dispose()
         Next
         Dim lista As New frmUnidadMedida()
-        Invocar(lista, "frmCategorias_Load", lista, EventArgs.Empty)
+        Invocar(lista, "frmUnidadMedida_Load", lista, EventArgs.Empty)
         Dim nombres = Filas(Elemento(Of DataGridView)(lista, "DGVCate")).Select(Function(r) CStr(r.Cells(1).Value)).ToList()
         Assert.Contains("Kilo " & sufijo, nombres)
         Assert.Contains("Litro " & sufijo, nombres)
