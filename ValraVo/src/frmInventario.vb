@@ -11,7 +11,7 @@ Public Class frmInventario
         Me.Close()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmInventario_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarListado(id_cliente_ws)
 
 

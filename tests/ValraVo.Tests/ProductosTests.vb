@@ -311,7 +311,7 @@ Public Class ProductosTests
 
         ' Edited from the inventory list: a new purchase and sale price, replicated to BODEGA.
         Dim lista As New frmInventario()
-        Invocar(lista, "frmCategorias_Load", lista, EventArgs.Empty)
+        Invocar(lista, "frmInventario_Load", lista, EventArgs.Empty)
         Elemento(Of TextBox)(lista, "txtCategorias").Text = codigo
         Invocar(lista, "btn_buscar_Click", lista, EventArgs.Empty)
         Dim grid = Elemento(Of DataGridView)(lista, "DGVCate")
@@ -351,7 +351,7 @@ Public Class ProductosTests
         Consultar("UPDATE productos_pv SET nom_localizacion = 'BODEGA' WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo)
 
         Dim lista As New frmInventario()
-        Invocar(lista, "frmCategorias_Load", lista, EventArgs.Empty)
+        Invocar(lista, "frmInventario_Load", lista, EventArgs.Empty)
         Elemento(Of TextBox)(lista, "txtCategorias").Text = codigo
         Invocar(lista, "btn_buscar_Click", lista, EventArgs.Empty)
         Assert.Equal(25D, CDec(Filas(Elemento(Of DataGridView)(lista, "DGVCate")).Single().Cells(11).Value))
