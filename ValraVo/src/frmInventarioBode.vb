@@ -11,7 +11,7 @@ Public Class frmInventarioBode
         Me.Hide()
     End Sub
 
-    Private Sub frmCategorias_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmInventarioBode_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CargarProductos(id_cliente_ws)
         CargarUbicaciones()
 

@@ -360,7 +360,7 @@ Public Class ProductosTests
         lista.Dispose()
 
         Dim bodegas As New frmInventarioBode()
-        Invocar(bodegas, "frmCategorias_Load", bodegas, EventArgs.Empty)
+        Invocar(bodegas, "frmInventarioBode_Load", bodegas, EventArgs.Empty)
         Elemento(Of ComboBox)(bodegas, "CBBodegas").SelectedValue = "BODEGA"
         Elemento(Of TextBox)(bodegas, "txtCategorias").Text = codigo
         Invocar(bodegas, "btn_mirar_Click", bodegas, EventArgs.Empty)
