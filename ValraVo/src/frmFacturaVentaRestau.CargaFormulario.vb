@@ -205,7 +205,7 @@ Partial Public Class frmFacturaVentaRestau
         End Try
     End Sub
 
-    Private Sub frmFacturaVenta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmFacturaVentaRestau_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'inclusión filtro de mensajes e inicialización en Form load
         Application.AddMessageFilter(VariablesLocales._ButtonLogger)
         CentrarFormulario(Me)

@@ -316,7 +316,7 @@ Partial Public Class frmFacturaVentaRestau
     End Sub
 
 
-    Private Sub frmFacturaVenta_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmFacturaVentaRestau_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
         ' Closing from the title bar or by code always asks first; No cancels the close.
         Dim result As DialogResult = MessageBox.Show("Desea Cerrar la Factura?", "FentabexFacturación", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -516,7 +516,7 @@ Partial Public Class frmFacturaVentaRestau
     ''' <summary>
     ''' A form-level KeyDown sees keys typed in child controls only when KeyPreview is on.
     ''' </summary>
-    Private Sub frmFacturaVenta_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFacturaVentaRestau_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
         ' Manejo del teclado
         If e.KeyCode = Keys.F1 Then

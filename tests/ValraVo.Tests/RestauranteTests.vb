@@ -136,7 +136,7 @@ Public Class RestauranteTests
                                   Invocar(venta, "GuardarRelacionVentaVendedor")
                               End Sub))
         Assert.Equal(1L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
-        Assert.Equal({"Desea Cerrar la Factura?"}, Mensajes(Sub() Invocar(venta, "frmFacturaVenta_KeyDown", venta, New KeyEventArgs(Keys.F9)), DialogResult.Yes))
+        Assert.Equal({"Desea Cerrar la Factura?"}, Mensajes(Sub() Invocar(venta, "frmFacturaVentaRestau_KeyDown", venta, New KeyEventArgs(Keys.F9)), DialogResult.Yes))
         GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetProperty("UsuarioVenta").SetValue(Nothing, "")
         Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
         Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM pedidos_factura WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", enCurso)))
