@@ -48,7 +48,7 @@ Public Class LoginAutorizacion
                     usuariosvalidacion = localWS.SelectUSUARIOSActivosFiltro(id_cliente_ws, UsuarioUbicacion, "").Tables(0)
                     Dim Usuvalidacion = Nothing
                     For Each user As DataRow In usuariosvalidacion.Rows
-                        If user("Password").ToString.ToUpper = txtpass.Text.ToUpper Then
+                        If user("Password").ToString = txtpass.Text Then
                             If user("USUARIO").ToString.ToUpper = txtuser.Text.ToUpper Then
                                 Usuvalidacion = user
                             End If
@@ -66,7 +66,7 @@ Public Class LoginAutorizacion
                         usuariosvalidacionGeneral = localWS.SelectUSUARIOSActivosFiltro(id_cliente_ws, "", "").Tables(0)
                         Dim UsuvalidacionGeneral = Nothing
                         For Each user As DataRow In usuariosvalidacionGeneral.Rows
-                            If user("Password").ToString.ToUpper = txtpass.Text.ToUpper Then
+                            If user("Password").ToString = txtpass.Text Then
                                 If user("USUARIO").ToString.ToUpper = txtuser.Text.ToUpper Then
                                     UsuvalidacionGeneral = user
                                 End If
@@ -87,7 +87,7 @@ Public Class LoginAutorizacion
                     Dim usuariosvalidacionGeneral As DataTable
                     usuariosvalidacionGeneral = localWS.SelectUSUARIOSActivosFiltro(id_cliente_ws, "", "").Tables(0)
                     For Each user As DataRow In usuariosvalidacionGeneral.Rows
-                        If user("Password").ToString.ToUpper = txtpass.Text.ToUpper Then
+                        If user("Password").ToString = txtpass.Text Then
                             If user("CodRol") = "01" Then
                                 UsuarioRolAutorizador = user("CodRol")
                                 Me.Hide()
@@ -98,7 +98,7 @@ Public Class LoginAutorizacion
                     Dim usuariosvalidacion As DataTable
                     usuariosvalidacion = localWS.SelectUSUARIOSActivosFiltro(id_cliente_ws, UsuarioUbicacion, "").Tables(0)
                     For Each user As DataRow In usuariosvalidacion.Rows
-                        If user("Password").ToString.ToUpper = txtpass.Text.ToUpper Then
+                        If user("Password").ToString = txtpass.Text Then
                             If validaciones.Contains(user("CodRol")) Then
                                 UsuarioRolAutorizador = user("CodRol")
                                 Me.Hide()
