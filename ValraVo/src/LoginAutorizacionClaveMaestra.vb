@@ -46,7 +46,7 @@ Public Class LoginAutorizacionClaveMaestra
 
             Else
 
-                If cliente.SelectLlaveMaestraPV().Tables(0).Rows(0).Item("llave_maestra").ToString.ToUpper = txtpass.Text.ToUpper Then
+                If cliente.SelectLlaveMaestraPV().Tables(0).Rows(0).Item("llave_maestra").ToString = txtpass.Text Then
 
                     Is_claveMaestra_true = True
 
