@@ -309,6 +309,9 @@ Public Class InicioTests
         Elemento(Of TextBox)(frm, "txtuser").Text = "h01super"
         Elemento(Of TextBox)(frm, "txtpass").Text = "otra"
         Assert.Equal({"MENSAJE: Usuario no encontrado, verifique los datos ingresados por favor."}, Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
+        ' The password counts letter case, as at login.
+        Elemento(Of TextBox)(frm, "txtpass").Text = "SUPER101"
+        Assert.Equal({"MENSAJE: Usuario no encontrado, verifique los datos ingresados por favor."}, Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
         Elemento(Of TextBox)(frm, "txtpass").Text = "super101"
         Assert.Empty(Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
         Assert.Equal("02", Variable("UsuarioRolAutorizador"))
@@ -316,6 +319,9 @@ Public Class InicioTests
         GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRolAutorizador").SetValue(Nothing, "")
         frm.tipoAutenticacion = "C"
         Elemento(Of TextBox)(frm, "txtpass").Text = "cajero101"
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
+        Assert.Equal("", Variable("UsuarioRolAutorizador"))
+        Elemento(Of TextBox)(frm, "txtpass").Text = "SUPER101"
         Assert.Empty(Mensajes(Sub() Invocar(frm, "BTNIncioSesion_Click", frm, EventArgs.Empty)))
         Assert.Equal("", Variable("UsuarioRolAutorizador"))
         Elemento(Of TextBox)(frm, "txtpass").Text = "super101"
