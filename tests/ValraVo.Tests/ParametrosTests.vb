@@ -254,6 +254,8 @@ Public Class ParametrosTests
         Dim sinClave = Clic(frm, "btnproceConsecutivos_Click", DialogResult.Yes, ClaveMaestra("otra-clave"))
         Assert.Contains("MENSAJE: Usted no posee autorización para realizar esta acción.", sinClave)
         Assert.Contains(sinClave, Function(t) t.Contains("ACCESO RESTRINGO"))
+        ' The key in other letter case does not open it either.
+        Assert.Contains("MENSAJE: Usted no posee autorización para realizar esta acción.", Clic(frm, "btnproceConsecutivos_Click", DialogResult.Yes, ClaveMaestra(clave.ToUpper)))
         Assert.Equal(0L, Consultar("SELECT COUNT(*) FROM consecutivos_hacienda WHERE id_cliente_ws = 5"))
 
         Dim textos = Clic(frm, "btnproceConsecutivos_Click", DialogResult.Yes, ClaveMaestra(clave))
