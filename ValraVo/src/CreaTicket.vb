@@ -394,8 +394,9 @@ Public Class CreaTicket : Inherits FilePrintGenerator
 
     ''' <summary>
     ''' Splits text on spaces, then rejoins the words with single spaces while the joined line stays
-    ''' under length. Each returned line is therefore at most length-1 characters. Example: "uno dos
-    ''' tres cuatro" with length 10 gives "uno dos", "tres", "cuatro".
+    ''' under length. Each returned line is therefore at most length-1 characters, save a last word
+    ''' longer than that, which gets a line of its own. Example: "uno dos tres cuatro" with length
+    ''' 10 gives "uno dos", "tres", "cuatro".
     ''' </summary>
     Public Function TrimText(ByVal text As String, ByVal length As Integer) As List(Of String)
         Dim localList As New List(Of String)
@@ -425,9 +426,11 @@ Public Class CreaTicket : Inherits FilePrintGenerator
             End If
 
             While actualLength + index <= nextSpaceAt
-                While text.Substring(index + actualLength - 1, 1) <> " "
+                While actualLength > 0 AndAlso text.Substring(index + actualLength - 1, 1) <> " "
                     actualLength -= 1
                 End While
+                ' A word with no space in reach is cut into pieces of length-1 characters.
+                If actualLength = 0 Then actualLength = length - 1
 
                 currentLine = text.Substring(index, actualLength)
                 localList.Add(currentLine)
@@ -450,8 +453,8 @@ Public Class CreaTicket : Inherits FilePrintGenerator
 
         For currIndex As Integer = 0 To localList.Count - 1
             ' On overflow the current line is flushed and currIndex steps back, so the same word
-            ' starts the next line.
-            If (cline.Length + localList(currIndex).Length + 1 < length) Then
+            ' starts the next line. A word that does not fit even there takes an empty line alone.
+            If (cline.Length + localList(currIndex).Length + 1 < length) OrElse String.IsNullOrEmpty(cline) Then
                 If (String.IsNullOrEmpty(cline)) Then
                     cline = localList(currIndex)
                 Else
