@@ -191,6 +191,13 @@ Public Class VentasTests
         Assert.Matches("Su cambio +4,124\.00", ticket)
         Assert.EndsWith(Chr(27) & "p0@@", ticket)
         frm.Dispose()
+
+        ' Delivery addresses (señas) with a map link longer than a ticket line, last or first.
+        Dim senas As New CreaTicket()
+        Dim lineas As List(Of String)() = Nothing
+        Assert.True(Threading.Tasks.Task.Run(Sub() lineas = {senas.TrimText("Casa azul: https://maps.app.goo.gl/AbCdEfGhIjKlMnOpQr", 40), senas.TrimText("https://maps.app.goo.gl/AbCdEfGhIjKlMnOpQr casa azul", 40)}).Wait(2000))
+        Assert.Equal({"Casa azul:", "https://maps.app.goo.gl/AbCdEfGhIjKlMnOpQr"}, lineas(0))
+        Assert.Equal({"https://maps.app.goo.gl/AbCdEfGhIjKlMnO", "pQr casa azul"}, lineas(1))
     End Sub
 
     <Fact>
