@@ -89,6 +89,7 @@ Partial Public Class frmConfiguracionesVarias
 
     Private Sub DGVCorreosCierreCaja_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVCorreosCierreCaja.CellClick
         'traer el codigo del registro seleccionado
+        If Me.DGVCorreosCierreCaja.CurrentCell Is Nothing Then Exit Sub
         Dim PosicionSeleccionada As Integer = Me.DGVCorreosCierreCaja.CurrentCell.RowIndex
         Dim RowDatos As DataGridViewRow = Me.DGVCorreosCierreCaja.Rows(PosicionSeleccionada)
 
