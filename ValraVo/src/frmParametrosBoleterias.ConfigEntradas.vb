@@ -82,6 +82,7 @@ Partial Public Class frmParametrosBoleterias
 
         Dim RowSeleccionada As Integer
         ' The row comes from CurrentCell, not from e.RowIndex.
+        If DGV_entradas_evento.CurrentCell Is Nothing Then Exit Sub
         RowSeleccionada = DGV_entradas_evento.CurrentCell.RowIndex
         Dim row As DataGridViewRow = Me.DGV_entradas_evento.Rows(RowSeleccionada)
         ' The column names must match the columns of the table returned by
