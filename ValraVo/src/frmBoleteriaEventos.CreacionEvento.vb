@@ -124,6 +124,7 @@ Partial Public Class frmBoleteriaEventos
         Dim selectedRow As DataGridViewRow
         Dim index As Integer
 
+        If Me.DGVBoleterias.CurrentCell Is Nothing Then Exit Sub
         index = Me.DGVBoleterias.CurrentCell.RowIndex
         selectedRow = Me.DGVBoleterias.Rows(index)
 
