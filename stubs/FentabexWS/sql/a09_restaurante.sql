@@ -431,11 +431,12 @@ END $$
 
 -- The lines of an invoice as the split-the-bill screen moves them between the invoice and the new
 -- one: 1 code, 2 name and 3 quantity are shown; the rest is what re-adding a line needs (its
--- price with tax as typed, discounts and exemption).
+-- price with tax as typed, discounts and exemption). TP is text, as the screen marks its own
+-- service-charge row "S".
 DROP PROCEDURE IF EXISTS SelectProductosFacturaParaDividir $$
 CREATE PROCEDURE SelectProductosFacturaParaDividir(IN p_id_cliente_ws INT, IN p_ubicacion VARCHAR(100), IN p_num_documento INT)
 BEGIN
-    SELECT d.linea AS `TP`, d.codigo_producto AS `Código Producto`, d.descripcion_producto AS `Nombre Producto`,
+    SELECT CAST(d.linea AS CHAR) AS `TP`, d.codigo_producto AS `Código Producto`, d.descripcion_producto AS `Nombre Producto`,
            d.cantidad AS `Cantidad`, d.precio_unitario AS `Precio Unitario`, ROUND(d.monto_total, 2) AS `Sub Total`,
            ROUND(d.monto_descuento, 2) AS `Descuento`, ROUND(d.subtotal, 2) AS `Sub Total descuento`,
            ROUND(d.monto_impuesto, 2) AS `Impuestos`, ROUND(d.monto_total_linea, 2) AS `Total Linea`,
