@@ -52,6 +52,8 @@ Partial Public Class frmDividirCuentaFactura
                 ' the invoice carries a single service-tax line.
                 Dim mistring As String = FentabexToolsServiceClientInstance.Instancia.EliminarLineaFacturaPV(id_cliente_ws, id_facturaPVNueva, "ISW", UsuarioUbicacion, "0", Usuario, ZonaHoraria)
                 If mistring.ToString = "EXITO" Then
+                    ' The server holds no ISW line now, until it is added again below.
+                    ISW_is = False
                     traertarifastotales()
                 Else
                     MsgBox("MENSAJE:" & mistring.ToString)
@@ -109,14 +111,16 @@ Partial Public Class frmDividirCuentaFactura
         End If
 
         ' Only the first local ISW row is removed, so that appending the new row keeps one
-        ' service-tax line in the grid.
-        If ISW_is = True Then
-            Dim selectedRows As EnumerableRowCollection(Of DataRow) = From detalle In DTFacturaNueva
-                                Where detalle.Field(Of String)("Código Producto") = "ISW"
-                                Select detalle
-            If selectedRows.Count() > 0 Then
-                DTFacturaNueva.Rows.Remove(selectedRows.ElementAt(0))
-            End If
+        ' service-tax line in the grid. The new row is appended only when the server holds the
+        ' line, so a removal whose adding back failed leaves none, as on the server.
+        Dim selectedRows As EnumerableRowCollection(Of DataRow) = From detalle In DTFacturaNueva
+                            Where detalle.Field(Of String)("Código Producto") = "ISW"
+                            Select detalle
+        If selectedRows.Count() > 0 Then
+            DTFacturaNueva.Rows.Remove(selectedRows.ElementAt(0))
+        End If
+        If ISW_is = False Then
+            Return
         End If
 
 
