@@ -159,6 +159,7 @@ Public Class RestauranteTests
     <Fact>
     Public Sub DividirLaCuentaPasaUnPlatoAOtraFacturaDeLaMesa()
         Consultar("CALL ProcesoAperturaCaja(9, '001', '00001', 'PRINCIPAL', 0, 'admin', '')")
+        Consultar("INSERT IGNORE INTO configuracion_cliente_ws (id_cliente_ws, atributo, valor) VALUES (9, 'ISW', '10')")
         Dim frm As New frmDividirCuentaFactura() With {.id_facturaPVPadre = factura, .id_mesa = mesaOcupada.ToString(), .id_condicion_venta = "01",
                                                        .id_medio_pago = "01", .id_moneda = "CRC", .tipo_cambio = 1, .desc_fijo_cliente = "",
                                                        .nombreCliente = "CLIENTE GENERICO", .vCodigoAfiliado = ""}
@@ -177,6 +178,11 @@ Public Class RestauranteTests
         Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", frm.id_facturaPVNueva)))
         Assert.Empty(Mensajes(Sub() Invocar(frm, "btnQuitarTotal_Click", frm, EventArgs.Empty)))
         Assert.Equal(1, frm.DTFacturaNueva.Rows.Count)
+        ' The service charge (10% of the stew) joins the new invoice once, however often it is pressed.
+        For vez = 1 To 2
+            Assert.Empty(Mensajes(Sub() Invocar(frm, "btnImpuestoServ_Click", frm, EventArgs.Empty)))
+        Next
+        Assert.Equal(500D, CDec(frm.DTFacturaNueva.Select("[Código Producto] = 'ISW'").Single()("Total Linea")))
 
         ' Saving opens the payment of the new invoice; it is left unpaid, so it stays at the table.
         Dim pagos As New List(Of String)
@@ -187,8 +193,8 @@ Public Class RestauranteTests
                  End Sub)
         Assert.Contains("frmFacturaFinalizarPago", pagos)
         Dim nueva = frm.id_facturaPVNueva
-        Assert.Equal(1L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", nueva)))
-        Assert.Equal("OLL" & sufijo, Consultar("SELECT codigo_producto FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", nueva))
+        Assert.Equal("ISW,OLL" & sufijo, Consultar("SELECT GROUP_CONCAT(codigo_producto ORDER BY codigo_producto) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", nueva))
+        Assert.Equal(500D, CDec(Consultar("SELECT precio_unitario FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND codigo_producto = 'ISW'", nueva)))
         Assert.Equal(0L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM detalle_facturas_pv WHERE id_cliente_ws = 9 AND id_facturaPV = @p0 AND codigo_producto = @p1", factura, "OLL" & sufijo)))
         Assert.Equal(2L, Convert.ToInt64(Consultar("SELECT COUNT(*) FROM mesas_facturas WHERE id_cliente_ws = 9 AND id_mesa = @p0", mesaOcupada)))
         frm.Dispose()
