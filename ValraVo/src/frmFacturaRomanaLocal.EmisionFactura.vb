@@ -148,7 +148,7 @@ Partial Public Class frmFacturaRomanaLocal
             ' The invoice total plus the affiliate's current balance must stay within the limit.
             ' For example, a total of 150 with a balance of 900 against a limit of 1000 gives
             ' 1050, which fails.
-            If (Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado) > vLimiteAfiliado Then
+            If lbltotaltotal.Text <> "" AndAlso (Convert.ToDecimal(lbltotaltotal.Text) + vSaldoAfiliado) > vLimiteAfiliado Then
                 validacion = False
                 RspuestaValidacion = "El monto de la factura más el saldo del afiliado sobrepara el límite de crédito permitido"
             End If
