@@ -191,10 +191,15 @@ Partial Public Class frmFacturaRomanaLocal
                     MessageBox.Show("Debe especificar un correo en el campo respectivo para poder enviar el documento.", "Información", MessageBoxButtons.OK,
                                     MessageBoxIcon.Information)
                 Else
-                    ' Under this regime only the flag is set and nothing is queued here. The flag
-                    ' stays "1" and goes with every later queueing call from this screen.
+                    ' Under this regime the invoice is queued as "00", never for Hacienda, with the
+                    ' flag set. The flag stays "1" and goes with every later queueing call from this
+                    ' screen.
                     If UsuarioRegimen = "SimplificadoSinHacienda" Then 'Para que el servidor genere un PDF simplificado
                         enviarNotificacionEmailSimplificado = "1"
+                        serviceToolsLocal.UpdateDatosParaSincronizarFactura(id_cliente_ws, CInt(Me.txtDocu.Text), txtsucursal.Text, txtterminal.Text, txtubicacion.Text, "00",
+                                                                            enviarNotificacionEmailSimplificado, correoscopia, nombreCliente, Usuario, ZonaHoraria)
+                        MessageBox.Show("El email será enviado a los corres correspondientes durante el proceso de sincronización.", "Información", MessageBoxButtons.OK,
+                                        MessageBoxIcon.Information)
                     Else
 
                         serviceToolsLocal.UpdateDatosParaSincronizarFactura(id_cliente_ws, CInt(Me.txtDocu.Text), txtsucursal.Text, txtterminal.Text, txtubicacion.Text, "01",
