@@ -189,11 +189,13 @@ Partial Public Class frmFacturaVentalLocal
                 If correos = String.Empty Then
                     MessageBox.Show("Debe especificar un correo en el campo respectivo para poder enviar el documento.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    ' Under this regime nothing is queued and no message is shown. The flag is
-                    ' only set to "1", and it stays on the form for every later call that passes
+                    ' Under this regime the invoice is queued as "00", never for Hacienda, with the
+                    ' flag set to "1", and it stays on the form for every later call that passes
                     ' enviarNotificacionEmailSimplificado.
                     If (UsuarioRegimen = "SimplificadoSinHacienda") Then
                         enviarNotificacionEmailSimplificado = "1"
+                        servicio.UpdateDatosParaSincronizarFactura(id_cliente_ws, txtDocu.Text, txtsucursal.Text, txtterminal.Text, txtubicacion.Text, "00", enviarNotificacionEmailSimplificado, correos, nombreCliente, Usuario, ZonaHoraria)
+                        MessageBox.Show("El email será enviado a los corres correspondientes durante el proceso de sincronización.", "Información", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Else
 
                         '         S       ID  CONSE SUC  TER UBI TIPO_DOCU EMAIL
