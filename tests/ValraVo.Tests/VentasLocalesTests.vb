@@ -201,6 +201,12 @@ Public Class VentasLocalesTests
         Assert.Contains("Laura Jiménez Soto", Impreso())
         Assert.Contains(CStr(Consultar("SELECT nombre FROM clientes_ws WHERE id_cliente_ws = 22")), Impreso())
         Assert.Contains("Comprobante provisional", Impreso())
+        ' Without Hacienda the e-mail button queues the invoice as "00" with the simplified notice.
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRegimen").SetValue(Nothing, "SimplificadoSinHacienda")
+        Elemento(Of TextBox)(frm, "txtcopiaCorreo").Text = "laura@example.test"
+        Assert.Equal({"El email será enviado a los corres correspondientes durante el proceso de sincronización."}, Mensajes(Sub() Invocar(frm, "btnenviaremail_Click", frm, EventArgs.Empty)))
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRegimen").SetValue(Nothing, "Tradicional")
+        Assert.Equal("00|1|laura@example.test", ConsultarLocal("SELECT CONCAT_WS('|', tipo_documento_envio_hacienda, notificar_email_regimen_simplificado, correos_enviar_documento) FROM FACTURASPV WHERE id_cliente_ws = 22 AND id_facturaPV = @p0", documento))
         frm.Dispose()
     End Sub
 
@@ -231,6 +237,12 @@ Public Class VentasLocalesTests
         Assert.Empty(Agregar(frm, "007001012505", ""))
         Assert.Equal(5000D, CDec(ConsultarLocal("SELECT total_comprobante FROM FACTURASPV WHERE id_cliente_ws = 22 AND id_facturaPV = @p0", documento)))
         Assert.Equal(8.75D, Existencia("7001"))
+        ' Without Hacienda the e-mail button queues the invoice as "00" with the simplified notice.
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRegimen").SetValue(Nothing, "SimplificadoSinHacienda")
+        Elemento(Of TextBox)(frm, "txtcopiaCorreo").Text = "romana@example.test"
+        Assert.Equal({"El email será enviado a los corres correspondientes durante el proceso de sincronización."}, Mensajes(Sub() Invocar(frm, "btnenviaremail_Click", frm, EventArgs.Empty)))
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRegimen").SetValue(Nothing, "Tradicional")
+        Assert.Equal("00|1|romana@example.test", ConsultarLocal("SELECT CONCAT_WS('|', tipo_documento_envio_hacienda, notificar_email_regimen_simplificado, correos_enviar_documento) FROM FACTURASPV WHERE id_cliente_ws = 22 AND id_facturaPV = @p0", documento))
         frm.Dispose()
     End Sub
 
