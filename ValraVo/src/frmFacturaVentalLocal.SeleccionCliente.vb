@@ -345,6 +345,7 @@ Partial Public Class frmFacturaVentalLocal
             Dim banderacoma As Boolean = False
             Dim contareales As Integer = 0
             For i = 0 To txtdesccompra.Text.Length - 1
+                If txtdesccompra.Text(i) = "."c Then banderacoma = True
                 If banderacoma = True AndAlso Math.Min(Threading.Interlocked.Increment(contareales), contareales - 1) >= 2 Then
                     e.Handled = True
                     Exit Sub
