@@ -179,6 +179,16 @@ Public Class VentasLocalesTests
         Dim documento = Elemento(Of TextBox)(frm, "txtDocu").Text
         Assert.Equal("N", ConsultarLocal("SELECT isguardado FROM FACTURASPV WHERE id_cliente_ws = 22 AND id_facturaPV = @p0", documento))
 
+        ' The discount takes one point and two decimals: a second point on "2.5" is refused, and
+        ' a third decimal on "2.55".
+        Dim descuento = Elemento(Of TextBox)(frm, "txtdesccompra")
+        For Each caso In {("2.5", "."c), ("2.55", "5"c)}
+            descuento.Text = caso.Item1
+            Dim tecla As New KeyPressEventArgs(caso.Item2)
+            Invocar(frm, "txtdesccompra_KeyPress", descuento, tecla)
+            Assert.True(tecla.Handled, caso.Item1 & caso.Item2)
+        Next
+
         ElegirCliente(frm, "111220333")
         Assert.Equal("Laura Jiménez Soto", Elemento(Of TextBox)(frm, "txtnombreCliente").Text)
         Assert.Empty(Agregar(frm, "CAFE", "2"))
