@@ -170,8 +170,8 @@ Partial Public Class frmFacturaVentaLocalEditar
         Try
             Dim miconsultaserv As New AccesoLocalDB.FentabexToolsServiceLocal
             Dim ConsultaInsert As Integer
-            ' Starts empty and is handed to CargarTotal. The "Auto" branch below depends on its
-            ' value after the payment dialog closes.
+            ' Takes the company's EnvioTiqueteHacienda setting before the payment dialog opens and
+            ' is handed to CargarTotal. The "Auto" branch below depends on it.
             Dim vRespuestaGuardado As String = String.Empty 'Me indica si la factura se está llamando desde un proceso AUTOMÁTICO O manual
 
             'Hago un proceso de insercion de los datos
@@ -194,6 +194,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                 'verificamos si se envio al correo los datos de facturacion
                 Dim datos_envio_correo As Dictionary(Of String, String)
                 datos_envio_correo = ObtenerDatosCorreo()
+                vRespuestaGuardado = miconsultaserv.ObtenerValorConfiguracionClienteWs("EnvioTiqueteHacienda", VariablesLocales.ConfiguracionesClienteWS)
 
                 ' The payment dialog is modal, so the pending amount, the paid flag and the change
                 ' are read back only after it closes. PagoguardadoP then blocks a second
