@@ -291,6 +291,26 @@ Public Class VentasLocalesTests
         Assert.Equal("4,400.00", Elemento(Of Label)(ver, "lblmontoFac").Text)
         Assert.Equal("4,400.00", Elemento(Of Label)(ver, "lblmontoPE").Text)
         ver.Dispose()
+
+        ' With tickets sent automatically, paying in the editor takes the automatic path and shows the
+        ' ticket's state.
+        Dim configuraciones = GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("ConfiguracionesClienteWS")
+        Dim anteriores = configuraciones.GetValue(Nothing)
+        Dim auto As New DataTable("table")
+        auto.Columns.Add("atributo") : auto.Columns.Add("valor") : auto.Rows.Add("EnvioTiqueteHacienda", "Auto")
+        configuraciones.SetValue(Nothing, auto)
+        Try
+            Dim pagar As New frmFacturaVentaLocalEditar()
+            Mensajes(Sub()
+                         pagar.CargarEditar(documento, "001", "00001", "PRINCIPAL", 4400D, "0")
+                         pagar.Show()
+                     End Sub)
+            EmitirYPagar(pagar, "5000")
+            Assert.Contains("Estado: ACEPTADO", Elemento(Of Label)(pagar, "lblHacienda").Text)
+            pagar.Dispose()
+        Finally
+            configuraciones.SetValue(Nothing, anteriores)
+        End Try
     End Sub
 
 End Class
