@@ -294,13 +294,13 @@ ByVal e As EventArgs) Handles txtmondeda.SelectionChangeCommitted
 
         Dim WSClientes = FentabexToolsServiceClientInstance.Instancia
         ' FaultException derives from CommunicationException, so its Catch must stay above the
-        ' CommunicationException one or it becomes unreachable. Exceptions of other types, such as
-        ' an empty result table, are not caught here.
+        ' CommunicationException one or it becomes unreachable. Exceptions of other types are not
+        ' caught here; an empty result leaves desc_fijo_cliente as it was.
         Try
             Dim dt As New DataSet
             dt = New AccesoLocalDB.FentabexToolsServiceLocal().SelecttraerDatosVerFactura(VariablesLocales.id_cliente_ws, CInt(txtDocu.Text), txtsucursal.Text, txtterminal.Text, txtubicacion.Text)
 
-            If VariablesLocales.CondicionVentas.Tables.Count <> 0 Then
+            If dt.Tables.Count <> 0 AndAlso dt.Tables(0).Rows.Count <> 0 Then
                 Dim descuentoFijo As Decimal = 0.0
                 ' Only the first row of the first returned table is read, from the column named
                 ' exactly "% Desc Fijo".
