@@ -391,7 +391,7 @@ Partial Public Class frmFacturaVentaLocalEditar
             Next
 
             ' Only role "03", and only when the company attribute is enabled, must pass through
-            ' authorization. Everyone else deletes through the central service in the Else branch.
+            ' authorization. Everyone else deletes from the local store in the Else branch.
             If solicitarAutorizacionEliminar And UsuarioRol = "03" Then
                 SolicitarAutorizacionAccion("TipoAutorizacionCambioPrecioFactura")
 
