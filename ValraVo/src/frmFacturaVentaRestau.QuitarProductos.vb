@@ -231,15 +231,15 @@ Partial Public Class frmFacturaVentaRestau
             nombreProductoSeleccionado = fila.Cells(2).Value
             txtCantidad.Text = fila.Cells(3).Value
 
-            Dim descuento_fijo_cliente_entero As Integer = 0
+            Dim descuento_fijo_cliente_entero As Decimal = 0
 
-            ' An empty discount counts as 0; any other text must convert with CInt.
+            ' An empty discount counts as 0; any other text must convert with CDec.
             If Not desc_fijo_cliente = "" Then
-                descuento_fijo_cliente_entero = CInt(desc_fijo_cliente)
+                descuento_fijo_cliente_entero = CDec(desc_fijo_cliente)
             End If
 
-            ' Cell 11 minus the customer's fixed discount, e.g. 50 - 5 = 45; the box is written
-            ' only when the result is above 0, otherwise it keeps its old text.
+            ' Cell 11 minus the customer's fixed discount, e.g. 50 - 5 = 45; at 0 or below the box
+            ' is cleared.
             Dim resultadoPrecioDos As Decimal = fila.Cells(11).Value - descuento_fijo_cliente_entero
 
             Dim precioFilaDGV As Decimal
@@ -253,6 +253,8 @@ Partial Public Class frmFacturaVentaRestau
 
             If resultadoPrecioDos > 0 Then
                 txtdesccompra.Text = resultadoPrecioDos
+            Else
+                txtdesccompra.Text = ""
             End If
 
             ' With tax exemption active the price box is left empty.
