@@ -157,6 +157,23 @@ Public Class RestauranteTests
     End Sub
 
     <Fact>
+    Public Sub LineaElegidaEnLaPantallaTactilMuestraSoloSuDescuentoExtra()
+        ' A customer's fixed discount of 2.5: the stew carries 5 more, the casado nothing more.
+        Consultar("UPDATE detalle_facturas_pv SET descuento_factura = IF(codigo_producto = @p1, 7.5, 2.5) WHERE id_cliente_ws = 9 AND id_facturaPV = @p0", factura, "OLL" & sufijo)
+        Dim frm As New frmFacturaVentaRestau()
+        frm.GetType().GetField("desc_fijo_cliente", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, "2.500")
+        Elemento(Of TextBox)(frm, "txtDocu").Text = factura.ToString()
+        Invocar(frm, "CargarProductos", Empresa, factura)
+        Dim grilla = Elemento(Of DataGridView)(frm, "DGVFACTURA")
+        For Each linea In {("OLL", "5.000"), ("CAS", "")}
+            grilla.CurrentCell = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(f) f.Cells(1).Value.ToString() = linea.Item1 & sufijo).Cells(1)
+            Invocar(frm, "DGVFACTURA_CellContentClick", grilla, New DataGridViewCellEventArgs(1, grilla.CurrentCell.RowIndex))
+            Assert.Equal(linea.Item2, Elemento(Of TextBox)(frm, "txtdesccompra").Text)
+        Next
+        frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub DividirLaCuentaPasaUnPlatoAOtraFacturaDeLaMesa()
         Consultar("CALL ProcesoAperturaCaja(9, '001', '00001', 'PRINCIPAL', 0, 'admin', '')")
         Consultar("INSERT IGNORE INTO configuracion_cliente_ws (id_cliente_ws, atributo, valor) VALUES (9, 'ISW', '10')")
