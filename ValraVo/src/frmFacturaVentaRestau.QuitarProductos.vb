@@ -231,16 +231,16 @@ Partial Public Class frmFacturaVentaRestau
             nombreProductoSeleccionado = fila.Cells(2).Value
             txtCantidad.Text = fila.Cells(3).Value
 
-            Dim descuento_fijo_cliente_entero As Decimal = 0
+            Dim descuento_fijo_cliente As Decimal = 0
 
             ' An empty discount counts as 0; any other text must convert with CDec.
             If Not desc_fijo_cliente = "" Then
-                descuento_fijo_cliente_entero = CDec(desc_fijo_cliente)
+                descuento_fijo_cliente = CDec(desc_fijo_cliente)
             End If
 
             ' Cell 11 minus the customer's fixed discount, e.g. 50 - 5 = 45; at 0 or below the box
             ' is cleared.
-            Dim resultadoPrecioDos As Decimal = fila.Cells(11).Value - descuento_fijo_cliente_entero
+            Dim resultadoPrecioDos As Decimal = fila.Cells(11).Value - descuento_fijo_cliente
 
             Dim precioFilaDGV As Decimal
 
