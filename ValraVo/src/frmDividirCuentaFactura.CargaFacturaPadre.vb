@@ -81,6 +81,10 @@ Partial Public Class frmDividirCuentaFactura
             desc_fijo_cliente_nueva = desc_fijo_cliente_nueva
 
             traertarifastotales()
+            If Not totalesCargados Then
+                Me.Close()
+                Exit Sub
+            End If
 
             ' This must run after CargarProductosFacturaPadre binds the parent grid. If that load
             ' failed, the form closes before reaching this point.
