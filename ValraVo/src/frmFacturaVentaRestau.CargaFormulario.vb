@@ -222,8 +222,12 @@ Partial Public Class frmFacturaVentaRestau
         ActualizarTituloFormulario()
 
         ' "CIERRE DIARIO" and "CERRADA" block the sale. Any other value is treated as an open
-        ' register.
+        ' register; no value, after a failed service call, disposes the form.
         EstadoCajaUsuario = validarCajaUsuario()
+        If EstadoCajaUsuario Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
 
         If EstadoCajaUsuario = "CIERRE DIARIO" Then
 
