@@ -50,6 +50,7 @@ Partial Public Class frmNDCliente
 
             Dim vverValidacion As String = ""
             vverValidacion = validarCajaUsuario()
+            If vverValidacion Is Nothing Then Exit Sub
             ' The form is disposed whatever the answer, so after closing the register the user
             ' must reopen this screen.
             If vverValidacion = "CIERRE DIARIO" Then
@@ -171,6 +172,7 @@ Partial Public Class frmNDCliente
             End If
             'VALIDAR QUE LA CAJA ESTE APERTURADA PARA ACCEOR A CREAR LA FACTURA
             Dim vverValidacion = validarCajaUsuario()
+            If vverValidacion Is Nothing Then Exit Sub
             If vverValidacion = "CIERRE DIARIO" Then
                 Dim mensaje = MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo)
                 If mensaje = MsgBoxResult.Yes Then
