@@ -51,6 +51,7 @@ Partial Public Class frmNDClienteVer
 
             Dim CajaAbiertaCerradaSinAbrir As String = ""
             CajaAbiertaCerradaSinAbrir = validarCajaUsuario()
+            If CajaAbiertaCerradaSinAbrir Is Nothing Then Exit Sub
 
             'rutinas de validacion de cierre de cajas
             If CajaAbiertaCerradaSinAbrir = "CIERRE DIARIO" Then
