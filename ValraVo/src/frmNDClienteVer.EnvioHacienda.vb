@@ -281,6 +281,7 @@ Partial Public Class frmNDClienteVer
 
 
                     codconsult = validarCajaUsuario()
+                    If codconsult Is Nothing Then Exit Sub
 
                     ' With daily closing the form is disposed whether or not the user closes the
                     ' register now.
