@@ -43,6 +43,7 @@ Partial Public Class frmNCClienteVer
             End If
             Dim resp As String = ""
             resp = validarCajaUsuario()
+            If resp Is Nothing Then Exit Sub
 
             ' Any reply other than "CIERRE DIARIO" or "CERRADA" lets the issue continue. Both of
             ' those replies dispose this form after their dialog, whatever the user answers.
