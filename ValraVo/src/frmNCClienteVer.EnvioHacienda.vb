@@ -329,6 +329,7 @@ Partial Public Class frmNCClienteVer
                     ' Cash-register state is checked before a blank note is created. A daily
                     ' closing or a closed register disposes of this form in either case.
                     strResultado = validarCajaUsuario()
+                    If strResultado Is Nothing Then Exit Sub
                     If strResultado = "CIERRE DIARIO" Then
                         varOpcionCargar = MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", vbYesNo)
                         If varOpcionCargar = vbYes Then
