@@ -51,6 +51,7 @@ Partial Public Class frmNCProveedor
             Dim estadoCaja = ""
 
             estadoCaja = validarCajaUsuario()
+            If estadoCaja Is Nothing Then Exit Sub
 
             ' Both closed-till states dispose the form whether or not the user completes the
             ' dialog, so the note can only be issued after reopening. Any other returned state
