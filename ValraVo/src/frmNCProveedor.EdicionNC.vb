@@ -232,9 +232,10 @@ Partial Public Class frmNCProveedor
 
                 If (pregunta = MsgBoxResult.Yes) Then
                     Dim varCierreCaja = ""
-                    ' A result of "CIERRE DIARIO" or "CERRADA" stops the note. Any other value
-                    ' lets it go on.
+                    ' A result of "CIERRE DIARIO" or "CERRADA", or none after a failed call,
+                    ' stops the note. Any other value lets it go on.
                     varCierreCaja = validarCajaUsuario() 'Verifica si debe hacer cierre de caja
+                    If varCierreCaja Is Nothing Then Exit Sub
 
                     If varCierreCaja = "CIERRE DIARIO" Then
                         Dim pregunta2 As MsgBoxResult
