@@ -43,6 +43,7 @@ Partial Public Class frmNCCliente
             Else
                 Dim VConsultaCajero As String = ""
                 VConsultaCajero = validarCajaUsuario()
+                If VConsultaCajero Is Nothing Then Exit Sub
                 ' With a daily close pending, the form is disposed whichever answer is given.
                 ' "Yes" first shows the close form modally.
                 If VConsultaCajero = "CIERRE DIARIO" Then
