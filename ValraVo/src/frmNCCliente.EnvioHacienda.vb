@@ -253,9 +253,11 @@ Partial Public Class frmNCCliente
                 Dim vRespuesta As MsgBoxResult = MsgBox("Desea Crear una Nota de Credito (NC) en blanco?", MsgBoxStyle.YesNo)
                 If vRespuesta = MsgBoxResult.Yes Then
                     Dim resultado As String = ""
-                    ' "CIERRE DIARIO" and "CERRADA" both end by disposing this form. Only any
-                    ' other result goes on to the company-data check.
+                    ' "CIERRE DIARIO" and "CERRADA" both end by disposing this form, and no
+                    ' result, after a failed call, ends the handler. Only any other result goes on
+                    ' to the company-data check.
                     resultado = validarCajaUsuario()
+                    If resultado Is Nothing Then Exit Sub
                     If resultado = "CIERRE DIARIO" Then
                         Dim respuesta = MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo)
                         If respuesta = MsgBoxResult.Yes Then
