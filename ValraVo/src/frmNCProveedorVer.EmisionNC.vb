@@ -15,9 +15,10 @@ Partial Public Class frmNCProveedorVer
             End If
 
             Dim resultadoCaja As String = ""
-            ' Only "CIERRE DIARIO" and "CERRADA" stop the flow; any other result lets the credit
-            ' note go ahead.
+            ' Only "CIERRE DIARIO", "CERRADA" and no result, after a failed call, stop the flow;
+            ' any other result lets the credit note go ahead.
             resultadoCaja = Utils.validarCajaUsuario()
+            If resultadoCaja Is Nothing Then Exit Sub
 
 
             If resultadoCaja = "CIERRE DIARIO" Then
