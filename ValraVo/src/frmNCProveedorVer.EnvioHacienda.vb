@@ -300,9 +300,10 @@ Partial Public Class frmNCProveedorVer
                 If MsgBox("Desea Crear una Nota de Credito (NC) en blanco?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Dim resu As String = ""
                     ' "CIERRE DIARIO" disposes the form after an optional closing. "CERRADA" shows
-                    ' the cash opening dialog and then disposes it. Any other result goes on to
-                    ' the company data check.
+                    ' the cash opening dialog and then disposes it. No result, after a failed
+                    ' call, ends the handler. Any other result goes on to the company data check.
                     resu = validarCajaUsuario()
+                    If resu Is Nothing Then Exit Sub
                     If resu = "CIERRE DIARIO" Then
                         If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                             Dim dfond As New frmCierreCajaUsuario
