@@ -656,6 +656,7 @@ Public Class frmNotaDebitoRecepcionCorreoVer
     Private Sub btnConvertirAFacturaDefinitiva_Click(sender As Object, e As EventArgs) Handles btnConvertirAFacturaDefinitiva.Click
         Dim cierreCajaUsuario = ""
         cierreCajaUsuario = Utils.validarCajaUsuario()
+        If cierreCajaUsuario Is Nothing Then Return
 
         ' With daily closing, this form is disposed whether or not the user closes the register.
         If cierreCajaUsuario = "CIERRE DIARIO" Then
