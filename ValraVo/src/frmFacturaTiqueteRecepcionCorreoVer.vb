@@ -321,6 +321,7 @@ Public Class frmFacturaTiqueteRecepcionCorreoVer
         Dim rspCaja As String = ""
         ' The cash register must be open before anything is saved, as in the credit note viewer.
         rspCaja = Utils.validarCajaUsuario
+        If rspCaja Is Nothing Then Return
         If rspCaja = "CIERRE DIARIO" Then
             If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", vbYesNo) = MsgBoxResult.Yes Then
                 Dim frm = New frmCierreCajaUsuario()
