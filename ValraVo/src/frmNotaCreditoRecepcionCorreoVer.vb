@@ -676,6 +676,7 @@ Public Class frmNotaCreditoRecepcionCorreoVer
         ' The cash register must be open before anything is saved. In either blocking state the
         ' form is disposed after the dialog, whatever the user chose.
         rspCaja = Utils.validarCajaUsuario
+        If rspCaja Is Nothing Then Return
         If rspCaja = "CIERRE DIARIO" Then
             If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", vbYesNo) = MsgBoxResult.Yes Then
                 Dim frm = New frmCierreCajaUsuario()
