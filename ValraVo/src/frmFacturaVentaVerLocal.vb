@@ -77,6 +77,7 @@ Public Class frmFacturaVentaVerLocal
     Private Sub btnEmitir_Click(sender As Object, e As EventArgs) Handles btnEmitir.Click
         ''Valido que la caja este abierta
         Dim vValidCaja As String = validarCajaUsuario()
+        If vValidCaja Is Nothing Then Exit Sub
         If vValidCaja = "CIERRE DIARIO" Then
             If MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo) =
                       MsgBoxResult.Yes Then
