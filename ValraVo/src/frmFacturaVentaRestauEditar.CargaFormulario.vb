@@ -156,6 +156,10 @@ Partial Public Class frmFacturaVentaRestauEditar
         ActualizarTituloFormulario()
 
         rstCierreDiario = validarCajaUsuario()
+        If rstCierreDiario Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
 
         ' The form is disposed whichever way the user answers. The modal close dialog runs first
         ' only on Yes.
