@@ -129,6 +129,10 @@ Partial Public Class frmFacturaVentaGrande
         Dim validacion As String = ""
 
         validacion = validarCajaUsuario()
+        If validacion Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
 
         'SE procede con la validacion del cierre de caja
         If validacion = "CIERRE DIARIO" Then
