@@ -137,6 +137,10 @@ Partial Public Class frmFacturaVentaGrandeEditar
         Dim serviceClient = FentabexToolsServiceClientInstance.Instancia
         Dim valida = ""
         valida = validarCajaUsuario()
+        If valida Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
         ' "CIERRE DIARIO" means the daily closing is due. The form closes whether or not the user
         ' closes the register now.
         If valida = "CIERRE DIARIO" Then
