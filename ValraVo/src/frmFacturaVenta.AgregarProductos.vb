@@ -131,6 +131,10 @@ Partial Public Class frmFacturaVenta
         Dim servicio As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
 
         VcodVenta = validarCajaUsuario()
+        If VcodVenta Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
 
         ' The return value of validarCajaUsuario decides access. "CIERRE DIARIO" and "CERRADA"
         ' both end with the form disposed, whatever the user answers.
