@@ -91,6 +91,10 @@ Partial Public Class frmFacturaVentaOtrasMonedas
         ' Register check comes first. With "CIERRE DIARIO" the form is disposed whatever the user
         ' answers, after optionally showing the closing dialog.
         validacion_cierre_caja = validarCajaUsuario()
+        If validacion_cierre_caja Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
         If validacion_cierre_caja = "CIERRE DIARIO" Then
             Dim rspt As DialogResult
             rspt = MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo)
