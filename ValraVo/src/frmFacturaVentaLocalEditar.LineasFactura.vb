@@ -63,6 +63,10 @@ Partial Public Class frmFacturaVentaLocalEditar
         Dim servicioFentabex As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Dim estadoCaja As String = ""
         estadoCaja = validarCajaUsuario()
+        If estadoCaja Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
 
         ' A daily-close till always closes this form, whether or not the user closes the till now.
         If estadoCaja = "CIERRE DIARIO" Then
