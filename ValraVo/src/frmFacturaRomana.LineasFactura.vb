@@ -126,6 +126,10 @@ Partial Public Class frmFacturaRomana
         Dim statusApertura As String = ""
         Dim wsFentabexValidarAperturaCaja As FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         statusApertura = validarCajaUsuario()
+        If statusApertura Is Nothing Then
+            Me.Dispose()
+            Return
+        End If
         ' A daily close blocks invoicing whether or not the user runs the close now. The form is
         ' disposed before it is ever shown.
         If statusApertura = "CIERRE DIARIO" Then
