@@ -41,7 +41,7 @@ Public Class frmFacturaCompra
 #Region "funciones"
     ''' <summary>
     ''' Asks the service about the user's cash box. On a WCF error the form is hidden and Nothing is
-    ''' returned, which matches neither value Load tests.
+    ''' returned, on which Load disposes the form.
     ''' </summary>
     Private Function validarCajaUsuario() As String
         Dim respuestacaja As String
@@ -717,6 +717,10 @@ Public Class frmFacturaCompra
 
         Dim respuestacaja As String = ""
         respuestacaja = validarCajaUsuario()
+        If respuestacaja Is Nothing Then
+            MyBase.Dispose()
+            Exit Sub
+        End If
 
         ' On a daily close the form is disposed whatever the answer, so no purchase is entered
         ' until the close is done.
