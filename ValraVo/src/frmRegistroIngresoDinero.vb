@@ -164,9 +164,12 @@ Public Class frmRegistroIngresoDinero
         'El usuario , Solo Puede Abrir una caja al dia.-> Si es la misma que abrio continuar, sino No Hay Acceso
         Dim respuestacaja As String = "" 'Esta variable contiene la respuesta del servidor
 
-        ' If the service call fails, the result is Nothing, which matches neither check below, so
-        ' loading continues.
+        ' If the service call fails, the result is Nothing and the form is disposed.
         respuestacaja = validarCajaUsuario()
+        If respuestacaja Is Nothing Then
+            Me.Dispose()
+            Return
+        End If
 
         If respuestacaja = "CIERRE DIARIO" Then
             If (MsgBox("El cierre de caja esta definido como DIARIO. ¿Desea realizar el cierre ahora?", MsgBoxStyle.YesNo, Nothing) = MsgBoxResult.Yes) Then
