@@ -41,8 +41,8 @@ Public Class frmProformaVer
 
     ''' <summary>
     ''' Returns "respuestacaja" from the service, and the load handler refuses the form when it is
-    ''' "CERRADA". After a caught service error the function returns Nothing, which is not
-    ''' "CERRADA".
+    ''' "CERRADA". After a caught service error the function returns Nothing, on which the load
+    ''' handler disposes the form too.
     ''' </summary>
     Private Function validarCajaUsuario() As String
 
@@ -771,6 +771,10 @@ Public Class frmProformaVer
     ''' </summary>
     Private Sub frmProforma_Load(sender As Object, e As EventArgs)
         Dim result As String = validarCajaUsuario()
+        If result Is Nothing Then
+            Me.Dispose()
+            Exit Sub
+        End If
         If result = "CERRADA" Then
             MsgBox("ERROR: Acceso no permitido , Primero se debe de  'Abrir caja'")
             ' Disposing inside Load closes the form before it is shown.
