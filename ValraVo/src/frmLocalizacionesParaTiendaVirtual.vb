@@ -266,12 +266,12 @@ Public Class frmLocalizacionesParaTiendaVirtual
 
     Private Sub DGV_CellStateChanged(sender As Object, e As DataGridViewCellStateChangedEventArgs) Handles DGV.CellStateChanged
 
-        If e.Cell.ColumnIndex = 15 Then
+        If e.Cell.ColumnIndex = 16 Then
 
             Dim resp As Boolean = DirectCast(DGV.Rows(e.Cell.RowIndex).Cells(e.Cell.ColumnIndex), DataGridViewCheckBoxCell).Value
 
         End If
-        If e.Cell.ColumnIndex = 16 Then
+        If e.Cell.ColumnIndex = 17 Then
 
             If DirectCast(DGV.Rows(e.Cell.RowIndex).Cells(e.Cell.ColumnIndex), DataGridViewCheckBoxCell).Value Then
                 Dim formOpcionesCobrosPV As New frmOpcionesCobroPortalesWeb
@@ -282,7 +282,7 @@ Public Class frmLocalizacionesParaTiendaVirtual
             End If
 
         End If
-        If e.Cell.ColumnIndex = 17 Then
+        If e.Cell.ColumnIndex = 18 Then
             If DirectCast(DGV.Rows(e.Cell.RowIndex).Cells(e.Cell.ColumnIndex), DataGridViewCheckBoxCell).Value Then
                 Dim formOpcionesCobrosPV As New frmOpcionesCobroPortalesWeb
                 formOpcionesCobrosPV._nombre_portal = lblNombreTiendaVirtual.Text
