@@ -275,7 +275,7 @@ Public Class frmLocalizacionesParaTiendaVirtual
 
             If DirectCast(DGV.Rows(e.Cell.RowIndex).Cells(e.Cell.ColumnIndex), DataGridViewCheckBoxCell).Value Then
                 Dim formOpcionesCobrosPV As New frmOpcionesCobroPortalesWeb
-                formOpcionesCobrosPV._nombre_portal = lblNombreTiendaVirtual.Text
+                formOpcionesCobrosPV._nombre_portal = nom_localizacion_virtual + "-" + DGV.Rows(e.Cell.RowIndex).Cells("nom_localizacion").Value.ToString
                 formOpcionesCobrosPV._tipo_portal_web = "TIENDAVIRTUAL"
                 formOpcionesCobrosPV._tab_activo = "TRANSFERENCIA"
                 formOpcionesCobrosPV.ShowDialog()
@@ -285,7 +285,7 @@ Public Class frmLocalizacionesParaTiendaVirtual
         If e.Cell.ColumnIndex = 18 Then
             If DirectCast(DGV.Rows(e.Cell.RowIndex).Cells(e.Cell.ColumnIndex), DataGridViewCheckBoxCell).Value Then
                 Dim formOpcionesCobrosPV As New frmOpcionesCobroPortalesWeb
-                formOpcionesCobrosPV._nombre_portal = lblNombreTiendaVirtual.Text
+                formOpcionesCobrosPV._nombre_portal = nom_localizacion_virtual + "-" + DGV.Rows(e.Cell.RowIndex).Cells("nom_localizacion").Value.ToString
                 formOpcionesCobrosPV._tipo_portal_web = "TIENDAVIRTUAL"
                 formOpcionesCobrosPV._tab_activo = "TARJETA"
                 formOpcionesCobrosPV.ShowDialog()
