@@ -183,6 +183,19 @@ Public Class TiendaVirtualTests
         Dim textos = Mensajes(Sub() Invocar(frm, "GetSelectedRecords"))
         Assert.Contains("Datos guardados correctamente para localización PRINCIPAL", textos)
         Assert.Equal("Tienda central", Consultar("SELECT nom_localizacion_mostrar FROM tienda_virtual_localizaciones WHERE nom_localizacion_virtual = @p0 AND nom_localizacion = 'PRINCIPAL' AND activo = '1' AND act_transferencia = '1' AND horas_eliminar_ordenes_incompletas = '48'", tienda))
+        fila.Cells("act_tarjeta").Value = True
+        Dim abiertas As New List(Of String)
+        ' A change of state of the button cell, then of each checked payment column, as the grid raises it.
+        For Each nombre In {"Opciones de cobro", "act_transferencia", "act_tarjeta"}
+            Mensajes(Sub() Invocar(frm, "DGV_CellStateChanged", grilla, New DataGridViewCellStateChangedEventArgs(fila.Cells(nombre), DataGridViewElementStates.Selected)), DialogResult.OK,
+                     Sub(f)
+                         If TypeOf f Is frmOpcionesCobroPortalesWeb Then
+                             abiertas.Add(Elemento(Of TextBox)(f, "txt_nombre_portal").Text & " " & Elemento(Of TabControl)(f, "TabControl1").SelectedTab.Name)
+                             f.Close()
+                         End If
+                     End Sub)
+        Next
+        Assert.Equal({tienda & "-PRINCIPAL tabTransferencia", tienda & "-PRINCIPAL tabTarjeta"}, abiertas)
         frm.Close()
     End Sub
 
