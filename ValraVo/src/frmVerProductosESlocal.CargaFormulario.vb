@@ -345,7 +345,7 @@ Partial Public Class frmVerProductosESlocal
 
             dsCodigosCabys = FentabexToolsServiceClientInstance.Instancia.ObtenerCodigosCabys("", tbxCodigoCabys.Text)
 
-            If dsCodigosCabys.Tables.Count > 0 Then
+            If dsCodigosCabys.Tables.Count > 0 AndAlso dsCodigosCabys.Tables(0).Rows.Count > 0 Then
                 ' Only the first row of the first table is used: item 1 is the description and
                 ' item 2 the IVA value.
                 tbxDescripcionCodigoCabys.Text = dsCodigosCabys.Tables(0).Rows(0).Item(1).ToString()
