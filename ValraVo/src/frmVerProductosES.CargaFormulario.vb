@@ -297,12 +297,12 @@ Partial Public Class frmVerProductosES
         End If
     End Sub
     Private Sub CargarCodigosCabys()
-        ' An empty code skips the lookup. When a table comes back, the first row is taken as the
-        ' match. A second table is required to fill the categories grid.
+        ' An empty code skips the lookup. When a table with rows comes back, the first row is taken
+        ' as the match. A second table is required to fill the categories grid.
         If tbxCodigoCabys.Text <> "" Then
             Dim dsCodigoCabys As New DataSet
             dsCodigoCabys = FentabexToolsServiceClientInstance.Instancia.ObtenerCodigosCabys("", tbxCodigoCabys.Text)
-            If dsCodigoCabys.Tables.Count > 0 Then
+            If dsCodigoCabys.Tables.Count > 0 AndAlso dsCodigoCabys.Tables(0).Rows.Count > 0 Then
                 tbxDescripcionCodigoCabys.Text = dsCodigoCabys.Tables(0).Rows(0).Item(1).ToString()
                 tbxIVACodigoCabys.Text = dsCodigoCabys.Tables(0).Rows(0).Item(2).ToString()
                 Dim dwFiltros As New DataView(dsCodigoCabys.Tables(1))
