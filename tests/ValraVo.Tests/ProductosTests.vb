@@ -232,6 +232,37 @@ Public Class ProductosTests
     End Sub
 
     <Fact>
+    Public Sub ProductoConCabysDesconocidoSeAbreParaEditar()
+        Dim codigo = "U" & sufijo
+        Dim frm = NuevoProducto()
+        Llenar(frm, codigo, "Tenaza " & sufijo, "4", "0", "100", "150")
+        Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Procesar(frm))
+        frm.Dispose()
+        ' A code the catalog does not know, as the offline screen keeps any 13 digits and sends them up.
+        Consultar("UPDATE productos_pv SET codigo_cabys = '9999999999999' WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo)
+        Dim lista As New frmInventario()
+        Invocar(lista, "frmInventario_Load", lista, EventArgs.Empty)
+        Elemento(Of TextBox)(lista, "txtCategorias").Text = codigo
+        Invocar(lista, "btn_buscar_Click", lista, EventArgs.Empty)
+        Dim grid = Elemento(Of DataGridView)(lista, "DGVCate")
+        grid.CurrentCell = Filas(grid).Single().Cells(1)
+        Dim fallos As New List(Of Exception)
+        Dim anotar As Threading.ThreadExceptionEventHandler = Sub(s, a) fallos.Add(a.Exception)
+        AddHandler Application.ThreadException, anotar
+        Try
+            Assert.Empty(Mensajes(Sub() Invocar(lista, "EditarToolStripMenuItem_Click", lista, EventArgs.Empty)))
+        Finally
+            RemoveHandler Application.ThreadException, anotar
+        End Try
+        Assert.Empty(fallos)
+        Dim editor = Application.OpenForms.OfType(Of frmVerProductosES)().Last()
+        Assert.Equal("9999999999999", Elemento(Of TextBox)(editor, "tbxCodigoCabys").Text)
+        Assert.Equal("", Elemento(Of TextBox)(editor, "tbxDescripcionCodigoCabys").Text)
+        editor.Dispose()
+        lista.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ProductoCompuestoDeDosProductos()
         Dim partes = {"A" & sufijo, "B" & sufijo}
         For Each parte In partes
