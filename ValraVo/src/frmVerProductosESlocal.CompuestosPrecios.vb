@@ -7,7 +7,7 @@ Partial Public Class frmVerProductosESlocal
 
     ''' <summary>
     ''' Cells 3, 4 and 6 are read as quantity, cost and stock. Possible stock is the smallest stock
-    ''' / quantity over components. Example: 10 / 2 = 5 and 9 / 3 = 3 give 3.
+    ''' / quantity over components with a quantity. Example: 10 / 2 = 5 and 9 / 3 = 3 give 3.
     ''' </summary>
     Private Sub CargarProductosProductoCompuesto(ByVal id_cliente_ws As Integer, ByVal nom_localizacion_padre As String,
                                                  ByVal cod_producto_padre As String)
@@ -52,7 +52,7 @@ Partial Public Class frmVerProductosESlocal
             Dim primerComponente As Boolean = True
             txtProductoCompuestoCantidadPosible.Text = existProdCompuest
             For Each row As DataGridViewRow In rowsDgvPcompu
-                If Decimal.Parse(row.Cells(3).Value) >= 0 Then
+                If Decimal.Parse(row.Cells(3).Value) > 0 Then
                     existProdCompuest = row.Cells(6).Value / Decimal.Parse(row.Cells(3).Value)
                     ' primerComponente marks that no component has been taken yet. The first
                     ' quotient is taken as is, and later ones only when smaller.
