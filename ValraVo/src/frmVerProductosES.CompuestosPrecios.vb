@@ -55,11 +55,11 @@ Partial Public Class frmVerProductosES
             txtProductoCompuestoCantidadPosible.Text = cantidad_producto_compuesto
 
             ' The buildable quantity is the smallest ratio of column 6 to quantity across the
-            ' rows. For example, 10/2 = 5 and 9/3 = 3 give 3. The first row seeds the box, and later
-            ' rows replace it only when smaller.
+            ' rows with a quantity. For example, 10/2 = 5 and 9/3 = 3 give 3. The first such row
+            ' seeds the box, and later rows replace it only when smaller.
             For Each dgvrow In rows
 
-                If Decimal.Parse(dgvrow.Cells(3).Value) >= 0 Then
+                If Decimal.Parse(dgvrow.Cells(3).Value) > 0 Then
                     cantidad_producto_compuesto = dgvrow.Cells(6).Value / Decimal.Parse(dgvrow.Cells(3).Value)
 
                     If primerComponente Then
