@@ -302,6 +302,7 @@ Partial Public Class frmNDProveedoresVer
 
                     Dim vresp As String = ""
                     vresp = validarCajaUsuario()
+                    If vresp Is Nothing Then Exit Sub
                     ' With daily closing, the form is disposed whether or not the user closes the
                     ' register now.
                     If vresp = "CIERRE DIARIO" Then
