@@ -400,8 +400,8 @@ Partial Public Class frmNCProveedor
 
 
                 ' This needs an open credit note, because txt_n_nc holds its number only after
-                ' CargarEncabezadoNC succeeds. Non-numeric quantity, discount or price text raises
-                ' an error that these handlers do not catch.
+                ' CargarEncabezadoNC succeeds. Non-numeric quantity, discount or price text is
+                ' reported by the last handler.
                 MyNC = MyWSConsTS.ProcesoDetalleNCProveedores(VariablesLocales.id_cliente_ws, CInt(txt_n_nc.Text), txtcodpro.Text, VariablesLocales.UsuarioUbicacion, CDec(txtCantidad.Text), CDec(txtdesccompra.Text), CDec(txtprecio.Text), IsExo, exoneracionImpuestoActivo, codigoTipoExoneracion, codigoAutorizacionExoneracion, nombreInstitucionExoneracion, porcentajeExoneracion,
                                                                VariablesLocales.Usuario, VariablesLocales.ZonaHoraria)
 
@@ -439,6 +439,8 @@ Partial Public Class frmNCProveedor
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             Me.Hide()
             MyWSConsCS.Abort()
+        Catch castProblem As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
 
     End Sub
