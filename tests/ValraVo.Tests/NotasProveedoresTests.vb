@@ -147,6 +147,8 @@ Public Class NotasProveedoresTests
         Assert.Empty(Mensajes(Sub() nota.CargarEncabezadoNC()))
         Assert.NotEqual("", Elemento(Of TextBox)(nota, "txt_n_nc").Text)
         Elemento(Of TextBox)(nota, "txtcodpro").Text = "A" & sufijo
+        Elemento(Of TextBox)(nota, "txtCantidad").Text = "."           ' a lone point is refused, not a crash
+        Assert.Equal({"Cantidad, descuento y precio deben ser valores numéricos."}, Mensajes(Sub() Invocar(nota, "btn_agregarPro_Click", nota, EventArgs.Empty)))
         Elemento(Of TextBox)(nota, "txtCantidad").Text = "1"
         Elemento(Of TextBox)(nota, "txtdesccompra").Text = "0"
         Elemento(Of TextBox)(nota, "txtprecio").Text = "1000"
