@@ -145,6 +145,8 @@ Partial Public Class frmNCCliente
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem")
             Me.Hide()
             xservice4.Abort()
+        Catch exi As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
 
     End Sub
