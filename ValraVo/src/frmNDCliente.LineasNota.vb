@@ -224,6 +224,8 @@ Partial Public Class frmNDCliente
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
             ws.Abort()
+        Catch ex As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
     End Sub
     ''' <summary>
