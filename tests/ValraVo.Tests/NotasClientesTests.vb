@@ -104,11 +104,14 @@ Public Class NotasClientesTests
         Dim textos = EnNotaCredito(factura, Sub(nc)
                                                 nota = NotaParcial(nc, e12.Martillo, "3")
                                                 Elemento(Of TextBox)(nc, "txtcodpro").Text = e12.Clavos
+                                                Elemento(Of TextBox)(nc, "txtCantidad").Text = "."
+                                                Invocar(nc, "btn_agregarPro_Click", nc, EventArgs.Empty)
                                                 Elemento(Of TextBox)(nc, "txtCantidad").Text = "1"
                                                 Invocar(nc, "btn_agregarPro_Click", nc, EventArgs.Empty)
                                             End Sub)
         Assert.Contains("MENSAJE:La nota de crédito no puede sobrepasar la cantidad facturada del producto " & e12.Martillo &
                         ": facturado 2.00, ya acreditado 0.00, solicitado 3.00.", textos)
+        Assert.Contains("Cantidad, descuento y precio deben ser valores numéricos.", textos)   ' a lone point typed as quantity
         ' Nor can a product that is not on the invoice be credited.
         Assert.Contains("MENSAJE:El producto " & e12.Clavos & " no está en la factura " & factura & ".", textos)
         ' The unsaved note is dropped on closing; stock and balance stay.
@@ -131,6 +134,8 @@ Public Class NotasClientesTests
                                       f.BeginInvoke(New Action(Sub()
                                                                    nota = CInt(Elemento(Of TextBox)(f, "txt_n_nc").Text)
                                                                    Elemento(Of TextBox)(f, "txtcodpro").Text = e12.Clavos
+                                                                   Elemento(Of TextBox)(f, "txtCantidad").Text = "."
+                                                                   Invocar(f, "btn_agregarPro_Click", f, EventArgs.Empty)
                                                                    Elemento(Of TextBox)(f, "txtCantidad").Text = "2"
                                                                    Invocar(f, "btn_agregarPro_Click", f, EventArgs.Empty)
                                                                    Elemento(Of TextBox)(f, "txtobservacionNC").Text = "Clavos entregados de más"
@@ -142,6 +147,7 @@ Public Class NotasClientesTests
                               End Sub)
         lista.Dispose()
         Assert.Contains("MENSAJE: Procesado Exitosamente", textos)
+        Assert.Contains("Cantidad, descuento y precio deben ser valores numéricos.", textos)   ' a lone point typed as quantity
         Assert.Equal(98D, e12.Existencia(e12.Clavos))                  ' the 2 boxes left the stock
         Assert.Equal(1130D + 5650D, e12.Pendiente(factura))            ' 2 x 2500 + 13% more owed
 
