@@ -101,7 +101,7 @@ Partial Public Class frmNCClienteVer
                 txtcodpro.Enabled = True
                 txtCantidad.Enabled = True
                 ' The note number text is converted to Integer for CargarProductosNC, so a
-                ' non-numeric value throws InvalidCastException, which is not caught here.
+                ' non-numeric value throws InvalidCastException.
                 CargarProductosNC(VariablesLocales.id_cliente_ws, txt_n_nc.Text)
                 txtcodpro.Focus()
             Else
@@ -119,6 +119,8 @@ Partial Public Class frmNCClienteVer
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
             Me.Hide()
             client.Abort()
+        Catch ex As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
     End Sub
     Private Sub ValidarCamposProducto()
