@@ -124,6 +124,8 @@ Partial Public Class frmNDClienteVer
             MsgBox("Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema comunicación : commProblem", vbOKOnly)
             Me.Hide()
             clientePV.Abort()
+        Catch ex As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.")
         End Try
 
     End Sub
