@@ -129,6 +129,8 @@ Partial Public Class frmNCProveedorVer
             Me.Hide()
             objWSFentabex.Abort()
 
+        Catch ex As InvalidCastException
+            MsgBox("Cantidad, descuento y precio deben ser valores numéricos.",,)
         End Try
     End Sub
 
