@@ -43,6 +43,7 @@ Partial Public Class frmFacturaVentaLocalEditar
 
                             ' Zero available credit still counts as available; only a negative
                             ' amount leads to the credit check below.
+                            Dim precioVentaAnterior = precioVentaDefault
                             creditoClienteDisponible = IIf(frmBusqCliFactLo.valueMontoDisponibleCredito >= 0, True, False)
 
                             'verificar cuando se cambia de cliente para verificar si tiene credito disponible
@@ -62,18 +63,19 @@ Partial Public Class frmFacturaVentaLocalEditar
                                     Select Case VariablesLocales.UsuarioRolAutorizador
                                         Case "02"
                                             If (VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS") Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
                                                 MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly, "Permisos insuficientes")
-                                                ' Returning here leaves desc_fijo_cliente and
-                                                ' vCorreoCliente holding the previous customer's
-                                                ' values, while AsignarPrecioVentaDefault has
-                                                ' already applied the new customer's price.
+                                                ' Returning here skips the discount and email
+                                                ' assignments below, so the discount, email and
+                                                ' price default are put back first.
                                                 Exit Sub
                                             End If
                                         Case "03"
                                             If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -121,6 +123,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                         vcedulaTipo = frmBusqCliFactLo.valuecoditipocedula
                         vcedulaCliente = frmBusqCliFactLo.valuecedulacliente
 
+                        Dim precioVentaAnterior = precioVentaDefault
                         creditoClienteDisponible = IIf(frmBusqCliFactLo.valueMontoDisponibleCredito >= 0, True, False)
 
                         'verificar cuando se cambia de cliente para verificar si tiene credito disponible
@@ -134,6 +137,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                                 Select Case VariablesLocales.UsuarioRolAutorizador
                                     Case "02"
                                         If (VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS") Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             Me.txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -142,6 +146,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                                         End If
                                     Case "03"
                                         If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             Me.txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -177,6 +182,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                     vcedulaTipo = frmBusqCliFactLo.valuecoditipocedula
                     vcedulaCliente = frmBusqCliFactLo.valuecedulacliente
 
+                    Dim precioVentaAnterior = precioVentaDefault
                     creditoClienteDisponible = IIf(frmBusqCliFactLo.valueMontoDisponibleCredito >= 0, True, False)
 
                     'verificar cuando se cambia de cliente para verificar si tiene credito disponible
@@ -190,6 +196,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                             Select Case VariablesLocales.UsuarioRolAutorizador
                                 Case "02"
                                     If (VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS") Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         Me.txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -198,6 +205,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                                     End If
                                 Case "03"
                                     If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         Me.txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -233,6 +241,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                 vcedulaTipo = frmBusqCliFactLo.valuecoditipocedula
                 vcedulaCliente = frmBusqCliFactLo.valuecedulacliente
 
+                Dim precioVentaAnterior = precioVentaDefault
                 creditoClienteDisponible = IIf(frmBusqCliFactLo.valueMontoDisponibleCredito >= 0, True, False)
 
                 'verificar cuando se cambia de cliente para verificar si tiene credito disponible
@@ -246,6 +255,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                         Select Case VariablesLocales.UsuarioRolAutorizador
                             Case "02"
                                 If (VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS") Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     Me.txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
@@ -254,6 +264,7 @@ Partial Public Class frmFacturaVentaLocalEditar
                                 End If
                             Case "03"
                                 If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     Me.txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
@@ -273,6 +284,13 @@ Partial Public Class frmFacturaVentaLocalEditar
 
             Me.txtcodpro.Focus()
         End If
+    End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
     End Sub
 
     Private Sub txtmondeda_SelectionChangeCommitted(ByVal sender As Object,
