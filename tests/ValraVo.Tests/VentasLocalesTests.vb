@@ -126,6 +126,8 @@ Public Class VentasLocalesTests
                                                                      grilla.CurrentCell = grilla.Rows(0).Cells(0)
                                                                      Invocar(dialogo, "btn_elegir_abajo_Click", dialogo, EventArgs.Empty)
                                                                  End Sub))
+                              ElseIf TypeOf dialogo Is LoginAutorizacion Then
+                                  dialogo.BeginInvoke(New Action(Sub() dialogo.Close()))
                               End If
                           End Sub)
     End Sub
@@ -280,6 +282,17 @@ Public Class VentasLocalesTests
                  End Sub)
         Assert.Empty(Agregar(editar, "AZUCAR", "1"))
         Assert.Equal(4400D, CDec(ConsultarLocal("SELECT total_comprobante FROM FACTURASPV WHERE id_cliente_ws = 22 AND id_facturaPV = @p0", documento)))
+        ' A customer over the credit limit (price list 2) whose authorization is refused, the dialog
+        ' closed, is not taken: the name is cleared and the invoice keeps its own price list.
+        ConsultarLocal("UPDATE FACTURACION_CLIENTES SET limite_credito = 1000, monto_utilizado_credito = 5000, precio_venta_default = '2' WHERE id_cliente_fentabex = 22")
+        Dim variables = GetType(Login).Assembly.GetType("ValraVo.VariablesLocales")
+        variables.GetField("RolCambioCreditoCliente").SetValue(Nothing, "DUENO")
+        variables.GetField("UsuarioRol").SetValue(Nothing, "03")
+        ElegirCliente(editar, "111220333")
+        variables.GetField("UsuarioRol").SetValue(Nothing, "01")
+        variables.GetField("RolCambioCreditoCliente").SetValue(Nothing, "")
+        Assert.Equal("", Elemento(Of TextBox)(editar, "txtnombreCliente").Text)
+        Assert.False(Elemento(Of CheckBox)(editar, "chkPrecioVenta2").Checked)
         editar.Dispose()
 
         ' The invoice view shows the total and what is still pending.
