@@ -268,6 +268,7 @@ Partial Public Class frmFacturaVenta
                 vcedulaCliente = busquedaCliente.valuecedulacliente
                 ' A balance of exactly zero still counts as available credit. Only a negative
                 ' amount starts the authorization path.
+                Dim precioVentaAnterior = precioVentaDefault
                 creditoClienteDisponible = IIf(busquedaCliente.valueMontoDisponibleCredito >= 0, True, False)
                 precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                 AsignarPrecioVentaDefault(precioVentaDefault)
@@ -279,18 +280,20 @@ Partial Public Class frmFacturaVenta
                             SolicitarAutorizacionAccion("TipoAutorizacionCreditoClientes")
                             If UsuarioRolAutorizador = "02" Then
                                 If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
                                     MsgBox("No tienes los permisos suficientes para realizar esta acción.", MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly, "Permisos insuficientes")
 
-                                    ' Returning here leaves desc_fijo_cliente and vCorreoCliente
-                                    ' as they were before this pick. The price list assigned by
-                                    ' AsignarPrecioVentaDefault above stays in place.
+                                    ' Returning here skips the discount and email assignments
+                                    ' below, so the discount, email and price list are put back
+                                    ' first.
                                     Return
                                 End If
                             ElseIf UsuarioRolAutorizador = "03" Then
                                 If RolCambioCreditoCliente <> "TODOS" Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
@@ -328,6 +331,7 @@ Partial Public Class frmFacturaVenta
                 Else
                     vcedulaTipo = busquedaCliente.valuecoditipocedula
                     vcedulaCliente = busquedaCliente.valuecedulacliente
+                    Dim precioVentaAnterior = precioVentaDefault
                     creditoClienteDisponible = IIf(busquedaCliente.valueMontoDisponibleCredito >= 0, True, False)
                     precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
@@ -341,6 +345,7 @@ Partial Public Class frmFacturaVenta
                                 SolicitarAutorizacionAccion("TipoAutorizacionCreditoClientes")
                                 If UsuarioRolAutorizador = "02" Then
                                     If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -350,6 +355,7 @@ Partial Public Class frmFacturaVenta
                                     End If
                                 ElseIf UsuarioRolAutorizador = "03" Then
                                     If RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -388,6 +394,7 @@ Partial Public Class frmFacturaVenta
                     Else
                         vcedulaTipo = busquedaCliente.valuecoditipocedula
                         vcedulaCliente = busquedaCliente.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         creditoClienteDisponible = IIf(busquedaCliente.valueMontoDisponibleCredito >= 0, True, False)
                         precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -401,6 +408,7 @@ Partial Public Class frmFacturaVenta
                                     SolicitarAutorizacionAccion("TipoAutorizacionCreditoClientes")
                                     If UsuarioRolAutorizador = "02" Then
                                         If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -410,6 +418,7 @@ Partial Public Class frmFacturaVenta
                                         End If
                                     ElseIf UsuarioRolAutorizador = "03" Then
                                         If RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -462,6 +471,7 @@ Partial Public Class frmFacturaVenta
                 Else
                     vcedulaTipo = busquedaCliente.valuecoditipocedula
                     vcedulaCliente = busquedaCliente.valuecedulacliente
+                    Dim precioVentaAnterior = precioVentaDefault
                     creditoClienteDisponible = IIf(busquedaCliente.valueMontoDisponibleCredito >= 0, True, False)
                     precioVentaDefault = busquedaCliente.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
@@ -475,6 +485,7 @@ Partial Public Class frmFacturaVenta
                                 SolicitarAutorizacionAccion("TipoAutorizacionCreditoClientes")
                                 If UsuarioRolAutorizador = "02" Then
                                     If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -483,6 +494,7 @@ Partial Public Class frmFacturaVenta
                                     End If
                                 ElseIf UsuarioRolAutorizador = "03" Then
                                     If RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -504,6 +516,13 @@ Partial Public Class frmFacturaVenta
 
         End If
 
+    End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
     End Sub
 
 End Class
