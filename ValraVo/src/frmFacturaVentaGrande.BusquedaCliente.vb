@@ -214,6 +214,7 @@ Partial Public Class frmFacturaVentaGrande
                             vcedulaCliente = frmBuscarCliente.valuecedulacliente
                             ' Zero available credit still counts as available. Only a negative
                             ' amount, such as -1, starts the credit check.
+                            Dim precioVentaAnterior = precioVentaDefault
                             creditoClienteDisponible = IIf(frmBuscarCliente.valueMontoDisponibleCredito >= 0, True, False)
                             precioVentaDefault = frmBuscarCliente.valuePrecioVentaCliente
                             AsignarPrecioVentaDefault(precioVentaDefault)
@@ -225,6 +226,7 @@ Partial Public Class frmFacturaVentaGrande
                                     Select Case VariablesLocales.UsuarioRolAutorizador
                                         Case "02"
                                             If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
@@ -234,6 +236,7 @@ Partial Public Class frmFacturaVentaGrande
                                             End If
                                         Case "03"
                                             If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
@@ -246,7 +249,7 @@ Partial Public Class frmFacturaVentaGrande
                             End If
                         End If
                         ' The fixed discount and email are taken only after the credit check
-                        ' passes. Each refusal exits before this, so the earlier values are kept.
+                        ' passes. Each refusal clears them and puts back the price list first.
                         desc_fijo_cliente = frmBuscarCliente.desc_cliente
                         vCorreoCliente = frmBuscarCliente.valueCorreoCliente
                         txtcodpro.Focus()
@@ -276,6 +279,7 @@ Partial Public Class frmFacturaVentaGrande
                     Else
                         vcedulaTipo = Buscar_Cliente.valuecoditipocedula
                         vcedulaCliente = Buscar_Cliente.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         creditoClienteDisponible = IIf(Buscar_Cliente.valueMontoDisponibleCredito >= 0, True, False)
                         precioVentaDefault = Buscar_Cliente.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -287,6 +291,7 @@ Partial Public Class frmFacturaVentaGrande
                                 Select Case VariablesLocales.UsuarioRolAutorizador
                                     Case "02"
                                         If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
@@ -296,6 +301,7 @@ Partial Public Class frmFacturaVentaGrande
                                         End If
                                     Case "03"
                                         If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
@@ -325,6 +331,7 @@ Partial Public Class frmFacturaVentaGrande
                 Else
                     vcedulaTipo = Buscar_Cliente.valuecoditipocedula
                     vcedulaCliente = Buscar_Cliente.valuecedulacliente
+                    Dim precioVentaAnterior = precioVentaDefault
                     creditoClienteDisponible = IIf(Buscar_Cliente.valueMontoDisponibleCredito >= 0, True, False)
                     precioVentaDefault = Buscar_Cliente.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
@@ -336,6 +343,7 @@ Partial Public Class frmFacturaVentaGrande
                             Select Case VariablesLocales.UsuarioRolAutorizador
                                 Case "02"
                                     If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
@@ -345,6 +353,7 @@ Partial Public Class frmFacturaVentaGrande
                                     End If
                                 Case "03"
                                     If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
@@ -374,6 +383,7 @@ Partial Public Class frmFacturaVentaGrande
             Else
                 vcedulaTipo = Buscar_Cliente.valuecoditipocedula
                 vcedulaCliente = Buscar_Cliente.valuecedulacliente
+                Dim precioVentaAnterior = precioVentaDefault
                 creditoClienteDisponible = IIf(Buscar_Cliente.valueMontoDisponibleCredito >= 0, True, False)
                 precioVentaDefault = Buscar_Cliente.valuePrecioVentaCliente
                 AsignarPrecioVentaDefault(precioVentaDefault)
@@ -385,6 +395,7 @@ Partial Public Class frmFacturaVentaGrande
                         Select Case VariablesLocales.UsuarioRolAutorizador
                             Case "02"
                                 If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
@@ -394,6 +405,7 @@ Partial Public Class frmFacturaVentaGrande
                                 End If
                             Case "03"
                                 If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     'Limpiar el nombre y cedula debido al evento lostfocus solo de la caja de texto
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
@@ -411,6 +423,13 @@ Partial Public Class frmFacturaVentaGrande
             Exit Sub
         End If
 
+    End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
     End Sub
 
     ''' <summary>
