@@ -71,6 +71,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                     vcedulaCliente = buscarcliente.valuecedulacliente
                     ' An available credit of exactly 0 still counts as available. Only a negative
                     ' amount starts the check.
+                    Dim precioVentaAnterior = precioVentaDefault
                     Me.creditoClienteDisponible = IIf(buscarcliente.valueMontoDisponibleCredito >= 0, True, False)
                     Me.precioVentaDefault = buscarcliente.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
@@ -82,18 +83,19 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                 Select Case UsuarioRolAutorizador
                                     Case "02" ' administrador de la empresa
                                         If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             Me.txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
                                             MsgBox("No tienes los permisos suficientes para realizar esta acción.", , "Permisos insuficientes")
                                             ' Leaving here skips the discount and email
-                                            ' assignments below, so those keep the previous
-                                            ' customer's values. The price list was already
-                                            ' applied above.
+                                            ' assignments below, so the discount, email and
+                                            ' price list are put back first.
                                             Exit Sub
                                         End If
                                     Case "03" ' encargado de turno
                                         If Not RolCambioCreditoCliente = "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             Me.txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -128,6 +130,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                     Else
                         vcedulaTipo = buscarcliente1.valuecoditipocedula
                         vcedulaCliente = buscarcliente1.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         Me.creditoClienteDisponible = IIf(buscarcliente1.valueMontoDisponibleCredito >= 0, True, False)
                         Me.precioVentaDefault = buscarcliente1.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -139,6 +142,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                     Select Case UsuarioRolAutorizador
                                         Case "02" ' administrador de la empresa
                                             If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -147,6 +151,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                             End If
                                         Case "03" ' encargado de turno
                                             If Not RolCambioCreditoCliente = "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -173,6 +178,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                     Else
                         vcedulaTipo = buscarcliente2.valuecoditipocedula
                         vcedulaCliente = buscarcliente2.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         Me.creditoClienteDisponible = IIf(buscarcliente2.valueMontoDisponibleCredito >= 0, True, False)
                         Me.precioVentaDefault = buscarcliente2.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -184,6 +190,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                     Select Case UsuarioRolAutorizador
                                         Case "02" ' administrador de la empresa
                                             If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -192,6 +199,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                             End If
                                         Case "03" ' encargado de turno
                                             If Not RolCambioCreditoCliente = "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -218,6 +226,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                     Else
                         vcedulaTipo = buscarcliente3.valuecoditipocedula
                         vcedulaCliente = buscarcliente3.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         Me.creditoClienteDisponible = IIf(buscarcliente3.valueMontoDisponibleCredito >= 0, True, False)
                         Me.precioVentaDefault = buscarcliente3.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -229,6 +238,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                     Select Case UsuarioRolAutorizador
                                         Case "02" ' administrador de la empresa
                                             If RolCambioCreditoCliente <> "ADMINDUENO" And RolCambioCreditoCliente <> "DEFAULT" And RolCambioCreditoCliente <> "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -237,6 +247,7 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                                             End If
                                         Case "03" ' encargado de turno
                                             If Not RolCambioCreditoCliente = "TODOS" Then
+                                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                                 Me.txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -264,6 +275,13 @@ Partial Public Class frmFacturaVentaOtrasMonedas
                 End If
             End If
         End If
+    End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
     End Sub
 
     Private Sub txtmondeda_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles txtmondeda.SelectionChangeCommitted
