@@ -28,6 +28,7 @@ Partial Public Class frmFacturaVentalLocal
                 vcedulaCliente = clientes.valuecedulacliente
                 ' Zero available credit still counts as available; only a negative amount leads to
                 ' the authorization check.
+                Dim precioVentaAnterior = precioVentaDefault
                 creditoClienteDisponible = IIf(clientes.valueMontoDisponibleCredito >= 0, True, False)
                 precioVentaDefault = clientes.valuePrecioVentaCliente
                 AsignarPrecioVentaDefault(precioVentaDefault)
@@ -39,6 +40,7 @@ Partial Public Class frmFacturaVentalLocal
                     Select Case UsuarioRolAutorizador
                         Case "02" 'ADMINDUENO
                             If Not (RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS") Then
+                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                 txtnombreCliente.Text = ""
                                 vcedulaTipo = ""
                                 vcedulaCliente = ""
@@ -47,6 +49,7 @@ Partial Public Class frmFacturaVentalLocal
                             End If
                         Case "03"
                             If RolCambioCreditoCliente <> "TODOS" Then
+                                RestablecerClienteNoAutorizado(precioVentaAnterior)
                                 txtnombreCliente.Text = ""
                                 vcedulaTipo = ""
                                 vcedulaCliente = ""
@@ -82,6 +85,7 @@ Partial Public Class frmFacturaVentalLocal
                         Else
                             vcedulaTipo = clientes.valuecoditipocedula
                             vcedulaCliente = clientes.valuecedulacliente
+                            Dim precioVentaAnterior = precioVentaDefault
                             creditoClienteDisponible = IIf(clientes.valueMontoDisponibleCredito >= 0, True, False)
                             precioVentaDefault = clientes.valuePrecioVentaCliente
                             AsignarPrecioVentaDefault(precioVentaDefault)
@@ -93,6 +97,7 @@ Partial Public Class frmFacturaVentalLocal
                                 Select Case UsuarioRolAutorizador
                                     Case "02" 'ADMINDUENO
                                         If Not (RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS") Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -101,6 +106,7 @@ Partial Public Class frmFacturaVentalLocal
                                         End If
                                     Case "03"
                                         If RolCambioCreditoCliente <> "TODOS" Then
+                                            RestablecerClienteNoAutorizado(precioVentaAnterior)
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -139,6 +145,7 @@ Partial Public Class frmFacturaVentalLocal
                     Else
                         vcedulaTipo = clientes.valuecoditipocedula
                         vcedulaCliente = clientes.valuecedulacliente
+                        Dim precioVentaAnterior = precioVentaDefault
                         creditoClienteDisponible = IIf(clientes.valueMontoDisponibleCredito >= 0, True, False)
                         precioVentaDefault = clientes.valuePrecioVentaCliente
                         AsignarPrecioVentaDefault(precioVentaDefault)
@@ -150,6 +157,7 @@ Partial Public Class frmFacturaVentalLocal
                             Select Case UsuarioRolAutorizador
                                 Case "02" 'ADMINDUENO
                                     If Not (RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS") Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -158,6 +166,7 @@ Partial Public Class frmFacturaVentalLocal
                                     End If
                                 Case "03"
                                     If RolCambioCreditoCliente <> "TODOS" Then
+                                        RestablecerClienteNoAutorizado(precioVentaAnterior)
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -186,6 +195,7 @@ Partial Public Class frmFacturaVentalLocal
                 Else
                     vcedulaTipo = clientes.valuecoditipocedula
                     vcedulaCliente = clientes.valuecedulacliente
+                    Dim precioVentaAnterior = precioVentaDefault
                     creditoClienteDisponible = IIf(clientes.valueMontoDisponibleCredito >= 0, True, False)
                     precioVentaDefault = clientes.valuePrecioVentaCliente
                     AsignarPrecioVentaDefault(precioVentaDefault)
@@ -197,6 +207,7 @@ Partial Public Class frmFacturaVentalLocal
                         Select Case UsuarioRolAutorizador
                             Case "02" 'ADMINDUENO
                                 If Not (RolCambioCreditoCliente = "ADMINDUENO" Or RolCambioCreditoCliente = "DEFAULT" Or RolCambioCreditoCliente = "TODOS") Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
@@ -205,6 +216,7 @@ Partial Public Class frmFacturaVentalLocal
                                 End If
                             Case "03"
                                 If RolCambioCreditoCliente <> "TODOS" Then
+                                    RestablecerClienteNoAutorizado(precioVentaAnterior)
                                     txtnombreCliente.Text = ""
                                     vcedulaTipo = ""
                                     vcedulaCliente = ""
@@ -222,6 +234,13 @@ Partial Public Class frmFacturaVentalLocal
             End If
 
         End If
+    End Sub
+
+    Private Sub RestablecerClienteNoAutorizado(precioVentaAnterior As Object)
+        desc_fijo_cliente = ""
+        vCorreoCliente = ""
+        precioVentaDefault = precioVentaAnterior
+        AsignarPrecioVentaDefault(precioVentaDefault)
     End Sub
 
     ''' <summary>
