@@ -54,11 +54,12 @@ Partial Public Class frmFacturaVentaRestau
 
                                                 If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And
                                                     VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
-                                                    ' On rejection only the name and ID fields are
-                                                    ' cleared. The price list is not applied yet,
-                                                    ' and Exit Sub skips the discount and email
-                                                    ' assignment below, so those keep the values they
-                                                    ' had before this pick.
+                                                    ' On rejection the name, ID, fixed discount and
+                                                    ' email are cleared. The price list is not applied
+                                                    ' yet, and Exit Sub skips the discount and email
+                                                    ' assignment below.
+                                                    desc_fijo_cliente = ""
+                                                    vCorreoCliente = ""
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
@@ -69,6 +70,8 @@ Partial Public Class frmFacturaVentaRestau
                                             Case "03"
 
                                                 If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                    desc_fijo_cliente = ""
+                                                    vCorreoCliente = ""
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
@@ -137,6 +140,8 @@ Partial Public Class frmFacturaVentaRestau
 
                                             If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And
                                             VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -147,6 +152,8 @@ Partial Public Class frmFacturaVentaRestau
                                         Case "03"
 
                                             If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -199,6 +206,8 @@ Partial Public Class frmFacturaVentaRestau
 
                                         If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And
                                        VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -209,6 +218,8 @@ Partial Public Class frmFacturaVentaRestau
                                     Case "03"
 
                                         If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -261,6 +272,8 @@ Partial Public Class frmFacturaVentaRestau
 
                                     If VariablesLocales.RolCambioCreditoCliente <> "ADMINDUENO" And
                                     VariablesLocales.RolCambioCreditoCliente <> "DEFAULT" And VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                        desc_fijo_cliente = ""
+                                        vCorreoCliente = ""
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
@@ -271,6 +284,8 @@ Partial Public Class frmFacturaVentaRestau
                                 Case "03"
 
                                     If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                        desc_fijo_cliente = ""
+                                        vCorreoCliente = ""
                                         txtnombreCliente.Text = ""
                                         vcedulaTipo = ""
                                         vcedulaCliente = ""
