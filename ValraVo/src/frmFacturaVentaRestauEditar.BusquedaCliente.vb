@@ -108,9 +108,11 @@ Partial Public Class frmFacturaVentaRestauEditar
                                                 Case "02"
                                                     If VariablesLocales.RolCambioCreditoCliente = "ADMINDUENO" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "TODOS" Then
                                                     Else
-                                                        ' Rejection clears the customer and leaves before
-                                                        ' the fixed discount and email further down are
-                                                        ' assigned, so those keep their earlier values.
+                                                        ' Rejection clears the customer, its fixed discount
+                                                        ' and email, and leaves before those further down
+                                                        ' are assigned.
+                                                        desc_fijo_cliente = ""
+                                                        vCorreoCliente = ""
                                                         txtnombreCliente.Text = ""
                                                         vcedulaTipo = ""
                                                         vcedulaCliente = ""
@@ -119,6 +121,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                                     End If
                                                 Case "03"
                                                     If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                        desc_fijo_cliente = ""
+                                                        vCorreoCliente = ""
                                                         txtnombreCliente.Text = ""
                                                         vcedulaTipo = ""
                                                         vcedulaCliente = ""
@@ -172,6 +176,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                             Case "02"
                                                 If VariablesLocales.RolCambioCreditoCliente = "ADMINDUENO" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "TODOS" Then
                                                 Else
+                                                    desc_fijo_cliente = ""
+                                                    vCorreoCliente = ""
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
@@ -180,6 +186,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                                 End If
                                             Case "03"
                                                 If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                    desc_fijo_cliente = ""
+                                                    vCorreoCliente = ""
                                                     txtnombreCliente.Text = ""
                                                     vcedulaTipo = ""
                                                     vcedulaCliente = ""
@@ -223,6 +231,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                         Case "02"
                                             If VariablesLocales.RolCambioCreditoCliente = "ADMINDUENO" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "TODOS" Then
                                             Else
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -231,6 +241,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                             End If
                                         Case "03"
                                             If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                                desc_fijo_cliente = ""
+                                                vCorreoCliente = ""
                                                 txtnombreCliente.Text = ""
                                                 vcedulaTipo = ""
                                                 vcedulaCliente = ""
@@ -274,6 +286,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                     Case "02"
                                         If VariablesLocales.RolCambioCreditoCliente = "ADMINDUENO" Or VariablesLocales.RolCambioCreditoCliente = "DEFAULT" Or VariablesLocales.RolCambioCreditoCliente = "TODOS" Then
                                         Else
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
@@ -282,6 +296,8 @@ Partial Public Class frmFacturaVentaRestauEditar
                                         End If
                                     Case "03"
                                         If VariablesLocales.RolCambioCreditoCliente <> "TODOS" Then
+                                            desc_fijo_cliente = ""
+                                            vCorreoCliente = ""
                                             txtnombreCliente.Text = ""
                                             vcedulaTipo = ""
                                             vcedulaCliente = ""
