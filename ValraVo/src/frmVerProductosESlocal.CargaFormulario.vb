@@ -442,7 +442,7 @@ Partial Public Class frmVerProductosESlocal
                         tbxCodProductoProveedor.Enabled = False
                         tbxNombreProdProveedor.Enabled = False
 
-                        If (UsuarioRol = "01" Or (UsuarioRol = "02" And RolAdminPuedeEditarHomologaciones) And (UsuarioRol = "02" And RolAdminEditaHomologacionesPorLocalizacion And (UsuarioUbicacion = CBUbicacion.SelectedValue))) Then
+                        If (UsuarioRol = "01" Or (UsuarioRol = "02" And RolAdminPuedeEditarHomologaciones) Or (UsuarioRol = "02" And RolAdminEditaHomologacionesPorLocalizacion And (UsuarioUbicacion = CBUbicacion.SelectedValue))) Then
                             Utils.CargarLocalizacionesActivas(CBUbicacionProdHomologacion, True)
                             ' Set after the list is loaded so that the product's own location is
                             ' preselected.
