@@ -23,7 +23,7 @@ Public Class SincronizacionTests
         VentasLocalesTests.AsegurarBaseLocal()
 
         For Each tabla In {"clientes", "clientes_correos", "clientes_telefonos", "clientes_direcciones", "productos_pv", "productos_pv_impuestos",
-                           "facturas_pv", "detalle_facturas_pv", "pagos_facturas_pv", "facturas_sincronizadas"}
+                           "facturas_pv", "detalle_facturas_pv", "pagos_facturas_pv", "facturas_sincronizadas", "configuracion_cliente_ws"}
             Consultar("DELETE FROM " & tabla & " WHERE id_cliente_ws = 23")
         Next
         Consultar("INSERT IGNORE INTO clientes_ws (id_cliente_ws, nombre, identificacion, correo, conexiones_permitidas, fecha_vencimiento) " &
@@ -136,6 +136,12 @@ Public Class SincronizacionTests
         Elemento(Of TextBox)(editar, "txtprecioVenta").Text = "1100"
         Assert.Contains("MENSAJE: Procesado Exitosamente", Mensajes(Sub() Invocar(editar, "btnprocesarProGener_Click", editar, EventArgs.Empty)))
         Assert.Equal(1100D, CDec(EnLocal("SELECT precio_venta FROM PRODUCTOSPV WHERE id_cliente_ws = 23 AND codigo_producto = 'LECHE'")))
+
+        ' A supervisor whom the company lets edit homologations may edit them on its page.
+        Consultar("INSERT INTO configuracion_cliente_ws (id_cliente_ws, atributo, valor) VALUES (23, 'RecepcionAutomaticaDocumentosPorEmail', 'True'), (23, 'RolAdminPuedeEditarHomologaciones', 'True')")
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRol").SetValue(Nothing, "02")
+        Mensajes(Sub() Invocar(editar, "CargarGridProductosHomologacion"))
+        Assert.True(Elemento(Of Button)(editar, "btnProcesarEdicionHomologacion").Enabled)
         editar.Dispose()
         inventario.Dispose()
     End Sub
