@@ -315,6 +315,7 @@ Partial Public Class frmVerProductosES
         ' box.
         If txtPrecioCompra.Text = "" Then
             txtPrecioCompra.Text = 0
+            txtPrecioCompra.SelectionStart = txtPrecioCompra.Text.Length
 
 
         End If
@@ -346,6 +347,7 @@ Partial Public Class frmVerProductosES
         ' A lone "-" is treated as zero for the same reason, so CDec never sees a partial number.
         If txtutilidad.Text = "" Or txtutilidad.Text = "-" Then
             txtutilidad.Text = 0
+            txtutilidad.SelectionStart = txtutilidad.Text.Length
         End If
 
 
