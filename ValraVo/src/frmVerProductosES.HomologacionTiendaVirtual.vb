@@ -432,6 +432,7 @@ Partial Public Class frmVerProductosES
         ' empty string.
         If tbxPrecioEnTienda.Text = "" Then
             tbxPrecioEnTienda.Text = "0"
+            tbxPrecioEnTienda.SelectionStart = tbxPrecioEnTienda.Text.Length
         End If
         If tbxPorcentajeDescuentoTienda.Text = "" Then
             tbxPorcentajeDescuentoTienda.Text = "0"
@@ -464,6 +465,7 @@ Partial Public Class frmVerProductosES
         End If
         If tbxPorcentajeDescuentoTienda.Text = "" Then
             tbxPorcentajeDescuentoTienda.Text = "0"
+            tbxPorcentajeDescuentoTienda.SelectionStart = tbxPorcentajeDescuentoTienda.Text.Length
         End If
 
         Dim precioEnTienda As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
