@@ -330,6 +330,7 @@ Partial Public Class frmVerProductosESlocal
     Private Sub txtPrecioCompra_KeyUp(sender As Object, e As KeyEventArgs) Handles txtPrecioCompra.KeyUp
         If txtPrecioCompra.Text = "" Then
             txtPrecioCompra.Text = 0
+            txtPrecioCompra.SelectionStart = txtPrecioCompra.Text.Length
         End If
         If txtutilidad.Text = "" Then
             txtutilidad.Text = 0
@@ -348,6 +349,7 @@ Partial Public Class frmVerProductosESlocal
         ' A lone "-" cannot be converted, so it is treated as 0 like an empty box.
         If txtutilidad.Text = "" Or txtutilidad.Text = "-" Then
             txtutilidad.Text = 0
+            txtutilidad.SelectionStart = txtutilidad.Text.Length
         End If
         ' Unlike the purchase-price handler, flag is left as it is here.
         txtprecioVenta.Text = CDec(txtPrecioCompra.Text) + (CDec(txtPrecioCompra.Text) * CDec(txtutilidad.Text)) / 100
