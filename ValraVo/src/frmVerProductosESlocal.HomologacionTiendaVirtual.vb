@@ -423,6 +423,7 @@ Partial Public Class frmVerProductosESlocal
         ' Blank boxes become "0" so CDec below has a number to parse.
         If tbxPrecioEnTienda.Text = "" Then
             tbxPrecioEnTienda.Text = "0"
+            tbxPrecioEnTienda.SelectionStart = tbxPrecioEnTienda.Text.Length
         End If
         If tbxPorcentajeDescuentoTienda.Text = "" Then
             tbxPorcentajeDescuentoTienda.Text = "0"
@@ -448,6 +449,7 @@ Partial Public Class frmVerProductosESlocal
         End If
         If tbxPorcentajeDescuentoTienda.Text = "" Then
             tbxPorcentajeDescuentoTienda.Text = "0"
+            tbxPorcentajeDescuentoTienda.SelectionStart = tbxPorcentajeDescuentoTienda.Text.Length
         End If
 
         Dim precioSinIVA As Decimal = If(tbxPrecioEnTienda.Text = ".", 0D, CDec(tbxPrecioEnTienda.Text))
