@@ -172,6 +172,12 @@ Public Class ProductosTests
         precio3.Text = ""
         Invocar(frm, "txtPrecioVenta3_KeyUp", precio3, New KeyEventArgs(Keys.Back))
         precio3.SelectedText = "1200"
+        ' So does the purchase price; the sale price is typed after it.
+        Dim compra = Elemento(Of TextBox)(frm, "txtPrecioCompra")
+        compra.Text = ""
+        Invocar(frm, "txtPrecioCompra_KeyUp", compra, New KeyEventArgs(Keys.Back))
+        compra.SelectedText = "1000"
+        Elemento(Of TextBox)(frm, "txtprecioVenta").Text = "1300"
         Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Procesar(frm))
 
         ' Tax: VAT, which takes the general rate.
@@ -224,6 +230,7 @@ Public Class ProductosTests
 
         Assert.Equal("Martillo " & sufijo, Consultar("SELECT nom_producto FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1 AND nom_localizacion = 'PRINCIPAL'", Empresa, codigo))
         Assert.Equal(1200D, CDec(Consultar("SELECT precio_venta3 FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo)))
+        Assert.Equal(1000D, CDec(Consultar("SELECT precio_compra FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo)))
         Assert.Equal(cabys, Consultar("SELECT codigo_cabys FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo))
         Assert.Equal(5D, CDec(Consultar("SELECT tarifa_descuento FROM productos_pv_descuentos WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo)))
         Assert.Equal(url, Consultar("SELECT url_imagen FROM productos_tienda_virtual_fentabex WHERE id_cliente_ws = @p0 AND codigo_producto = @p1", Empresa, codigo))
