@@ -66,6 +66,7 @@ namespace AccesoLocalDB
         {
             var baseDir = AppDomain.CurrentDomain.BaseDirectory;
             string script = Resources.localdb;
+            string errores = "";
             try
             {
                 using (SqlConnection conn = new SqlConnection(MasterconnectionString))
@@ -85,24 +86,26 @@ namespace AccesoLocalDB
                             {
                                 // A failing batch is caught here and the loop goes on with the
                                 // next one. A single bad batch does not stop the script, and the
-                                // method still reports success.
+                                // method reports each failed batch instead of success.
                                 try
                                 {
                                     command.ExecuteNonQuery();
                                 }
-                                catch (SqlException)
+                                catch (SqlException ex)
                                 {
+                                    string str = commandString;
                                     if (commandString.Length > 100)
                                     {
-                                        string str = commandString.Substring(0, 100) + " ...\n...";
+                                        str = commandString.Substring(0, 100) + " ...\n...";
                                     }
+                                    errores += ex.Message + "\n" + str + "\n";
                                 }
                             }
                         }
                     }
                     conn.Close();
                 }
-                return "BASE DATOS LOCAL, CREADA CORRECTAMENTE";
+                return errores == "" ? "BASE DATOS LOCAL, CREADA CORRECTAMENTE" : "Error DB:" + errores;
             }
             catch (Exception ex)
             {

@@ -1,6 +1,6 @@
 -- localdb: created by AccesoDB.inicarLocalDB over the MasterCo connection, batches split on GO lines.
--- MariaDB SQL. Each batch is sent as one command text, and a batch that fails is skipped without
--- a word, so every batch must be safe to run again: CREATE ... IF NOT EXISTS, DROP ... IF EXISTS
+-- MariaDB SQL. Each batch is sent as one command text, and a batch that fails is skipped and
+-- named in the returned error, so every batch must be safe to run again: CREATE ... IF NOT EXISTS, DROP ... IF EXISTS
 -- before each CREATE PROCEDURE, INSERT IGNORE for starting data.
 -- Names are always written localdb.NAME, since MasterCo selects no database.
 -- Inside a procedure a bare name that is also a parameter means the parameter, so columns are
