@@ -23,6 +23,17 @@ namespace AccesoLocalDB.Tests
         [Fact]
         public void LaBaseCreadaDevuelveLasMonedas()
         {
+            // A local database whose currency table lacks a column the script fills: that batch fails and is reported.
+            EjecutarEnLocalDB("ALTER TABLE localdb.MONEDAS DROP COLUMN simbolo");
+            try
+            {
+                Assert.StartsWith("Error DB:", new AccesoDB().inicarLocalDB());
+            }
+            finally
+            {
+                EjecutarEnLocalDB("DROP TABLE localdb.MONEDAS");
+                Assert.Equal("BASE DATOS LOCAL, CREADA CORRECTAMENTE", new AccesoDB().inicarLocalDB());
+            }
             DataTable monedas = new FentabexToolsServiceLocal().SelectMonedas().Tables[0];
             Assert.Contains(monedas.Rows.Cast<DataRow>(), r => (string)r["id_moneda"] == "CRC");
             Assert.Contains(monedas.Rows.Cast<DataRow>(), r => (string)r["id_moneda"] == "USD");
@@ -41,6 +52,16 @@ namespace AccesoLocalDB.Tests
             for (int i = 0; i < 3; i++)
                 guardarUsuarioSinCedula();
             Assert.Equal(conexiones, ConexionesALocalDB());
+        }
+
+        private static void EjecutarEnLocalDB(string sql)
+        {
+            using (var conexion = new MySqlConnection(ConfigurationManager.ConnectionStrings["WSFentabexPV"].ConnectionString))
+            using (var orden = new MySqlCommand(sql, conexion))
+            {
+                conexion.Open();
+                orden.ExecuteNonQuery();
+            }
         }
 
         private static int ConexionesALocalDB()
