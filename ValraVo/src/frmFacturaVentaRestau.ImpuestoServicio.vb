@@ -106,6 +106,8 @@ Partial Public Class frmFacturaVentaRestau
 
 
                 Else
+                    ' A refusal, such as a service line already removed from the grid, still goes
+                    ' on to the add below. A failed call (the catches) hides the form and stops.
                     MsgBox("MENSAJE:" & Respuestass.ToString)
                 End If
 
@@ -114,15 +116,18 @@ Partial Public Class frmFacturaVentaRestau
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                 Me.Hide()
                 serviceClient.Abort()
+                Exit Sub
             Catch ex As FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace")
                 Me.Hide()
                 serviceClient.Abort()
+                Exit Sub
             Catch ex As CommunicationException
 
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema comunicación : commProblem")
                 Me.Hide()
                 serviceClient.Abort()
+                Exit Sub
 
             End Try
 
