@@ -98,20 +98,25 @@ Partial Public Class frmFacturaVentaRestauEditar
                     CargarProductos(id_cliente_ws, txtDocu.Text)
 
                 Else
+                    ' A refusal, such as a service line already removed from the grid, still goes on
+                    ' to the insert below. A failed call (the catches) hides the form and stops.
                     MsgBox("MENSAJE:" & resultadoEliminar.ToString())
                 End If
             Catch tex As TimeoutException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
                 Me.Hide()
                 CONSULTAR.Abort()
+                Exit Sub
             Catch ex As FaultException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el Servidor Dase de Datos : StackTrace")
                 Me.Hide()
                 CONSULTAR.Abort()
+                Exit Sub
             Catch ex As CommunicationException
                 MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema comunicación : commProblem")
                 Me.Hide()
                 CONSULTAR.Abort()
+                Exit Sub
             End Try
 
             Dim cliente_tools = FentabexToolsServiceClientInstance.Instancia
