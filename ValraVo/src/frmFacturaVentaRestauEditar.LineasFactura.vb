@@ -501,10 +501,10 @@ Partial Public Class frmFacturaVentaRestauEditar
     Private Sub RemoveDetallesFacturaCache()
         Dim service As WSwolkPV.FentabexToolsServiceClient = FentabexToolsServiceClientInstance.Instancia
         Try
-            ' A table number that is empty or Nothing is sent as "0", because VB compares Nothing
+            ' A table number that is empty or Nothing is sent as table 0, because VB compares Nothing
             ' equal to String.Empty. The line is found by txtcodpro.Text, so this call must run
             ' before that box is cleared.
-            FentabexToolsServiceClientInstance.Instancia.EliminarLineaPedido(id_cliente_ws, txtDocu.Text, IIf(id_mesa = String.Empty, "0", id_mesa), txtcodpro.Text, UsuarioUbicacion, Usuario, ZonaHoraria)
+            FentabexToolsServiceClientInstance.Instancia.EliminarLineaPedido(id_cliente_ws, txtDocu.Text, CInt(IIf(id_mesa = String.Empty, "0", id_mesa)), txtcodpro.Text, UsuarioUbicacion, Usuario, ZonaHoraria)
         Catch ex As TimeoutException
             MsgBox("Comunícate con el soporte técnico Fentabex +506 0000 0000 : Problema con el TIEMPO de espera de la conexión. : timeProblem")
             Me.Hide()
