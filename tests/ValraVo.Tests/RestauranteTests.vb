@@ -99,6 +99,18 @@ Public Class RestauranteTests
         Assert.Equal(13560D, CDec(grilla.Rows(0).Cells("Total Pendiente de Pago").Value))
         Assert.Equal("Mario Mesero", grilla.Rows(0).Cells("Nombre Usuario Venta").Value.ToString())
         Assert.Equal("12,000.00", Elemento(Of Label)(frm, "lblVVTotalventa").Text)
+
+        ' Tapped with the register open, the invoice opens in the editor, where a removed line is gone.
+        Consultar("UPDATE cajas_diarias SET fecha_cierre = NOW() WHERE id_cliente_ws = 9 AND usuario = 'admin' AND fecha_cierre IS NULL AND DATE(fecha_apertura) < CURDATE()")
+        Consultar("CALL ProcesoAperturaCaja(9, '001', '00001', 'PRINCIPAL', 0, 'admin', '')")
+        Assert.Empty(Mensajes(Sub() Invocar(frm, "DGVEntradaSalida_CellClick", grilla, New DataGridViewCellEventArgs(0, 0))))
+        Dim editor = Application.OpenForms.OfType(Of frmFacturaVentaRestauEditar)().Single()
+        Dim lineas = Elemento(Of DataGridView)(editor, "DGVFACTURA")
+        lineas.CurrentCell = lineas.Rows.Cast(Of DataGridViewRow).Single(Function(f) f.Cells(1).Value.ToString() = "OLL" & sufijo).Cells(1)
+        Invocar(editor, "DGVFACTURA_CellContentClick", lineas, New DataGridViewCellEventArgs(1, lineas.CurrentCell.RowIndex))
+        Assert.Equal({"MENSAJE: Procesado Exitosamente"}, Mensajes(Sub() Invocar(editor, "btn_quitarPro_Click", editor, EventArgs.Empty)))
+        Assert.Equal(2, lineas.Rows.Count)
+        editor.Dispose()
         frm.Dispose()
     End Sub
 
