@@ -50,7 +50,7 @@ Partial Public Class frmVerProductosESlocal
                             ' locations just get a notice.
                             If (ServicioFentabex.VerificarExistenciaProducto(id_cliente_ws, txtcodigoPro.Text.Trim(), FrmSeleccionLocalidades.localidadesSeleccionadas(n)("localidad")) = 0) Then
                                 'Registro de la existencia inicial
-                                RegistrarOrdenEntradaSalida(False, FrmSeleccionLocalidades.localidadesSeleccionadas(n)("localidad"), FrmSeleccionLocalidades.localidadesSeleccionadas(n)("existencia"))
+                                If RegistrarOrdenEntradaSalida(False, FrmSeleccionLocalidades.localidadesSeleccionadas(n)("localidad"), FrmSeleccionLocalidades.localidadesSeleccionadas(n)("existencia")) Is Nothing Then Return False
                                 ' This call passes numDocumentoOrdenES, which
                                 ' RegistrarOrdenEntradaSalida has just set for this location, so
                                 ' the stock entry must stay before it.
