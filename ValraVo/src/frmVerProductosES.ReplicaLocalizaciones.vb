@@ -42,9 +42,9 @@ Partial Public Class frmVerProductosES
                             Dim validaProductoOT As Integer = servicioP.VerificarExistenciaProducto(id_cliente_ws, txtcodigoPro.Text.Trim(), locAReplicarProducto.localidadesSeleccionadas(i).Item("localidad"))
                             If validaProductoOT = 0 Then
                                 'Registro de la entrada del producto
-                                RegistrarOrdenEntradaSalida(False,
+                                If RegistrarOrdenEntradaSalida(False,
                                                                     locAReplicarProducto.localidadesSeleccionadas(i).Item("localidad"),
-                                                                    locAReplicarProducto.localidadesSeleccionadas(i).Item("existencia"))
+                                                                    locAReplicarProducto.localidadesSeleccionadas(i).Item("existencia")) Is Nothing Then Return False
 
                                 ' The order matters: RegistrarOrdenEntradaSalida just above sets
                                 ' numDocumentoOrdenES, which is passed here so the new product is
