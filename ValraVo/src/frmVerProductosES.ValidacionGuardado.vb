@@ -530,7 +530,7 @@ Partial Public Class frmVerProductosES
             ' in this method reverts them if the save fails.
             If ExistenciaAnterior <> txtexistenciaActual.Text Then
                 Dim cantidad_diferencia As Decimal = Math.Abs(Decimal.Subtract(Decimal.Parse(ExistenciaAnterior), Decimal.Parse(txtexistenciaActual.Text)))
-                RegistrarOrdenEntradaSalida(frmEditar, CBUbicacion.SelectedValue, cantidad_diferencia)
+                If RegistrarOrdenEntradaSalida(frmEditar, CBUbicacion.SelectedValue, cantidad_diferencia) Is Nothing Then Exit Sub
             End If
 
             ' Runs only on edits. PrecioCompraAnterior is updated after a successful save, so
