@@ -85,6 +85,21 @@ Public Class ProductosTests
         Return textos
     End Function
 
+    ''' <summary>
+    ''' Ticks one location, with 7 units, where the screen offers the other active locations.
+    ''' </summary>
+    Friend Shared Function Elegir(localidad As String) As Action(Of Form)
+        Return Sub(f)
+                   If TypeOf f Is frmLocalidadesActivasSeleccion Then
+                       For Each fila As DataGridViewRow In Elemento(Of DataGridView)(f, "DGV").Rows
+                           fila.Cells("cbxSeleccionar").Value = CStr(fila.Cells("localidad").Value) = localidad
+                           fila.Cells("existencia").Value = 7
+                       Next
+                       Elemento(Of Button)(f, "btnAceptar").PerformClick()
+                   End If
+               End Sub
+    End Function
+
     Private Shared Function Filas(grid As DataGridView) As List(Of DataGridViewRow)
         Return grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
     End Function
@@ -334,16 +349,7 @@ Public Class ProductosTests
         ' Created at PRINCIPAL and, through the offer of the other locations, at BODEGA with 7.
         Dim frm = NuevoProducto()
         Llenar(frm, codigo, "Bombillo " & sufijo, "10", "0", "1000", "1300")
-        Dim textos = Mensajes(Sub() Invocar(frm, "btnprocesarProGener_Click", frm, EventArgs.Empty), DialogResult.Yes,
-                              Sub(f)
-                                  If TypeOf f Is frmLocalidadesActivasSeleccion Then
-                                      For Each fila As DataGridViewRow In Elemento(Of DataGridView)(f, "DGV").Rows
-                                          fila.Cells("cbxSeleccionar").Value = CStr(fila.Cells("localidad").Value) = "BODEGA"
-                                          fila.Cells("existencia").Value = 7
-                                      Next
-                                      Elemento(Of Button)(f, "btnAceptar").PerformClick()
-                                  End If
-                              End Sub)
+        Dim textos = Mensajes(Sub() Invocar(frm, "btnprocesarProGener_Click", frm, EventArgs.Empty), DialogResult.Yes, Elegir("BODEGA"))
         Assert.Contains("Producto replicado correctamente en la localización: BODEGA", textos)
         frm.Dispose()
 
@@ -372,6 +378,22 @@ Public Class ProductosTests
         Dim historial = Filas(Elemento(Of DataGridView)(editor, "DGVHistoricoCam")).Single()
         Assert.Equal(1300D, CDec(historial.Cells("Precio Venta Anterior").Value))
         Assert.Equal(1450D, CDec(historial.Cells("Precio Venta").Value))
+
+        ' A stock entry that the server fails stops the copy to that location, and a new product's
+        ' save there, at the support notice.
+        Consultar("CREATE OR REPLACE TRIGGER falla_tienda BEFORE INSERT ON ordenes_es FOR EACH ROW IF NEW.id_cliente_ws = 303 AND NEW.nom_localizacion_origen = 'TIENDA' THEN SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Disco lleno'; END IF")
+        Dim aviso = "Comunícate con el soporte técnico Fentabex +506 5555 0100 : Problema con el Servidor Dase de Datos : StackTrace"
+        Try
+            Assert.Contains(aviso, Mensajes(Sub() Invocar(editor, "btnReplicarProductoEnOtraUbicacion_Click", editor, EventArgs.Empty), DialogResult.Yes, Elegir("TIENDA")))
+            Dim nuevo = NuevoProducto()
+            Llenar(nuevo, "N" & sufijo, "Cable " & sufijo, "5", "0", "100", "150")
+            Elemento(Of ComboBox)(nuevo, "CBUbicacion").SelectedValue = "TIENDA"
+            Assert.Contains(aviso, Mensajes(Sub() Invocar(nuevo, "btnprocesarProGener_Click", nuevo, EventArgs.Empty)))
+            nuevo.Dispose()
+        Finally
+            Consultar("DROP TRIGGER falla_tienda")
+        End Try
+        Assert.Equal(0L, Consultar("SELECT COUNT(*) FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto IN (@p1, @p2) AND nom_localizacion = 'TIENDA'", Empresa, codigo, "N" & sufijo))
         editor.Dispose()
         lista.Dispose()
         Assert.Equal(1450D, CDec(Consultar("SELECT precio_venta FROM productos_pv WHERE id_cliente_ws = @p0 AND codigo_producto = @p1 AND nom_localizacion = 'BODEGA'", Empresa, codigo)))
