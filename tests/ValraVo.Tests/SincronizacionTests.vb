@@ -142,6 +142,19 @@ Public Class SincronizacionTests
         GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("UsuarioRol").SetValue(Nothing, "02")
         Mensajes(Sub() Invocar(editar, "CargarGridProductosHomologacion"))
         Assert.True(Elemento(Of Button)(editar, "btnProcesarEdicionHomologacion").Enabled)
+
+        ' Copying it to a server location whose stock entry the server fails stops at the support
+        ' notice.
+        Consultar("INSERT IGNORE INTO localizaciones (id_cliente_ws, nom_localizacion, sucursal, nro_terminal, nombre_impresora) VALUES (23, 'BODEGA', '002', '00001', 'TICKETS')")
+        Consultar("CREATE OR REPLACE TRIGGER falla_bodega BEFORE INSERT ON ordenes_es FOR EACH ROW IF NEW.id_cliente_ws = 23 THEN SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'Disco lleno'; END IF")
+        GetType(Login).Assembly.GetType("ValraVo.VariablesLocales").GetField("LocalizacionesActivasAux").SetValue(Nothing, New DataTable("table"))
+        Try
+            Assert.Contains("Comunícate con el soporte técnico Fentabex +506 5550 0100 : Problema con el Servidor Dase de Datos : StackTrace",
+                            Mensajes(Sub() Invocar(editar, "btnReplicarProductoEnOtraUbicacion_Click", editar, EventArgs.Empty), DialogResult.Yes, ProductosTests.Elegir("BODEGA")))
+        Finally
+            Consultar("DROP TRIGGER falla_bodega")
+            Consultar("DELETE FROM localizaciones WHERE id_cliente_ws = 23 AND nom_localizacion = 'BODEGA'")
+        End Try
         editar.Dispose()
         inventario.Dispose()
     End Sub
